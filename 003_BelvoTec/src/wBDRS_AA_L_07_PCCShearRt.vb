@@ -1,0 +1,44 @@
+Option Explicit On
+
+''' <summary>
+''' Members are Private Implements, so callers must hold the cBDRS_AA_L_07_PCCShearRt interface.
+''' </summary>
+Friend Class wBDRS_AA_L_07_PCCShearRt
+    Inherits cWrapper(Of cBDRS_AA_L_07_PCCShearRt)
+    Implements cBDRS_AA_L_07_PCCShearRt
+#Region " Automatic Wrapper Class Code"
+    Public Sub New(ByVal objInner As Object, ByVal version As Double)
+        MyBase.New(objInner, version)
+    End Sub
+
+#End Region
+
+    Private Function cBDRS_AA_L_07_PCCShearRt_GetCapacityParam(ByVal RequestName As String, ByVal Item As Integer, ByRef Value As Double) As Integer Implements cBDRS_AA_L_07_PCCShearRt.GetCapacityParam
+        Return Me.ObjInner.GetCapacityParam(RequestName, Item, Value)
+    End Function
+
+
+    ''' <summary>
+    ''' Value is set only by the inner call; nothing here resets it first.
+    ''' </summary>
+    Private Function cBDRS_AA_L_07_PCCShearRt_GetCapacityParamString(ByVal RequestName As String, ByVal Item As Integer, ByRef Value As String) As Integer Implements cBDRS_AA_L_07_PCCShearRt.GetCapacityParamString
+        Return Me.ObjInner.GetCapacityParamString(RequestName, Item, Value)
+    End Function
+
+
+    ''' <summary>
+    ''' Arguments reach the inner object unchecked; its result code is returned as is.
+    ''' </summary>
+    Private Function cBDRS_AA_L_07_PCCShearRt_SetCapacityParam(ByVal RequestName As String, ByVal Item As Integer, ByVal Value As Double) As Integer Implements cBDRS_AA_L_07_PCCShearRt.SetCapacityParam
+        Return Me.ObjInner.SetCapacityParam(RequestName, Item, Value)
+    End Function
+
+
+    ''' <summary>
+    ''' No null or empty check is made on Value here.
+    ''' </summary>
+    Private Function cBDRS_AA_L_07_PCCShearRt_SetCapacityParamString(ByVal RequestName As String, ByVal Item As Integer, ByVal Value As String) As Integer Implements cBDRS_AA_L_07_PCCShearRt.SetCapacityParamString
+        Return Me.ObjInner.SetCapacityParamString(RequestName, Item, Value)
+    End Function
+
+End Class

@@ -1,0 +1,36 @@
+''' <summary>
+''' Adapter for overwrite and preference values. Members are listed in a different order from
+''' sibling adapters, but the forwarding is identical.
+''' </summary>
+Friend Class wDCoAASHTO_12
+    Inherits cWrapper(Of cDCoAASHTO_12)
+
+    Implements cDCoAASHTO_12
+
+
+    ''' <summary>
+    ''' The inner call fills both Value and ProgDet through ByRef.
+    ''' </summary>
+    Public Function GetOverwrite(Name As String, Item As Integer, ByRef Value As Double, ByRef ProgDet As Boolean) As Integer Implements cDCoAASHTO_12.GetOverwrite
+        Return ObjInner.GetOverwrite(Name, Item, Value, ProgDet)
+    End Function
+
+    ''' <summary>
+    ''' ItemType defaults to eItemType.Objects and is always forwarded explicitly.
+    ''' </summary>
+    Public Function SetOverwrite(Name As String, Item As Integer, Value As Double, Optional ItemType As eItemType = eItemType.Objects) As Integer Implements cDCoAASHTO_12.SetOverwrite
+        Return ObjInner.SetOverwrite(Name, Item, Value, ItemType)
+    End Function
+
+    Public Function GetPreference(Item As Integer, ByRef Value As Double) As Integer Implements cDCoAASHTO_12.GetPreference
+        Return ObjInner.GetPreference(Item, Value)
+    End Function
+
+    Public Function SetPreference(Item As Integer, Value As Double) As Integer Implements cDCoAASHTO_12.SetPreference
+        Return ObjInner.SetPreference(Item, Value)
+    End Function
+
+    Public Sub New(objInner As Object, version As Double)
+        MyBase.New(objInner, version)
+    End Sub
+End Class

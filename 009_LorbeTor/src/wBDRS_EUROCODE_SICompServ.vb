@@ -1,0 +1,21 @@
+''' <summary>
+''' Callers must hold a cBDRS_EUROCODE_SICompServ reference, since members are Private; arguments go
+''' to ObjInner unchanged and its code comes back as is.
+''' </summary>
+Friend Class wBDRS_EUROCODE_SICompServ
+    Inherits cWrapper(Of cBDRS_EUROCODE_SICompServ)
+    Implements cBDRS_EUROCODE_SICompServ
+
+    Private Function GetCapacityParam(ByVal RequestName As String, ByVal Item As Integer, ByRef Value As Double) As Integer Implements cBDRS_EUROCODE_SICompServ.GetCapacityParam
+        Return ObjInner.GetCapacityParam(RequestName, Item, Value)
+    End Function
+    Private Function SetCapacityParam(ByVal RequestName As String, ByVal Item As Integer, ByVal Value As Double) As Integer Implements cBDRS_EUROCODE_SICompServ.SetCapacityParam
+        Return ObjInner.SetCapacityParam(RequestName, Item, Value)
+    End Function
+    Public Sub New(ByVal objInner As Object)
+        MyBase.New(objInner)
+    End Sub
+    Public Sub New(ByVal channelName As String)
+        MyBase.New(channelName)
+    End Sub
+End Class

@@ -1,0 +1,35 @@
+''' <summary>
+''' Reachable only through the cBDRS_EUROCODE_SteelUCompConstructibilityNonStgd interface; capacity
+''' and demand calls both forward to ObjInner and return its integer code unchanged.
+''' </summary>
+Friend Class wBDRS_EUROCODE_SteelUCompConstructibilityNonStgd
+    Inherits cWrapper(Of cBDRS_EUROCODE_SteelUCompConstructibilityNonStgd)
+    Implements cBDRS_EUROCODE_SteelUCompConstructibilityNonStgd
+
+    Private Function GetCapacityParam(ByVal RequestName As String, ByVal Item As Integer, ByRef Value As Double) As Integer Implements cBDRS_EUROCODE_SteelUCompConstructibilityNonStgd.GetCapacityParam
+        Return ObjInner.GetCapacityParam(RequestName, Item, Value)
+    End Function
+    ''' <summary>
+    ''' Demand requests carry a DemandName besides RequestName and Item; the caller's Value is
+    ''' overwritten with whatever ObjInner writes back.
+    ''' </summary>
+    Private Function GetDemandParam(ByVal RequestName As String, ByVal DemandName As String, ByVal Item As Integer, ByRef Value As Double) As Integer Implements cBDRS_EUROCODE_SteelUCompConstructibilityNonStgd.GetDemandParam
+        Return ObjInner.GetDemandParam(RequestName, DemandName, Item, Value)
+    End Function
+    Private Function SetCapacityParam(ByVal RequestName As String, ByVal Item As Integer, ByVal Value As Double) As Integer Implements cBDRS_EUROCODE_SteelUCompConstructibilityNonStgd.SetCapacityParam
+        Return ObjInner.SetCapacityParam(RequestName, Item, Value)
+    End Function
+    ''' <summary>
+    ''' Argument order must match GetDemandParam so a value set here is addressed by the same
+    ''' RequestName, DemandName and Item.
+    ''' </summary>
+    Private Function SetDemandParam(ByVal RequestName As String, ByVal DemandName As String, ByVal Item As Integer, ByVal Value As Double) As Integer Implements cBDRS_EUROCODE_SteelUCompConstructibilityNonStgd.SetDemandParam
+        Return ObjInner.SetDemandParam(RequestName, DemandName, Item, Value)
+    End Function
+    Public Sub New(ByVal objInner As Object)
+        MyBase.New(objInner)
+    End Sub
+    Public Sub New(ByVal channelName As String)
+        MyBase.New(channelName)
+    End Sub
+End Class

@@ -1,0 +1,25 @@
+Imports System.Windows.Controls
+Imports System.Globalization
+
+''' <summary>
+''' Accepts 0 through 1 with both ends included, unlike the exclusive rule, so 0 and 1 pass.
+''' </summary>
+Public Class BetweenZeroAndOneInclusive_ValidationRule
+    Inherits ValidationRuleBase
+    Public Overrides Function Validate(ByVal [value] As Object, ByVal cultureInfo As CultureInfo) As ValidationResult
+        Dim result As New ValidationResult(True, Nothing)
+
+        Dim numericValue As Double
+        If Not GetNumericValueToValidate([value], numericValue) Then
+            ' Error getting the value entered
+            result = New ValidationResult(False, "Illegal value. Value must be numeric or numeric plus recognized units")
+        End If
+        ' Both bounds are inclusive; only values outside 0..1 are rejected.
+        If numericValue < 0 OrElse numericValue > 1 Then
+            result = New ValidationResult(False, "Value must be between 0 and 1, inclusive:  0 <= Value <= 1")
+        End If
+
+        Return result
+
+    End Function
+End Class

@@ -1,0 +1,25 @@
+Imports System.Windows.Controls
+Imports System.Globalization
+
+''' <summary>
+''' Accepts values above 0 up to and including 1, so 0 fails, 1 passes, and 1.01 fails.
+''' </summary>
+Public Class GreaterThanZeroLessThanOrEqualToOne_ValidationRule
+    Inherits ValidationRuleBase
+    Public Overrides Function Validate(ByVal [value] As Object, ByVal cultureInfo As CultureInfo) As ValidationResult
+        Dim result As New ValidationResult(True, Nothing)
+
+        Dim numericValue As Double
+        If Not GetNumericValueToValidate([value], numericValue) Then
+            ' Error getting the value entered
+            result = New ValidationResult(False, "Illegal value. Value must be numeric or numeric plus recognized units")
+        End If
+        ' Lower bound exclusive, upper bound inclusive, hence <= 0 and > 1 in the rejection test.
+        If numericValue <= 0 OrElse numericValue > 1 Then
+            result = New ValidationResult(False, "Value must be greater than zero and less than or equal to one; 0 < value <= 1")
+        End If
+
+        Return result
+
+    End Function
+End Class

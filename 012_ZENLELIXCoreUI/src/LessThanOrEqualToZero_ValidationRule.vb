@@ -1,0 +1,25 @@
+Imports System.Windows.Controls
+Imports System.Globalization
+
+''' <summary>
+''' Accepts zero and negative values; any positive value, however small, fails.
+''' </summary>
+Public Class LessThanOrEqualToZero_ValidationRule
+    Inherits ValidationRuleBase
+    Public Overrides Function Validate(ByVal [value] As Object, ByVal cultureInfo As CultureInfo) As ValidationResult
+        Dim result As New ValidationResult(True, Nothing)
+
+        Dim numericValue As Double
+        If Not GetNumericValueToValidate([value], numericValue) Then
+            ' Error getting the value entered
+            result = New ValidationResult(False, "Illegal value. Value must be numeric or numeric plus recognized units")
+        End If
+        ' Inclusive bound: 0 passes, so only values above zero are rejected.
+        If numericValue > CDbl(0) Then
+            result = New ValidationResult(False, "Value can not be positive")
+        End If
+
+        Return result
+
+    End Function
+End Class

@@ -1,0 +1,159 @@
+Imports System.Math
+Imports ZENLELIX.NAUtil.Gr3D.mPipingMeshing
+Imports ZENLELIX.NAUtil.Gr3D.cGeom3DWrite
+Imports ZENLELIX.NAUtil.Gr2D
+Imports ZENLELIX.NAUtil.Common
+
+Namespace Gr3D
+
+  ''' <summary>
+  ''' Rigid hanger from the attachment Pt1 toward Pt2, with an optional pipe clamp whose axis points
+  ''' from Pt1 to Pt3.
+  ''' </summary>
+  Public Structure sHangerRigid
+#Region "Fields"
+    Public PipeDia As Double
+    Public RodDia As Double
+    Public ClampWidth As Double
+    Public ClampTh As Double
+    Public ShowClamp As Boolean
+    Public Pt1 As sPoint3D
+    Public Pt2 As sPoint3D
+    Public Pt3 As sPoint3D
+    Public Offset1 As Double
+    Public Offset2 As Double
+    Public Params As sParameterInTextSet
+
+#End Region
+
+#Region "Constructor"
+
+
+    Sub New(inRodDia As Double, inPipeDia As Double, inClampW As Double, inClampT As Double,
+                 inPt1 As sPoint3D, inPt2 As sPoint3D, inPt3 As sPoint3D)
+
+      RodDia = inRodDia
+      Pt1 = inPt1
+      Pt2 = inPt2
+      Pt3 = inPt3
+      PipeDia = inPipeDia
+      ClampWidth = inClampW
+      ClampTh = inClampT
+      ShowClamp = True
+    End Sub
+#End Region
+
+#Region "Properties"
+    Function DirVector() As sVector3
+      Dim vTmp As sVector3 = sVector3.Subtract(Pt2.ToVector3, Pt1.ToVector3)
+      vTmp.Normalize()
+      Return vTmp
+    End Function
+
+    Function Length() As Double
+      Return sVector3.Subtract(Pt2.ToVector3, Pt1.ToVector3).Length
+    End Function
+#End Region
+
+#Region "Functions"
+    ''' <summary>
+    ''' GetLocalMesh already places every part at Pt1 or at the clamp top, so the mesh is returned
+    ''' without a further transform.
+    ''' </summary>
+    Public Function GetGlobalMesh(inMeshPref As cMeshPreferences) As cGMEntities
+      Return Me.GetLocalMesh(inMeshPref)
+    End Function
+
+    Public Function GetLocalMesh(inMeshPref As cMeshPreferences) As cGMEntities
+      ' Length is easy                                              2 clamp widths
+      Dim ClampW As Double = (Me.ClampWidth) * (0.75)
+      Dim Gm As New cGMEntities(0)
+      Dim LenRod As Double
+      ' Used only to choose the branch. A rod longer than the pipe diameter gets the clamp
+      ' extension and a ring bolt; a shorter one gets neither. Example: Length 1000, no offsets,
+      ' PipeDia 200 gives 900.
+      LenRod = Me.Length - (Me.Offset1 + Me.Offset2 + Me.PipeDia / 2.0)
+      ' !!!! A3 gives the vertical distance of the hanger from point of attachment.
+      ' Add "style" test for above and below. As of 2018.01 only top mounted.
+      ' !!!! A2
+      Dim Ang As Double
+      ' this creates the rod + clamp (optional)
+      'the clamp basically sits between structure and pipe.
+      Dim Pt As sPoint3D = Me.Pt1
+      If LenRod > Me.PipeDia Then
+        '---all this just to get the Angle
+        Dim LRod As New cLine2D(Pt1.ToPoint2D, Pt3.ToPoint2D)
+        Ang = LRod.AngleRad 'works
+        ' Turns the rod about its own axis by the plan angle from Pt1 to Pt3.
+        Dim Rot As sMatrix = sMatrix.RotationZ(-Ang) ' does not work!!!!!!
+        If Me.ShowClamp Then
+          Dim Vec As sVector3 = sVector3.Subtract(Me.Pt3.ToVector3, Me.Pt1.ToVector3)
+          Vec.Normalize()
+          Dim PipeClamp As New sPipeClamp(Me.PipeDia, Me.ClampWidth, Me.ClampTh, ClampW, 0.0,
+                                            New sPoint3D(0, 0, 0), New sPoint3D(0, 0, 100))
+          Dim Gm1 As cGMEntities = PipeClamp.GetLocalMesh(inMeshPref)
+          ' Clamp top in clamp axes, e.g. PipeDia 200, ClampW 30, ClampTh 10 gives 125. It gets
+          ' the same transform and move as the clamp, so the rod starts where the clamp ends.
+          Pt = New sPoint3D(0, Me.PipeDia / 2 + ClampW / 2.0 + ClampTh, 0)
+          Dim M1 As sMatrix = sMatrix.GetMatrixForGlobalZToVector(Vec)
+          Pt.Transform(M1)
+          Gm1.Transform(M1)
+          Gm1.Move(Me.Pt1.X, Me.Pt1.Y, Me.Pt1.Z)
+          Pt.Move(Me.Pt1.X, Me.Pt1.Y, Me.Pt1.Z)
+          Gm.Add(Gm1)
+        End If
+        ' Shortens the rod by the height of the clamp top above Pt1 and writes the field Pt2. With
+        ' no clamp, Pt equals Pt1 and nothing moves.
+        Me.Pt2.Move(0.0, 0.0, -(Pt.Z - Me.Pt1.Z))
+        ' this makes the actual rod 
+        Dim Hanger As New sHangerRod(Me.RodDia, Me.Pt1, Me.Pt2, Me.Pt3, 0.0)
+        Hanger.HasRing = Me.ShowClamp
+        Dim Gm2 As cGMEntities = Hanger.GetLocalMesh(inMeshPref)
+        ' The spin about local Z must come before aligning local Z with the rod, or it would turn
+        ' about the global axis.
+        Gm2.Transform(Rot)
+        Gm2.Transform(sMatrix.GetMatrixForGlobalZToVector(Me.DirVector))
+        Gm2.Move(Pt.X, Pt.Y, Pt.Z)
+        Gm.Add(Gm2)
+
+      Else
+        Dim LRod As New cLine2D(Pt1.ToPoint2D, Pt3.ToPoint2D)
+        Ang = LRod.AngleRad
+        Dim Rot As sMatrix = sMatrix.RotationZ(-Ang)
+        If Me.ShowClamp Then
+          Dim Vec As sVector3 = sVector3.Subtract(Me.Pt3.ToVector3, Me.Pt1.ToVector3)
+          Vec.Normalize()
+          Dim PipeClamp As New sPipeClamp(Me.PipeDia, Me.ClampWidth, Me.ClampTh, 0.0, 0.0,
+                                            New sPoint3D(0, 0, 0), New sPoint3D(0, 0, 100))
+          Dim Gm1 As cGMEntities = PipeClamp.GetLocalMesh(inMeshPref)
+          ' Short rods get no clamp extension, so the rod starts at pipe radius plus clamp
+          ' thickness.
+          Pt = New sPoint3D(0, Me.PipeDia / 2 + 0.0 / 2.0 + ClampTh, 0)
+          Dim M1 As sMatrix = sMatrix.GetMatrixForGlobalZToVector(Vec)
+          Pt.Transform(M1)
+          Gm1.Transform(M1)
+          Gm1.Move(Me.Pt1.X, Me.Pt1.Y, Me.Pt1.Z)
+          Pt.Move(Me.Pt1.X, Me.Pt1.Y, Me.Pt1.Z)
+          Gm.Add(Gm1)
+        End If
+        Me.Pt2.Move(0.0, 0.0, -(Pt.Z - Me.Pt1.Z))
+        ' this makes the actual rod 
+        Dim Hanger As New sHangerRod(Me.RodDia, Me.Pt1, Me.Pt2, Me.Pt3, 0.0)
+        Hanger.HasRing = False
+        Dim Gm2 As cGMEntities = Hanger.GetLocalMesh(inMeshPref)
+        Gm2.Transform(Rot)
+        Gm2.Transform(sMatrix.GetMatrixForGlobalZToVector(Me.DirVector))
+        Gm2.Move(Pt.X, Pt.Y, Pt.Z)
+        Gm.Add(Gm2)
+      End If
+
+      Return Gm
+    End Function
+
+
+#End Region
+
+
+  End Structure
+
+End Namespace

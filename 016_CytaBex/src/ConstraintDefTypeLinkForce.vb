@@ -1,0 +1,130 @@
+Option Strict On
+
+Imports SAP2000v20
+
+Namespace CytaBex
+''' <summary>
+''' Constraint that reads one force component of a named link object, taken at an end or as the
+''' extreme over the returned rows.
+''' </summary>
+<System.Serializable, _
+System.Runtime.InteropServices.ComVisible(False)> _
+Friend Class ConstraintDefTypeLinkForce
+    Inherits ConstraintDefinitionBase
+
+    Public Overrides ReadOnly Property Type() As String
+        Get
+            Return "Link Force"
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' A nonzero code from GetGUID means no link object has this name, so the constraint is
+    ''' invalid.
+    ''' </summary>
+    Public Overrides Function CheckValidity(ByRef plugin As cPlugin) As Boolean
+        Dim guid As String = Nothing
+        If (plugin.sapModel.LinkObj.GetGUID(Me.Name, guid) <> 0) Then
+            Return False
+        Else
+            Return True
+        End If
+    End Function
+
+    Public Overrides Function RetrieveConstraintValue(ByRef plugin As cPlugin) As Double
+        Dim numberResults As Integer
+        Dim obj() As String = Nothing
+        Dim elm() As String = Nothing
+        Dim pointElm() As String = Nothing
+        Dim loadCase() As String = Nothing
+        Dim stepType() As String = Nothing
+        Dim stepNum() As Double = Nothing
+        Dim P() As Double = Nothing
+        Dim V2() As Double = Nothing
+        Dim V3() As Double = Nothing
+        Dim T() As Double = Nothing
+        Dim M2() As Double = Nothing
+        Dim M3() As Double = Nothing
+        ' LinkForce reports rows tied to the link's end points (pointElm). All arrays share one
+        ' row index.
+        If (plugin.sapModel.Results.LinkForce(Me.Name, _
+                                              eItemTypeElm.ObjectElm, _
+                                              numberResults, _
+                                              obj, _
+                                              elm, _
+                                              pointElm, _
+                                              loadCase, _
+                                              stepType, _
+                                              stepNum, _
+                                              P, _
+                                              V2, _
+                                              V3, _
+                                              T, _
+                                              M2, _
+                                              M3) <> 0) Then
+
+            Throw New Exception("Unable to retrieve link force constraint values.")
+        End If
+
+        Dim v() As Double = Nothing
+        ' Component is expected to match one of the six names below.
+        Select Case Me.Component
+            Case "P"
+                v = P
+            Case "V2"
+                v = V2
+            Case "V3"
+                v = V3
+            Case "T"
+                v = T
+            Case "M2"
+                v = M2
+            Case "M3"
+                v = M3
+        End Select
+
+        Dim first As Boolean = True
+        Dim stepNumber As Integer
+        Dim pos As Integer = -1 'Must initialize to negative value for to row labeled as "max" or "min" if none is found that matches the user defined location
+        Dim tempfl As Nullable(Of Double) = Nothing
+        ' EndI stops at the first row and EndJ keeps the last row reached. Max and Min scan every
+        ' row. An empty result leaves pos at -1.
+        For r As Integer = 0 To stepNum.Length - 1
+            If (first Or stepNum(r) = stepNumber) Then
+                Select Case Me.Location
+                    Case "EndI"
+                        pos = r
+                        Exit For
+
+                    Case "EndJ"
+                        pos = r
+
+                    Case "Max"
+                        ' An empty Nullable instead of a seed of 0 lets the first row set the
+                        ' reference, so an all-negative set still yields its maximum. Ties keep
+                        ' the earliest row, e.g. {-4, -1, -1} gives Max at row 1 and Min at row 0.
+                        If (tempfl.HasValue = False OrElse v(r) > tempfl.Value) Then
+                            tempfl = v(r)
+                            pos = r
+                        End If
+
+                    Case "Min"
+                        If (tempfl.HasValue = False OrElse v(r) < tempfl.Value) Then
+                            tempfl = v(r)
+                            pos = r
+                        End If
+
+                End Select
+            End If
+        Next
+        ' An empty result or a Location outside the four names leaves pos at -1.
+        If pos >= 0 Then
+            Return v(pos)
+        Else
+            Throw New Exception("Unable to extract link force constraint values.")
+        End If
+
+    End Function
+
+End Class
+End Namespace

@@ -1,0 +1,354 @@
+Option Explicit On
+Option Strict On
+
+Imports ZENLELIX.Core.UI
+Imports ZENLELIX.ZenvoTia.UI
+Imports ZENLELIX.ZenvoTia
+Imports System.Linq.Expressions
+
+Namespace SAP2000UI
+''' <summary>
+''' Dialog state for showing link load assigns. Choices are copied from the shared Saved fields on
+''' creation and written back in SaveSharedData, so they carry over between openings of this dialog.
+''' </summary>
+Public Class DisplayLoadAssignsLinkObjectsViewModel
+    Inherits ViewModelBaseDisplayObjectLoadAssigns
+
+    ''' <summary>
+    ''' Both constructors run DoNewActions, so setup is the same whichever one is used.
+    ''' </summary>
+    Public Sub New()
+        MyBase.New(CType(-1, eViewAction))
+        DoNewActions()
+    End Sub
+
+    Public Sub New(ByVal viewAction As eViewAction)
+        MyBase.New(viewAction)
+        DoNewActions()
+    End Sub
+
+    ''' <summary>
+    ''' Order matters here. The saved values are loaded before the refresh calls.
+    ''' LoadPatternsChanged runs before LoadAssignsChanged because the latter looks up the pattern
+    ''' index from _SelectedLoadPatternName.
+    ''' </summary>
+    Private Sub DoNewActions()
+        'Assign private variables using retained data
+        _LocalText = GetTranslation("Link Local")
+        _CurrentDisplaySystemText = GetTranslation("Current Display System")
+        _LoadType = SavedLoadType
+        'Note that SelectedLoadPatternName gets reset in LoadPatternsChanged, so we must set private variable
+        _SelectedLoadPatternName = SavedSelectedLoadPatternName
+        ' Kept only if the name is still in the list after CoordSystemsChanged; otherwise that
+        ' call replaces it with the current display system entry.
+        _SelectedCSysName = SavedSelectedCSysName
+        'Create the view
+        CreateView(ViewEnum.DisplayLoadAssignsLinkObjects, Nothing)
+
+        AddHandler Events.LinkLoadAssignsChanged, AddressOf LoadAssignsChanged
+        AddHandler Events.LoadPatternsChanged, AddressOf LoadPatternsChanged
+        AddHandler Events.CoordSystemsChanged, AddressOf CoordSystemsChanged
+        LoadPatternsChanged()
+        CoordSystemsChanged()
+        LoadAssignsChanged()
+        ' Without a view there is no Activated subscription, so the direct call below is the only
+        ' activation refresh.
+        If Not View Is Nothing Then
+            AddHandler DirectCast(View, System.Windows.Window).Activated, AddressOf FormActivated
+        End If
+        ' Called directly so the state is current before the first Activated event arrives.
+        FormActivated(Nothing, Nothing)
+    End Sub
+    'Form variables that are not shared
+    Private _LoadType As eLoadType
+    Private _CSysNameList As New List(Of String)
+    Private _SelectedCSysName As String
+
+    'Form variables that are shared (retained when exiting the form)
+    Private Shared SavedLoadType As eLoadType = eLoadType.GravityMultipliers
+    Private Shared SavedSelectedLoadPatternName As String = ""
+    Private Shared SavedSelectedCSysName As String = ""
+
+    Public Class cDescriptionAttribute
+        Inherits cDescriptionAttributeBase
+
+        Public Sub New(ByVal Description As String)
+            MyBase.New(Description)
+        End Sub
+
+        Protected Overrides ReadOnly Property MyType As Type
+            Get
+                Return GetType(DisplayLoadAssignsLinkObjectsViewModel)
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>
+    ''' SavedLoadType is passed as this enum to DisplayLoadAssignsLinkObjects, so changing these
+    ''' numbers changes the value passed.
+    ''' </summary>
+    Public Enum eLoadType
+        <cDescriptionAttribute("Gravity Multipliers")> GravityMultipliers = 1
+        <cDescriptionAttribute("Deformation Load")> DeformationLoad = 2
+        <cDescriptionAttribute("Target Force")> TargetForce = 3
+    End Enum
+
+    Public Property LoadType() As eLoadType
+        Get
+            Return _LoadType
+        End Get
+        Set(value As eLoadType)
+            _LoadType = value
+            Me.OnPropertyChanged(cReflectionHelper.GetPropertyName(Of DisplayLoadAssignsLinkObjectsViewModel, eLoadType)(Function(obj) obj.LoadType))
+        End Set
+    End Property
+
+    Private _GravityAssignsExist As Boolean
+    Public ReadOnly Property GravityAssignsExist As Boolean
+        Get
+            Return _GravityAssignsExist
+        End Get
+    End Property
+
+    Private _DeformationAssignsExist As Boolean
+    Public ReadOnly Property DeformationAssignsExist As Boolean
+        Get
+            Return _DeformationAssignsExist
+        End Get
+    End Property
+
+    Private _TargetForceAssignsExist As Boolean
+    Public ReadOnly Property TargetForceAssignsExist As Boolean
+        Get
+            Return _TargetForceAssignsExist
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Returns a new copy on each read, so the bound list is a fresh instance after each change
+    ''' notification and callers cannot alter _CSysNameList.
+    ''' </summary>
+    Public ReadOnly Property CSysNameList() As List(Of String)
+        Get
+            Dim TempList = New List(Of String)
+            For I = 0 To _CSysNameList.Count - 1
+                TempList.Add(_CSysNameList(I))
+            Next I
+            Return TempList
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The setter raises no change notification; UpdateCSysNameList raises it whenever it replaces
+    ''' the selection.
+    ''' </summary>
+    Public Property SelectedCSysName() As String
+        Get
+            Return _SelectedCSysName
+        End Get
+        Set(value As String)
+            _SelectedCSysName = value
+        End Set
+    End Property
+
+    Public Overrides ReadOnly Property TranslationKey() As String
+        Get
+            Return "DisplayLoadAssignsLinkObjects"
+        End Get
+    End Property
+
+    Public ReadOnly Property txtDisplayLoadAssignsLinkObjects As String
+        Get
+            Return GetTranslation("Display Load Assigns - Link Objects")
+        End Get
+    End Property
+
+    Public ReadOnly Property txtGravityMultipliers As String
+        Get
+            Return GetTranslation("Gravity Multipliers")
+        End Get
+    End Property
+
+    Public ReadOnly Property txtDeformationLoad As String
+        Get
+            Return GetTranslation("Deformation Load")
+        End Get
+    End Property
+
+    Public ReadOnly Property txtTargetForce As String
+        Get
+            Return GetTranslation("Target Force")
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property SAP2000HelpTopic() As eSAP2000HelpTopic
+        Get
+            Return CType(616, eSAP2000HelpTopic)
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ZENLELIXBridgeHelpTopic() As eZENLELIXBridgeHelpTopic
+        Get
+            Return CType(658, eZENLELIXBridgeHelpTopic)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Re-reads objects, patterns, coordinate systems and assigns on every activation, so the
+    ''' options reflect model changes made while the window was inactive. _ObjectsExist is set
+    ''' before anything here updates Apply and OK.
+    ''' </summary>
+    Private Sub FormActivated(sender As Object, e As EventArgs)
+        Dim PointsExist As Boolean = GetLinkObjectsExist()
+        _ObjectsExist = PointsExist
+        LoadPatternsChanged()
+        CoordSystemsChanged()
+        LoadAssignsChanged()
+        UpdateApply()
+        UpdateOK()
+    End Sub
+
+    Protected Overrides Sub Apply(Optional fromOK As Boolean = False)
+        If _View Is Nothing OrElse ValidateView(_View) Then
+            ' Must come first, because the indices below are computed from the Saved fields, not
+            ' the instance fields.
+            SaveSharedData()
+            Dim loadPatternIndex As Integer = GetIndex("LoadPattern", NumberLoadPatterns, SavedSelectedLoadPatternName)
+            Dim csysIndex As Integer = 1
+            ' The special entries are recognised by their translated labels and get -1 and -2 in
+            ' this dialog, which differs from the joint dialog's numbering. These tests come
+            ' before the named-system lookup.
+            If SavedSelectedCSysName = _LocalText Then
+                csysIndex = -1
+            ElseIf SavedSelectedCSysName = _CurrentDisplaySystemText Then
+                csysIndex = -2
+            Else
+                csysIndex = GetIndex("CoordSystem", NumberCoordSystems, SavedSelectedCSysName)
+            End If
+            DisplayLoadAssignsLinkObjects(SavedLoadType, loadPatternIndex, csysIndex)
+        End If
+    End Sub
+
+    Protected Overrides Sub SaveSharedData()
+        SavedLoadType = _LoadType
+        SavedSelectedLoadPatternName = _SelectedLoadPatternName
+        SavedSelectedCSysName = _SelectedCSysName
+    End Sub
+
+    Protected Overrides Sub UnitsWereChanged()
+
+    End Sub
+
+    ''' <summary>
+    ''' Uses the current pattern selection, not the saved one. If the chosen type has no assigns in
+    ''' that pattern, the type switches to one that has; if none has, _LoadType keeps its value.
+    ''' </summary>
+    Protected Overrides Sub LoadAssignsChanged()
+        Dim loadPatternIndex As Integer = GetIndex("LoadPattern", NumberLoadPatterns, _SelectedLoadPatternName)
+        Dim gravityExist As Boolean = False
+        Dim deformationExist As Boolean = False
+        Dim targetForceExist As Boolean = False
+        GetLinkLoadAssignsExist(loadPatternIndex, gravityExist, deformationExist, targetForceExist)
+        _GravityAssignsExist = gravityExist
+        _DeformationAssignsExist = deformationExist
+        _TargetForceAssignsExist = targetForceExist
+
+        If _LoadType = eLoadType.GravityMultipliers AndAlso Not _GravityAssignsExist Then
+            ResetToDefaultAssignmentType()
+        ElseIf _LoadType = eLoadType.DeformationLoad AndAlso Not _DeformationAssignsExist Then
+            ResetToDefaultAssignmentType()
+        ElseIf _LoadType = eLoadType.TargetForce AndAlso Not _TargetForceAssignsExist Then
+            ResetToDefaultAssignmentType()
+        End If
+        Me.OnPropertyChanged(cReflectionHelper.GetPropertyName(Of DisplayLoadAssignsLinkObjectsViewModel, Boolean)(Function(obj) obj.GravityAssignsExist))
+        Me.OnPropertyChanged(cReflectionHelper.GetPropertyName(Of DisplayLoadAssignsLinkObjectsViewModel, Boolean)(Function(obj) obj.DeformationAssignsExist))
+        Me.OnPropertyChanged(cReflectionHelper.GetPropertyName(Of DisplayLoadAssignsLinkObjectsViewModel, Boolean)(Function(obj) obj.TargetForceAssignsExist))
+
+        UpdateApply()
+        UpdateOK()
+    End Sub
+
+    Protected Overrides Function LoadExists() As Boolean
+        If _GravityAssignsExist Then
+            Return True
+        ElseIf _DeformationAssignsExist Then
+            Return True
+        ElseIf _TargetForceAssignsExist Then
+            Return True
+        Else
+            Return False
+        End If
+    End Function
+
+    Private Sub CoordSystemsChanged()
+        UpdateCSysNameList(_SelectedCSysName)
+    End Sub
+    Private _LocalText As String
+    Private _CurrentDisplaySystemText As String
+
+    Private Sub UpdateCSysNameList(Optional ByVal desiredSelectedName As String = "")
+        _CSysNameList.Clear()
+        GetCoordSystems(NumberCoordSystems, CoordSystem)
+        _CSysNameList.Add(_LocalText)
+        _CSysNameList.Add(_CurrentDisplaySystemText)
+        ' CoordSystem is read from index 1 to NumberCoordSystems, and only alive systems are
+        ' listed. When the count is zero, only the two fixed entries remain.
+        For I = 1 To NumberCoordSystems
+            If CoordSystem(I).alive Then
+                _CSysNameList.Add(CoordSystem(I).csname)
+            End If
+        Next I
+        ' Sorting runs after the two fixed entries are added, so the sort sets their position, not
+        ' the insertion order.
+        fFormBaseZero.SortListBoxLabels(_CSysNameList)
+
+        If _CSysNameList.Count > 0 Then
+            'List is not empty
+            If desiredSelectedName <> "" AndAlso _CSysNameList.Contains(desiredSelectedName) Then
+                'Unless we are resetting the list and want to restore the selection,
+                'the current selection should not change
+                _SelectedCSysName = desiredSelectedName
+            Else
+                ' An empty or vanished name falls back to the current display system. The Saved
+                ' default of "" lands here on the first opening.
+                _SelectedCSysName = _CurrentDisplaySystemText
+            End If
+        Else
+            'List is empty
+            _SelectedCSysName = Nothing
+        End If
+        Me.OnPropertyChanged(cReflectionHelper.GetPropertyName(Of DisplayLoadAssignsLinkObjectsViewModel, String)(Function(obj) obj.SelectedCSysName))
+        Me.OnPropertyChanged(cReflectionHelper.GetPropertyName(Of DisplayLoadAssignsLinkObjectsViewModel, List(Of String))(Function(obj) obj.CSysNameList))
+    End Sub
+
+    ''' <summary>
+    ''' Preference order is gravity, then deformation, then target force. The LoadType notification
+    ''' is raised even when the value did not change.
+    ''' </summary>
+    Private Sub ResetToDefaultAssignmentType()
+        If _GravityAssignsExist Then
+            'Gravity is the first choice
+            _LoadType = eLoadType.GravityMultipliers
+        ElseIf _DeformationAssignsExist Then
+            'Deformation is the second choice
+            _LoadType = eLoadType.DeformationLoad
+        ElseIf _TargetForceAssignsExist Then
+            'Target force is the third choice
+            _LoadType = eLoadType.TargetForce
+        End If
+        Me.OnPropertyChanged(cReflectionHelper.GetPropertyName(Of DisplayLoadAssignsLinkObjectsViewModel, eLoadType)(Function(obj) obj.LoadType))
+    End Sub
+
+    ''' <summary>
+    ''' Removes the same three subscriptions that DoNewActions adds, using the same handlers.
+    ''' </summary>
+    Public Overrides Sub RemoveEventHandlers()
+        MyBase.RemoveEventHandlers()
+        RemoveHandler Events.LinkLoadAssignsChanged, AddressOf LoadAssignsChanged
+        RemoveHandler Events.LoadPatternsChanged, AddressOf LoadPatternsChanged
+        RemoveHandler Events.CoordSystemsChanged, AddressOf CoordSystemsChanged
+    End Sub
+
+
+End Class
+End Namespace

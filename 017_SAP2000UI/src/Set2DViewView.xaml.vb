@@ -1,0 +1,15 @@
+Namespace SAP2000UI
+Partial Public Class Set2DViewView
+    Inherits ZENLELIX.Core.UI.ViewBase
+
+    ''' <summary>
+    ''' InitializeComponent must run here so the named background and foreground canvases exist
+    ''' before use.
+    ''' </summary>
+    Public Sub New()
+        MyBase.New
+        InitializeComponent()
+    End Sub
+
+End Class
+End Namespace
