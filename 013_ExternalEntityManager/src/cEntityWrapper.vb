@@ -306,7 +306,7 @@ Public Class cEntityWrapper
         End Set
     End Property
 
-    Default Public Property ReferencedItems(ByVal index As Integer) As iReferencedItem Implements iEntityBase.ReferencedItems
+    Public Property ReferencedItems(ByVal index As Integer) As iReferencedItem Implements iEntityBase.ReferencedItems
         Get
             If isActive Then
                 If myEntity IsNot Nothing Then

@@ -12,4 +12,11 @@ Public Enum eEntityType
     BridgeBentObject = 7
     BridgeAbutmentProperty = 8
     BridgeAbutmentObject = 9
+    FoundationWHole = FoundationObject
+    FoundationRubbish = BridgeFoundationProperty
+    FoundationBoole = BridgeFoundationObject
+    BridgeSuperStructure = 10
+    Foundation = 11
+    Support = 12
+    PileCap = 13
 End Enum

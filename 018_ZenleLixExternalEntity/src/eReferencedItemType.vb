@@ -25,4 +25,5 @@ Public Enum eReferencedItemType
     ''' SuperObjectProperty is 22 here but 0 in eEntityType; the two enums number independently.
     ''' </summary>
     SuperObjectProperty = 22
+    MaterialItem = MaterialProperty
 End Enum

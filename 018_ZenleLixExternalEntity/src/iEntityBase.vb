@@ -6,6 +6,8 @@ Public Interface iEntityBase
     ReadOnly Property Version() As Integer
     ReadOnly Property SourceGUID() As String
     Property ReferencedItems() As List(Of iReferencedItem)
+    Property ReferencedItems(ByVal index As Integer) As iReferencedItem
+    Function Initialize() As Boolean
     Function Clone() As iEntityBase
     Function UpdateReferencedItems() As Boolean
     Function ModifyShow(ByVal enableChanges As Boolean) As Boolean

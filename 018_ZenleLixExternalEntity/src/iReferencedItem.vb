@@ -7,4 +7,5 @@ Public Interface iReferencedItem
     Property Name() As String
     Property IsMine() As Boolean
     Property ItemChanged() As Boolean
+    Function Initialize() As Boolean
 End Interface

@@ -49,6 +49,15 @@ Public Class CEntityBase
 
     Public Property ReferencedItems As Generic.List(Of ZenleLixExternalEntity.iReferencedItem) Implements ZenleLixExternalEntity.iEntityBase.ReferencedItems
 
+    Public Property ReferencedItems(index As Integer) As ZenleLixExternalEntity.iReferencedItem Implements ZenleLixExternalEntity.iEntityBase.ReferencedItems
+        Get
+            Return Me.ReferencedItems()(index)
+        End Get
+        Set(value As ZenleLixExternalEntity.iReferencedItem)
+            Me.ReferencedItems()(index) = value
+        End Set
+    End Property
+
 #End Region ' Public Properties: iEntityBase
 
 #Region "Constructor(s)"
@@ -189,6 +198,10 @@ Public Class CEntityBase
 
         inXML.WriteNodeEnd("CEntityBase", firstTab)
 
+        Return True
+    End Function
+
+    Public Overridable Function Initialize() As Boolean Implements ZenleLixExternalEntity.iEntityBase.Initialize
         Return True
     End Function
 

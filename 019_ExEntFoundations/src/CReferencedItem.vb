@@ -50,6 +50,10 @@ Public Class CReferencedItem
 
 #End Region ' Constructor(s)
 
+    Public Function Initialize() As Boolean Implements ZenleLixExternalEntity.iReferencedItem.Initialize
+        Return True
+    End Function
+
 End Class
 
 #End Region ' Class CReferencedItem : iReferencedItem

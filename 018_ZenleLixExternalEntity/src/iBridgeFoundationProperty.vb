@@ -1,0 +1,4 @@
+Public Interface iBridgeFoundationProperty
+    Inherits iFoundationProperty
+
+End Interface

@@ -1,0 +1,7 @@
+''' <summary>
+''' A property entity: the definition that object entities (iEntityObject.MyProperty) refer to.
+''' </summary>
+Public Interface iEntityProperty
+    Inherits iEntityBase
+
+End Interface

@@ -1,0 +1,4 @@
+Public Interface iFoundation
+    Inherits iSuperObject
+
+End Interface

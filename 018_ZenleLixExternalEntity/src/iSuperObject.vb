@@ -1,0 +1,4 @@
+Public Interface iSuperObject
+    Inherits iEntityObject
+
+End Interface

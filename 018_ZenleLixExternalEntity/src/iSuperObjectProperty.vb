@@ -1,0 +1,4 @@
+Public Interface iSuperObjectProperty
+    Inherits iEntityProperty
+
+End Interface
