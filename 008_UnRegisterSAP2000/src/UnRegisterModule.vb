@@ -28,14 +28,14 @@ Module UnregisterModule
         Console.WriteLine("*** SAP2000 API Unregistration Tool ***")
         Console.WriteLine()
         'unregister COM objects
-        For Each data In myList
+        For Each data As String In myList
             Console.Write(" Unregistering {0}... ", data)
             If cUnRegister.UnregisterCOM(data) Then
                 Console.WriteLine("Done!")
             End If
         Next
         'unregister CLR objects for v1 
-        For Each data In myListV1
+        For Each data As String In myListV1
             Console.Write(" Unregistering {0}... ", data)
             If cUnRegister.UnregisterNET(data, False) Then
                 Console.WriteLine("Done!")
@@ -51,7 +51,7 @@ Module UnregisterModule
             Else
                 strBit = "32"
             End If
-            For Each data In myListV2
+            For Each data As String In myListV2
                 Console.Write(" Unregistering {0} ({1}bit)... ", data, strBit)
                 If cUnRegister.UnregisterNET(data, True) Then
                     Console.WriteLine("Done!")
