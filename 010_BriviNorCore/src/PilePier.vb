@@ -156,7 +156,7 @@ Public Class PilePier
         ''' has geometry spanning the whole image. For example, a 200 x 100 image gives corners at
         ''' (±100, ±50).
         ''' </summary>
-        Friend Overrides Function GetGrapicModel(Optional UseLargeImage As Boolean = False) As ZENLELIX.NAUtil.Gr2D.cGraphicModel
+        Friend Overrides Function GetGrapicModel(UseLargeImage As Boolean) As ZENLELIX.NAUtil.Gr2D.cGraphicModel
             Dim grModel = New ZENLELIX.NAUtil.Gr2D.cGraphicModel
             Dim NameOf2D = "Pile Pier"       'to be localized
 
@@ -212,7 +212,7 @@ Public Class PilePier
 
         End Function
 
-        Friend Overrides Function GetGrapicImage(Optional UseLargeImage As Boolean = False) As Bitmap
+        Friend Overrides Function GetGrapicImage(UseLargeImage As Boolean) As Bitmap
 
             If UseLargeImage Then
                 GetGrapicImage = My.Resources._3_Pile_Pier_XL

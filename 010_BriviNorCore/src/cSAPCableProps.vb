@@ -13,7 +13,7 @@ Public Class cSAPCableProps
     ''' <param name="inMatType"></param>
     ''' <param name="inDia"></param>
     ''' <returns></returns>
-    Public Function Add(ByVal inName As String, ByVal inMatType As eStandardMatUsage, ByVal inDia As Double) As cSAPCableProp
+    Public Overloads Function Add(ByVal inName As String, ByVal inMatType As eStandardMatUsage, ByVal inDia As Double) As cSAPCableProp
 
         If inName = "" Then inName = "Cable1"
 

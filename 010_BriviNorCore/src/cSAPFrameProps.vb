@@ -9,7 +9,7 @@ Public Class cSAPFrameProps
     ''' Lookup is by name only. An existing entry keeps its material and section, and the name is
     ''' returned either way. inXS1 must be set when a new entry is created.
     ''' </summary>
-    Public Function Add(ByVal inName As String, ByVal inMatType As eStandardMatUsage, ByVal inXS1 As cFrameSection, ByVal inXS2 As cFrameSection) As String
+    Public Overloads Function Add(ByVal inName As String, ByVal inMatType As eStandardMatUsage, ByVal inXS1 As cFrameSection, ByVal inXS2 As cFrameSection) As String
 
         ' An empty name falls back to "XS1", so repeated unnamed calls share one entry.
         If inName = "" Then inName = "XS1"
