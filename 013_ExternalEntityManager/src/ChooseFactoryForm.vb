@@ -1,6 +1,6 @@
 Public Class ChooseFactoryForm
     Dim factoryManagement As New cFactoryManagement
-    Const factoriesPath As String = ""
+    ReadOnly factoriesPath As String = ZENLELIX.ZenvoTia.xApplication.ExecutableFilePath
 
     Private Sub ChooseFactoryForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Fills the combo box once, when the form loads, with the factory names the manager
