@@ -17,6 +17,9 @@ Public Enum eStandardMatUsage
     Transom
     Column
     Rigid
+    Drilled_Co_Concrete = Column
+    Cofferdam = PileCap
+    Footing = PierFooting
 End Enum
 Public Enum eStiffnessType
     <Description("Fixed")> Fixed
@@ -69,6 +72,15 @@ Public Enum eFrameSectionTypes
     Circular = 1
     CircularHollow = 2
     RectangularHollow  = 3
+    Concrete_Rectangular = Rectanglular
+    Concrete_Circle = Circular
+    Concrete_Pipe = CircularHollow
+    Concrete_Rect_Tube = RectangularHollow
+    ' The analysis program's own numbers for these shapes, as its PropFrame.GetTypeOAPI gives them.
+    Box = 6
+    Pipe = 7
+    Rectangular = 8
+    Circle = 9
 End Enum
 ''' <summary>
 ''' Numbering starts at 1, so an unset eMaterialTypes holds 0, which matches no member.
