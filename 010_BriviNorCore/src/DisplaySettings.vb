@@ -5,7 +5,7 @@ Imports ZENLELIX.ZenvoTia
 Imports System.ComponentModel
 
 
-<TypeConverter(GetType(PropertyNameSorter))>
+<TypeConverter(GetType(DisplaySettings.PropertyNameSorter))>
 <cClassIDAttribute("6c8c25db-144f-4535-9f1a-731884f84ee9")>
 Public Class DisplaySettings
     Inherits cDisplaySettings
