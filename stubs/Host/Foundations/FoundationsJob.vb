@@ -1,0 +1,118 @@
+' Stand-in for the main analysis program's side of the bridge-foundation entities (the program is
+' not in this repository): its entity callback (iCallback) and the way it starts the path. It
+' loads the entity factory (013's cFactoryManagement.LoadGlobalFactory, which loads
+' ExEnt_Foundations.dll from the program's folder), makes a foundation property through
+' cEntityWrapper with its editor shown, saves the model's entities and reads them back, and places
+' a foundation object of that property in the model (ApplyToSapModel).
+
+Imports System.Windows.Forms
+Imports ExternalEntityManager
+Imports ZENLELIX.ZenvoTia
+Imports ZenleLixExternalEntity
+
+''' <summary>The program's entity list, as the entities' factory sees it through iCallback.</summary>
+Public Class FoundationCallback
+    Implements iCallback
+
+    Public ReadOnly Entities As New List(Of iEntityBase)
+
+    ''' <summary>Names of the held entities of a type, from one source when SourceGUID is given.</summary>
+    Public Function GetEntityNameList(ByRef NumberNames As Integer, ByRef MyName() As String, Optional SourceGUID As String = "", Optional MyEntityType As eEntityType = eEntityType.SuperObjectProperty) As Integer Implements iCallback.GetEntityNameList
+        Dim names = Entities.FindAll(Function(e) e.EntityType = MyEntityType AndAlso (SourceGUID = "" OrElse String.Equals(e.SourceGUID, SourceGUID, StringComparison.OrdinalIgnoreCase))).ConvertAll(Function(e) e.Name)
+        NumberNames = names.Count
+        MyName = names.ToArray
+        Return 0
+    End Function
+
+    Public Function GetEntity(Name As String, ByRef Entity As iEntityBase) As Integer Implements iCallback.GetEntity
+        Entity = Entities.Find(Function(e) String.Equals(e.Name, Name, StringComparison.OrdinalIgnoreCase))
+        Return If(Entity Is Nothing, 1, 0)
+    End Function
+End Class
+
+''' <summary>
+''' Plays the user at the foundation editor: picks a template in TemplatesSelectionForm and presses
+''' OK in each dialog that opens while it runs (a timer on the dialogs' thread).
+''' </summary>
+Public Class FoundationEditorDriver
+    Implements IDisposable
+
+    Private ReadOnly m_Template As String
+    Private ReadOnly m_Timer As New Timer With {.Interval = 200}
+    Private ReadOnly m_Done As New HashSet(Of Form)
+    Public ReadOnly Seen As New List(Of String)
+
+    ''' <summary>template: the text of the TemplatesSelectionForm item to pick, e.g. "Pile Pier".</summary>
+    Public Sub New(ByVal template As String)
+        m_Template = template
+        AddHandler m_Timer.Tick, AddressOf OnTick
+        m_Timer.Start()
+    End Sub
+
+    Private Sub OnTick(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            If Not f.Visible OrElse m_Done.Contains(f) Then Continue For
+            m_Done.Add(f)
+            Seen.Add(f.GetType().Name)
+            Dim list = TryCast(f.Controls.Find("lstTemplates", True).FirstOrDefault, ListView)
+            If list IsNot Nothing Then
+                For Each item As ListViewItem In list.Items
+                    item.Selected = String.Equals(item.Text, m_Template, StringComparison.OrdinalIgnoreCase)
+                Next
+            End If
+            Dim ok = TryCast(f.Controls.Find("cmdOK", True).FirstOrDefault, Button)
+            If ok IsNot Nothing Then
+                ok.PerformClick()
+            Else
+                f.DialogResult = DialogResult.OK
+                f.Close()
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_Timer.Stop()
+        m_Timer.Dispose()
+    End Sub
+End Class
+
+Public Module FoundationsJob
+
+    ''' <summary>
+    ''' Runs the path on the host's model: returns 0 when the foundation was placed, else the step
+    ''' that failed (1 factory, 2 property, 3 save/read, 4 object).
+    ''' </summary>
+    Public Function Run(ByVal app As HostApp, ByVal template As String, ByVal out As IO.TextWriter) As Integer
+        Dim sapModel = DirectCast(app.SapModel(GetType(BelvoTec.cSapModel)), BelvoTec.cSapModel)
+        Dim callback As New FoundationCallback
+        If Not cFactoryManagement.LoadGlobalFactory(sapModel, callback) Then Return 1
+        out.WriteLine("Factory {0} ({1})", cFactoryManagement.GlobalFactory.Name, cFactoryManagement.GlobalFactory.Description)
+
+        Dim prop As cEntityWrapper
+        Using driver As New FoundationEditorDriver(template)
+            prop = New cEntityWrapper(eEntityType.FoundationProperty, True)
+            out.WriteLine("Editor: {0}", String.Join(", ", driver.Seen))
+        End Using
+        If Not prop.isActive Then Return 2
+        callback.Entities.Add(prop)
+
+        ' Saved with the model and read back, as the program does on File Save and Open.
+        Dim saved As New cBinaryStreamWrite
+        prop.Write(saved)
+        Dim reopened As New cEntityWrapper(eEntityType.FoundationProperty, False)
+        reopened.Read(New cBinaryStreamRead(saved.ToArray))
+        If Not reopened.isActive Then Return 3
+        out.WriteLine("Property {0} saved and read back", reopened.Name)
+
+        Dim obj As New cEntityWrapper(eEntityType.FoundationObject, TryCast(reopened.myEntity, iEntityProperty), False)
+        If Not obj.isActive Then Return 4
+        callback.Entities.Add(obj)
+        Dim placed As Object = obj.myEntity
+        placed.ApplyToSapModel()
+
+        Dim found = FoundationData.Of(app.Model)
+        out.WriteLine("Model: {0} joints, {1} frames, {2} frame springs, {3} shells, {4} area springs, {5} restraints", app.Model.Joints.Count, app.Model.Frames.Count, found.FrameSprings.Count, found.Areas.Count, found.AreaSprings.Count, found.Restraints.Count + found.JointSprings.Count)
+        Return 0
+    End Function
+
+End Module
