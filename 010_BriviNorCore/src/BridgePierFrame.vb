@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports ZENLELIX.ZenvoTia
 Imports ZENLELIX.NAUtil.Gr3D
-Imports ZENLELIX.ZenleLixAPIv1
+Imports BelvoTec
 Imports ZENLELIX.NAUtil.Gr2D
 Imports ZENLELIX.OpenSTAAD
 
@@ -208,7 +208,7 @@ Public Class BridgePierFrame
     End Function
 
     Public Overridable Function GetModelForSAP(inOpts As sSAPMeshOptions, _
-                                               Optional inZenleLixSapModel As ZenleLixAPIv1.cSapModel = Nothing, _
+                                               Optional inZenleLixSapModel As BelvoTec.cSapModel = Nothing, _
                                                Optional inGlobal As Boolean = False) As cSapModel
         ' Objects and groups are rebuilt on every call, so repeated exports do not pile up. Only
         ' foundation members are collected; columns add nothing to the analysis model.

@@ -1,6 +1,6 @@
 Imports ZENLELIX.ZenvoTia
 Imports ZENLELIX.NAUtil.Gr3D
-Imports ZENLELIX.ZenleLixAPIv1
+Imports BelvoTec
 Imports ZENLELIX.NAUtil.Gr2D
 
 ''' <summary>

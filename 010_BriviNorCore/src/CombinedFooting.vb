@@ -876,7 +876,7 @@ Public Class CombinedFooting
     ''' The base model is always built with inGlobal False. When inGlobal is set, only frames, areas
     ''' and restraints are shifted here, along X by OffsetX.
     ''' </summary>
-    Public Overrides Function GetModelForSAP(ByVal inOpts As sSAPMeshOptions, Optional ByVal inZenleLixSapModel As ZenleLixAPIv1.cSapModel = Nothing, Optional ByVal inGlobal As Boolean = False) As cSapModel
+    Public Overrides Function GetModelForSAP(ByVal inOpts As sSAPMeshOptions, Optional ByVal inZenleLixSapModel As BelvoTec.cSapModel = Nothing, Optional ByVal inGlobal As Boolean = False) As cSapModel
         GetModelForSAP = MyBase.GetModelForSAP(inOpts, inZenleLixSapModel, False)
 
         'get mode of combined footing and move it in the global XY plane

@@ -1,8 +1,8 @@
-Imports ZenleLixAPIv1
+Imports BelvoTec
 Public Class MaterialsHandler
 
 #Region " DECLARATIONS "
-    Shared ZenleLixSapModel As ZenleLixAPIv1.cSapModel
+    Shared ZenleLixSapModel As BelvoTec.cSapModel
 
 #End Region
 
@@ -15,7 +15,7 @@ Public Class MaterialsHandler
 #End Region
 
 #Region " CONSTRUCTORS "
-    Public Shared Sub Initialize(inZenleLixSapModel As ZenleLixAPIv1.cSapModel)
+    Public Shared Sub Initialize(inZenleLixSapModel As BelvoTec.cSapModel)
         ' Only the first call takes effect. Later calls are ignored even if they pass a different
         ' model.
         If IsInitialized Then Return

@@ -1,4 +1,4 @@
-Imports ZenleLixAPIv1
+Imports BelvoTec
 Imports ZENLELIX.NAUtil
 Imports ZENLELIX.NAUtil.Common
 

@@ -1,7 +1,7 @@
 Imports System.Drawing
 Imports System.ComponentModel
 
-Imports ZenleLixAPIv1
+Imports BelvoTec
 Imports ZENLELIX.NAUtil.Gr3D
 Imports ZENLELIX.ZenvoTia
 Imports ZENLELIX.NAUtil.Gr2D

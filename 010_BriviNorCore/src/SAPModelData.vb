@@ -4,7 +4,7 @@ Imports ZENLELIX.NAUtil.Gr3D
 Imports ZENLELIX.ZenvoTia
 
 #If ZenleLixAPIV2 Then
-Imports ZenleLixAPIv1
+Imports BelvoTec
 #End If
 
 

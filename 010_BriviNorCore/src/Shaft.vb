@@ -1,6 +1,6 @@
 Imports ZENLELIX.ZenvoTia
 Imports ZENLELIX.NAUtil
-Imports ZenleLixAPIv1
+Imports BelvoTec
 Imports System.ComponentModel
 Imports System.Drawing.Design
 

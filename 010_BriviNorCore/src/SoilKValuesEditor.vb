@@ -1,4 +1,4 @@
-Imports ZenleLixAPIv1
+Imports BelvoTec
 Imports ZENLELIX.NAUtil
 Imports System.ComponentModel
 Imports System.ComponentModel.Design
@@ -7,7 +7,7 @@ Imports System.Windows.Forms.Design
 Imports System.Windows.Forms
 
 
-Imports ZenleLix = ZenleLixAPIv1
+Imports ZenleLix = BelvoTec
 Public Class SoilKValuesEditor
     Inherits UITypeEditor
     Dim m_SelectedItemValue As Object = Nothing

@@ -2,7 +2,7 @@ Partial Public Class TemplatesSelectionForm
 
 	Public Item As ModelListItem = Nothing
 	Public ZenleLixCallback As ZenleLixExternalEntity.iCallback
-	Public ZenleLixSapModel As ZenleLixAPIv1.cSapModel
+	Public ZenleLixSapModel As BelvoTec.cSapModel
 
 	''' <summary>
 	''' Loads the template list each time the form loads; LoadTemplates clears groups and items

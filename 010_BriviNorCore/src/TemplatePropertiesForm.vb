@@ -28,7 +28,7 @@ Public Class TemplatePropertiesForm
     ''' </summary>
     Private CurrentMouseMode As String = "DynamicRotation"
     Public ZenleLixCallback As ZenleLixExternalEntity.iCallback
-    Public ZenleLixSapModel As ZenleLixAPIv1.cSapModel
+    Public ZenleLixSapModel As BelvoTec.cSapModel
     Private mResizing As ResizeState = ResizeState.None
     Public BridgePierData As BridgePierFrame, SapModel As cSapModel
     Public EnableChanges As Boolean = True

@@ -186,15 +186,15 @@ Public Class cSapModel
   ''' <summary>
   ''' Replaces Materails with the engine's concrete materials, keeping the engine's name order.
   ''' </summary>
-  Public Sub AddStandardMaterials(ByVal inZenleLixSapModel As ZenleLixAPIv1.cSapModel)
+  Public Sub AddStandardMaterials(ByVal inZenleLixSapModel As BelvoTec.cSapModel)
     Dim myCount As Integer = 0
     Dim myNames() As String
-    Dim myType As ZenleLixAPIv1.eMatType = ZenleLixAPIv1.eMatType.Concrete
+    Dim myType As BelvoTec.eMatType = BelvoTec.eMatType.Concrete
     Dim mySTD As Integer
     Dim mydummy1 As String = "", mydummy2 As String = ""
     ' With no engine model, the current materials are left untouched.
     If inZenleLixSapModel IsNot Nothing Then
-      inZenleLixSapModel.PropMaterial.GetNameList(myCount, myNames, ZenleLixAPIv1.eMatType.Concrete)
+      inZenleLixSapModel.PropMaterial.GetNameList(myCount, myNames, BelvoTec.eMatType.Concrete)
       Dim myMaterails = Materails
       ' The list is cleared before the loop, so an engine with no concrete materials leaves it
       ' empty.

@@ -3,7 +3,7 @@ Imports System.Drawing
 Imports System.Runtime.CompilerServices
 
 Imports System.IO
-Imports ZenleLixAPIv1
+Imports BelvoTec
 
 ''' <summary>
 ''' Line-based XML reader/writer: one element per line, parsed with string searches rather than an

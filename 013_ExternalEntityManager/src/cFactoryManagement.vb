@@ -1,6 +1,6 @@
 Imports System.IO
 Imports System.Reflection
-Imports ZenleLixAPIv1
+Imports BelvoTec
 Imports ZENLELIX.ZenvoTia
 Imports System.Environment
 Imports ZenleLixExternalEntity

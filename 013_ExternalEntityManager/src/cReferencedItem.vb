@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Environment
 Imports ZENLELIX.ZenvoTia
-Imports ZenleLixAPIv1
+Imports BelvoTec
 Imports ZenleLixExternalEntity
 
 ''' <summary>

@@ -1,6 +1,6 @@
 Imports ZENLELIX.NAUtil.Common
 Imports ZenleLixExternalEntity
-Imports ZenleLixAPIv1
+Imports BelvoTec
 Imports ZENLELIX.ZenvoTia.DX11.System
 Imports ZENLELIX.ZenvoTia.DX11.Graphics
 Imports ZENLELIX.NAUtil
@@ -1553,7 +1553,7 @@ Public Class TemplatePropertiesForm
 
 	'The Model associate to via class Templates Selection
 	Public ZenleLixCallback As iCallback
-	Public ZenleLixSapModel As ZenleLixAPIv1.cSapModel
+	Public ZenleLixSapModel As BelvoTec.cSapModel
 	Public BridgePierData As BridgePierFrame
 	Public SapModel As cSapModel
 	Public EnableChanges As Boolean = True

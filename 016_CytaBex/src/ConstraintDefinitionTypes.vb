@@ -4,7 +4,7 @@ Imports System.IO
 
 Imports ZENLELIX.Serializer
 
-Imports ZenleLixAPIv1
+Imports BelvoTec
 
 #End Region ' Imports
 

@@ -6,7 +6,7 @@ Imports System.Runtime.InteropServices
 
 Imports ZENLELIX.Serializer
 Imports ZENLELIX.Units
-Imports ZenleLixAPIv1
+Imports BelvoTec
 
 Namespace CytaBex
 ''' <summary>

@@ -2,7 +2,7 @@
 
 Imports ZENLELIX.Serializer
 
-Imports ZenleLixAPIv1
+Imports BelvoTec
 
 #End Region ' Imports
 
@@ -42,15 +42,15 @@ Namespace CytaBex
         ''' </summary>
         Public Overrides Function RetrieveLoadCases(ByRef plugin As CytaBex.cPlugin) As String()
 
-            Dim TemporaryTypeCheck As ZenleLixAPIv1.eLoadCaseType
+            Dim TemporaryTypeCheck As BelvoTec.eLoadCaseType
             Dim LoadCaseCount, CaseType, DesignType, DesAct As Integer
-            Dim LoadPatternType As ZenleLixAPIv1.eLoadPatternType
+            Dim LoadPatternType As BelvoTec.eLoadPatternType
             Dim SAPLoadCaseCollection() As String
             Dim AppropriateLoadCases As ArrayList
             Dim FoundLoadCases() As String
 
             ' Find all the nonlinear static load cases that are present in the model
-            plugin.sapModel.LoadCases.GetNameList(LoadCaseCount, SAPLoadCaseCollection, ZenleLixAPIv1.eLoadCaseType.NonlinearStatic)
+            plugin.sapModel.LoadCases.GetNameList(LoadCaseCount, SAPLoadCaseCollection, BelvoTec.eLoadCaseType.NonlinearStatic)
 
             ' Extract all static nonlinear load cases.
             AppropriateLoadCases = New ArrayList

@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports System.Runtime.InteropServices
 
-Imports ZenleLixAPIv1
+Imports BelvoTec
 
 Namespace CytaBex
 ''' <summary>

@@ -1,6 +1,6 @@
 Imports System.Collections.Generic
 Imports System.Net.Configuration
-Imports ZenleLixAPIv1
+Imports BelvoTec
 
 ''' <summary>
 ''' The two GetNew overloads differ only in the second also receiving an iEntityProperty with the

@@ -1,5 +1,5 @@
 Imports System.Reflection
-Imports ZenleLixAPIv1
+Imports BelvoTec
 Imports ZenleLixExternalEntity
 Imports BriviNor.Core
 Imports ZENLELIX.NAUtil.Gr3D
@@ -22,8 +22,8 @@ Public Module ModEntityFactory
     ''' PopulateSAPModel and AddLineObjects read this property, so it must be assigned before they
     ''' run.
     ''' </summary>
-    Private _SapModel As ZenleLixAPIv1.cSapModel
-    Public Property SapModel As ZenleLixAPIv1.cSapModel
+    Private _SapModel As BelvoTec.cSapModel
+    Public Property SapModel As BelvoTec.cSapModel
         Get
             Return _SapModel
         End Get
@@ -62,7 +62,7 @@ Public Module ModEntityFactory
             ' start zenlelix bridge
             mySAP2000Object.ApplicationStart()
             ' Get a reference to cSapModel to access all API classes and functions
-            Dim SapModel As ZenleLixAPIv1.cSapModel = mySAP2000Object.SapModel
+            Dim SapModel As BelvoTec.cSapModel = mySAP2000Object.SapModel
             ' Code 6 maps to kN, m, C, used only when a new model is initialized.
             Dim units As eUnits = GetSap2000Units(6)
             ' A new model is initialized only when the model has no points, so an open model with
@@ -113,13 +113,13 @@ Public Module ModEntityFactory
         SapModel.View.RefreshView(, True)
     End Sub
 
-    Private Sub AddMaterials(ByVal inModel As BriviNor.Core.cSapModel, ByVal inSapModel As ZenleLixAPIv1.cSapModel, ByVal inLfact As Double)
+    Private Sub AddMaterials(ByVal inModel As BriviNor.Core.cSapModel, ByVal inSapModel As BelvoTec.cSapModel, ByVal inLfact As Double)
         For Each smat As cSAPMaterial In inModel.Materails
             Dim ret2 As String = ""
             inSapModel.PropMaterial.AddMaterial(ret2, smat.MatType, smat.Region, smat.Stndard, smat.Grade, smat.Name)
         Next
     End Sub
-    Private Sub AddLineObjects(ByVal inModel As BriviNor.Core.cSapModel, ByVal inSapModel As ZenleLixAPIv1.cSapModel, ByVal inLfact As Double, Optional ByVal BFObj As cBridgeFoundation = Nothing)
+    Private Sub AddLineObjects(ByVal inModel As BriviNor.Core.cSapModel, ByVal inSapModel As BelvoTec.cSapModel, ByVal inLfact As Double, Optional ByVal BFObj As cBridgeFoundation = Nothing)
         Dim gCurSecName As String = Nothing
         Dim nFrmProps As Integer = Nothing
         Dim gYDim As New Double
@@ -299,11 +299,11 @@ NextFrameProp:
                             ' The last argument is the frame's index in inModel.Frames. Only the
                             ' three material usages handled here are flagged; other frames are
                             ' added but not linked to the bridge.
-                            inSapModel.FrameObj.SetBridgeObjectFoundationFlag(pName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, ZenleLixAPIv1.eBridgeObjectFoundationPart.Column, nFrame)
+                            inSapModel.FrameObj.SetBridgeObjectFoundationFlag(pName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, BelvoTec.eBridgeObjectFoundationPart.Column, nFrame)
                         ElseIf gGPoint.FrameProp.MatUsage = eStandardMatUsage.Cofferdam Then
-                            inSapModel.FrameObj.SetBridgeObjectFoundationFlag(pName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, ZenleLixAPIv1.eBridgeObjectFoundationPart.Cofferdam, nFrame)
+                            inSapModel.FrameObj.SetBridgeObjectFoundationFlag(pName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, BelvoTec.eBridgeObjectFoundationPart.Cofferdam, nFrame)
                         ElseIf gGPoint.FrameProp.MatUsage = eStandardMatUsage.Footing Then
-                            inSapModel.FrameObj.SetBridgeObjectFoundationFlag(pName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, ZenleLixAPIv1.eBridgeObjectFoundationPart.Footing, nFrame)
+                            inSapModel.FrameObj.SetBridgeObjectFoundationFlag(pName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, BelvoTec.eBridgeObjectFoundationPart.Footing, nFrame)
                         End If
                     End If
                 End If
@@ -365,7 +365,7 @@ NextFrameProp:
             gGPoint = Nothing
         Next
     End Sub
-    Private Sub AddCableObjects(ByVal inModel As BriviNor.Core.cSapModel, ByVal inSapModel As ZenleLixAPIv1.cSapModel, ByVal inLfact As Double, Optional ByVal BFObj As cBridgeFoundation = Nothing)
+    Private Sub AddCableObjects(ByVal inModel As BriviNor.Core.cSapModel, ByVal inSapModel As BelvoTec.cSapModel, ByVal inLfact As Double, Optional ByVal BFObj As cBridgeFoundation = Nothing)
 
 
         'Set Props
@@ -391,7 +391,7 @@ NextFrameProp:
             gGPoint = Nothing
         Next
     End Sub
-    Private Sub AddAreaObjects(ByVal inModel As BriviNor.Core.cSapModel, ByVal inSapModel As ZenleLixAPIv1.cSapModel, ByVal inLfact As Double, Optional ByVal BFObj As cBridgeFoundation = Nothing)
+    Private Sub AddAreaObjects(ByVal inModel As BriviNor.Core.cSapModel, ByVal inSapModel As BelvoTec.cSapModel, ByVal inLfact As Double, Optional ByVal BFObj As cBridgeFoundation = Nothing)
         'Set Props
         For Each aprop As cSAPAreaProp In inModel.AreaProps
             inSapModel.PropArea.SetShell(aprop.Name, aprop.ShellType, aprop.MatProp.Name, aprop.MatAng, aprop.Thickness, aprop.Bending)
@@ -431,9 +431,9 @@ NextFrameProp:
             If gRet = 0 And Not BFObj Is Nothing Then
                 If Not BFObj.BridgeObject Is Nothing And Not BFObj.BridgeObject = "" Then
                     If gArea.MatUsage = eStandardMatUsage.Cofferdam Then
-                        gRet = inSapModel.AreaObj.SetBridgeObjectFoundationFlag(gName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, ZenleLixAPIv1.eBridgeObjectFoundationPart.Cofferdam)
+                        gRet = inSapModel.AreaObj.SetBridgeObjectFoundationFlag(gName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, BelvoTec.eBridgeObjectFoundationPart.Cofferdam)
                     ElseIf gArea.MatUsage = eStandardMatUsage.Footing Then
-                        gRet = inSapModel.AreaObj.SetBridgeObjectFoundationFlag(gName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, ZenleLixAPIv1.eBridgeObjectFoundationPart.Footing)
+                        gRet = inSapModel.AreaObj.SetBridgeObjectFoundationFlag(gName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, BelvoTec.eBridgeObjectFoundationPart.Footing)
                     End If
                 End If
             End If
@@ -481,7 +481,7 @@ NextFrameProp:
             gArea = Nothing
         Next
     End Sub
-    Private Sub AddRestraints(ByVal inModel As BriviNor.Core.cSapModel, ByVal inSapModel As ZenleLixAPIv1.cSapModel, ByVal inLfact As Double, Optional ByVal BFObj As cBridgeFoundation = Nothing)
+    Private Sub AddRestraints(ByVal inModel As BriviNor.Core.cSapModel, ByVal inSapModel As BelvoTec.cSapModel, ByVal inLfact As Double, Optional ByVal BFObj As cBridgeFoundation = Nothing)
         Dim gGPointName As String = ""
         For i As Integer = 0 To inModel.Restraints.Count - 1
             gGPointName = ""

@@ -69,11 +69,11 @@ Public Class cEntityFactory
         End Set
     End Property
 
-    Public Property SapModel As ZenleLixAPIv1.cSapModel Implements ZenleLixExternalEntity.iEntityFactory.SapModel
+    Public Property SapModel As BelvoTec.cSapModel Implements ZenleLixExternalEntity.iEntityFactory.SapModel
         Get
             Return ModEntityFactory.SapModel
         End Get
-        Set(value As ZenleLixAPIv1.cSapModel)
+        Set(value As BelvoTec.cSapModel)
             ' The model set here is the one every ApplyToSapModel and PopulateSAPModel call in
             ' this library reads and writes.
             ModEntityFactory.SapModel = value
