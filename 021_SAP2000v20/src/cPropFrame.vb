@@ -14,12 +14,12 @@ Public Interface cPropFrame
 	'=================================
 		<System.Runtime.InteropServices.DispId(1)> Function ChangeName(  Name As String , NewName As String ) As Integer
 	    ''' <summary>
-	    ''' PropType is optional and defaults to AllFramePropTypes, so a call without it counts
+	    ''' PropType is optional and defaults to Nothing (0, all types), so a call without it counts
 	    ''' every kind of frame property. Late-bound callers find members by dispatch ID, not by
 	    ''' position. A new member must take an ID unused anywhere in the interface, and an existing
 	    ''' ID must never change.
 	    ''' </summary>
-	    <System.Runtime.InteropServices.DispId(2)> Function Count(Optional PropType As eFramePropType = eFramePropType.AllFramePropTypes) As Integer
+	    <System.Runtime.InteropServices.DispId(2)> Function Count(Optional PropType As eFramePropType = Nothing) As Integer
 		<System.Runtime.InteropServices.DispId(3)> Function Delete(  Name As String ) As Integer
 		''' <summary>
 		''' Getters return every value through ByRef parameters. A caller that passes a constant or
@@ -44,7 +44,7 @@ Public Interface cPropFrame
 		''' </summary>
 		<System.Runtime.InteropServices.DispId(13)> Function GetModifiers (Name As String, ByRef Value() As Double) As Integer
 		<System.Runtime.InteropServices.DispId(14)> Function GetNameInPropFile(Name As String, ByRef NameInFile As String, ByRef FileName As String, ByRef MatProp As String, ByRef PropType As eFramePropType) As Integer
-		<System.Runtime.InteropServices.DispId(15)> Function GetNameList(ByRef NumberNames As Integer, ByRef MyName() As String, Optional PropType As eFramePropType = eFramePropType.AllFramePropTypes) As Integer
+		<System.Runtime.InteropServices.DispId(15)> Function GetNameList(ByRef NumberNames As Integer, ByRef MyName() As String, Optional PropType As eFramePropType = Nothing) As Integer
 		''' <summary>
 		''' Six ByRef arrays are returned together with NumberItems. EI33 and EI22 are Integer
 		''' arrays, not Double.
@@ -53,10 +53,10 @@ Public Interface cPropFrame
 		<System.Runtime.InteropServices.DispId(17)> Function GetPipe (Name As String, ByRef FileName As String, ByRef MatProp As String, ByRef T3 As Double, ByRef TW As Double, ByRef Color As Integer, ByRef Notes As String, ByRef GUID As String) As Integer
 		''' <summary>
 		''' FileName is passed by value here and names the file to list. MyName and MyPropType come
-		''' back as ByRef arrays. The optional PropType filter defaults to AllFramePropTypes, as in
+		''' back as ByRef arrays. The optional PropType filter defaults to Nothing (0, all types), as in
 		''' Count.
 		''' </summary>
-		<System.Runtime.InteropServices.DispId(18)> Function GetPropFileNameList (FileName As String, ByRef NumberNames As Integer, ByRef MyName() As String, ByRef MyPropType() As eFramePropType, Optional PropType As eFramePropType = eFramePropType.AllFramePropTypes) As Integer
+		<System.Runtime.InteropServices.DispId(18)> Function GetPropFileNameList (FileName As String, ByRef NumberNames As Integer, ByRef MyName() As String, ByRef MyPropType() As eFramePropType, Optional PropType As eFramePropType = Nothing) As Integer
 		<System.Runtime.InteropServices.DispId(19)> Function GetRebarBeam (Name As String, ByRef MatPropLong As String, ByRef MatPropConfine As String, ByRef CoverTop As Double, ByRef CoverBot As Double, ByRef TopLeftArea As Double, ByRef TopRightArea As Double, ByRef BotLeftArea As Double, ByRef BotRightArea As Double) As Integer
 		<System.Runtime.InteropServices.DispId(20)> Function GetRebarColumn (Name As String, ByRef MatPropLong As String, ByRef MatPropConfine As String, ByRef Pattern As Integer, ByRef ConfineType As Integer, ByRef Cover As Double, ByRef NumberCBars As Integer, ByRef NumberR3Bars As Integer, ByRef NumberR2Bars As Integer, ByRef RebarSize As String, ByRef TieSize As String, ByRef TieSpacingLongit As Double, ByRef Number2DirTieBars As Integer, ByRef Number3DirTieBars As Integer, ByRef ToBeDesigned As Boolean) As Integer
 		<System.Runtime.InteropServices.DispId(21)> Function GetRectangle (Name As String, ByRef FileName As String, ByRef MatProp As String, ByRef T3 As Double, ByRef T2 As Double, ByRef Color As Integer, ByRef Notes As String, ByRef GUID As String) As Integer

@@ -277,7 +277,7 @@ Friend Class wAnalysisResults
     ''' </summary>
     Public Sub New(objInner As Object)
         MyBase.New(objInner)
-        m_Setup = New wAnalysisResultsSetup(ObjInner.Setup)
+        m_Setup = New wAnalysisResultsSetup(Me.ObjInner.Setup)
     End Sub
 
     Public Sub New(channelName As String)

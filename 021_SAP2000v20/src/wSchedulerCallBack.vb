@@ -12,11 +12,11 @@ Friend Class wSchedulerCallBack
     Private m_SapModel As wSapModel
 
     Private Function GetSchedulerSettings(Name As String, ByRef TimeUnits As String, ByRef NumberItems As Integer, ByRef Values() As Integer) As Integer Implements cSchedulerCallBack.GetSchedulerSettings
-        Return GetSchedulerSettings(Name, TimeUnits, NumberItems, Values)
+        Return ObjInner.GetSchedulerSettings(Name, TimeUnits, NumberItems, Values)
     End Function
 
     Private Function SetSchedulerSettings(Name As String, TimeUnits As String, NumberItems As Integer, ByRef Values() As Integer) As Integer Implements cSchedulerCallBack.SetSchedulerSettings
-        Return SetSchedulerSettings(Name, TimeUnits, NumberItems, Values)
+        Return ObjInner.SetSchedulerSettings(Name, TimeUnits, NumberItems, Values)
     End Function
 
     Private ReadOnly Property SapModel As cSapModel Implements cSchedulerCallBack.SapModel
