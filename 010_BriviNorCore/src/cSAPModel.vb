@@ -189,12 +189,12 @@ Public Class cSapModel
   Public Sub AddStandardMaterials(ByVal inZenleLixSapModel As BelvoTec.cSapModel)
     Dim myCount As Integer = 0
     Dim myNames() As String
-    Dim myType As BelvoTec.eMatType = BelvoTec.eMatType.Concrete
+    Dim myType As SAP2000v20.eMatType = SAP2000v20.eMatType.Concrete
     Dim mySTD As Integer
     Dim mydummy1 As String = "", mydummy2 As String = ""
     ' With no engine model, the current materials are left untouched.
     If inZenleLixSapModel IsNot Nothing Then
-      inZenleLixSapModel.PropMaterial.GetNameList(myCount, myNames, BelvoTec.eMatType.Concrete)
+      inZenleLixSapModel.PropMaterial.GetNameList(myCount, myNames, SAP2000v20.eMatType.Concrete)
       Dim myMaterails = Materails
       ' The list is cleared before the loop, so an engine with no concrete materials leaves it
       ' empty.

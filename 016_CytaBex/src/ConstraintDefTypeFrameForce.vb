@@ -53,7 +53,7 @@ Friend Class ConstraintDefTypeFrameForce
         ' Retrieve all frame object results.
         ' This chunk of logic seems heavy and uses a lot of memory, but it allows the fastest constraint 
         ' verification checks (avoiding unneccessary communication with ZenleLix).
-        If plugin.sapModel.Results.FrameForce(Me.Name, BelvoTec.eItemTypeElm.ObjectElm, numberResults, objectNameVector, objectStationVector, elementNameVector, elementStationVector, loadCaseVector, stepTypeVector, stepNumVector, pVector, v2Vector, v3Vector, tVector, m2Vector, m3Vector) <> 0 Then
+        If plugin.sapModel.Results.FrameForce(Me.Name, SAP2000v20.eItemTypeElm.ObjectElm, numberResults, objectNameVector, objectStationVector, elementNameVector, elementStationVector, loadCaseVector, stepTypeVector, stepNumVector, pVector, v2Vector, v3Vector, tVector, m2Vector, m3Vector) <> 0 Then
             Throw New Exception("Unable to retrieve frame force constraint values.")
         End If
 

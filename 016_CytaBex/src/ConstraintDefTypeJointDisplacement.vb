@@ -53,7 +53,7 @@ Friend Class ConstraintDefTypeJointDisplacement
 
         ' Reads results for the named point across the load cases and steps the model returns; a
         ' nonzero return becomes an exception.
-        If plugin.sapModel.Results.JointDispl(Me.Name, BelvoTec.eItemTypeElm.ObjectElm, numberResults, objectNameVector, elementNameVector, loadCaseVector, stepTypeVector, stepNumVector, U1Vector, U2Vector, U3Vector, R1Vector, R2Vector, R3Vector) <> 0 Then
+        If plugin.sapModel.Results.JointDispl(Me.Name, SAP2000v20.eItemTypeElm.ObjectElm, numberResults, objectNameVector, elementNameVector, loadCaseVector, stepTypeVector, stepNumVector, U1Vector, U2Vector, U3Vector, R1Vector, R2Vector, R3Vector) <> 0 Then
             Throw New Exception("Unable to retrieve displacement constraint values.")
         End If
 

@@ -52,7 +52,7 @@ Friend Class ConstraintDefTypeJointReaction
 
         ' Reads reactions for the named point across the load cases and steps the model returns; a
         ' nonzero return becomes an exception.
-        If plugin.sapModel.Results.JointReact(Me.Name, BelvoTec.eItemTypeElm.ObjectElm, numberResults, objectNameVector, elementNameVector, loadCaseVector, stepTypeVector, stepNumVector, F1Vector, F2Vector, F3Vector, M1Vector, M2Vector, M3Vector) <> 0 Then
+        If plugin.sapModel.Results.JointReact(Me.Name, SAP2000v20.eItemTypeElm.ObjectElm, numberResults, objectNameVector, elementNameVector, loadCaseVector, stepTypeVector, stepNumVector, F1Vector, F2Vector, F3Vector, M1Vector, M2Vector, M3Vector) <> 0 Then
             Throw New Exception("Unable to retrieve reaction constraint values.")
         End If
 

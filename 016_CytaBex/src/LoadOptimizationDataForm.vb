@@ -57,8 +57,8 @@ Friend Class LoadOptimizationDataForm
     Private _currentLOD As LoadOptimizationDataBase
     Private _sapProcesses As SapProcesses
 
-    Private _unitsPresent As BelvoTec.eUnits
-    Private _unitsDatabase As BelvoTec.eUnits
+    Private _unitsPresent As SAP2000v20.eUnits
+    Private _unitsDatabase As SAP2000v20.eUnits
     ''' <summary>
     ''' True only once SetPresentUnits has succeeded, so closing does not restore units that were
     ''' never changed.
@@ -155,7 +155,7 @@ Friend Class LoadOptimizationDataForm
 #Region "Initialization Procedures"
 
     Private Sub InitializeUnitsComboBox()
-        Dim unitsList As String() = [Enum].GetNames(GetType(BelvoTec.eUnits))
+        Dim unitsList As String() = [Enum].GetNames(GetType(SAP2000v20.eUnits))
         For i As Integer = 0 To unitsList.Length - 1
             ' This is display text only: a name A_B_C shows as "A, B, C". This text is what
             ' RunSapProcesses passes on as the units.

@@ -42,15 +42,15 @@ Namespace CytaBex
         ''' </summary>
         Public Overrides Function RetrieveLoadCases(ByRef plugin As CytaBex.cPlugin) As String()
 
-            Dim TemporaryTypeCheck As BelvoTec.eLoadCaseType
+            Dim TemporaryTypeCheck As SAP2000v20.eLoadCaseType
             Dim LoadCaseCount, CaseType, DesignType, DesAct As Integer
-            Dim LoadPatternType As BelvoTec.eLoadPatternType
+            Dim LoadPatternType As SAP2000v20.eLoadPatternType
             Dim SAPLoadCaseCollection() As String
             Dim AppropriateLoadCases As ArrayList
             Dim FoundLoadCases() As String
 
             ' Find all the nonlinear static load cases that are present in the model
-            plugin.sapModel.LoadCases.GetNameList(LoadCaseCount, SAPLoadCaseCollection, BelvoTec.eLoadCaseType.NonlinearStatic)
+            plugin.sapModel.LoadCases.GetNameList(LoadCaseCount, SAPLoadCaseCollection, SAP2000v20.eLoadCaseType.NonlinearStatic)
 
             ' Extract all static nonlinear load cases.
             AppropriateLoadCases = New ArrayList
