@@ -1,0 +1,43 @@
+' Stand-in for the main analysis program (not in this repository): it loads a model file and serves
+' the program's API objects for any of the API libraries' interfaces (SAP2000v20, BelvoTec,
+' LorbeTor), through ApiProxy, with the handlers of the Partial class Handlers.
+
+Public Class HostApp
+    Private ReadOnly m_Model As HostModel
+    Private ReadOnly m_Handlers As Handlers
+
+    Private Sub New(ByVal model As HostModel)
+        m_Model = model
+        m_Handlers = New Handlers(Me)
+    End Sub
+
+    ''' <summary>Starts the stand-in on a model file.</summary>
+    Public Shared Function Start(ByVal modelFile As String) As HostApp
+        Return New HostApp(HostModel.Load(modelFile))
+    End Function
+
+    Public ReadOnly Property Model As HostModel
+        Get
+            Return m_Model
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The program's application object (cOAPI of the library asked for): its SapModel is the model.
+    ''' </summary>
+    Public Function ApplicationObject(ByVal oapiInterface As Type) As Object
+        Return New ApiProxy(m_Handlers, oapiInterface, "OAPI").GetTransparentProxy()
+    End Function
+
+    ''' <summary>
+    ''' The program's model object (cSapModel of the library asked for), as the wrappers get it.
+    ''' </summary>
+    Public Function SapModel(ByVal sapModelInterface As Type) As Object
+        Return New ApiProxy(m_Handlers, sapModelInterface, "SapModel").GetTransparentProxy()
+    End Function
+
+    ''' <summary>The licence answer of the stand-in: always refused.</summary>
+    Public Function CheckMyLicense() As Boolean
+        Return False
+    End Function
+End Class
