@@ -5,7 +5,7 @@ Imports System.Runtime.CompilerServices
 ''' ObjInner.
 ''' </summary>
 Friend Class wGenDispl
-	Inherits cWrapper(Of BelvoTec.cGenDispl)
+	Inherits cWrapper(Of cGenDispl)
 	Implements cGenDispl
 	Private Function cGenDispl_Add(Name As String, MyType As Integer) As Integer Implements cGenDispl.Add
 		Return ObjInner.Add(Name, MyType)

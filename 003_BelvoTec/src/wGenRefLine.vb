@@ -1,7 +1,7 @@
 Option Explicit On
 Imports System.Runtime.CompilerServices
 Friend Class wGenRefLine
-	Inherits cWrapper(Of BelvoTec.cGenRefLine)
+	Inherits cWrapper(Of cGenRefLine)
 	Implements cGenRefLine
 	''' <summary>
 	''' All five optional values are always passed on explicitly. ObjInner receives the interface

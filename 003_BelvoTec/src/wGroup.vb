@@ -4,7 +4,7 @@ Imports System.Runtime.CompilerServices
 ''' This is a pass-through for groups. Results and ByRef outputs come straight from ObjInner.
 ''' </summary>
 Friend Class wGroup
-	Inherits cWrapper(Of BelvoTec.cGroup)
+	Inherits cWrapper(Of cGroup)
 	Implements cGroup
 	Private Function cGroup_Count() As Integer Implements cGroup.Count
 		Return ObjInner.Count()

@@ -120,7 +120,7 @@ Friend Class wLoadCases
     Private ReadOnly Property cLoadCases_ResponseSpectrum As cCaseResponseSpectrum Implements cLoadCases.ResponseSpectrum
         Get
             If m_ResponseSpectrum Is Nothing Then
-                m_ResponseSpectrum = New wCaseResponseSpectrum(SafeProp(Function(t As cLoadCases) t.ResponseSpectrum), Me.OAPIVersionNumberGUI)
+                m_ResponseSpectrum = New wCaseResponseSpectrum(SafeProp(Function(t As cLoadCases) t.ResponseSpectrum))
             End If
             Return m_ResponseSpectrum
         End Get
@@ -137,7 +137,7 @@ Friend Class wLoadCases
     Private ReadOnly Property cLoadCases_StaticLinear As cCaseStaticLinear Implements cLoadCases.StaticLinear
         Get
             If m_StaticLinear Is Nothing Then
-                m_StaticLinear = New wCaseStaticLinear(SafeProp(Function(t As cLoadCases) t.StaticLinear), Me.OAPIVersionNumberGUI)
+                m_StaticLinear = New wCaseStaticLinear(SafeProp(Function(t As cLoadCases) t.StaticLinear))
             End If
             Return m_StaticLinear
         End Get
@@ -146,7 +146,7 @@ Friend Class wLoadCases
     Private ReadOnly Property cLoadCases_StaticNonlinear As cCaseStaticNonlinear Implements cLoadCases.StaticNonlinear
         Get
             If m_StaticNonlinear Is Nothing Then
-                m_StaticNonlinear = New wCaseStaticNonlinear(SafeProp(Function(t As cLoadCases) t.StaticNonlinear), Me.OAPIVersionNumberGUI)
+                m_StaticNonlinear = New wCaseStaticNonlinear(SafeProp(Function(t As cLoadCases) t.StaticNonlinear))
             End If
             Return m_StaticNonlinear
         End Get
@@ -155,7 +155,7 @@ Friend Class wLoadCases
     Private ReadOnly Property cLoadCases_StaticNonlinearStaged As cCaseStaticNonlinearStaged Implements cLoadCases.StaticNonlinearStaged
         Get
             If m_StaticNonlinearStaged Is Nothing Then
-                m_StaticNonlinearStaged = New wCaseStaticNonlinearStaged(SafeProp(Function(t As cLoadCases) t.StaticNonlinearStaged), Me.OAPIVersionNumberGUI)
+                m_StaticNonlinearStaged = New wCaseStaticNonlinearStaged(SafeProp(Function(t As cLoadCases) t.StaticNonlinearStaged))
             End If
             Return m_StaticNonlinearStaged
         End Get
@@ -179,7 +179,7 @@ Friend Class wLoadCases
     Private ReadOnly Property cLoadCases_Moving As cCaseMovingLoad Implements cLoadCases.Moving
         Get
             If m_Moving Is Nothing Then
-                m_Moving = New wCaseMovingLoad(SafeProp(Function(t As cLoadCases) t.Moving), Me.OAPIVersionNumberGUI)
+                m_Moving = New wCaseMovingLoad(SafeProp(Function(t As cLoadCases) t.Moving))
             End If
             Return m_Moving
         End Get
@@ -188,7 +188,7 @@ Friend Class wLoadCases
     Private ReadOnly Property cLoadCases_PSD As cCasePowerSpectralDensity Implements cLoadCases.PSD
         Get
             If m_PSD Is Nothing Then
-                m_PSD = New wCasePowerSpectralDensity(SafeProp(Function(t As cLoadCases) t.PSD), Me.OAPIVersionNumberGUI)
+                m_PSD = New wCasePowerSpectralDensity(SafeProp(Function(t As cLoadCases) t.PSD))
             End If
             Return m_PSD
         End Get
@@ -204,7 +204,7 @@ Friend Class wLoadCases
     Private ReadOnly Property cLoadCases_StaticLinearMultistep As cCaseStaticLinearMultistep Implements cLoadCases.StaticLinearMultistep
         Get
             If m_StaticLinearMultistep Is Nothing Then
-                m_StaticLinearMultistep = New wCaseStaticLinearMultistep(SafeProp(Function(t As cLoadCases) t.StaticLinearMultistep), Me.OAPIVersionNumberGUI)
+                m_StaticLinearMultistep = New wCaseStaticLinearMultistep(SafeProp(Function(t As cLoadCases) t.StaticLinearMultistep))
             End If
             Return m_StaticLinearMultistep
         End Get
@@ -213,7 +213,7 @@ Friend Class wLoadCases
     Private ReadOnly Property cLoadCases_StaticNonlinearMultistep As cCaseStaticNonlinearMultistep Implements cLoadCases.StaticNonlinearMultistep
         Get
             If m_StaticNonlinearMultistep Is Nothing Then
-                m_StaticNonlinearMultistep = New wCaseStaticNonlinearMultistep(SafeProp(Function(t As cLoadCases) t.StaticNonlinearMultistep), Me.OAPIVersionNumberGUI)
+                m_StaticNonlinearMultistep = New wCaseStaticNonlinearMultistep(SafeProp(Function(t As cLoadCases) t.StaticNonlinearMultistep))
             End If
             Return m_StaticNonlinearMultistep
         End Get
@@ -222,7 +222,7 @@ Friend Class wLoadCases
     Private ReadOnly Property cLoadCases_SteadyState As cCaseSteadyState Implements cLoadCases.SteadyState
         Get
             If m_SteadyState Is Nothing Then
-                m_SteadyState = New wCaseSteadyState(SafeProp(Function(t As cLoadCases) t.SteadyState), Me.OAPIVersionNumberGUI)
+                m_SteadyState = New wCaseSteadyState(SafeProp(Function(t As cLoadCases) t.SteadyState))
             End If
             Return m_SteadyState
         End Get

@@ -213,7 +213,7 @@ Friend Class wPropFrame
 			If m_SDShape Is Nothing Then
 				' The child is given OAPIVersionNumberGUI, so it sees the same version as this
 				' wrapper rather than a value chosen separately.
-				m_SDShape = New wPropFrameSDShape(SafeProp(Of cPropFrameSDShape)(Function(t As cPropFrame) t.SDShape), OAPIVersionNumberGUI)
+				m_SDShape = New wPropFrameSDShape(SafeProp(Of cPropFrameSDShape)(Function(t As cPropFrame) t.SDShape))
 			End If
 			Return m_SDShape
 		End Get

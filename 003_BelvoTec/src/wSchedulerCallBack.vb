@@ -10,10 +10,10 @@ Friend Class wSchedulerCallBack
         MyBase.New(objInner, version)
     End Sub
     Private Function cSchedulerCallBack_GetSchedulerSettings(Name As String, ByRef TimeUnits As String, ByRef NumberItems As Integer, ByRef Values() As Integer) As Integer Implements cSchedulerCallBack.GetSchedulerSettings
-        Return GetSchedulerSettings(Name, TimeUnits, NumberItems, Values)
+        Return ObjInner.GetSchedulerSettings(Name, TimeUnits, NumberItems, Values)
     End Function
     Private Function cSchedulerCallBack_SetSchedulerSettings(Name As String, TimeUnits As String, NumberItems As Integer, ByRef Values() As Integer) As Integer Implements cSchedulerCallBack.SetSchedulerSettings
-        Return SetSchedulerSettings(Name, TimeUnits, NumberItems, Values)
+        Return ObjInner.SetSchedulerSettings(Name, TimeUnits, NumberItems, Values)
     End Function
     Private m_SapModel As wSapModel
     Private ReadOnly Property cSchedulerCallBack_SapModel As cSapModel Implements cSchedulerCallBack.SapModel

@@ -67,3 +67,41 @@ End Enum
 Public Enum e3DFrameType
     <DispId(1)> OpenFrame = 1
 End Enum
+
+''' <summary>
+''' Kind of a named set (cNamedSet). All, the default of GetNameList, selects every kind.
+''' </summary>
+Public Enum eNamedSetType
+    <DispId(1)> All = 1
+End Enum
+
+''' <summary>
+''' Part of a bridge object's foundation that an area or frame object is flagged as.
+''' </summary>
+Public Enum eBridgeObjectFoundationPart
+    <DispId(1)> Footing = 1
+    <DispId(2)> Column = 2
+    <DispId(3)> Cofferdam = 3
+End Enum
+
+''' <summary>
+''' Type of a user point on a bridge span; General is the default of the user-point calls.
+''' </summary>
+Public Enum eBridgeObjectUserPointType
+    <DispId(1)> General = 1
+End Enum
+
+''' <summary>
+''' Type of a bridge object given to cBridge.Add. No caller names a member; one is given.
+''' </summary>
+Public Enum eBridgeObjectType
+    <DispId(1)> General = 1
+End Enum
+
+''' <summary>
+''' Coupled model type of a material (cPropMaterial Get/SetCoupledModelType). No caller names a
+''' member; one is given.
+''' </summary>
+Public Enum eMatCoupledType
+    <DispId(1)> None = 1
+End Enum

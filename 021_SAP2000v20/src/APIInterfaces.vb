@@ -187,3 +187,9 @@ End Interface
 Public Interface cDStCanadian_S16_14
 End Interface
 
+''' <summary>
+''' Multi-step nonlinear static load case, handed out by cLoadCases. No wrapper or caller uses a
+''' member, so it has none.
+''' </summary>
+Public Interface cCaseStaticNonlinearMultistep
+End Interface

@@ -275,6 +275,20 @@ Friend Class wPropMaterial
 		' Built from the same channel name, so this path never reads ObjInner.TimeDep.
 		m_TimeDep = New wPropMaterialTD(channelName)
 	End Sub
+
+    ' Pass-through of the members the newer edition adds (as the bridge API's wrapper).
+    Private Function cPropMaterial_GetCoupledModelType(cPropMaterial_Name As String, ByRef cPropMaterial_MatCoupledType As eMatCoupledType, Optional cPropMaterial_Temp As Double = 0) As Integer Implements cPropMaterial.GetCoupledModelType
+        Return ObjInner.GetCoupledModelType(cPropMaterial_Name, cPropMaterial_MatCoupledType, cPropMaterial_Temp)
+    End Function
+    Private Function cPropMaterial_GetVonMisesPlasticityParameters(cPropMaterial_Name As String, ByRef cPropMaterial_UseIsoLinHardening As Boolean, ByRef cPropMaterial_IsoLinHardeningModulus As Double, ByRef cPropMaterial_UseIsoNLHardening As Boolean, ByRef cPropMaterial_IsoNLUltimateStressRatio As Double, ByRef cPropMaterial_IsoNLHardeningRate As Double, ByRef cPropMaterial_UseKinLinHardening As Boolean, ByRef cPropMaterial_KinLinHardeningModulus As Double, ByRef cPropMaterial_YieldStress As Double, Optional cPropMaterial_Temp As Double = 0) As Integer Implements cPropMaterial.GetVonMisesPlasticityParameters
+        Return ObjInner.GetVonMisesPlasticityParameters(cPropMaterial_Name, cPropMaterial_UseIsoLinHardening, cPropMaterial_IsoLinHardeningModulus, cPropMaterial_UseIsoNLHardening, cPropMaterial_IsoNLUltimateStressRatio, cPropMaterial_IsoNLHardeningRate, cPropMaterial_UseKinLinHardening, cPropMaterial_KinLinHardeningModulus, cPropMaterial_YieldStress, cPropMaterial_Temp)
+    End Function
+    Private Function cPropMaterial_SetCoupledModelType(cPropMaterial_Name As String, cPropMaterial_MatCoupledType As eMatCoupledType, Optional cPropMaterial_Temp As Double = 0) As Integer Implements cPropMaterial.SetCoupledModelType
+        Return ObjInner.SetCoupledModelType(cPropMaterial_Name, cPropMaterial_MatCoupledType, cPropMaterial_Temp)
+    End Function
+    Private Function cPropMaterial_SetVonMisesPlasticityParameters(cPropMaterial_Name As String, cPropMaterial_UseIsoLinHardening As Boolean, cPropMaterial_IsoLinHardeningModulus As Double, cPropMaterial_UseIsoNLHardening As Boolean, cPropMaterial_IsoNLUltimateStressRatio As Double, cPropMaterial_IsoNLHardeningRate As Double, cPropMaterial_UseKinLinHardening As Boolean, cPropMaterial_KinLinHardeningModulus As Double, Optional cPropMaterial_YieldStress As Double = 0, Optional cPropMaterial_Temp As Double = 0) As Integer Implements cPropMaterial.SetVonMisesPlasticityParameters
+        Return ObjInner.SetVonMisesPlasticityParameters(cPropMaterial_Name, cPropMaterial_UseIsoLinHardening, cPropMaterial_IsoLinHardeningModulus, cPropMaterial_UseIsoNLHardening, cPropMaterial_IsoNLUltimateStressRatio, cPropMaterial_IsoNLHardeningRate, cPropMaterial_UseKinLinHardening, cPropMaterial_KinLinHardeningModulus, cPropMaterial_YieldStress, cPropMaterial_Temp)
+    End Function
 End Class
 ''' <summary>
 ''' Forwards cPropMaterialTD calls to the inner object. In the shown code it is created by

@@ -330,6 +330,11 @@ Public Interface cPropMaterial
     ''' </summary>
     <DispId(55)>
     Function SetOConcrete_2(ByVal Name As String, ByVal Fc As Double, ByVal eFc As Double, ByVal IsLightweight As Boolean, ByVal FcsFactor As Double, ByVal SSType As Integer, ByVal SSHysType As Integer, ByVal StrainAtFc As Double, ByVal StrainUltimate As Double, ByVal FinalSlope As Double, Optional ByVal FrictionAngle As Double = 0.0#, Optional ByVal DilatationalAngle As Double = 0.0#, Optional ByVal Temp As Double = 0.0#) As Integer
+    ' Members of the newer edition that the bridge API (003) implements; DispIds follow on.
+    <System.Runtime.InteropServices.DispId(56)> Function GetCoupledModelType(cPropMaterial_Name As String, ByRef cPropMaterial_MatCoupledType As eMatCoupledType, Optional cPropMaterial_Temp As Double = 0) As Integer
+    <System.Runtime.InteropServices.DispId(57)> Function GetVonMisesPlasticityParameters(cPropMaterial_Name As String, ByRef cPropMaterial_UseIsoLinHardening As Boolean, ByRef cPropMaterial_IsoLinHardeningModulus As Double, ByRef cPropMaterial_UseIsoNLHardening As Boolean, ByRef cPropMaterial_IsoNLUltimateStressRatio As Double, ByRef cPropMaterial_IsoNLHardeningRate As Double, ByRef cPropMaterial_UseKinLinHardening As Boolean, ByRef cPropMaterial_KinLinHardeningModulus As Double, ByRef cPropMaterial_YieldStress As Double, Optional cPropMaterial_Temp As Double = 0) As Integer
+    <System.Runtime.InteropServices.DispId(58)> Function SetCoupledModelType(cPropMaterial_Name As String, cPropMaterial_MatCoupledType As eMatCoupledType, Optional cPropMaterial_Temp As Double = 0) As Integer
+    <System.Runtime.InteropServices.DispId(59)> Function SetVonMisesPlasticityParameters(cPropMaterial_Name As String, cPropMaterial_UseIsoLinHardening As Boolean, cPropMaterial_IsoLinHardeningModulus As Double, cPropMaterial_UseIsoNLHardening As Boolean, cPropMaterial_IsoNLUltimateStressRatio As Double, cPropMaterial_IsoNLHardeningRate As Double, cPropMaterial_UseKinLinHardening As Boolean, cPropMaterial_KinLinHardeningModulus As Double, Optional cPropMaterial_YieldStress As Double = 0, Optional cPropMaterial_Temp As Double = 0) As Integer
 End Interface
 
 ''' <summary>
@@ -375,6 +380,13 @@ End Interface
 Public Interface cPropRebar
     <DispId(1)>
     Function GetRebarProps(ByVal Name As String, ByRef Area As Double, ByRef Diameter As Double) As Integer
+    ' Members of the newer edition that the bridge API (003) implements; DispIds follow on.
+    <System.Runtime.InteropServices.DispId(2)> Function ChangeName(ByVal Name As String, ByVal NewName As String) As Integer
+    <System.Runtime.InteropServices.DispId(3)> Function Count() As Integer
+    <System.Runtime.InteropServices.DispId(4)> Function Delete(ByVal Name As String) As Integer
+    <System.Runtime.InteropServices.DispId(5)> Function GetProp(ByVal Name As String, ByRef Area As Double, ByRef Diameter As Double) As Integer
+    <System.Runtime.InteropServices.DispId(6)> Function SetProp(ByVal Name As String, ByVal Area As Double, ByVal Diameter As Double) As Integer
+    <System.Runtime.InteropServices.DispId(7)> Function GetNameList(ByRef NumberNames As Integer, ByRef MyName() As String) As Integer
 End Interface
 
 <Guid("31cd734a-7612-4eeb-a4aa-698a735c25ca")>

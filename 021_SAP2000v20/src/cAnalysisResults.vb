@@ -898,4 +898,15 @@ Public Interface cAnalysisResults
     ByRef DirCosMin3() As Double _
  ) As Integer
 
+    ' Members of the newer edition that the bridge API (003) implements; DispIds follow on.
+    <System.Runtime.InteropServices.DispId(55)> ReadOnly Property BASConcSlabResult() As cBASConcSlabResult
+    <System.Runtime.InteropServices.DispId(56)> ReadOnly Property BASConcTBeamResult() As cBASConcTBeamResult
+    <System.Runtime.InteropServices.DispId(57)> ReadOnly Property BASConcSolidResult() As cBASConcSolidResult
+    <System.Runtime.InteropServices.DispId(58)> ReadOnly Property BASConcBox2Result() As cBASConcBox2Result
+    <System.Runtime.InteropServices.DispId(59)> ReadOnly Property BASPrecastCompResult() As cBASPrecastCompResult
+    <System.Runtime.InteropServices.DispId(60)> ReadOnly Property BASSteelICompResult() As cBASSteelICompResult
+    <System.Runtime.InteropServices.DispId(61)> ReadOnly Property BASSteelUCompResult() As cBASSteelUCompResult
+    <System.Runtime.InteropServices.DispId(62)> Function BridgeSuperCutForces(ByVal Name As String, ByVal CutIndex As Integer, ByVal ResultF1 As Boolean, ByVal ResultF2 As Boolean, ByVal ResultF3 As Boolean, ByVal ResultM1 As Boolean, ByVal ResultM2 As Boolean, ByVal ResultM3 As Boolean, ByVal ResponseType As Integer, ByRef NumberResults As Integer, ByRef LoadCase() As String, ByRef StepType() As String, ByRef StepNum() As Double, ByRef F1() As Double, ByRef F2() As Double, ByRef F3() As Double, ByRef M1() As Double, ByRef M2() As Double, ByRef M3() As Double) As Integer
+    <System.Runtime.InteropServices.DispId(63)> Function BridgeSuperCutLongitStress(ByVal Name As String, ByVal CutIndex As Integer, ByVal PointIndex As Integer, ByRef NumberResults As Integer, ByRef LoadCase() As String, ByRef StepType() As String, ByRef StepNum() As Double, ByRef Stress() As Double) As Integer
+    <System.Runtime.InteropServices.DispId(64)> Function BridgeSuperCutPrincStressWeb(ByVal Name As String, ByVal CutIndex As Integer, ByVal WebIndex As Integer, ByVal PointIndex As Integer, ByVal ShearFactor As Double, ByVal TorsionFactor As Double, ByRef NumberResults As Integer, ByRef LoadCase() As String, ByRef StepType() As String, ByRef StepNum() As Double, ByRef SMax() As Double, ByRef SMin() As Double, ByRef SAngle() As Double, ByRef TypeCorresp() As Integer) As Integer
 End Interface

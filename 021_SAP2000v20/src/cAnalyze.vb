@@ -128,4 +128,12 @@ Public Interface cAnalyze
         Optional ByVal Original As Boolean = False _
     ) As Integer
 
+    ' Members of the newer edition that the bridge API (003) implements; DispIds follow on.
+    <System.Runtime.InteropServices.DispId(15)> Function GetDesignResponseOption(ByRef NumberDesignThreads As Integer, ByRef NumberResponseRecoveryThreads As Integer, ByRef UseMemoryMappedFilesForResponseRecovery As Integer, ByRef ModelDifferencesOKWhenMergingResults As Boolean) As Integer
+    <System.Runtime.InteropServices.DispId(16)> Function SetDesignResponseOption(ByVal NumberDesignThreads As Integer, ByVal NumberResponseRecoveryThreads As Integer, ByVal UseMemoryMappedFilesForResponseRecovery As Integer, ByVal ModelDifferencesOKWhenMergingResults As Boolean) As Integer
+    <System.Runtime.InteropServices.DispId(17)> Function GetSolverOption_2(ByRef SolverType As Integer, ByRef SolverProcessType As Integer, ByRef NumberParallelRuns As Integer, ByRef StiffCase As String) As Integer
+    <System.Runtime.InteropServices.DispId(18)> Function SetSolverOption_2(ByVal SolverType As Integer, ByVal SolverProcessType As Integer, ByVal NumberParallelRuns As Integer, Optional ByVal StiffCase As String = "") As Integer
+    <System.Runtime.InteropServices.DispId(19)> Function GetSolverOption_3(ByRef SolverType As Integer, ByRef SolverProcessType As Integer, ByRef NumberParallelRuns As Integer, ByRef ResponseFileSizeMaxMB As Integer, ByRef NumberAnalysisThreads As Integer, ByRef StiffCase As String) As Integer
+    <System.Runtime.InteropServices.DispId(20)> Function SetSolverOption_3(ByVal SolverType As Integer, ByVal SolverProcessType As Integer, ByVal NumberParallelRuns As Integer, ByVal ResponseFileSizeMaxMB As Integer, ByVal NumberAnalysisThreads As Integer, Optional ByVal StiffCase As String = "") As Integer
+    <System.Runtime.InteropServices.DispId(21)> Function MergeAnalysisResults(ByVal SourceFileName As String) As Integer
 End Interface

@@ -752,4 +752,9 @@ Public Interface cAreaObj
         Optional ByVal ItemType As eItemType = eItemType.Objects) _
         As Integer
 
+    ' Members of the newer edition that the bridge API (003) implements; DispIds follow on.
+    <System.Runtime.InteropServices.DispId(1)> Function GetLoadWindPressure_1(Name As String, ByRef NumberItems As Integer, ByRef AreaName() As String, ByRef LoadPat() As String, ByRef MyType() As Integer, ByRef Cp() As Double, ByRef DistributionType() As Integer, Optional ItemType As eItemType = eItemType.Objects) As Integer
+    <System.Runtime.InteropServices.DispId(2)> Function SetLoadWindPressure_1(Name As String, LoadPat As String, MyType As Integer, Cp As Double, DistributionType As Integer, Optional ItemType As eItemType = eItemType.Objects) As Integer
+    <System.Runtime.InteropServices.DispId(3)> Function GetBridgeObjectFoundationFlag(Name As String, ByRef NumberItems As Integer, ByRef AreaName() As String, ByRef BObjName() As String, ByRef SpanIndex() As Integer, ByRef FoundationIndex() As Integer, ByRef Part() As eBridgeObjectFoundationPart, Optional ByRef ItemType As eItemType = eItemType.Objects) As Integer
+    <System.Runtime.InteropServices.DispId(4)> Function SetBridgeObjectFoundationFlag(Name As String, BObjName As String, SpanIndex As Integer, FoundationIndex As Integer, Part As eBridgeObjectFoundationPart, Optional ItemType As eItemType = eItemType.Objects) As Integer
 End Interface

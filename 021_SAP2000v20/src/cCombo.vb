@@ -62,4 +62,7 @@ Public Interface cCombo
 	''' </summary>
 	<DispId(17)>
 	Function SetTypeOAPI(ByVal Name As String, ByVal ComboType As Integer) As Integer
+    ' Members of the newer edition that the bridge API (003) implements; DispIds follow on.
+    <System.Runtime.InteropServices.DispId(18)> Function GetCaseList_1(ByVal Name As String, ByRef NumberItems As Integer, ByRef CNameType() As eCNameType, ByRef CName() As String, ByRef ModeNumber() As Integer, ByRef SF() As Double) As Integer
+    <System.Runtime.InteropServices.DispId(19)> Function SetCaseList_1(ByVal Name As String, ByRef CNameType As eCNameType, ByVal CName As String, ByVal ModeNumber As Integer, ByVal SF As Double) As Integer
 End Interface

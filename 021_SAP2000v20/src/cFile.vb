@@ -61,4 +61,6 @@ Public Interface cFile
 		Function NewWall(ByVal NumberXDivisions As Integer, ByVal DivisionWidthX As Double, ByVal NumberZDivisions As Integer, ByVal DivisionWidthZ As Double, Optional ByVal Restraint As Boolean = True, Optional ByVal Area As String = "Default") As Integer
 
 
+    ' Members of the newer edition that the bridge API (003) implements; DispIds follow on.
+    <System.Runtime.InteropServices.DispId(11)> Function GetFilePath(ByRef FilePath As String) As Integer
 End Interface

@@ -386,4 +386,9 @@ Public Interface cFunctionRS
 	<DispId(70)> _
 	Function SetNTC2018(ByVal Name As String, ByVal ParamsOption As Integer, ByVal Latitude As Double, ByVal Longitude As Double, ByVal Island As Integer, ByVal LimitState As Integer, ByVal UsageClass As Integer, ByVal NomLife As Double, ByVal PeakAccel As Double, ByVal F0 As Double, ByVal Tcs As Double, ByVal SpecType As Integer, ByVal SoilType As Integer, ByVal Topography As Integer, ByVal hRatio As Double, ByVal Damping As Double, ByVal q As Double) As Integer
 
+    ' Members of the newer edition that the bridge API (003) implements; DispIds follow on.
+    <System.Runtime.InteropServices.DispId(71)> Function GetJTGT2231012020(ByVal Name As String,  ByRef PeakAccel As Double,  ByRef Tg As Double,  ByRef Ci As Double,  ByRef Cs As Double,  ByRef DampRatio As Double) As Integer
+    <System.Runtime.InteropServices.DispId(72)> Function GetNZS11702004_1(ByVal Name As String,  ByRef NZS2004SpectrumType As Integer,  ByRef NZS2004SiteClass As Integer,  ByRef NZS2004Z As Double,  ByRef NZS2004R As Double,  ByRef NZS2004Dist As Double,  ByRef NZS2004ConsiderTSite As Boolean,  ByRef NZS2004TSite As Double,  ByRef DampRatio As Double) As Integer
+    <System.Runtime.InteropServices.DispId(73)> Function SetJTGT2231012020(ByVal Name As String,  ByVal PeakAccel As Double,  ByVal Tg As Double,  ByVal Ci As Double,  ByVal Cs As Double,  ByVal DampRatio As Double) As Integer
+    <System.Runtime.InteropServices.DispId(74)> Function SetNZS11702004_1(ByVal Name As String,  ByVal NZS2004SpectrumType As Integer,  ByVal NZS2004SiteClass As Integer,  ByVal NZS2004Z As Double,  ByVal NZS2004R As Double,  ByVal NZS2004Dist As Double,  ByVal NZS2004ConsiderTSite As Boolean,  ByVal NZS2004TSite As Double,  ByVal DampRatio As Double) As Integer
 End Interface

@@ -118,4 +118,7 @@ Public Interface cPropArea
 
 #End Region
 
+    ' Members of the newer edition that the bridge API (003) implements; DispIds follow on.
+    <System.Runtime.InteropServices.DispId(42)> Function GetShellLayer_2(Name As String, ByRef NumberLayers As Integer, ByRef LayerName() As String, ByRef Dist() As Double, ByRef Thickness() As Double, ByRef MyType() As Integer, ByRef NumIntegrationPts() As Integer, ByRef MatProp() As String, ByRef MatAng() As Double, ByRef MatBehavior() As Integer, ByRef S11Type() As Integer, ByRef S22Type() As Integer, ByRef S12Type() As Integer) As Integer
+    <System.Runtime.InteropServices.DispId(43)> Function SetShellLayer_2(Name As String, ByRef NumberLayers As Integer, ByRef LayerName() As String, ByRef Dist() As Double, ByRef Thickness() As Double, ByRef MyType() As Integer, ByRef NumIntegrationPts() As Integer, ByRef MatProp() As String, ByRef MatAng() As Double, ByRef MatBehavior() As Integer, ByRef S11Type() As Integer, ByRef S22Type() As Integer, ByRef S12Type() As Integer) As Integer
 End Interface

@@ -286,4 +286,50 @@ Friend Class wAnalysisResults
         ' so both constructors leave m_Setup assigned.
         m_Setup = New wAnalysisResultsSetup(channelName)
     End Sub
+
+    ' Pass-through of the members the newer edition adds (as the bridge API's wrapper).
+    Private ReadOnly Property cAnalysisResults_BASConcSlabResult() As cBASConcSlabResult Implements cAnalysisResults.BASConcSlabResult
+        Get
+            Return ObjInner.BASConcSlabResult
+        End Get
+    End Property
+    Private ReadOnly Property cAnalysisResults_BASConcTBeamResult() As cBASConcTBeamResult Implements cAnalysisResults.BASConcTBeamResult
+        Get
+            Return ObjInner.BASConcTBeamResult
+        End Get
+    End Property
+    Private ReadOnly Property cAnalysisResults_BASConcSolidResult() As cBASConcSolidResult Implements cAnalysisResults.BASConcSolidResult
+        Get
+            Return ObjInner.BASConcSolidResult
+        End Get
+    End Property
+    Private ReadOnly Property cAnalysisResults_BASConcBox2Result() As cBASConcBox2Result Implements cAnalysisResults.BASConcBox2Result
+        Get
+            Return ObjInner.BASConcBox2Result
+        End Get
+    End Property
+    Private ReadOnly Property cAnalysisResults_BASPrecastCompResult() As cBASPrecastCompResult Implements cAnalysisResults.BASPrecastCompResult
+        Get
+            Return ObjInner.BASPrecastCompResult
+        End Get
+    End Property
+    Private ReadOnly Property cAnalysisResults_BASSteelICompResult() As cBASSteelICompResult Implements cAnalysisResults.BASSteelICompResult
+        Get
+            Return ObjInner.BASSteelICompResult
+        End Get
+    End Property
+    Private ReadOnly Property cAnalysisResults_BASSteelUCompResult() As cBASSteelUCompResult Implements cAnalysisResults.BASSteelUCompResult
+        Get
+            Return ObjInner.BASSteelUCompResult
+        End Get
+    End Property
+    Private Function cAnalysisResults_BridgeSuperCutForces(ByVal Name As String, ByVal CutIndex As Integer, ByVal ResultF1 As Boolean, ByVal ResultF2 As Boolean, ByVal ResultF3 As Boolean, ByVal ResultM1 As Boolean, ByVal ResultM2 As Boolean, ByVal ResultM3 As Boolean, ByVal ResponseType As Integer, ByRef NumberResults As Integer, ByRef LoadCase() As String, ByRef StepType() As String, ByRef StepNum() As Double, ByRef F1() As Double, ByRef F2() As Double, ByRef F3() As Double, ByRef M1() As Double, ByRef M2() As Double, ByRef M3() As Double) As Integer Implements cAnalysisResults.BridgeSuperCutForces
+        Return ObjInner.BridgeSuperCutForces(Name, CutIndex, ResultF1, ResultF2, ResultF3, ResultM1, ResultM2, ResultM3, ResponseType, NumberResults, LoadCase, StepType, StepNum, F1, F2, F3, M1, M2, M3)
+    End Function
+    Private Function cAnalysisResults_BridgeSuperCutLongitStress(ByVal Name As String, ByVal CutIndex As Integer, ByVal PointIndex As Integer, ByRef NumberResults As Integer, ByRef LoadCase() As String, ByRef StepType() As String, ByRef StepNum() As Double, ByRef Stress() As Double) As Integer Implements cAnalysisResults.BridgeSuperCutLongitStress
+        Return ObjInner.BridgeSuperCutLongitStress(Name, CutIndex, PointIndex, NumberResults, LoadCase, StepType, StepNum, Stress)
+    End Function
+    Private Function cAnalysisResults_BridgeSuperCutPrincStressWeb(ByVal Name As String, ByVal CutIndex As Integer, ByVal WebIndex As Integer, ByVal PointIndex As Integer, ByVal ShearFactor As Double, ByVal TorsionFactor As Double, ByRef NumberResults As Integer, ByRef LoadCase() As String, ByRef StepType() As String, ByRef StepNum() As Double, ByRef SMax() As Double, ByRef SMin() As Double, ByRef SAngle() As Double, ByRef TypeCorresp() As Integer) As Integer Implements cAnalysisResults.BridgeSuperCutPrincStressWeb
+        Return ObjInner.BridgeSuperCutPrincStressWeb(Name, CutIndex, WebIndex, PointIndex, ShearFactor, TorsionFactor, NumberResults, LoadCase, StepType, StepNum, SMax, SMin, SAngle, TypeCorresp)
+    End Function
 End Class

@@ -92,4 +92,27 @@ Friend Class wAnalyze
 
 	#End Region
 
+
+    ' Pass-through of the members the newer edition adds (as the bridge API's wrapper).
+    Private Function cAnalyze_GetDesignResponseOption(ByRef NumberDesignThreads As Integer, ByRef NumberResponseRecoveryThreads As Integer, ByRef UseMemoryMappedFilesForResponseRecovery As Integer, ByRef ModelDifferencesOKWhenMergingResults As Boolean) As Integer Implements cAnalyze.GetDesignResponseOption
+        Return ObjInner.GetDesignResponseOption(NumberDesignThreads, NumberResponseRecoveryThreads, UseMemoryMappedFilesForResponseRecovery, ModelDifferencesOKWhenMergingResults)
+    End Function
+    Private Function cAnalyze_SetDesignResponseOption(ByVal NumberDesignThreads As Integer, ByVal NumberResponseRecoveryThreads As Integer, ByVal UseMemoryMappedFilesForResponseRecovery As Integer, ByVal ModelDifferencesOKWhenMergingResults As Boolean) As Integer Implements cAnalyze.SetDesignResponseOption
+        Return ObjInner.SetDesignResponseOption(NumberDesignThreads, NumberResponseRecoveryThreads, UseMemoryMappedFilesForResponseRecovery, ModelDifferencesOKWhenMergingResults)
+    End Function
+    Private Function cAnalyze_GetSolverOption_2(ByRef SolverType As Integer, ByRef SolverProcessType As Integer, ByRef NumberParallelRuns As Integer, ByRef StiffCase As String) As Integer Implements cAnalyze.GetSolverOption_2
+        Return ObjInner.GetSolverOption_2(SolverType, SolverProcessType, NumberParallelRuns, StiffCase)
+    End Function
+    Private Function cAnalyze_SetSolverOption_2(ByVal SolverType As Integer, ByVal SolverProcessType As Integer, ByVal NumberParallelRuns As Integer, Optional ByVal StiffCase As String = "") As Integer Implements cAnalyze.SetSolverOption_2
+        Return ObjInner.SetSolverOption_2(SolverType, SolverProcessType, NumberParallelRuns, StiffCase)
+    End Function
+    Private Function cAnalyze_GetSolverOption_3(ByRef SolverType As Integer, ByRef SolverProcessType As Integer, ByRef NumberParallelRuns As Integer, ByRef ResponseFileSizeMaxMB As Integer, ByRef NumberAnalysisThreads As Integer, ByRef StiffCase As String) As Integer Implements cAnalyze.GetSolverOption_3
+        Return ObjInner.GetSolverOption_3(SolverType, SolverProcessType, NumberParallelRuns, ResponseFileSizeMaxMB, NumberAnalysisThreads, StiffCase)
+    End Function
+    Private Function cAnalyze_SetSolverOption_3(ByVal SolverType As Integer, ByVal SolverProcessType As Integer, ByVal NumberParallelRuns As Integer, ByVal ResponseFileSizeMaxMB As Integer, ByVal NumberAnalysisThreads As Integer, Optional ByVal StiffCase As String = "") As Integer Implements cAnalyze.SetSolverOption_3
+        Return ObjInner.SetSolverOption_3(SolverType, SolverProcessType, NumberParallelRuns, ResponseFileSizeMaxMB, NumberAnalysisThreads, StiffCase)
+    End Function
+    Private Function cAnalyze_MergeAnalysisResults(ByVal SourceFileName As String) As Integer Implements cAnalyze.MergeAnalysisResults
+        Return ObjInner.MergeAnalysisResults(SourceFileName)
+    End Function
 End Class

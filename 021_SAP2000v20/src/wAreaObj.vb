@@ -421,4 +421,18 @@ Friend Class wAreaObj
         MyBase.New(channelName)
     End Sub
 #End Region
+
+    ' Pass-through of the members the newer edition adds (as the bridge API's wrapper).
+    Private Function cAreaObj_GetLoadWindPressure_1(Name As String, ByRef NumberItems As Integer, ByRef AreaName() As String, ByRef LoadPat() As String, ByRef MyType() As Integer, ByRef Cp() As Double, ByRef DistributionType() As Integer, Optional ItemType As eItemType = eItemType.Objects) As Integer Implements cAreaObj.GetLoadWindPressure_1
+        Return ObjInner.GetLoadWindPressure_1(Name, NumberItems, AreaName, LoadPat, MyType, Cp, DistributionType, ItemType)
+    End Function
+    Private Function cAreaObj_SetLoadWindPressure_1(Name As String, LoadPat As String, MyType As Integer, Cp As Double, DistributionType As Integer, Optional ItemType As eItemType = eItemType.Objects) As Integer Implements cAreaObj.SetLoadWindPressure_1
+        Return ObjInner.SetLoadWindPressure_1(Name, LoadPat, MyType, Cp, DistributionType, ItemType)
+    End Function
+    Private Function cAreaObj_GetBridgeObjectFoundationFlag(Name As String, ByRef NumberItems As Integer, ByRef AreaName() As String, ByRef BObjName() As String, ByRef SpanIndex() As Integer, ByRef FoundationIndex() As Integer, ByRef Part() As eBridgeObjectFoundationPart, Optional ByRef ItemType As eItemType = eItemType.Objects) As Integer Implements cAreaObj.GetBridgeObjectFoundationFlag
+        Return ObjInner.GetBridgeObjectFoundationFlag(Name, NumberItems, AreaName, BObjName, SpanIndex, FoundationIndex, Part, ItemType)
+    End Function
+    Private Function cAreaObj_SetBridgeObjectFoundationFlag(Name As String, BObjName As String, SpanIndex As Integer, FoundationIndex As Integer, Part As eBridgeObjectFoundationPart, Optional ItemType As eItemType = eItemType.Objects) As Integer Implements cAreaObj.SetBridgeObjectFoundationFlag
+        Return ObjInner.SetBridgeObjectFoundationFlag(Name, BObjName, SpanIndex, FoundationIndex, Part, ItemType)
+    End Function
 End Class

@@ -101,4 +101,9 @@ Friend Class wFile
 
 #End Region
 
+
+    ' Pass-through of the members the newer edition adds (as the bridge API's wrapper).
+    Private Function cFile_GetFilePath(ByRef FilePath As String) As Integer Implements cFile.GetFilePath
+        Return ObjInner.GetFilePath(FilePath)
+    End Function
 End Class

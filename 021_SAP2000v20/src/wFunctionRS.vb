@@ -290,4 +290,18 @@ Friend Class wFunctionRS
     Public Sub New(ByVal channelName As String)
         MyBase.New(channelName)
     End Sub
+
+    ' Pass-through of the members the newer edition adds (as the bridge API's wrapper).
+    Private Function cFunctionRS_GetJTGT2231012020(ByVal Name As String,  ByRef PeakAccel As Double,  ByRef Tg As Double,  ByRef Ci As Double,  ByRef Cs As Double,  ByRef DampRatio As Double) As Integer Implements cFunctionRS.GetJTGT2231012020
+        Return ObjInner.GetJTGT2231012020(Name, PeakAccel, Tg, Ci, Cs, DampRatio)
+    End Function
+    Private Function cFunctionRS_GetNZS11702004_1(ByVal Name As String,  ByRef NZS2004SpectrumType As Integer,  ByRef NZS2004SiteClass As Integer,  ByRef NZS2004Z As Double,  ByRef NZS2004R As Double,  ByRef NZS2004Dist As Double,  ByRef NZS2004ConsiderTSite As Boolean,  ByRef NZS2004TSite As Double,  ByRef DampRatio As Double) As Integer Implements cFunctionRS.GetNZS11702004_1
+        Return ObjInner.GetNZS11702004_1(Name, NZS2004SpectrumType, NZS2004SiteClass, NZS2004Z, NZS2004R, NZS2004Dist, NZS2004ConsiderTSite, NZS2004TSite, DampRatio)
+    End Function
+    Private Function cFunctionRS_SetJTGT2231012020(ByVal Name As String,  ByVal PeakAccel As Double,  ByVal Tg As Double,  ByVal Ci As Double,  ByVal Cs As Double,  ByVal DampRatio As Double) As Integer Implements cFunctionRS.SetJTGT2231012020
+        Return ObjInner.SetJTGT2231012020(Name, PeakAccel, Tg, Ci, Cs, DampRatio)
+    End Function
+    Private Function cFunctionRS_SetNZS11702004_1(ByVal Name As String,  ByVal NZS2004SpectrumType As Integer,  ByVal NZS2004SiteClass As Integer,  ByVal NZS2004Z As Double,  ByVal NZS2004R As Double,  ByVal NZS2004Dist As Double,  ByVal NZS2004ConsiderTSite As Boolean,  ByVal NZS2004TSite As Double,  ByVal DampRatio As Double) As Integer Implements cFunctionRS.SetNZS11702004_1
+        Return ObjInner.SetNZS11702004_1(Name, NZS2004SpectrumType, NZS2004SiteClass, NZS2004Z, NZS2004R, NZS2004Dist, NZS2004ConsiderTSite, NZS2004TSite, DampRatio)
+    End Function
 End Class

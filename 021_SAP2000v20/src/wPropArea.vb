@@ -161,4 +161,12 @@ Friend Class wPropArea
     End Function
 
 
+
+    ' Pass-through of the members the newer edition adds (as the bridge API's wrapper).
+    Private Function cPropArea_GetShellLayer_2(Name As String, ByRef NumberLayers As Integer, ByRef LayerName() As String, ByRef Dist() As Double, ByRef Thickness() As Double, ByRef MyType() As Integer, ByRef NumIntegrationPts() As Integer, ByRef MatProp() As String, ByRef MatAng() As Double, ByRef MatBehavior() As Integer, ByRef S11Type() As Integer, ByRef S22Type() As Integer, ByRef S12Type() As Integer) As Integer Implements cPropArea.GetShellLayer_2
+        Return ObjInner.GetShellLayer_2(Name, NumberLayers, LayerName, Dist, Thickness, MyType, NumIntegrationPts, MatProp, MatAng, MatBehavior, S11Type, S22Type, S12Type)
+    End Function
+    Private Function cPropArea_SetShellLayer_2(Name As String, ByRef NumberLayers As Integer, ByRef LayerName() As String, ByRef Dist() As Double, ByRef Thickness() As Double, ByRef MyType() As Integer, ByRef NumIntegrationPts() As Integer, ByRef MatProp() As String, ByRef MatAng() As Double, ByRef MatBehavior() As Integer, ByRef S11Type() As Integer, ByRef S22Type() As Integer, ByRef S12Type() As Integer) As Integer Implements cPropArea.SetShellLayer_2
+        Return ObjInner.SetShellLayer_2(Name, NumberLayers, LayerName, Dist, Thickness, MyType, NumIntegrationPts, MatProp, MatAng, MatBehavior, S11Type, S22Type, S12Type)
+    End Function
 End Class
