@@ -507,6 +507,8 @@ End Interface
 <System.Runtime.InteropServices.DispId(3)> Function SetCapacityParam(ByVal RequestName As String, ByVal Item As Integer, ByVal Value As Double) As Integer
 <System.Runtime.InteropServices.DispId(4)> Function SetCapacityParamString(ByVal RequestName As String, ByVal Item As Integer, ByVal Value As String) As Integer
 End Interface
+' Left out of the build: second copies of cBDRS_EUROCODE_CBoxFlex, cBDRS_EUROCODE_CBoxShr, cBDRS_EUROCODE_CBoxStr, cBDRS_EUROCODE_PCCompFlex, cBDRS_EUROCODE_PCCompShr, cBDRS_EUROCODE_PCCompStr, cBDRS_EUROCODE_SICmpCnstNS, cBDRS_EUROCODE_SICmpCnstr, cBDRS_EUROCODE_SICompSrvRb, cBDRS_EUROCODE_SICompServ, cBDRS_EUROCODE_SICompUlt, cBDRS_EUROCODE_SteelUCompConstructibility, cBDRS_EUROCODE_SteelUCompConstructibilityNonStgd, cBDRS_EUROCODE_SteelUCompServiceRebar, cBDRS_EUROCODE_SteelUCompUltimate, cBDRS_EUROCODE_ConTBeamFlex, cBDRS_EUROCODE_ConTBeamCrack, cBDRS_EUROCODE_ConTBeamShr, cBDRS_EUROCODE_ConTBeamStr, cBDRS_EUROCODE_ConcSlabCrack, cBDRS_EUROCODE_ConcSlabFlex, cBDRS_EUROCODE_ConcSlabShr, cBDRS_EUROCODE_ConcSlabStr, cBDRS_EUROCODE_ConcSolidCrack, cBDRS_EUROCODE_ConcSolidFlex, cBDRS_EUROCODE_ConcSolidShr, cBDRS_EUROCODE_ConcSolidStr; the build uses the copies in CBDRS_EUROCODE.vb, which this library's wrappers fit.
+#If False Then
 ''' <summary>
 ''' Returned by ConcBoxFlexure on cBDRS_EUROCODE. It has capacity members only.
 ''' </summary>
@@ -725,3 +727,4 @@ End Interface
 <System.Runtime.InteropServices.DispId(1)> Function GetCapacityParam(ByVal RequestName As String, ByVal Item As Integer, ByRef Value As Double) As Integer
 <System.Runtime.InteropServices.DispId(2)> Function SetCapacityParam(ByVal RequestName As String, ByVal Item As Integer, ByVal Value As Double) As Integer
 End Interface
+#End If

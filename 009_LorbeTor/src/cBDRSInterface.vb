@@ -20,6 +20,8 @@ End Interface
      Public Interface cBDRSSteelBridge_MasterDomain
 End Interface
 
+' Left out of the build: second copies of cBDRS_AASHTO_LRFD_2007, cBDRS_AASHTO_STD_2002, cBDRS_CAN_CSA_S6_06, cBDRS_EUROCODE, cBDRS_IRC2011, cBDRS_JTG_D62_2004, cBDRS_RussianSNiP; the build uses the copies in LorbeTor.vb, DBE_EC_2005.vb and the per-code files, which this library's wrappers fit.
+#If False Then
 ''' <summary>
 ''' Capacity parameters for one design request under this code. There are no DispId attributes, so
 ''' dispatch IDs and the vtable follow member order. Keep the four members in this order.
@@ -87,6 +89,7 @@ Public Interface cBDRS_RussianSNiP
     Function SetCapacityParam(ByVal RequestName As String, ByVal Item As Integer, ByVal Value As Double) As Integer
     Function SetCapacityParamString(ByVal RequestName As String, ByVal Item As Integer, ByVal Value As String) As Integer
 End Interface
+#End If
 
 ''' <summary>
 ''' The Russian SNiP sub-interfaces carry explicit DispIds, unlike the per-code interfaces above.

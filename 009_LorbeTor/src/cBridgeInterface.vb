@@ -53,7 +53,7 @@ Public Interface cBridge
     ''' Type is an eBridgeObjectType. Its numeric value is what crosses COM, so the order of that
     ''' enum's members matters to this call.
     ''' </summary>
-    <System.Runtime.InteropServices.DispId(15)> Function Add(ByVal Name As String, ByVal Type As LorbeTor.eBridgeObjectType, ByVal LayoutLine As String) As Integer
+    <System.Runtime.InteropServices.DispId(15)> Function Add(ByVal Name As String, ByVal Type As eBridgeObjectType, ByVal LayoutLine As String) As Integer
     <System.Runtime.InteropServices.DispId(16)> Function GetBridgeLayoutLine(ByVal Name As String, ByRef LayoutLine As String) As Integer
     <System.Runtime.InteropServices.DispId(17)> Function SetBridgeLayoutLine(ByVal Name As String, ByVal LayoutLine As String) As Integer
     ''' <summary>
@@ -82,16 +82,16 @@ Public Interface cBridge
     ''' Type is optional and defaults to General. User points of any other type need it passed
     ''' explicitly.
     ''' </summary>
-    <System.Runtime.InteropServices.DispId(26)> Function SetUserPoint(ByVal Name As String, ByVal SpanName As String, ByVal Distance As Double, ByVal Bearing As String, Optional ByVal Type As LorbeTor.eBridgeObjectUserPointType = LorbeTor.eBridgeObjectUserPointType.General) As Integer
+    <System.Runtime.InteropServices.DispId(26)> Function SetUserPoint(ByVal Name As String, ByVal SpanName As String, ByVal Distance As Double, ByVal Bearing As String, Optional ByVal Type As eBridgeObjectUserPointType = eBridgeObjectUserPointType.General) As Integer
     ''' <summary>
     ''' Type is an optional ByRef. When it is omitted, a temporary holding General is passed, so
     ''' nothing is written back to the caller.
     ''' </summary>
-    <System.Runtime.InteropServices.DispId(27)> Function GetUserPoints(ByVal Name As String, ByVal SpanName As String, ByRef Count As Integer, ByRef Distance() As Double, ByRef Bearing() As String, Optional ByRef Type As LorbeTor.eBridgeObjectUserPointType = LorbeTor.eBridgeObjectUserPointType.General) As Integer
+    <System.Runtime.InteropServices.DispId(27)> Function GetUserPoints(ByVal Name As String, ByVal SpanName As String, ByRef Count As Integer, ByRef Distance() As Double, ByRef Bearing() As String, Optional ByRef Type As eBridgeObjectUserPointType = eBridgeObjectUserPointType.General) As Integer
     ''' <summary>
     ''' Omitting Type passes General, the same default that SetUserPoint and GetUserPoints use.
     ''' </summary>
-    <System.Runtime.InteropServices.DispId(28)> Function DeleteUserPoints(ByVal Name As String, ByVal SpanName As String, Optional ByVal Type As LorbeTor.eBridgeObjectUserPointType = LorbeTor.eBridgeObjectUserPointType.General) As Integer
+    <System.Runtime.InteropServices.DispId(28)> Function DeleteUserPoints(ByVal Name As String, ByVal SpanName As String, Optional ByVal Type As eBridgeObjectUserPointType = eBridgeObjectUserPointType.General) As Integer
     ''' <summary>
     ''' TravelerNames is ByVal here but ByRef in GetTravelers. The setter cannot replace the
     ''' caller's array reference.
@@ -108,12 +108,12 @@ Public Interface cBridge
     ''' at DispId 33, while GetSpanSegments keeps DispId 22 and its signature, so callers of either
     ''' stay bound.
     ''' </summary>
-    <System.Runtime.InteropServices.DispId(33)> Function GetSpanSegments_1(ByVal BridgeObj As String, ByRef NumberSegments() As Integer, ByRef SegmentName() As String, ByRef Length() As Double, ByRef Method() As LorbeTor.eBridgeSegmentConstructionMethod) As Integer
+    <System.Runtime.InteropServices.DispId(33)> Function GetSpanSegments_1(ByVal BridgeObj As String, ByRef NumberSegments() As Integer, ByRef SegmentName() As String, ByRef Length() As Double, ByRef Method() As eBridgeSegmentConstructionMethod) As Integer
     ''' <summary>
     ''' Method() is ByVal while the other arrays are ByRef, so Method is the only array the callee
     ''' cannot replace.
     ''' </summary>
-    <System.Runtime.InteropServices.DispId(34)> Function SetSpanSegments_1(ByVal BridgeObj As String, ByRef NumberSegments() As Integer, ByRef SegmentName() As String, ByRef Length() As Double, ByVal Method() As LorbeTor.eBridgeSegmentConstructionMethod) As Integer
+    <System.Runtime.InteropServices.DispId(34)> Function SetSpanSegments_1(ByVal BridgeObj As String, ByRef NumberSegments() As Integer, ByRef SegmentName() As String, ByRef Length() As Double, ByVal Method() As eBridgeSegmentConstructionMethod) As Integer
 End Interface
 
 ''' <summary>
@@ -387,7 +387,7 @@ Public Interface cBridgeTendon
     ''' </summary>
     <System.Runtime.InteropServices.DispId(3)> Function CheckExists(ByVal BridgeObj As String, ByVal Name As String, ByRef Exists As Integer) As Integer
     <System.Runtime.InteropServices.DispId(4)> Function GetNameList(ByVal BridgeObj As String, ByRef NumberNames As Integer, ByRef MyName() As String) As Integer
-    <System.Runtime.InteropServices.DispId(5)> Function GetNameListSegmental(ByVal BridgeObj As String, ByVal MyType As LorbeTor.eBridgeTendonCategory, ByRef NumberNames As Integer, ByRef MyName() As String) As Integer
+    <System.Runtime.InteropServices.DispId(5)> Function GetNameListSegmental(ByVal BridgeObj As String, ByVal MyType As eBridgeTendonCategory, ByRef NumberNames As Integer, ByRef MyName() As String) As Integer
     ''' <summary>
     ''' Each loss is a separate Double. JackFrom and LoadType are plain integers with no enum
     ''' declared for them in these files.
@@ -399,6 +399,6 @@ Public Interface cBridgeTendon
     ''' </summary>
     <System.Runtime.InteropServices.DispId(7)> Function SetHorizontalTendonData(ByVal BridgeObj As String, ByVal Name As String, ByVal NumberPoints As Integer, ByRef MyType() As Integer, ByRef TendonDist() As Double, ByRef HorizOff() As Double, ByRef Slope() As Double) As Integer
     <System.Runtime.InteropServices.DispId(8)> Function SetVerticalTendonData(ByVal BridgeObj As String, ByVal Name As String, ByVal NumberPoints As Integer, ByRef MyType() As Integer, ByRef TendonDist() As Double, ByRef VertOff() As Double, ByRef Slope() As Double) As Integer
-    <System.Runtime.InteropServices.DispId(9)> Function GetTendonCategory(ByVal BridgeObj As String, ByVal Name As String, ByRef MyType As LorbeTor.eBridgeTendonCategory) As Integer
-    <System.Runtime.InteropServices.DispId(10)> Function SetTendonCategory(ByVal BridgeObj As String, ByVal Name As String, ByVal MyType As LorbeTor.eBridgeTendonCategory) As Integer
+    <System.Runtime.InteropServices.DispId(9)> Function GetTendonCategory(ByVal BridgeObj As String, ByVal Name As String, ByRef MyType As eBridgeTendonCategory) As Integer
+    <System.Runtime.InteropServices.DispId(10)> Function SetTendonCategory(ByVal BridgeObj As String, ByVal Name As String, ByVal MyType As eBridgeTendonCategory) As Integer
 End Interface

@@ -78,7 +78,7 @@ Friend Class wBridgeDesignCallBack
       MyBase.New(objInner)
       ' This must follow MyBase.New, because ObjInner is read here. The model is taken from the
       ' inner object once, so a model the inner object exposes later is not seen.
-      m_SapModel = New wSapModel(ObjInner.SapModel)
+      m_SapModel = New wSapModel(Me.ObjInner.SapModel)
    End Sub
 
    Public Sub New(ByVal channelName As String)
