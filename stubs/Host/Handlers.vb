@@ -20,8 +20,12 @@ Partial Public Class Handlers
 
     ' ---- application object (cOAPI) ----
 
+    ''' <summary>
+    ''' The API version the stand-in implements: the highest that the libraries' wrappers ask for
+    ''' (BelvoTec checks members against it), so no called member is refused as too new.
+    ''' </summary>
     Public Function OAPI_GetOAPIVersionNumber(ByVal a As Object()) As Object
-        Return 1.0
+        Return 2.009
     End Function
 
     Public Function OAPI_ApplicationStart(ByVal a As Object()) As Object
