@@ -299,11 +299,11 @@ NextFrameProp:
                             ' The last argument is the frame's index in inModel.Frames. Only the
                             ' three material usages handled here are flagged; other frames are
                             ' added but not linked to the bridge.
-                            inSapModel.FrameObj.SetBridgeObjectFoundationFlag(pName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, BelvoTec.eBridgeObjectFoundationPart.Column, nFrame)
+                            inSapModel.FrameObj.SetBridgeObjectFoundationFlag(pName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, SAP2000v20.eBridgeObjectFoundationPart.Column, nFrame)
                         ElseIf gGPoint.FrameProp.MatUsage = eStandardMatUsage.Cofferdam Then
-                            inSapModel.FrameObj.SetBridgeObjectFoundationFlag(pName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, BelvoTec.eBridgeObjectFoundationPart.Cofferdam, nFrame)
+                            inSapModel.FrameObj.SetBridgeObjectFoundationFlag(pName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, SAP2000v20.eBridgeObjectFoundationPart.Cofferdam, nFrame)
                         ElseIf gGPoint.FrameProp.MatUsage = eStandardMatUsage.Footing Then
-                            inSapModel.FrameObj.SetBridgeObjectFoundationFlag(pName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, BelvoTec.eBridgeObjectFoundationPart.Footing, nFrame)
+                            inSapModel.FrameObj.SetBridgeObjectFoundationFlag(pName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, SAP2000v20.eBridgeObjectFoundationPart.Footing, nFrame)
                         End If
                     End If
                 End If
@@ -431,9 +431,9 @@ NextFrameProp:
             If gRet = 0 And Not BFObj Is Nothing Then
                 If Not BFObj.BridgeObject Is Nothing And Not BFObj.BridgeObject = "" Then
                     If gArea.MatUsage = eStandardMatUsage.Cofferdam Then
-                        gRet = inSapModel.AreaObj.SetBridgeObjectFoundationFlag(gName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, BelvoTec.eBridgeObjectFoundationPart.Cofferdam)
+                        gRet = inSapModel.AreaObj.SetBridgeObjectFoundationFlag(gName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, SAP2000v20.eBridgeObjectFoundationPart.Cofferdam)
                     ElseIf gArea.MatUsage = eStandardMatUsage.Footing Then
-                        gRet = inSapModel.AreaObj.SetBridgeObjectFoundationFlag(gName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, BelvoTec.eBridgeObjectFoundationPart.Footing)
+                        gRet = inSapModel.AreaObj.SetBridgeObjectFoundationFlag(gName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, SAP2000v20.eBridgeObjectFoundationPart.Footing)
                     End If
                 End If
             End If
