@@ -155,6 +155,32 @@ Partial Public Class cUnitAttribute
 
     Public ReadOnly Property UnitType As cDisplayUnit.eType
 
+    ''' <summary>The kind the value is converted as (the same as UnitType).</summary>
+    Public ReadOnly Property CurrentUnitsType As cDisplayUnit.eType
+        Get
+            Return UnitType
+        End Get
+    End Property
+
+    ''' <summary>How a value is held to MinimumValue (database units).</summary>
+    Public Enum eCheckMin
+        None = 0
+        MustBeGt = 1
+        MustBeGtOrEq = 2
+    End Enum
+
+    ''' <summary>How a value is held to MaximumValue (database units).</summary>
+    Public Enum eCheckMax
+        None = 0
+        MustBeLt = 1
+        MustBeLtOrEq = 2
+    End Enum
+
+    Public Property MinimumValueCheck As eCheckMin = eCheckMin.None
+    Public Property MinimumValue As Double
+    Public Property MaximumValueCheck As eCheckMax = eCheckMax.None
+    Public Property MaximumValue As Double
+
     ''' <summary>The unit kind of a property descriptor, NoUnit where it has no cUnit attribute.</summary>
     Public Shared Function GetUnitType(ByVal pd As PropertyDescriptor) As cDisplayUnit.eType
         If pd IsNot Nothing Then

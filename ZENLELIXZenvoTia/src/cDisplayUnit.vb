@@ -7,6 +7,8 @@ Imports System.Globalization
 Partial Public Class cDisplayUnit
 
     ''' <summary>Kinds of values (several versions of the callers name the same kind differently).</summary>
+    ''' <remarks>Some callers give a kind by its number (3 length, 12 and 22 lengths, 18 area per length,
+    ''' 23 rotations, 33 force per length, 36 moment per length, 43 stresses, 44 strains); the others start at 200.</remarks>
     Public Enum eType
         NoUnit = 0
         Unitless = 1
@@ -15,8 +17,18 @@ Partial Public Class cDisplayUnit
         Distance = 3
         Temperature = 4
         Angle = 5
+        ' kinds the callers give by number
+        Fraction = 19
+        Strain = 44
+        AngleUnits = 23
+        Displacement = 22
+        ThickDim = 12
+        RebarAPL_M2L1 = 18
+        ForceF = 36
+        ForcePerLengthfpL = 33
+        StressS = 43
         ' text and choices
-        GeneralText
+        GeneralText = 200
         Text
         [String]
         StringS
@@ -51,14 +63,11 @@ Partial Public Class cDisplayUnit
         CountOrIncrement
         QUANTITY
         [Step]
-        Fraction
         Percentage
         CoeffC
-        Strain
         LengthRel
         Time
         ' angles
-        AngleUnits
         Deg_
         Degrees
         ' temperature
@@ -69,8 +78,6 @@ Partial Public Class cDisplayUnit
         DELTA_LENGTH
         Coordinates
         COORD_DISP_LOCAL
-        Displacement
-        ThickDim
         AbsoluteDistL1
         Unit_Length
         eLength
@@ -81,13 +88,11 @@ Partial Public Class cDisplayUnit
         LengthL2
         AreaM2
         RebarAR_M2
-        RebarAPL_M2L1
         LengthL3
         LengthL4
         MomentOfInertia
         LengthL6
         ' force F
-        ForceF
         Unit_1N
         Weight
         PreStress
@@ -100,13 +105,11 @@ Partial Public Class cDisplayUnit
         PartialStiffness__der_Angle
         ' F / L
         ForcePerLength
-        ForcePerLengthfpL
         Stiffness
         WeightPerLengthWPLV
         Mass
         ' F / L2
         Stress
-        StressS
         PressureF1
         SurfacePressureType
         WeightM2
