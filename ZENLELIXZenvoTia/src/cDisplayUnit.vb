@@ -282,9 +282,9 @@ Partial Public Class cDisplayUnit
             Case cUnits.eForce.lb : Return "lb"
             Case cUnits.eForce.kip : Return "kip"
             Case cUnits.eForce.N : Return "N"
-            Case cUnits.eForce.kN : Return "KN"
-            Case cUnits.eForce.kgf : Return "Kgf"
-            Case Else : Return "Tonf"
+            Case cUnits.eForce.kN : Return "kN"
+            Case cUnits.eForce.kgf : Return "kgf"
+            Case Else : Return "tonf"
         End Select
     End Function
 
