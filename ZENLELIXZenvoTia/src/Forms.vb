@@ -2,11 +2,11 @@ Imports System.Drawing
 Imports System.Windows.Forms
 
 ''' <summary>
-''' The first base of the programs' forms: shared state of the dialogs (cancelled, image scale)
-''' and the sorting of list labels.
+''' The first base of the programs' forms (dockable windows): shared state of the dialogs
+''' (cancelled, image scale) and the sorting of list labels.
 ''' </summary>
 Partial Public Class fFormBaseZero
-    Inherits Form
+    Inherits DockContent
 
     ''' <summary>True when the last dialog (e.g. the calculator) was cancelled.</summary>
     Public Shared FormCancelled As Boolean
