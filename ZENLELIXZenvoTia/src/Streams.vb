@@ -53,6 +53,7 @@ Friend Enum eStreamItem As Byte
     BlockStart = 14
     BlockEnd = 15
     ColorValue = 16
+    ByteArray = 17
 End Enum
 
 ''' <summary>
@@ -137,6 +138,10 @@ Public Class cBinaryStreamWrite
             Case TypeOf value Is String : WriteHead(eStreamItem.StringValue, name) : m_Writer.Write(CStr(value))
             Case TypeOf value Is Char : WriteHead(eStreamItem.CharValue, name) : m_Writer.Write(CChar(value))
             Case TypeOf value Is Date : WriteHead(eStreamItem.DateValue, name) : m_Writer.Write(CDate(value).ToBinary())
+            Case TypeOf value Is Byte()
+                WriteHead(eStreamItem.ByteArray, name)
+                m_Writer.Write(DirectCast(value, Byte()).Length)
+                m_Writer.Write(DirectCast(value, Byte()))
             Case TypeOf value Is Drawing.Color : WriteHead(eStreamItem.ColorValue, name) : m_Writer.Write(DirectCast(value, Drawing.Color).ToArgb())
             Case TypeOf value Is IFileIO
                 WriteHead(eStreamItem.ObjectStart, name)
@@ -255,6 +260,7 @@ Public Class cBinaryStreamRead
             Case eStreamItem.CharValue : Return m_Reader.ReadChar()
             Case eStreamItem.DateValue : Return Date.FromBinary(m_Reader.ReadInt64())
             Case eStreamItem.ColorValue : Return Drawing.Color.FromArgb(m_Reader.ReadInt32())
+            Case eStreamItem.ByteArray : Return m_Reader.ReadBytes(m_Reader.ReadInt32())
             Case Else
                 Throw New cException(cException.eType.eStreamReadWriteFormatError, "Unknown record kind " & CInt(kind) & ".")
         End Select

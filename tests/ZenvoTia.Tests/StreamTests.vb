@@ -15,6 +15,7 @@ Public Class StreamTests
         Public Width As Double
         Public Shape As eShape
         Public Stations As Double()
+        Public Data As Byte()
         Public Children As New List(Of cPart)
         Public Parent As cPart
 
@@ -28,6 +29,7 @@ Public Class StreamTests
             stream.Read("Width", Width)
             stream.Read("Shape", Shape)
             stream.Read("Stations", Stations)
+            stream.Read("Data", Data)
             stream.Read("Children", Children)
             stream.Read("Parent", Parent)
             stream.ReadEnd()
@@ -41,6 +43,7 @@ Public Class StreamTests
             stream.Write("Width", Width)
             stream.Write("Shape", Shape)
             stream.Write("Stations", Stations)
+            stream.Write("Data", Data)
             stream.Write("Children", Children)
             stream.Write("Parent", Parent)
             stream.WriteEnd()
@@ -58,7 +61,7 @@ Public Class StreamTests
 
     <Fact>
     Public Sub ModelObject_WrittenThenRead_HoldsTheSameValues()
-        Dim part As New cPart With {.Name = "Deck", .Width = 12.5, .Shape = eShape.Circle, .Stations = {0.0, 3.5, 7.0}}
+        Dim part As New cPart With {.Name = "Deck", .Width = 12.5, .Shape = eShape.Circle, .Stations = {0.0, 3.5, 7.0}, .Data = {1, 2, 250}}
         part.Children.Add(New cPart With {.Name = "Web", .Width = 0.75, .Shape = eShape.Box})
 
         Dim back = RoundTrip(part)
@@ -68,6 +71,7 @@ Public Class StreamTests
         Assert.Equal(12.5, back.Width)
         Assert.Equal(eShape.Circle, back.Shape)
         Assert.Equal(New Double() {0.0, 3.5, 7.0}, back.Stations)
+        Assert.Equal(New Byte() {1, 2, 250}, back.Data)
         Assert.Single(back.Children)
         Assert.Equal("Web", back.Children(0).Name)
         Assert.Equal(0.75, back.Children(0).Width)
