@@ -25,6 +25,7 @@ Module modDIVIDE
         Dim div_ok As Boolean = True
         Dim teta_(0), teta1, teta2, teta11, teta22, a, b11, b22 As Double
         Dim b_ As Double
+        Dim ind_ As Integer
         Dim isort(0) As Integer
         Dim h(0) As Integer
         Dim teta_ort(0), b(0), eps(0), epsilon(0) As Double

@@ -141,6 +141,7 @@ Module modDataStructures
 
     Public Enum Enum_Entity_Type
         LINE_ENTITY = 0
+        LINE = LINE_ENTITY
         CCWA_ENTITY = 1
         CWA_ENTITY = 2
     End Enum
@@ -154,6 +155,7 @@ Module modDataStructures
     Public Enum Enum_Step_Definition
         STEP_DEFINED = 0
         SEGMENTS_DEFINED = 1
+        SEGMENT_DURING_DISCRET = 2
     End Enum
 
     Public Enum Type_Start_or_End
@@ -215,6 +217,7 @@ Module modDataStructures
         Dim ent_len As Double
         Dim angle As Double
         Dim angle_start As Double
+        Dim step_with_sign As Double
 
         ''' <summary>
         ''' Every char array is copied, as in Type_Point.Clone. All other fields are values.
@@ -243,6 +246,7 @@ Module modDataStructures
             cln.ent_len = ent_len
             cln.angle = angle
             cln.angle_start = angle_start
+            cln.step_with_sign = step_with_sign
             Return cln
         End Function
     End Structure

@@ -1,6 +1,6 @@
 Imports System.Runtime.InteropServices
 
-Module modLAPLAS_MOD
+Partial Module modLAPLAS_MOD
     Const MAX_ELMS_TO_NODE As Short = 20
     'Rem     LAPLASian EQ. SOLVER PARAMETER
     Const ANGLE_SMALL As Double = 20.0

@@ -36,7 +36,7 @@ Partial Module modMesh
             FillEdge(tmprd, tmppoint, edgenumber, point1, point2)
             If edgenumber > 1 Then
                 For k = 1 To edgenumber
-                    AddLinetoMeshArrays(0, 0, 0, 0, 0, 0, tmppoint(k), tmppoint(k + 1), False)
+                    AddLinetoMeshArrays(0, 0, 0, 0, 0, 0, Edge(k).jn, Edge(k + 1).jn, False)
                 Next k
                 MLine(i).alive = False
             End If
@@ -674,7 +674,7 @@ HaveError:
             ' is replaced and marked dead.
             If edgenumber > 1 Then
                 For k = 1 To edgenumber
-                    AddLinetoMeshArrays(0, 0, 0, 0, 0, 0, tmppoint(k), tmppoint(k + 1), False)
+                    AddLinetoMeshArrays(0, 0, 0, 0, 0, 0, Edge(k).jn, Edge(k + 1).jn, False)
                 Next k
                 MLine(j).alive = False
             End If
@@ -727,7 +727,7 @@ HaveError:
             FillEdge(tmprd, tmppoint, edgenumber, point1, point2)
             If edgenumber > 1 Then
                 For k = 1 To edgenumber
-                    AddLinetoMeshArrays(0, 0, 0, 0, 0, 0, tmppoint(k), tmppoint(k + 1), False)
+                    AddLinetoMeshArrays(0, 0, 0, 0, 0, 0, Edge(k).jn, Edge(k + 1).jn, False)
                 Next k
                 MLine(i).alive = False
             End If

@@ -1,6 +1,6 @@
 Imports CybeVo.modDataStructures
 
-Module modPOLYPOIN
+Partial Module modPOLYPOIN
 
     Public Const SMALL_TOL As Double = 0.0000001
 

@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports System.Math
 
-Module modPoly
+Partial Module modPoly
 
     ''' <summary>
     ''' Three vertex indices into the caller's px/PY arrays.

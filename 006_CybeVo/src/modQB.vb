@@ -63,48 +63,9 @@ Module modQB
     ''' </summary>
     Public MeshingContinueWhileDisplayForm As Boolean = False
 
-    Public Structure udtSpLimits
-        Dim MaxX As Double
-        Dim MinX As Double
-        Dim MaxY As Double
-        Dim MinY As Double
-        Dim MaxZ As Double
-        Dim MinZ As Double
-        Friend Sub initialize()
-            MaxX = 0
-            MinX = 0
-            MaxY = 0
-            MinY = 0
-            MaxZ = 0
-            MinZ = 0
-        End Sub
-        Friend Function Clone() As udtSpLimits
-            Clone.MaxX = Me.MaxX
-            Clone.MinX = Me.MinX
-            Clone.MaxY = Me.MaxY
-            Clone.MinY = Me.MinY
-            Clone.MaxZ = Me.MaxZ
-            Clone.MinZ = Me.MinZ
-        End Function
-    End Structure
-
-    ''' <summary>
-    ''' Index maps a rank to a slot of Distance. SortedDistance reads through that map, so Index
-    ''' must be filled before use.
-    ''' </summary>
-    Friend Structure UdtDistanceIndex
-        Dim Total As Integer
-        Dim Index() As Integer
-        Dim Distance() As Double
-        Friend ReadOnly Property SortedDistance(ByVal position As Integer) As Double
-            Get
-                Return Distance(Index(position))
-            End Get
-        End Property
-    End Structure
-
     Friend Structure strGlobal
         Dim ProgramForRelease As Boolean
+        Dim Silent As Boolean
     End Structure
 
     ''' <summary>
@@ -310,7 +271,7 @@ Module modQB
             End If
 
             '  - Call  ang_coef() to calculate ANG_COEF:
-            ANG_COEF = ang_coef(points, entities, entities1, num_subregions, subregions, subregions1)
+            ANG_COEF = modANG_COEFF.ang_coef(points, entities, entities1, num_subregions, subregions, subregions1)
 
             '  - Call t_points() to insert T-points:
             If Not t_points(kmin, difdir, num_points, points, points1, num_entities, entities, entities1, num_subregions, subregions, subregions1, ang_avo_up, sp_kod, no_rad) Then    'unsuccessful return from t_points()

@@ -329,7 +329,7 @@ Partial Module modStrRalladorUtil
         ''' factor is left at 0 here, so GetBasicProperties returns zeros until factor and Weight
         ''' are set.
         ''' </summary>
-        Public Function Initialize() As Boolean Implements IFileIO.Initialize
+        Public Function Initialize() As Boolean
             Const Cmn As String = "Initialize"
             n = 0
             TotalPoints = 0

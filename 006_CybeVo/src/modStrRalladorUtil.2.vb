@@ -925,7 +925,7 @@ Partial Module modStrRalladorUtil
             Next I
 
             MeshingDisplayFormShowing = False
-            modStrRalladorUtil.DisplayLines(LineTempTemp, TempPoint, "lines")
+            DisplayLines(LineTempTemp, TempPoint, "lines")
             MeshingDisplayFormShowing = True
             ' An edge shared by two areas appears twice, possibly reversed. Matching by point
             ' number n in either direction keeps only the first copy alive.
@@ -965,8 +965,8 @@ Partial Module modStrRalladorUtil
             Next I
 
             ReDim Preserve LineTempTemp(TempTotalPoints)
-            Call modStrRalladorUtil.DivideLinesPointBased(TempTotalPoints, LineTempTemp, TempTotalLines, TempPoint, 0, Nothing, Nothing, Nothing, Nothing, Nothing, True)
-            Call modStrRalladorUtil.DivideLinesIntersectionBased(TempTotalPoints, LineTempTemp, TempTotalLines, TempPoint)
+            Call DivideLinesPointBased(TempTotalPoints, LineTempTemp, TempTotalLines, TempPoint, 0, Nothing, Nothing, Nothing, Nothing, Nothing, True)
+            Call DivideLinesIntersectionBased(TempTotalPoints, LineTempTemp, TempTotalLines, TempPoint)
             Dim TotalCount As Int32
 
             ' Capacity is doubled; for example, 10 lines leave slots up to 20. AddLines receives
@@ -980,18 +980,18 @@ Partial Module modStrRalladorUtil
             TempLine2DIStance = modStrRalladorUtil.udtSpPoint.EstablishDistanceMatrixForPoints(TempTotalLines, TempPoint)
 
             MeshingDisplayFormShowing = False
-            modStrRalladorUtil.DisplayLines(LineTempTemp, TempPoint, "lines")
+            DisplayLines(LineTempTemp, TempPoint, "lines")
             MeshingDisplayFormShowing = True
-            modStrRalladorUtil.AddLines(TempTotalLines, TempPoint, TempLine2DIStance, _
+            AddLines(TempTotalLines, TempPoint, TempLine2DIStance, _
             TempTotalPoints, TotalCount, LineTempTemp, 2, True)
             MeshingDisplayFormShowing = False
-            modStrRalladorUtil.DisplayLines(LineTempTemp, TempPoint, "lines")
+            DisplayLines(LineTempTemp, TempPoint, "lines")
             MeshingDisplayFormShowing = True
-            modStrRalladorUtil.AddLines(TempTotalLines, TempPoint, TempLine2DIStance, _
+            AddLines(TempTotalLines, TempPoint, TempLine2DIStance, _
             TempTotalPoints, TotalCount, LineTempTemp, TempTotalLines * 2, False)
 
             MeshingDisplayFormShowing = True
-            modStrRalladorUtil.DisplayLines(LineTempTemp, TempPoint, "lines")
+            DisplayLines(LineTempTemp, TempPoint, "lines")
             MeshingDisplayFormShowing = True
             Dim XCord() As Double
             Dim YCord() As Double
@@ -1016,12 +1016,12 @@ Partial Module modStrRalladorUtil
             ' I must check all the triangular sub areas with all origianl areas
             Dim TempSubAreas() As modStrRalladorUtil.udtSpArea
             MeshingDisplayFormShowing = False
-            modStrRalladorUtil.DisplayLines(LineTempTemp, TempPoint, "lines")
+            DisplayLines(LineTempTemp, TempPoint, "lines")
             MeshingDisplayFormShowing = True
             TempSubAreas = MakeTriangles(TempTotalLines, XCord, YCord, TempTotalPoints, EP1, EP2)
 
             MeshingDisplayFormShowing = True
-            modStrRalladorUtil.DisplayLinesAreas(TempSubAreas, LineTempTemp, TempPoint, "Lines+Areas", True)
+            DisplayLinesAreas(TempSubAreas, LineTempTemp, TempPoint, "Lines+Areas", True)
             MeshingDisplayFormShowing = True
 
             Return TempSubAreas

@@ -143,6 +143,7 @@ Partial Module modStrRalladorUtil
         ''' TotalPoints must be 5. An array holding only slot 0 (UBound 0) means no split was made.
         ''' </summary>
         Friend Function DividePentagon(Angles() As Double, ByVal length() As Double, Optional ByVal UseSmallLength As Boolean = False) As udtSpArea()
+            Dim Result() As udtSpArea
 
 
             Dim Index() As Integer = ArrangePointIndexWRTAngle(Angles)
@@ -201,9 +202,9 @@ Partial Module modStrRalladorUtil
                 If n4 > TotalPoints Then n4 = 1
             End If
 
-            ReDim DividePentagon(2)
+            ReDim Result(2) : DividePentagon = Result
             If UseSmallLength Then
-                With DividePentagon(1)
+                With Result(1)
                     .TotalPoints = 4
                     ReDim Preserve .Points(.TotalPoints)
                     .Points(1) = Points(n0).Clone
@@ -212,7 +213,7 @@ Partial Module modStrRalladorUtil
                     .Points(4) = Points(n4).Clone
                 End With
 
-                With DividePentagon(2)
+                With Result(2)
                     .TotalPoints = 3
                     ReDim Preserve .Points(.TotalPoints)
                     .Points(1) = Points(n2).Clone
@@ -234,7 +235,7 @@ Partial Module modStrRalladorUtil
                     ' The two reflex corners must have consecutive numbers. Corners 1 and 5 are
                     ' neighbours around the ring, but they differ by 4 and are rejected.
                     If (I11 - I22) <> 1 Then
-                        ReDim DividePentagon(0)
+                        ReDim Result(0) : DividePentagon = Result
                         Exit Function
                     Else
 
@@ -251,9 +252,9 @@ Partial Module modStrRalladorUtil
                         n4 = n3 + 1
                         If n4 > TotalPoints Then n4 = 1
 
-                        ReDim DividePentagon(3)
+                        ReDim Result(3) : DividePentagon = Result
 
-                        With DividePentagon(1)
+                        With Result(1)
                             .TotalPoints = 3
                             ReDim Preserve .Points(.TotalPoints)
                             .Points(1) = Points(n0).Clone
@@ -261,7 +262,7 @@ Partial Module modStrRalladorUtil
                             .Points(3) = Points(n2).Clone
                         End With
 
-                        With DividePentagon(2)
+                        With Result(2)
                             .TotalPoints = 3
                             ReDim Preserve .Points(.TotalPoints)
                             .Points(1) = Points(n0).Clone
@@ -269,7 +270,7 @@ Partial Module modStrRalladorUtil
                             .Points(3) = Points(n4).Clone
                         End With
 
-                        With DividePentagon(3)
+                        With Result(3)
                             .TotalPoints = 3
                             ReDim Preserve .Points(.TotalPoints)
                             .Points(1) = Points(n2).Clone
@@ -282,7 +283,7 @@ Partial Module modStrRalladorUtil
                     ' The cut from n0 goes to whichever of n2 and n3 has the smaller angle; a tie
                     ' sends it to n3.
                     If Angles(n2) < Angles(n3) Then
-                        With DividePentagon(1)
+                        With Result(1)
                             .TotalPoints = 3
                             ReDim Preserve .Points(.TotalPoints)
                             .Points(1) = Points(n0).Clone
@@ -290,7 +291,7 @@ Partial Module modStrRalladorUtil
                             .Points(3) = Points(n2).Clone
                         End With
 
-                        With DividePentagon(2)
+                        With Result(2)
                             .TotalPoints = 4
                             ReDim Preserve .Points(.TotalPoints)
                             .Points(1) = Points(n0).Clone
@@ -300,7 +301,7 @@ Partial Module modStrRalladorUtil
                         End With
 
                     Else
-                        With DividePentagon(1)
+                        With Result(1)
                             .TotalPoints = 3
                             ReDim Preserve .Points(.TotalPoints)
                             .Points(1) = Points(n0).Clone
@@ -308,7 +309,7 @@ Partial Module modStrRalladorUtil
                             .Points(3) = Points(n4).Clone
                         End With
 
-                        With DividePentagon(2)
+                        With Result(2)
                             .TotalPoints = 4
                             ReDim Preserve .Points(.TotalPoints)
                             .Points(1) = Points(n0).Clone

@@ -1,5 +1,5 @@
 Option Strict On
-Module modTPSP
+Partial Module modTPSP
     Dim i_start_point() As Integer
     Dim i_end_point() As Integer
     Dim BoundPoints As Type_Point()

@@ -4,7 +4,7 @@ Option Explicit On
 ''' State here persists between calls and t_points resets only some of it, so call it from one
 ''' thread at a time.
 ''' </summary>
-Module modT_POINTS
+Partial Module modT_POINTS
     Dim bln_success As Boolean
     Dim bln_coinciding As Boolean
     Dim i_new_point_end As Integer
