@@ -65,9 +65,9 @@ Module myMath
     End Function
 
     ''' <summary>
-    ''' True when point (x, y, z) lies on the segment 1-2 strictly between its ends, within the
-    ''' length tolerance (Dimensions.LengthTol) of it; r is then its relative position along the
-    ''' segment, 0 at point 1 and 1 at point 2.
+    ''' True when point (x, y, z) lies on the segment 1-2, ends included, within the length
+    ''' tolerance (Dimensions.LengthTol) of it; r is then its relative position along the segment,
+    ''' 0 at point 1 and 1 at point 2 (callers that split lines drop the ends by r).
     ''' </summary>
     Public Function PointOnLineOld(ByVal x As Double, ByVal y As Double, ByVal z As Double, ByVal x1 As Double, ByVal y1 As Double, ByVal z1 As Double, ByVal x2 As Double, ByVal y2 As Double, ByVal z2 As Double, ByRef r As Double) As Boolean
         Dim dx As Double = x2 - x1, dy As Double = y2 - y1, dz As Double = z2 - z1
@@ -77,7 +77,8 @@ Module myMath
         Dim tol As Double = modMesh.Dimensions.LengthTol
         Dim t As Double = ((x - x1) * dx + (y - y1) * dy + (z - z1) * dz) / l2
         Dim L As Double = Math.Sqrt(l2)
-        If t * L <= tol OrElse (1.0# - t) * L <= tol Then Return False
+        If t * L < -tol OrElse (t - 1.0#) * L > tol Then Return False
+        t = Math.Max(0.0#, Math.Min(1.0#, t))
         Dim d2 As Double = (x1 + t * dx - x) ^ 2 + (y1 + t * dy - y) ^ 2 + (z1 + t * dz - z) ^ 2
         If d2 > tol * tol Then Return False
         r = t

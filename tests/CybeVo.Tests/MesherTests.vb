@@ -1,6 +1,9 @@
 Imports Xunit
 Imports CybeVo
 
+' The mesher keeps its state in modules, so one mesh is made at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Meshes slabs through Class1, the mesher's public entry, and checks the mesh's geometry.
 ''' </summary>
@@ -91,6 +94,107 @@ Public Class MesherTests
             total += a
         Next
         Assert.Equal(60.0, total, 6)
+    End Sub
+
+    <Fact>
+    Public Sub SlabWithHoleAndArcEdgeLeavesTheHoleEmpty()
+        Dim s As New SlabInput
+        Dim p1 = s.Point(0, 0), p2 = s.Point(10, 0), p3 = s.Point(10, 6), p4 = s.Point(0, 6), top = s.Point(5, 8)
+        Dim outline = {s.Line(p1, p2, 1.0), s.Line(p2, p3, 1.0), s.Line(p3, p4, 1.0, arcThrough:=top), s.Line(p4, p1, 1.0)}
+        s.Row(1, 0, outline)
+        Dim h1 = s.Point(3, 2), h2 = s.Point(5, 2), h3 = s.Point(5, 4), h4 = s.Point(3, 4)
+        s.Row(1, 1, s.LoopOf(1.0, h1, h2, h3, h4))
+        Dim m = NewMesher(1.0)
+        Dim retC() As Integer = Nothing
+        Assert.True(s.Mesh(m, retC), "return code " & retC(1))
+        Dim total As Double = 0, highest As Double = 0
+        For e = 1 To m.NumberElements
+            total += ElementArea(m, e)
+            Dim ns = {m.ElemNodeI(e), m.ElemNodeJ(e), m.ElemNodeK(e), m.ElemNodeL(e)}.Where(Function(n) n > 0).Distinct().ToArray
+            Dim cx = ns.Average(Function(n) m.CordX(n)), cy = ns.Average(Function(n) m.CordY(n))
+            Assert.False(cx > 3 AndAlso cx < 5 AndAlso cy > 2 AndAlso cy < 4, "element " & e & " lies in the hole")
+            highest = Math.Max(highest, ns.Max(Function(n) m.CordY(n)))
+        Next
+        ' The arc rises to y = 8 through a circle of radius 7.25 about (5, 0.75).
+        Dim theta As Double = 2 * Math.Asin(5 / 7.25)
+        Dim expected As Double = 60 + 7.25 ^ 2 / 2 * (theta - Math.Sin(theta)) - 4
+        Assert.InRange(total, expected * 0.98, expected)
+        Assert.InRange(highest, 7.9, 8.0001)
+    End Sub
+
+    <Fact>
+    Public Sub BadInputIsRefusedByTheCheck()
+        ' An outline that does not close.
+        Dim s As New SlabInput
+        Dim p1 = s.Point(0, 0), p2 = s.Point(10, 0), p3 = s.Point(10, 6), p4 = s.Point(0, 6)
+        s.Row(1, 0, {s.Line(p1, p2, 1.0), s.Line(p2, p3, 1.0), s.Line(p3, p4, 1.0)})
+        Dim retC() As Integer = Nothing
+        Assert.False(s.Mesh(NewMesher(1.0), retC))
+        Assert.Equal(10, retC(1)) ' QG_SUBREGION_UNCLOSED
+        Assert.Equal(0, New Class1().NumberElements)
+
+        ' A closed outline, but no step on its lines and no maximum mesh size.
+        Dim z As New SlabInput
+        Dim q1 = z.Point(0, 0), q2 = z.Point(10, 0), q3 = z.Point(10, 6), q4 = z.Point(0, 6)
+        z.Row(1, 0, z.LoopOf(0, q1, q2, q3, q4))
+        Assert.False(z.Mesh(NewMesher(0), retC))
+        Assert.Equal(8, retC(1)) ' QG_WRONG_ENTITY
+    End Sub
+
+    ' A 12 x 8 slab (points 1 to 4) with a beam along y = 4 (points 5 and 6, line 5) and columns
+    ' at (4, 2) and (8, 6).
+    Private ReadOnly SlabX() As Double = {0, 0, 12, 12, 0, 0, 12}
+    Private ReadOnly SlabY() As Double = {0, 0, 0, 8, 8, 4, 4}
+    Private ReadOnly SlabPt1() As Integer = {0, 1, 2, 3, 4, 5}
+    Private ReadOnly SlabPt2() As Integer = {0, 2, 3, 4, 1, 6}
+    Private ReadOnly ColumnX() As Double = {0, 4, 8}
+    Private ReadOnly ColumnY() As Double = {0, 2, 6}
+
+    <Fact>
+    Public Sub CookieCutLinesRunFromEachColumnToTheNearestEdgeOrBeam()
+        Dim pts() As Class1.aPoint = Nothing, lines() As Class1.aLine = Nothing
+        Assert.True(NewMesher(1.0).GetCookieCutLines(6, SlabX, SlabY, 2, ColumnX, ColumnY, 5, SlabPt1, SlabPt2, 4, pts, lines))
+        Dim total As Double = 0
+        For i = 1 To UBound(lines)
+            Dim a = pts(lines(i).pt1.n), b = pts(lines(i).pt2.n)
+            total += Math.Sqrt((a.x - b.x) ^ 2 + (a.y - b.y) ^ 2)
+            ' The lines are cut where they meet, so none crosses another between its ends.
+            For j = i + 1 To UBound(lines)
+                Dim c = pts(lines(j).pt1.n), d = pts(lines(j).pt2.n)
+                Dim den = (b.x - a.x) * (d.y - c.y) - (b.y - a.y) * (d.x - c.x)
+                If Math.Abs(den) < 0.000000001 Then Continue For
+                Dim t = ((c.x - a.x) * (d.y - c.y) - (c.y - a.y) * (d.x - c.x)) / den
+                Dim u = ((c.x - a.x) * (b.y - a.y) - (c.y - a.y) * (b.x - a.x)) / den
+                Assert.False(t > 0.001 AndAlso t < 0.999 AndAlso u > 0.001 AndAlso u < 0.999, "lines " & i & " and " & j & " cross")
+            Next
+        Next
+        For c = 1 To 2
+            Dim cx = ColumnX(c), cy = ColumnY(c)
+            Dim at = Enumerable.Range(1, UBound(pts)).Single(Function(k) Math.Abs(pts(k).x - cx) + Math.Abs(pts(k).y - cy) < 0.000001)
+            Assert.Equal(4, Enumerable.Range(1, UBound(lines)).Count(Function(k) lines(k).pt1.n = at OrElse lines(k).pt2.n = at))
+        Next
+        ' Outline 40, beam 12, and 16 from each column: 8 + 4 + 2 + 2 and 4 + 8 + 2 + 2.
+        Assert.Equal(84.0, total, 6)
+    End Sub
+
+    <Fact>
+    Public Sub MeshLinesOfASlabWithColumnsCoverTheSlab()
+        Dim pts() As Class1.aPoint = Nothing, areas() As Class1.aQuad = Nothing
+        Assert.True(NewMesher(1.0).GetMeshLines(6, SlabX, SlabY, 2, ColumnX, ColumnY, 5, SlabPt1, SlabPt2, 4, pts, areas))
+        Dim total As Double = 0
+        Dim used As New HashSet(Of Integer)
+        For i = 1 To UBound(areas)
+            Assert.InRange(areas(i).NumberPoints, 3, 4)
+            total += areas(i).GeometryArea
+            For k = 1 To areas(i).NumberPoints
+                used.Add(areas(i).Points(k).n)
+            Next
+        Next
+        Assert.Equal(96.0, total, 6)
+        For c = 1 To 2
+            Dim cx = ColumnX(c), cy = ColumnY(c)
+            Assert.Contains(used, Function(n) Math.Abs(pts(n).x - cx) + Math.Abs(pts(n).y - cy) < 0.000001)
+        Next
     End Sub
 
 End Class
