@@ -1,6 +1,6 @@
-Imports UtilitiesNR
-Imports UtilitiesUG.Utils
-Imports UtilitiesNR.modT_CDTE
+Imports CybeVo
+Imports CybeVo.modORI_SAVE
+Imports CybeVo.modT_CDTE
 
 Module modARCSERV2
 

@@ -1,5 +1,5 @@
-Imports UtilitiesNR
-Imports UtilitiesUG.Utils
+Imports CybeVo
+Imports CybeVo.modORI_SAVE
 
 Module modARCSERV3
 

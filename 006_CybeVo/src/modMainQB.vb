@@ -78,7 +78,7 @@ Module modMainQB
         Dim rows As Integer = totMSub
         MAX_POINTS = totMPoint + totMTPoint + 2 * extra + 100
         max_entities = totMLine + 2 * extra + 4 * totMTPoint + 100
-        MAX_SUBREGIONS = rows + 2
+        MAX_SUBREGIONS = 2 * rows + 2
         MAX_ENTITIES_PER_BOUNDARY = max_entities
         MAX_SEQUENCES_PER_SUBREGION = rows + totMTPoint + 10
         MAX_ENTITIES_PER_SEQUENCE = max_entities
@@ -193,10 +193,15 @@ Module modMainQB
         End If
         If cad_or_standard = Type_Input_Format.CAD Then
             If Not CadClean(num_points, points, num_entities, entities, num_subregions, subregions) OrElse
-               Not CadHoles(num_entities, entities, num_subregions, subregions) Then
+               Not CadHoles(num_entities, entities, num_subregions, subregions) OrElse
+               Not RecognizeCadHoles(num_points, points, num_entities, entities, num_subregions, subregions) Then
                 RetC(1) = Return_Code.QG_WRONG_ENTITY
                 Return False
             End If
+        End If
+        If Not sst_h_e(num_points, points, num_entities, entities) Then
+            RetC(1) = Return_Code.QG_WRONG_ENTITY
+            Return False
         End If
         If totMTPoint > 0 Then
             If Not T_points_subregion_names(num_points, points, num_entities, entities, num_subregions, subregions) Then
@@ -238,6 +243,31 @@ Module modMainQB
             If ireg >= 1 AndAlso ireg <= numbers.Count Then ElemID(i) = numbers(ireg - 1)
         Next
         Return True
+    End Function
+
+    ''' <summary>
+    ''' CAD input: closed chains among a subregion's inner sequences become subregions of their
+    ''' own (recognize_holes, working from copies of the sequences as given and as they now
+    ''' stand), and the emptied sequences are compacted.
+    ''' </summary>
+    Private Function RecognizeCadHoles(ByRef num_points As Integer, ByRef points() As Type_Point, ByRef num_entities As Integer, ByRef entities() As Type_Entity,
+                                       ByRef num_subregions As Integer, ByRef subregions() As Type_Subregion) As Boolean
+        Dim ip_start(num_entities) As Integer, ip_end(num_entities) As Integer
+        For ie = 1 To num_entities
+            For ip = 1 To num_points
+                If Not strcmp(New String(points(ip).name), New String(entities(ie).start_point)) Then ip_start(ie) = ip
+                If Not strcmp(New String(points(ip).name), New String(entities(ie).end_point)) Then ip_end(ie) = ip
+            Next
+            If ip_start(ie) = 0 OrElse ip_end(ie) = 0 Then Return False
+        Next
+        Dim sohs() As Type_Subregion_Original_Holes = Nothing, s_now() As Type_Subregion_Original_Holes = Nothing
+        Dim ok As Boolean = allocate_subregions_original_holes(num_subregions, subregions, sohs) AndAlso
+                            allocate_s_now(num_subregions, subregions, s_now) AndAlso
+                            recognize_holes(num_subregions, sohs, s_now, subregions, num_points, points, num_entities, entities, ip_start, ip_end)
+        If ok Then compress_seq(num_subregions, subregions)
+        free_s_now(num_subregions, s_now)
+        free_subregions_original_holes(num_subregions, sohs)
+        Return ok
     End Function
 
     ''' <summary>Point i's name: "P" and its number, or "M" for a point that only defines an arc.</summary>
