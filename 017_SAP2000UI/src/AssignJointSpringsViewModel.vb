@@ -1,4 +1,4 @@
-Imports ModMain.SAP2000v1
+Imports BelvoTec
 Imports ModMain
 Imports ZENLELIXBridgeUserInterface.SpliderUI
 Imports ZENLELIX.ZenvoTia

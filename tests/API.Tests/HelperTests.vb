@@ -2,7 +2,8 @@ Imports Xunit
 
 ''' <summary>
 ''' Helper's error paths that run here: a ProgID that names no program (its _PATH variable names a
-''' missing file, so the registry is asked and finds nothing), and a path with no program.
+''' missing file, so the registry is asked and finds nothing; no running object has it), and a path
+''' with no program.
 ''' </summary>
 Public Class HelperTests
     Private Const ProgID As String = "NoSuch.Program"
@@ -18,6 +19,9 @@ Public Class HelperTests
             Assert.Null(h021.CreateObjectProgID(ProgID))
             Assert.Null(h003.CreateObjectProgID(ProgID))
             Assert.Null(h009.CreateObjectProgID(ProgID))
+            ' no running program is registered under it either
+            Assert.Null(h021.GetObject(ProgID))
+            Assert.Null(h003.GetObject(ProgID))
         Finally
             Environment.SetEnvironmentVariable("NoSuch_Program_PATH", Nothing)
         End Try
