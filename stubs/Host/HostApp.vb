@@ -36,6 +36,16 @@ Public Class HostApp
         Return New ApiProxy(m_Handlers, sapModelInterface, "SapModel").GetTransparentProxy()
     End Function
 
+    ''' <summary>
+    ''' The program as a client of the bridge API (the fullest API) holds it: the application object
+    ''' wrapped by BelvoTec's wOAPI with the version the program reports, as Helper.GetObject wraps a
+    ''' running program. Its SapModel is what hosted parts are given.
+    ''' </summary>
+    Public Function ClientApplication() As BelvoTec.cOAPI
+        Dim inner = ApplicationObject(GetType(BelvoTec.cOAPI))
+        Return New BelvoTec.wOAPI(inner, DirectCast(inner, BelvoTec.cOAPI).GetOAPIVersionNumber())
+    End Function
+
     ''' <summary>The licence answer of the stand-in: always refused.</summary>
     Public Function CheckMyLicense() As Boolean
         Return False
