@@ -30,7 +30,7 @@ Friend Class ConstraintDefinitionCollection
     ''' _Data is the backing field of this auto-property, and the indexer below shares it.
     ''' </summary>
     Property Data As ConstraintDefinitionBase()
-    Default Public Property Data(ByVal index As Integer) As ConstraintDefinitionBase
+    Default Public Property Item(ByVal index As Integer) As ConstraintDefinitionBase
         Get
             Return _Data(index)
         End Get
@@ -185,6 +185,27 @@ Friend Class ConstraintDefinitionCollection
             .Write("ItemCount", Data.Count)
             For i As Integer = 0 To Data.Count - 1
                 .WriteObj("Item", Me.Data(i))
+            Next
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Reads what Serialize wrote: version, count, then the items in order, each created through
+    ''' the object factory from its stored tag.
+    ''' </summary>
+    Public Overridable Sub Deserialize(ByVal stream As cReadStream) Implements iSerializableObj.Deserialize
+        If stream Is Nothing Then Throw New ArgumentNullException()
+        With stream
+            Dim version As Integer
+            .Read("_ClassVersion", version)
+            If version > _ClassVersion Then Throw New ArgumentOutOfRangeException("_ClassVersion", "Unknown class version")
+            Dim itemCount As Integer
+            .Read("ItemCount", itemCount)
+            Clear()
+            For i As Integer = 0 To itemCount - 1
+                Dim item As ConstraintDefinitionBase = Nothing
+                .ReadObj("Item", ObjectFactory.GetSerializedObjType, item)
+                Add(item)
             Next
         End With
     End Sub

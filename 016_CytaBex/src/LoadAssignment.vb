@@ -126,7 +126,7 @@ Friend Class LoadAssignment
         End With
     End Sub
 
-    Public Sub Deserialize(ByVal stream As cReadStream)
+    Public Sub Deserialize(ByVal stream As cReadStream) Implements iSerializableObj.Deserialize
         If stream Is Nothing Then Throw New ArgumentNullException()
         With stream
             Dim version As Integer

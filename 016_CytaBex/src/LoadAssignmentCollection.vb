@@ -28,7 +28,7 @@ Friend Class LoadAssignmentCollection
 #Region " Properties "
 
     Property Data As LoadAssignment()
-    Default Public Property Data(ByVal index As Integer) As LoadAssignment
+    Default Public Property Item(ByVal index As Integer) As LoadAssignment
         Get
             Return _Data(index)
         End Get
@@ -145,6 +145,27 @@ Friend Class LoadAssignmentCollection
             .Write("ItemCount", Data.Count)
             For i As Integer = 0 To Data.Count - 1
                 .WriteObj("Item", Me.Data(i))
+            Next
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Reads what Serialize wrote: version, count, then the items in order, each created through
+    ''' the object factory from its stored tag.
+    ''' </summary>
+    Public Overridable Sub Deserialize(ByVal stream As cReadStream) Implements iSerializableObj.Deserialize
+        If stream Is Nothing Then Throw New ArgumentNullException()
+        With stream
+            Dim version As Integer
+            .Read("_ClassVersion", version)
+            If version > _ClassVersion Then Throw New ArgumentOutOfRangeException("_ClassVersion", "Unknown class version")
+            Dim itemCount As Integer
+            .Read("ItemCount", itemCount)
+            Clear()
+            For i As Integer = 0 To itemCount - 1
+                Dim item As LoadAssignment = Nothing
+                .ReadObj("Item", ObjectFactory.GetSerializedObjType, item)
+                Add(item)
             Next
         End With
     End Sub

@@ -75,7 +75,7 @@ Namespace CytaBex
                 ' The first case is taken as the default only when none is chosen yet. An existing
                 ' choice is kept even if it is no longer in the list.
                 If RetrieveLoadCases.Length > 0 AndAlso BaseLoadCaseName Is Nothing Then
-                    BaseLoadCaseName = RetrieveLoadCases(0)
+                    BaseLoadCaseName = MyName(0)
                 End If
             Else
                 ' An empty array, not Nothing, so callers can use Length without a null check.
@@ -270,7 +270,7 @@ Namespace CytaBex
 
                 'Set the default BaseLoadCase = First staged load case found in the model
                 If RetrieveLoadCases.Length > 0 AndAlso BaseLoadCaseName Is Nothing Then
-                    BaseLoadCaseName = RetrieveLoadCases(0)
+                    BaseLoadCaseName = CStr(tempLoadCases(0))
                 End If
             Else
                 'Return a zero length string array instead of nothing

@@ -225,8 +225,8 @@ Namespace CytaBex
                     .Read("MAXIMUM_ITERATIONS", MAXIMUM_ITERATIONS)
                     ' The collection is filled through the object factory, which resolves the
                     ' stored item types.
-                    .ReadObj("LoadAssignments", AddressOf ObjectFactory.GetSerializedObjType, Me.LoadAssignments)
-                    .ReadObj("ConstraintDefinitions", AddressOf ObjectFactory.GetSerializedObjType, Me.ConstraintDefinitions)
+                    .ReadObj("LoadAssignments", ObjectFactory.GetSerializedObjType, Me.LoadAssignments)
+                    .ReadObj("ConstraintDefinitions", ObjectFactory.GetSerializedObjType, Me.ConstraintDefinitions)
                     .Read("OutputPath", OutputPath)
                     .Read("OutputFileName", OutputFileName)
                 Else : Throw New ArgumentOutOfRangeException("_ClassVersion", "Unknown class version")

@@ -1337,7 +1337,7 @@ Friend Class LoadOptimizationDataForm
 
                 ' Read the object - reading in doesn't depend on the type (auto - created)
                 inFile.ReadObj(Of LoadOptimizationDataBase)("_currentLOD",
-                                                            AddressOf ObjectFactory.GetSerializedObjType,
+                                                            ObjectFactory.GetSerializedObjType,
                                                             inLOD)
                 retVar = True
             End If

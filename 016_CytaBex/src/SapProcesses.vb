@@ -147,7 +147,7 @@ Friend Class SapProcesses
                 ' VB evaluates And before Or, so the first clause alone keeps a static linear base
                 ' case in the loop for iteration 1. Otherwise, an optimization problem stops only
                 ' on flag 1, while the other problems also stop on stagnation (flag 2).
-                While (_LOD.BaseLoadCaseType = "Static Linear" And iterationNumber <= 1) Or ((optimizationProblem And convergenceFlag <> 1) Or (Not optimizationProblem And convergenceFlag < 1)) And iterationNumber <= _LOD.MAXIMUM_ITERATIONS And Not _TERMINATE_FLAG
+                While (_LOD.BaseLoadCaseType = "Linear Static" And iterationNumber <= 1) Or ((optimizationProblem And convergenceFlag <> 1) Or (Not optimizationProblem And convergenceFlag < 1)) And iterationNumber <= _LOD.MAXIMUM_ITERATIONS And Not _TERMINATE_FLAG
                     _logWriter.WriteLine()
                     _logWriter.WriteLine()
                     _logWriter.WriteLine("*************** Iteration " + CType(iterationNumber, String) + " ***************")
