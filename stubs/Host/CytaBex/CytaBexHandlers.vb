@@ -148,7 +148,14 @@ Partial Public Class Handlers
         Return 0
     End Function
 
-    ' ---- objects the stand-in's model does not hold: none of them exists ----
+    ' ---- objects: the model's joints and frames (their names serve as GUIDs); it holds no cables,
+    ' tendons, links, generalised displacements or bridges ----
+
+    Public Function PointObj_GetGUID(ByVal a As Object()) As Object
+        If Model.FindJoint(CStr(a(0))) Is Nothing Then Return 1
+        a(1) = CStr(a(0))
+        Return 0
+    End Function
 
     Public Function FrameObj_GetGUID(ByVal a As Object()) As Object
         If Model.FindFrame(CStr(a(0))) Is Nothing Then Return 1
