@@ -43,100 +43,100 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property _218() As System.Drawing.Bitmap
+        Friend ReadOnly Property _218() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("218", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property _218_norm() As System.Drawing.Bitmap
+        Friend ReadOnly Property _218_norm() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("218_norm", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property _Next() As System.Drawing.Bitmap
+        Friend ReadOnly Property _Next() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Next", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property blue_metal_plate_diff_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property blue_metal_plate_diff_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("blue_metal_plate_diff_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property blue_metal_plate_nor_dx_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property blue_metal_plate_nor_dx_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("blue_metal_plate_nor_dx_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property bmp1() As System.Drawing.Bitmap
+        Friend ReadOnly Property bmp1() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("bmp1", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property bmp3() As System.Drawing.Bitmap
+        Friend ReadOnly Property bmp3() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("bmp3", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property brick_4_diff_4k() As System.Drawing.Bitmap
+        Friend ReadOnly Property brick_4_diff_4k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("brick_4_diff_4k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property brick_4_nor_dx_4k() As System.Drawing.Bitmap
+        Friend ReadOnly Property brick_4_nor_dx_4k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("brick_4_nor_dx_4k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property Cancel() As System.Drawing.Bitmap
+        Friend ReadOnly Property Cancel() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Cancel", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -455,110 +455,110 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property conc() As System.Drawing.Bitmap
+        Friend ReadOnly Property conc() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("conc", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property concrete_floor_02_diff_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property concrete_floor_02_diff_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("concrete_floor_02_diff_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property concrete_floor_02_nor_dx_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property concrete_floor_02_nor_dx_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("concrete_floor_02_nor_dx_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property concrete_floor_worn_001_diff_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property concrete_floor_worn_001_diff_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("concrete_floor_worn_001_diff_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property concrete_floor_worn_001_nor_dx_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property concrete_floor_worn_001_nor_dx_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("concrete_floor_worn_001_nor_dx_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property concrete_layers_02_diff_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property concrete_layers_02_diff_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("concrete_layers_02_diff_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property concrete_layers_02_nor_dx_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property concrete_layers_02_nor_dx_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("concrete_layers_02_nor_dx_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property concrete_wall_003_diff_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property concrete_wall_003_diff_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("concrete_wall_003_diff_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property concrete_wall_003_nor_dx_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property concrete_wall_003_nor_dx_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("concrete_wall_003_nor_dx_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property concrete_wall_008_diff_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property concrete_wall_008_diff_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("concrete_wall_008_diff_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property concrete_wall_008_nor_dx_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property concrete_wall_008_nor_dx_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("concrete_wall_008_nor_dx_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -575,10 +575,10 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Icon similar to (Icon).
         '''</summary>
-        Friend ReadOnly Property ZenleLixBridge() As System.Drawing.Icon
+        Friend ReadOnly Property ZenleLixBridge() As Global.System.Drawing.Icon
             Get
                 Dim obj As Object = ResourceManager.GetObject("ZenleLixBridge", resourceCulture)
-                Return CType(obj,System.Drawing.Icon)
+                Return CType(obj,Global.System.Drawing.Icon)
             End Get
         End Property
         
@@ -828,180 +828,180 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockIndicator_PaneDiamond() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockIndicator_PaneDiamond() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockIndicator_PaneDiamond", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockIndicator_PaneDiamond_Bottom() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockIndicator_PaneDiamond_Bottom() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockIndicator_PaneDiamond_Bottom", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property Dockindicator_PaneDiamond_Fill() As System.Drawing.Bitmap
+        Friend ReadOnly Property Dockindicator_PaneDiamond_Fill() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Dockindicator_PaneDiamond_Fill", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockIndicator_PaneDiamond_Hotspot() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockIndicator_PaneDiamond_Hotspot() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockIndicator_PaneDiamond_Hotspot", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockIndicator_PaneDiamond_HotspotIndex() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockIndicator_PaneDiamond_HotspotIndex() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockIndicator_PaneDiamond_HotspotIndex", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockIndicator_PaneDiamond_Left() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockIndicator_PaneDiamond_Left() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockIndicator_PaneDiamond_Left", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockIndicator_PaneDiamond_Right() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockIndicator_PaneDiamond_Right() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockIndicator_PaneDiamond_Right", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockIndicator_PaneDiamond_Top() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockIndicator_PaneDiamond_Top() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockIndicator_PaneDiamond_Top", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockIndicator_PanelBottom() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockIndicator_PanelBottom() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockIndicator_PanelBottom", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockIndicator_PanelBottom_Active() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockIndicator_PanelBottom_Active() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockIndicator_PanelBottom_Active", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockIndicator_PanelFill() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockIndicator_PanelFill() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockIndicator_PanelFill", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockIndicator_PanelFill_Active() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockIndicator_PanelFill_Active() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockIndicator_PanelFill_Active", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockIndicator_PanelLeft() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockIndicator_PanelLeft() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockIndicator_PanelLeft", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockIndicator_PanelLeft_Active() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockIndicator_PanelLeft_Active() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockIndicator_PanelLeft_Active", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockIndicator_PanelRight() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockIndicator_PanelRight() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockIndicator_PanelRight", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockIndicator_PanelRight_Active() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockIndicator_PanelRight_Active() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockIndicator_PanelRight_Active", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockIndicator_PanelTop() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockIndicator_PanelTop() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockIndicator_PanelTop", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockIndicator_PanelTop_Active() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockIndicator_PanelTop_Active() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockIndicator_PanelTop_Active", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1026,20 +1026,20 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockPane_AutoHide() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockPane_AutoHide() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockPane_AutoHide", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockPane_Close() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockPane_Close() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockPane_Close", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1064,10 +1064,10 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockPane_Dock() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockPane_Dock() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockPane_Dock", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1128,30 +1128,30 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockPane_Option() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockPane_Option() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockPane_Option", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockPane_OptionAddNewWindow() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockPane_OptionAddNewWindow() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockPane_OptionAddNewWindow", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property DockPane_OptionOverflow() As System.Drawing.Bitmap
+        Friend ReadOnly Property DockPane_OptionOverflow() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("DockPane_OptionOverflow", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1473,10 +1473,10 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property First() As System.Drawing.Bitmap
+        Friend ReadOnly Property First() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("First", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1510,60 +1510,60 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property granite_tile_diff_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property granite_tile_diff_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("granite_tile_diff_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property granite_tile_nor_dx_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property granite_tile_nor_dx_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("granite_tile_nor_dx_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property gravel_embedded_concrete_disp_4k() As System.Drawing.Bitmap
+        Friend ReadOnly Property gravel_embedded_concrete_disp_4k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("gravel_embedded_concrete_disp_4k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property green_metal_rust_diff_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property green_metal_rust_diff_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("green_metal_rust_diff_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property green_metal_rust_nor_dx_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property green_metal_rust_nor_dx_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("green_metal_rust_nor_dx_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property help() As System.Drawing.Bitmap
+        Friend ReadOnly Property help() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("help", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1579,10 +1579,10 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property Last() As System.Drawing.Bitmap
+        Friend ReadOnly Property Last() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Last", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1630,50 +1630,50 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property metal_grate_rusty_diff_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property metal_grate_rusty_diff_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("metal_grate_rusty_diff_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property metal_grate_rusty_nor_dx_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property metal_grate_rusty_nor_dx_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("metal_grate_rusty_nor_dx_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property metal_plate_diff_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property metal_plate_diff_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("metal_plate_diff_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property metal_plate_nor_dx_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property metal_plate_nor_dx_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("metal_plate_nor_dx_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property miCheckBox16() As System.Drawing.Bitmap
+        Friend ReadOnly Property miCheckBox16() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("miCheckBox16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1690,180 +1690,180 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property miRefreshWindow() As System.Drawing.Bitmap
+        Friend ReadOnly Property miRefreshWindow() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("miRefreshWindow", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property msEditDelete20() As System.Drawing.Bitmap
+        Friend ReadOnly Property msEditDelete20() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("msEditDelete20", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property msFileCapturePicture20() As System.Drawing.Bitmap
+        Friend ReadOnly Property msFileCapturePicture20() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("msFileCapturePicture20", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property msFileCreateReport20() As System.Drawing.Bitmap
+        Friend ReadOnly Property msFileCreateReport20() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("msFileCreateReport20", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property msFileExportMDB20() As System.Drawing.Bitmap
+        Friend ReadOnly Property msFileExportMDB20() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("msFileExportMDB20", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property msFileExportXLS20() As System.Drawing.Bitmap
+        Friend ReadOnly Property msFileExportXLS20() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("msFileExportXLS20", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property msFilePrintGraphics20() As System.Drawing.Bitmap
+        Friend ReadOnly Property msFilePrintGraphics20() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("msFilePrintGraphics20", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property msFileSave20() As System.Drawing.Bitmap
+        Friend ReadOnly Property msFileSave20() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("msFileSave20", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property msMovePointsLinesAreas16() As System.Drawing.Bitmap
+        Friend ReadOnly Property msMovePointsLinesAreas16() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("msMovePointsLinesAreas16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property msOptionsShowModelExplorer20() As System.Drawing.Bitmap
+        Friend ReadOnly Property msOptionsShowModelExplorer20() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("msOptionsShowModelExplorer20", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property msViewPreviousZoom20() As System.Drawing.Bitmap
+        Friend ReadOnly Property msViewPreviousZoom20() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("msViewPreviousZoom20", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property painted_concrete_diff_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property painted_concrete_diff_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("painted_concrete_diff_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property painted_concrete_nor_dx_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property painted_concrete_nor_dx_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("painted_concrete_nor_dx_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property Previous() As System.Drawing.Bitmap
+        Friend ReadOnly Property Previous() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Previous", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property rough_concrete_diff_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property rough_concrete_diff_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("rough_concrete_diff_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property rough_concrete_nor_dx_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property rough_concrete_nor_dx_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("rough_concrete_nor_dx_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property rusty_metal_grid_diff_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property rusty_metal_grid_diff_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("rusty_metal_grid_diff_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property rusty_metal_grid_nor_dx_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property rusty_metal_grid_nor_dx_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("rusty_metal_grid_nor_dx_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1880,70 +1880,70 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property slab_tiles_diff_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property slab_tiles_diff_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("slab_tiles_diff_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property slab_tiles_nor_dx_2k() As System.Drawing.Bitmap
+        Friend ReadOnly Property slab_tiles_nor_dx_2k() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("slab_tiles_nor_dx_2k", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property Steel() As System.Drawing.Bitmap
+        Friend ReadOnly Property Steel() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Steel", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property Stone_Texture_diff() As System.Drawing.Bitmap
+        Friend ReadOnly Property Stone_Texture_diff() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Stone_Texture_diff", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property Stone_Texture_nor() As System.Drawing.Bitmap
+        Friend ReadOnly Property Stone_Texture_nor() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Stone_Texture_nor", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property TextureBrick() As System.Drawing.Bitmap
+        Friend ReadOnly Property TextureBrick() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("TextureBrick", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property TextureMap1() As System.Drawing.Bitmap
+        Friend ReadOnly Property TextureMap1() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("TextureMap1", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1998,680 +1998,680 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tiDown() As System.Drawing.Bitmap
+        Friend ReadOnly Property tiDown() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tiDown", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tiDown16() As System.Drawing.Bitmap
+        Friend ReadOnly Property tiDown16() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tiDown16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tiUp() As System.Drawing.Bitmap
+        Friend ReadOnly Property tiUp() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tiUp", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tiUp16() As System.Drawing.Bitmap
+        Friend ReadOnly Property tiUp16() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tiUp16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property ts3D() As System.Drawing.Bitmap
+        Friend ReadOnly Property ts3D() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("ts3D", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsAdd() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsAdd() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsAdd", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsAddCopy() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsAddCopy() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsAddCopy", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsApply() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsApply() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsApply", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsApplyAdd() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsApplyAdd() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsApplyAdd", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsApplyDelete() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsApplyDelete() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsApplyDelete", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsApplyReplace() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsApplyReplace() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsApplyReplace", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsAutoRenameStories() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsAutoRenameStories() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsAutoRenameStories", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsBlank() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsBlank() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsBlank", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsCalculationForm() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsCalculationForm() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsCalculationForm", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsClearSelection() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsClearSelection() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsClearSelection", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsCollapseAll() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsCollapseAll() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsCollapseAll", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsConcreteMomentFrame() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsConcreteMomentFrame() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsConcreteMomentFrame", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsConcreteShearWall() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsConcreteShearWall() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsConcreteShearWall", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsConvertToUserDefined() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsConvertToUserDefined() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsConvertToUserDefined", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsDefault3DView() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsDefault3DView() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsDefault3DView", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsDelete16() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsDelete16() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsDelete16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsDeleteStory() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsDeleteStory() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsDeleteStory", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsDeselect() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsDeselect() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsDeselect", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsDivideStory() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsDivideStory() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsDivideStory", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsElevation() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsElevation() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsElevation", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsExpandAll() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsExpandAll() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsExpandAll", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsExpandCollapse() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsExpandCollapse() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsExpandCollapse", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsExport() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsExport() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsExport", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsForcesStresses() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsForcesStresses() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsForcesStresses", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsFormDelete() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsFormDelete() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsFormDelete", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsGetPreviousSelection() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsGetPreviousSelection() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsGetPreviousSelection", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsGridOnly() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsGridOnly() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsGridOnly", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsImport() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsImport() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsImport", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsInfo() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsInfo() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsInfo", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsInfo20() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsInfo20() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsInfo20", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsInsertStory() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsInsertStory() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsInsertStory", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsMoveDown() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsMoveDown() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsMoveDown", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsMoveLeft() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsMoveLeft() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsMoveLeft", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsMoveRight() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsMoveRight() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsMoveRight", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsMoveUp() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsMoveUp() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsMoveUp", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsNamedDisplay() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsNamedDisplay() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsNamedDisplay", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsNamedUnitsSets() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsNamedUnitsSets() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsNamedUnitsSets", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsOpen16() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsOpen16() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsOpen16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsPlan() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsPlan() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsPlan", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsQuickLines() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsQuickLines() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsQuickLines", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsQuickUnitsSets() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsQuickUnitsSets() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsQuickUnitsSets", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsResetCurrentChanges() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsResetCurrentChanges() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsResetCurrentChanges", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsResetFormToDefaultLayout() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsResetFormToDefaultLayout() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsResetFormToDefaultLayout", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsResetToDefaults() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsResetToDefaults() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsResetToDefaults", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsSave16() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsSave16() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsSave16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsSaveAs16() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsSaveAs16() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsSaveAs16", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsSelect() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsSelect() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsSelect", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsShowAllX() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsShowAllX() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsShowAllX", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsShowAllY() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsShowAllY() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsShowAllY", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsShowAllZ() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsShowAllZ() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsShowAllZ", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsShowDefinitionForm() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsShowDefinitionForm() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsShowDefinitionForm", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsShowDeformedShape() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsShowDeformedShape() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsShowDeformedShape", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsSort() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsSort() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsSort", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsSteelBracedFrame() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsSteelBracedFrame() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsSteelBracedFrame", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsSteelMomentFrame() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsSteelMomentFrame() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsSteelMomentFrame", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsTable() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsTable() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsTable", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsUndeformedShape() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsUndeformedShape() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsUndeformedShape", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsUnits() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsUnits() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsUnits", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsViewFile() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsViewFile() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsViewFile", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsXY() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsXY() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsXY", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsXZ() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsXZ() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsXZ", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property tsYZ() As System.Drawing.Bitmap
+        Friend ReadOnly Property tsYZ() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("tsYZ", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
         
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property Wall() As System.Drawing.Bitmap
+        Friend ReadOnly Property Wall() As Global.System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Wall", resourceCulture)
-                Return CType(obj,System.Drawing.Bitmap)
+                Return CType(obj,Global.System.Drawing.Bitmap)
             End Get
         End Property
     End Module
