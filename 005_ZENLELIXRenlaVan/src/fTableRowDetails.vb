@@ -218,7 +218,7 @@ Partial Class fTableRowDetails
         Try
             ' GetTypeFromProgID returns Nothing when the ProgID is not registered. This only
             ' checks registration and does not start Excel.
-            Dim oApp As Type = Type.GetTypeFromProgID("Excel.Application")
+            Dim oApp As Type = ComRegistry.GetTypeFromProgID("Excel.Application")
             retVal = Not oApp Is Nothing
         Catch ex As Exception
             retVal = False
