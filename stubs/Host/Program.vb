@@ -8,6 +8,7 @@ Module Program
         Dim file = If(args.Length > 0, args(0), IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "example.model.txt"))
         Dim app = HostApp.Start(file)
         If args.Length > 1 AndAlso args(1) = "CytaBex" Then Return CytaBexStart.Run(app)
+        If args.Length > 1 AndAlso args(1) = "Foundations" Then Return FoundationsJob.Run(app, If(args.Length > 2, args(2), "Pile Pier"), Console.Out)
         Dim m = app.Model
         Console.WriteLine("Model {0}: {1} joints, {2} frames, {3} load patterns, {4} load cases ({5})", m.FileName, m.Joints.Count, m.Frames.Count, m.Patterns.Count, m.Cases.Count, m.Units)
         For Each c In m.Cases
