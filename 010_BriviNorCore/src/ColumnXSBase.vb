@@ -25,6 +25,11 @@ Public Class ColumnXSBase
         <cDescription("Circular Hollow")> _
         CircularHollow
 
+        circle = Circular
+
+        <cDescription("Polygon")> _
+        NGon
+
     End Enum
 
 

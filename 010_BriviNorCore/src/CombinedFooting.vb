@@ -508,7 +508,7 @@ Public Class CombinedFooting
         End Sub
 
 
-        Public Overrides Function ConvertTo(ByVal PropertyName As String, ByVal PropertyValue As Object, ByVal ConvertUnits As Boolean, ByVal ShowFormatted As Boolean, Optional ByVal MyUnitsType As ZENLELIX.ZenvoTia.cDisplayUnit.eType = cDisplayUnit.eType.NULL_TYPE) As Object
+        Public Overrides Function ConvertTo(ByVal PropertyName As String, ByVal PropertyValue As Object, ByVal ConvertUnits As Boolean, ByVal ShowFormatted As Boolean, Optional ByVal MyUnitsType As ZENLELIX.ZenvoTia.cDisplayUnit.eType = cDisplayUnit.eType.NoUnit) As Object
 
             ' The name comparison is case-insensitive. Only FootingMat is converted; every other
             ' value passes through unchanged.
@@ -520,7 +520,7 @@ Public Class CombinedFooting
 
         End Function
 
-        Public Overrides Function ConvertFrom(ByVal PropertyName As String, ByVal Value As Object, ByVal ConvertUnits As Boolean, Optional ByVal MyUnitsType As ZENLELIX.ZenvoTia.cDisplayUnit.eType = cDisplayUnit.eType.NULL_TYPE, Optional ByVal MyEnumType As System.Type = Nothing) As Object
+        Public Overrides Function ConvertFrom(ByVal PropertyName As String, ByVal Value As Object, ByVal ConvertUnits As Boolean, Optional ByVal MyUnitsType As ZENLELIX.ZenvoTia.cDisplayUnit.eType = cDisplayUnit.eType.NoUnit, Optional ByVal MyEnumType As System.Type = Nothing) As Object
 
             If StrComp("FootingMat", PropertyName, CompareMethod.Text) = 0 Then
                 Return MaterialsHandler.ConvertFrom(Value)

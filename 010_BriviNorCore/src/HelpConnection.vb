@@ -3,6 +3,16 @@ Imports System.Windows.Forms
 
 Module HelpConnection
 
+  ' Topic numbers of the foundation dialogs in the two help files (ZenleLixBridge, SAP2000); the
+  ' template dialogs pass theirs as numbers (906/1203 isolated footing ... 918/1207 shaft).
+  Public Enum DialogIDs
+    WelcomeFoundationOptions = 904
+  End Enum
+
+  Public Enum PageIDs
+    Page_GettingStartedWithFoundations = 1202
+  End Enum
+
 #Region "Help Routines"
   Public Sub SetHelp(ByRef MyForm As Form, ByRef MyHelpProvider As HelpProvider, ZenleLixBridgeHelpTopic As Integer, SAP2000HelpTopic As Integer)
     Dim HelpTopic As String

@@ -7,7 +7,7 @@ Imports System.Windows.Forms.Design
 Imports System.Windows.Forms
 
 
-Imports ZenleLix = BelvoTec
+Imports ZenleLixAPI = BelvoTec
 
 ''' <summary>
 ''' Modal editor whose EditValue only casts the incoming value to cSoilDataForK; a value of any

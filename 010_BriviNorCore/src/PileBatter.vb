@@ -1063,7 +1063,7 @@ Public Class PileBatter
 		''' Only the two material properties go through MaterialsHandler. Every other value is
 		''' returned unchanged.
 		''' </summary>
-		Public Overrides Function ConvertTo(ByVal PropertyName As String, ByVal PropertyValue As Object, ByVal ConvertUnits As Boolean, ByVal ShowFormatted As Boolean, Optional ByVal MyUnitsType As cDisplayUnit.eType = cDisplayUnit.eType.Length) As Object
+		Public Overrides Function ConvertTo(ByVal PropertyName As String, ByVal PropertyValue As Object, ByVal ConvertUnits As Boolean, ByVal ShowFormatted As Boolean, Optional ByVal MyUnitsType As cDisplayUnit.eType = cDisplayUnit.eType.NoUnit) As Object
 			Dim Result As Object
 
 			' StrComp with vbTextCompare matches property names without regard to case.
@@ -1080,7 +1080,7 @@ Public Class PileBatter
 
 		End Function
 
-		Public Overrides Function ConvertFrom(ByVal PropertyName As String, ByVal Value As Object, ByVal ConvertUnits As Boolean, Optional ByVal MyUnitsType As cDisplayUnit.eType = cDisplayUnit.eType.Length, Optional ByVal MyEnumType As System.Type = Nothing) As Object
+		Public Overrides Function ConvertFrom(ByVal PropertyName As String, ByVal Value As Object, ByVal ConvertUnits As Boolean, Optional ByVal MyUnitsType As cDisplayUnit.eType = cDisplayUnit.eType.NoUnit, Optional ByVal MyEnumType As System.Type = Nothing) As Object
 			Dim Result As Object
 
 			If StrComp("FootingMat", PropertyName, vbTextCompare) = 0 Or

@@ -784,7 +784,7 @@ Public Class PileCap
     End Sub
 
     Public Overrides Function ConvertTo(PropertyName As String, PropertyValue As Object, ConvertUnits As Boolean, _
-                                        ShowFormatted As Boolean, Optional ByVal MyUnitsType As cDisplayUnit.eType = cDisplayUnit.eType.None) As Object
+                                        ShowFormatted As Boolean, Optional ByVal MyUnitsType As cDisplayUnit.eType = cDisplayUnit.eType.NoUnit) As Object
 
       ' Only the two material properties go through MaterialsHandler. The name match ignores
       ' case, and ConvertUnits and ShowFormatted are not consulted here.
@@ -797,7 +797,7 @@ Public Class PileCap
     End Function
 
     Public Overrides Function ConvertFrom(PropertyName As String, Value As Object, ConvertUnits As Boolean, _
-                                          Optional ByVal MyUnitsType As cDisplayUnit.eType = cDisplayUnit.eType.None, _
+                                          Optional ByVal MyUnitsType As cDisplayUnit.eType = cDisplayUnit.eType.NoUnit, _
                                           Optional ByVal MyEnumType As Type = Nothing) As Object
 
       If StrComp("FootingMat", PropertyName, CompareMethod.Text) = 0 Or StrComp("PileMat", PropertyName, CompareMethod.Text) = 0 Then

@@ -504,7 +504,7 @@ Public Class PilePier
             MyBase.UpdateBrowsableProperties()
         End Sub
 
-        Public Overrides Function ConvertTo(PropertyName As String, PropertyValue As Object, ConvertUnits As Boolean, ShowFormatted As Boolean, Optional MyUnitsType As cDisplayUnit.eType = cDisplayUnit.eType.Global) As Object
+        Public Overrides Function ConvertTo(PropertyName As String, PropertyValue As Object, ConvertUnits As Boolean, ShowFormatted As Boolean, Optional MyUnitsType As cDisplayUnit.eType = cDisplayUnit.eType.NoUnit) As Object
             Dim ToVal As Object
 
             ' The name match ignores case. Only PileMat is converted; every other property passes
@@ -519,7 +519,7 @@ Public Class PilePier
             Return ToVal
 
         End Function
-        Public Overrides Function ConvertFrom(PropertyName As String, Value As Object, ConvertUnits As Boolean, Optional MyUnitsType As cDisplayUnit.eType = cDisplayUnit.eType.Global, Optional MyEnumType As System.Type = Nothing) As Object
+        Public Overrides Function ConvertFrom(PropertyName As String, Value As Object, ConvertUnits As Boolean, Optional MyUnitsType As cDisplayUnit.eType = cDisplayUnit.eType.NoUnit, Optional MyEnumType As System.Type = Nothing) As Object
             Dim FromVal As Object
             Select Case StrComp("PileMat", PropertyName, vbTextCompare)
                 Case 0
@@ -531,7 +531,7 @@ Public Class PilePier
             Return FromVal
 
         End Function
-        Public Overrides Sub GetDescriptionList(PropertyName As String, ByRef DescriptionList() As String, Optional ByRef SortType As cComboBoxEditor.eSortType = cComboBoxEditor.eSortType.SortedByValue)
+        Public Overrides Sub GetDescriptionList(PropertyName As String, ByRef DescriptionList() As String, Optional ByRef SortType As cComboBoxEditor.eSortType = cComboBoxEditor.eSortType.None)
             Select Case StrComp("PileMat", PropertyName, vbTextCompare)
                 Case 0
                     MaterialsHandler.GetDescriptionList(DescriptionList)

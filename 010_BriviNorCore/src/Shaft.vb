@@ -546,7 +546,7 @@ Public Class Shaft
         Public Overrides Function ConvertTo(ByVal PropertyName As String, _
         ByVal PropertyValue As Object, ByVal ConvertUnits As Boolean, _
         ByVal ShowFormatted As Boolean, _
-        Optional ByVal MyUnitsType As cDisplayUnit.eType = cDisplayUnit.eType.Unknown) As Object
+        Optional ByVal MyUnitsType As cDisplayUnit.eType = cDisplayUnit.eType.NoUnit) As Object
 
             ' StrComp with CompareMethod.Text is case-insensitive. Only the material name is
             ' converted, and every other property is passed through unchanged.
@@ -558,7 +558,7 @@ Public Class Shaft
         End Function
 
         Public Overrides Function ConvertFrom(ByVal PropertyName As String, ByVal Value As Object, ByVal ConvertUnits As Boolean, Optional ByVal MyUnitsType As _
-cDisplayUnit.eType = cDisplayUnit.eType.Unknown, _
+cDisplayUnit.eType = cDisplayUnit.eType.NoUnit, _
 Optional ByVal MyEnumType As System.Type = Nothing) As Object
             If StrComp("PileMat", PropertyName, CompareMethod.Text) = 0 Then
                 Return MaterialsHandler.ConvertFrom(Value)
@@ -571,7 +571,7 @@ Optional ByVal MyEnumType As System.Type = Nothing) As Object
         ''' A list is supplied only for the material combo box. For other properties DescriptionList
         ''' is left as given.
         ''' </summary>
-        Public Overrides Sub GetDescriptionList(ByVal PropertyName As String, ByRef DescriptionList() As String, Optional ByRef SortType As cComboBoxEditor.eSortType = cComboBoxEditor.eSortType.Alphabetic)
+        Public Overrides Sub GetDescriptionList(ByVal PropertyName As String, ByRef DescriptionList() As String, Optional ByRef SortType As cComboBoxEditor.eSortType = cComboBoxEditor.eSortType.None)
             If StrComp("PileMat", PropertyName, CompareMethod.Text) = 0 Then
                 Call MaterialsHandler.GetDescriptionList(DescriptionList)
             End If

@@ -7,7 +7,7 @@ Imports System.Windows.Forms.Design
 Imports System.Windows.Forms
 
 
-Imports ZenleLix = BelvoTec
+Imports ZenleLixAPI = BelvoTec
 Public Class SoilKValuesEditor
     Inherits UITypeEditor
     Dim m_SelectedItemValue As Object = Nothing

@@ -167,6 +167,7 @@ Public Enum MeshColumns
     <Description("Frame")> Frame
     <Description("Shell")> Shell
     <Description("Solid")> Solid
+    FrameColumn = Frame
 End Enum
 Public Enum eMeshForDeckGirders
     <Description("Frames")> Frames

@@ -95,6 +95,15 @@ Friend Module modLMInterface
     Private VLS_ON As Integer
     Private LevelDef As String
     Private Status As UInt32
+    Friend ProgramLevel As Integer          'feature level found (0: none)
+    Friend Structure LicenseeInfo
+        Dim CustomerID As String
+    End Structure
+    Friend Licensee As LicenseeInfo
+    Friend DisplayOnly As Boolean
+    Friend MsgRelayed As Boolean
+    Private VendorAns As Double             'encoded vendor information a licence must carry
+    Private MP As Double
 
     '****************************************************************************************
     ' This function searches the servers listed in the LMHost.ini file for a license
@@ -170,7 +179,7 @@ lblEnd:
         'Remove leading and trailing blanks from program level name.
         With LMLicense
             ' StartTime is the baseline InitQ measures the 10-minute interval from.
-            .StartTime = CInt(Timer)
+            .StartTime = CInt(DateAndTime.Timer)
             .LMError = False
             .ErrorNum = 0
             ' Uppercased so that "any" also means no fixed level.
@@ -689,7 +698,7 @@ CheckLicense:
     Friend Sub UpdateLicense()
 
         ' Reset before the attempt, so even a failed update is retried only 10 minutes later.
-        LMLicense.StartTime = CInt(Timer)
+        LMLicense.StartTime = CInt(DateAndTime.Timer)
         Try
             Status = LS_SUCCESS
             If Status = LS_SUCCESS Then Exit Sub
@@ -715,7 +724,7 @@ CheckLicense:
     '****************************************************************************************
     Friend Sub InitQ()
         ' Timer counts seconds, so 60 * 10 = 600 s is the 10-minute interval.
-        If CInt(Timer) - LMLicense.StartTime >= ((60) * 10) Then
+        If CInt(DateAndTime.Timer) - LMLicense.StartTime >= ((60) * 10) Then
             UpdateLicense()
             ' KeyFound follows the handle, so a failed update drops it to False.
             KeyFound = (LMHandle <> 0)

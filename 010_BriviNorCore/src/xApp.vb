@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports System.Windows.Forms
 Imports System.Drawing
 
-Public Class xApp
+Partial Public Class xApp
 
 
     Public Shared ApproxLFactor As Double = 1.0
