@@ -450,6 +450,12 @@ nextloop:
         Return New cGMEntities(0)
     End Function
     '
+    ''' <summary>
+    ''' Adds this object's children under its node in the model tree; none by default.
+    ''' </summary>
+    Public Overridable Sub UpdateTreeView(ByVal inNode As System.Windows.Forms.TreeNode, Optional ByVal inAddChildren As Boolean = True)
+    End Sub
+    '
     Public Overridable Function GetPointsForSnap() As cGMEntities
         Return New cGMEntities
     End Function

@@ -76,6 +76,12 @@ Public Class cObjectsModel
 #Region " SAP INTERFACE "
 
     ''' <summary>
+    ''' Adds this object's children under its node in the model tree; none by default.
+    ''' </summary>
+    Public Overridable Sub UpdateTreeView(ByVal inNode As System.Windows.Forms.TreeNode, Optional ByVal inAddChildren As Boolean = True)
+    End Sub
+
+    ''' <summary>
     ''' Each SAP export hook returns an empty collection, never Nothing, so callers can merge
     ''' results without null checks.
     ''' </summary>

@@ -177,6 +177,29 @@ Public Class cSubProperyObject : Inherits ZENLELIX.NAUtil.Common.cBaseObject
 	End Function
 #End Region ' Subs
 #Region "Properties"
+	''' <summary>
+	''' The name shown in the grid; a tab gives its parent's.
+	''' </summary>
+	Public Overridable Shadows Property Name As String
 #End Region 'Properties
+#Region "Grid value conversion"
+	''' <summary>
+	''' Display text of a property value; override to convert (e.g. a material GUID to its name).
+	''' </summary>
+	Public Overridable Function ConvertTo(ByVal PropertyName As String, ByVal PropertyValue As Object, ByVal ConvertUnits As Boolean, ByVal ShowFormatted As Boolean, Optional ByVal MyUnitsType As ZENLELIX.ZenvoTia.cDisplayUnit.eType = cDisplayUnit.eType.NoUnit) As Object
+		Return PropertyValue
+	End Function
+	''' <summary>
+	''' Property value from its display text; override to convert back.
+	''' </summary>
+	Public Overridable Function ConvertFrom(ByVal PropertyName As String, ByVal Value As Object, ByVal ConvertUnits As Boolean, Optional ByVal MyUnitsType As ZENLELIX.ZenvoTia.cDisplayUnit.eType = cDisplayUnit.eType.NoUnit, Optional ByVal MyEnumType As System.Type = Nothing) As Object
+		Return Value
+	End Function
+	''' <summary>
+	''' The choices of a drop-down property (cComboBoxEditor asks the grid object); none by default.
+	''' </summary>
+	Public Overridable Sub GetDescriptionList(ByVal PropertyName As String, ByRef DescriptionList As String(), Optional ByRef SortType As cComboBoxEditor.eSortType = cComboBoxEditor.eSortType.None)
+	End Sub
+#End Region 'Grid value conversion
 
 End Class
