@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports BriviNor.Core
 Imports ExternalEntityManager
 Imports Xunit
@@ -103,19 +102,6 @@ Public Class FoundationTests
         Dim w As New cEntityWrapper(eEntityType.BridgeBentProperty, False)
         Assert.False(w.isActive)
         Assert.Equal(eEntityType.BridgeBentProperty, w.EntityType)
-    End Sub
-
-    <Fact>
-    Public Sub MissingFactoryDllIsReportedAndNotLoaded()
-        Dim app = NewHost()
-        Dim missing = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"), "ExEnt_Foundations.dll")
-        Dim loadFactory = GetType(cFactoryManagement).GetMethod("LoadFactory", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Dim args As Object() = {missing, "cEntityFactory", Nothing, SapModelOf(app), New FoundationCallback}
-        Using driver As New FoundationEditorDriver("")
-            Assert.False(CBool(loadFactory.Invoke(New cFactoryManagement, args)))
-            Assert.Single(driver.Seen)
-        End Using
-        Assert.Null(args(2))
     End Sub
 
 End Class

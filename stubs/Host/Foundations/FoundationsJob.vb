@@ -32,7 +32,7 @@ End Class
 
 ''' <summary>
 ''' Plays the user at the foundation editor: picks a template in TemplatesSelectionForm and presses
-''' OK in each dialog that opens while it runs (a timer on the dialogs' thread).
+''' OK in each dialog (and message) that opens while it runs (a timer on the dialogs' thread).
 ''' </summary>
 Public Class FoundationEditorDriver
     Implements IDisposable
@@ -83,16 +83,19 @@ Public Module FoundationsJob
     ''' that failed (1 factory, 2 property, 3 save/read, 4 object).
     ''' </summary>
     Public Function Run(ByVal app As HostApp, ByVal template As String, ByVal out As IO.TextWriter) As Integer
+        Using driver As New FoundationEditorDriver(template)
+            Return Run(app, driver, out)
+        End Using
+    End Function
+
+    Private Function Run(ByVal app As HostApp, ByVal driver As FoundationEditorDriver, ByVal out As IO.TextWriter) As Integer
         Dim sapModel = DirectCast(app.SapModel(GetType(BelvoTec.cSapModel)), BelvoTec.cSapModel)
         Dim callback As New FoundationCallback
         If Not cFactoryManagement.LoadGlobalFactory(sapModel, callback) Then Return 1
         out.WriteLine("Factory {0} ({1})", cFactoryManagement.GlobalFactory.Name, cFactoryManagement.GlobalFactory.Description)
 
-        Dim prop As cEntityWrapper
-        Using driver As New FoundationEditorDriver(template)
-            prop = New cEntityWrapper(eEntityType.FoundationProperty, True)
-            out.WriteLine("Editor: {0}", String.Join(", ", driver.Seen))
-        End Using
+        Dim prop As New cEntityWrapper(eEntityType.FoundationProperty, True)
+        out.WriteLine("Editor: {0}", String.Join(", ", driver.Seen))
         If Not prop.isActive Then Return 2
         callback.Entities.Add(prop)
 
