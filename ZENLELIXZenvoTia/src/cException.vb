@@ -50,6 +50,8 @@ Public Class cException
         BadInput
         InvalidArguments
         ParameterError
+        InvalidInputData
+        NullAddress
         ' versions
         BadVersion
         CanNotReadThisVersion

@@ -10,6 +10,50 @@ Partial Public MustInherit Class cModelBase
     ''' <summary>HRESULT thrown when a file holds a newer class version than the program reads.</summary>
     Public Const EFutureVersion As Integer = &H80040010
 
+    ''' <summary>Makes the object with its default values.</summary>
+    Public Sub New()
+        Me.New(True)
+    End Sub
+
+    ''' <summary>
+    ''' With DoInitialize False the object is left for the derived constructor to fill (it calls
+    ''' Initialize or InitializeMeFrom itself), so the defaults are set once.
+    ''' </summary>
+    Public Sub New(ByVal DoInitialize As Boolean)
+        If DoInitialize Then Initialize()
+    End Sub
+
+    ''' <summary>Sets the default values (InitializeMeFrom with no source), then the containers and the model-dependent items.</summary>
+    Protected Sub Initialize()
+        InitializeMeFrom(Nothing)
+        SetContainers()
+        CommonToUpdate()
+    End Sub
+
+    ''' <summary>Makes the owned objects point at this one; the base owns none.</summary>
+    Protected Overridable Sub SetContainers()
+    End Sub
+
+    ''' <summary>What every new, copied or initialized object runs last: its model-dependent items.</summary>
+    Protected Sub CommonToUpdate()
+        InitializeModelDependentItems()
+        ForceInitializeModelDependentItems = False
+    End Sub
+
+    ''' <summary>
+    ''' Sets the items that depend on the model (units, names of other objects); derived classes do
+    ''' it once, or again while ForceInitializeModelDependentItems is set.
+    ''' </summary>
+    Protected Overridable Sub InitializeModelDependentItems()
+    End Sub
+
+    ''' <summary>Set to make the next CommonToUpdate run the model-dependent items again.</summary>
+    Protected Property ForceInitializeModelDependentItems As Boolean
+
+    ''' <summary>Checks the object's own data (not its children); the base has none to check.</summary>
+    Public Overridable Sub CheckSelf()
+    End Sub
+
     ''' <summary>Copies the values of inValue into this object; the base holds none.</summary>
     Protected Overridable Sub InitializeMeFrom(ByVal inValue As cModelBase)
     End Sub
