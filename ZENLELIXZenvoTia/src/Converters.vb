@@ -28,6 +28,12 @@ Partial Public Class cGlobalConverter
     Public Overrides Function ConvertTo(ByVal context As ITypeDescriptorContext, ByVal culture As CultureInfo, ByVal value As Object, ByVal destinationType As Type) As Object
         If destinationType Is GetType(String) AndAlso value IsNot Nothing Then
             Dim unitType = cUnitAttribute.GetUnitType(If(context Is Nothing, Nothing, context.PropertyDescriptor))
+            ' the owning object converts the properties it knows first
+            Dim owner = If(context Is Nothing, Nothing, TryCast(context.Instance, cModelNamed))
+            If owner IsNot Nothing AndAlso context.PropertyDescriptor IsNot Nothing Then
+                value = owner.ConvertTo(context.PropertyDescriptor.Name, value, True, True, unitType)
+                If value Is Nothing OrElse TypeOf value Is String Then Return value
+            End If
             If IsNumber(value.GetType()) AndAlso Not cDisplayUnit.UnitsTypeIsText(unitType) Then
                 Return cDisplayUnit.GetDisplayValue(Convert.ToDouble(value), unitType)
             End If
@@ -41,8 +47,17 @@ Partial Public Class cGlobalConverter
         Dim target = PropertyTypeOf(context)
         If text Is Nothing OrElse target Is Nothing Then Return MyBase.ConvertFrom(context, culture, value)
         Dim unitType = cUnitAttribute.GetUnitType(context.PropertyDescriptor)
+        Dim owner = TryCast(context.Instance, cModelNamed)
+        If owner IsNot Nothing Then
+            Dim converted = owner.ConvertFrom(context.PropertyDescriptor.Name, text, True, unitType, If(target.IsEnum, target, Nothing))
+            If converted IsNot Nothing AndAlso Not ReferenceEquals(converted, text) Then
+                If target.IsInstanceOfType(converted) Then Return converted
+                If target.IsEnum Then Return [Enum].ToObject(target, converted)
+                Return Convert.ChangeType(converted, target, CultureInfo.InvariantCulture)
+            End If
+        End If
         If IsNumber(target) AndAlso Not cDisplayUnit.UnitsTypeIsText(unitType) Then
-            If Not cDisplayUnit.CheckNum(text, False, False) Then
+            If Not cDisplayUnit.CheckNum(text, False, True) Then
                 Throw New cException(cException.eType.BadInput, "'" & text & "' " & cI18N.GT("is an illegal value!"))
             End If
             Dim shown = Double.Parse(text, NumberStyles.Float Or NumberStyles.AllowThousands, If(culture, CultureInfo.CurrentCulture))
@@ -84,8 +99,8 @@ Partial Public Class cYesNoTypeConverter
 End Class
 
 ''' <summary>
-''' Drop-down list of texts for a property: the owning object gives them through its
-''' GetDescriptionList(PropertyName, DescriptionList, SortType).
+''' Drop-down list of texts for a property: the owning object (a cModelNamed) gives them through
+''' its GetDescriptionList(PropertyName, DescriptionList, SortType).
 ''' </summary>
 Partial Public Class cComboBoxConverter
     Inherits StringConverter
@@ -118,8 +133,9 @@ Partial Public Class cComboBoxEditor
     Friend Shared Function GetList(ByVal context As ITypeDescriptorContext) As String()
         If context Is Nothing OrElse context.Instance Is Nothing OrElse context.PropertyDescriptor Is Nothing Then Return New String() {}
         Dim list() As String = Nothing
-        Dim sortType As eSortType = eSortType.SortedByValue
-        Dim owner As Object = context.Instance
+        Dim sortType As eSortType = eSortType.None
+        Dim owner = TryCast(context.Instance, cModelNamed)
+        If owner Is Nothing Then Return New String() {}
         owner.GetDescriptionList(context.PropertyDescriptor.Name, list, sortType)
         If list Is Nothing Then Return New String() {}
         Select Case sortType

@@ -11,6 +11,13 @@ Partial Public Class cDisplayUnit
     ''' 23 rotations, 33 force per length, 36 moment per length, 43 stresses, 44 strains); the others start at 200.</remarks>
     Public Enum eType
         NoUnit = 0
+        ' no unit given (the callers' names for it)
+        NONE = 0
+        NULL_TYPE = 0
+        [Global] = 0
+        Unknown = 0
+        UNDEFINED = 0
+        NoType = 0
         Unitless = 1
         Force = 2
         Length = 3
@@ -46,17 +53,11 @@ Partial Public Class cDisplayUnit
         ' plain numbers
         UNITLESS_RATIO
         NoDimensions
-        NONE
         None_
-        NoType
-        NULL_TYPE
         NotApplicable
         NoConversion
         NoFormatSpecified
         Generic
-        [Global]
-        Unknown
-        UNDEFINED
         Number
         [Integer]
         GenNumber
@@ -319,16 +320,18 @@ Partial Public Class cDisplayUnit
     End Function
 
     ''' <summary>
-    ''' True when the text is a number. With allowFeetInch, feet-inch text such as 4'6" or 4'-6 is
-    ''' also taken; with allowBlank, an empty text passes.
+    ''' True when the text is a value: a number (a whole number where mustBeWhole, as for counts),
+    ''' or, unless plainNumberOnly, feet-inch text such as 5' or 4'6".
     ''' </summary>
-    Public Shared Function CheckNum(ByVal inText As String, ByVal allowFeetInch As Boolean, ByVal allowBlank As Boolean) As Boolean
+    Public Shared Function CheckNum(ByVal inText As String, ByVal mustBeWhole As Boolean, ByVal plainNumberOnly As Boolean) As Boolean
         Dim s = If(inText, "").Trim()
-        If s = "" Then Return allowBlank
+        If s = "" Then Return False
         Dim d As Double
-        If Double.TryParse(s, NumberStyles.Float Or NumberStyles.AllowThousands, CultureInfo.CurrentCulture, d) Then Return True
-        If allowFeetInch Then Return ParseFeetInch(s, d)
-        Return False
+        If Double.TryParse(s, NumberStyles.Float Or NumberStyles.AllowThousands, CultureInfo.CurrentCulture, d) Then
+            Return Not mustBeWhole OrElse d = Math.Truncate(d)
+        End If
+        If plainNumberOnly Then Return False
+        Return ParseFeetInch(s, d) AndAlso (Not mustBeWhole OrElse d = Math.Truncate(d))
     End Function
 
     ''' <summary>Reads feet-inch text (4'6", 4'-6, 4', 6") as feet.</summary>

@@ -123,10 +123,52 @@ Public Class cClassIDAttribute
 End Class
 
 ''' <summary>
-''' Named model objects; holds the grid attributes (category, description) that the model classes
-''' put on their properties.
+''' Named model objects (the ones the property grids edit): a name, the alive flag, the grid
+''' attributes (category, description) and the conversion hooks that cGlobalConverter and
+''' cComboBoxConverter call for a property.
 ''' </summary>
-Partial Public Class cModelNamed
+Partial Public MustInherit Class cModelNamed
+    Inherits cModelBase
+
+    Private m_Name As String = ""
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
+    Public Sub New(ByVal DoInitialize As Boolean)
+        MyBase.New(DoInitialize)
+    End Sub
+
+    Public Overridable Property Name As String
+        Get
+            Return m_Name
+        End Get
+        Set(ByVal value As String)
+            m_Name = value
+        End Set
+    End Property
+
+    ''' <summary>False once the object is deleted (it stays in its list until the list is packed).</summary>
+    Public Property Alive As Boolean = True
+
+    ''' <summary>
+    ''' Converts a property's value for showing; a derived class converts the properties it knows
+    ''' (e.g. a material number to its name) and gives the others back as they are, for the
+    ''' converter to show in display units.
+    ''' </summary>
+    Public Overridable Function ConvertTo(ByVal PropertyName As String, ByVal PropertyValue As Object, ByVal ConvertUnits As Boolean, ByVal ShowFormatted As Boolean, Optional ByVal MyUnitsType As cDisplayUnit.eType = cDisplayUnit.eType.NULL_TYPE) As Object
+        Return PropertyValue
+    End Function
+
+    ''' <summary>Converts typed text back to a property's value; the base gives the text back as it is.</summary>
+    Public Overridable Function ConvertFrom(ByVal PropertyName As String, ByVal Value As Object, ByVal ConvertUnits As Boolean, Optional ByVal MyUnitsType As cDisplayUnit.eType = cDisplayUnit.eType.NULL_TYPE, Optional ByVal MyEnumType As System.Type = Nothing) As Object
+        Return Value
+    End Function
+
+    ''' <summary>The texts a property may take (for its drop-down list); the base has none.</summary>
+    Public Overridable Sub GetDescriptionList(ByVal PropertyName As String, ByRef DescriptionList As String(), Optional ByRef SortType As cComboBoxEditor.eSortType = cComboBoxEditor.eSortType.NONE)
+    End Sub
 
     Public Class cDescriptionAttribute : Inherits cDescriptionAttributeBase
         Public Sub New(ByVal Description As String)

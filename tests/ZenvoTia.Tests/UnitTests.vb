@@ -54,13 +54,14 @@ Public Class UnitTests
     End Sub
 
     <Fact>
-    Public Sub CheckNum_TakesNumbersAndFeetInchOnlyWhenAllowed()
-        Assert.True(cDisplayUnit.CheckNum("12.5", False, False))
+    Public Sub CheckNum_TakesNumbers_WholeNumbers_AndFeetInchUnlessPlainOnly()
+        Assert.True(cDisplayUnit.CheckNum("12.5", False, True))
         Assert.False(cDisplayUnit.CheckNum("12a", False, False))
         Assert.False(cDisplayUnit.CheckNum("", False, False))
-        Assert.True(cDisplayUnit.CheckNum("", False, True))
-        Assert.False(cDisplayUnit.CheckNum("4'6""", False, False))
-        Assert.True(cDisplayUnit.CheckNum("4'6""", True, False))
+        Assert.False(cDisplayUnit.CheckNum("12.5", True, False))
+        Assert.True(cDisplayUnit.CheckNum("12", True, True))
+        Assert.True(cDisplayUnit.CheckNum("4'6""", False, False))
+        Assert.False(cDisplayUnit.CheckNum("4'6""", False, True))
         Assert.Equal(4.5, xMath.CDblX("4'6"""))
     End Sub
 End Class
