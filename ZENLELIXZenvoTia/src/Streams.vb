@@ -4,7 +4,7 @@ Imports System.Reflection
 ''' <summary>
 ''' An object (class or structure) that saves and loads itself through the maker's streams.
 ''' </summary>
-Public Interface IFileIO
+Partial Public Interface IFileIO
     ''' <summary>Identifies the kind of object in a file.</summary>
     ReadOnly Property ClassID As String
     ''' <summary>True when a reader that does not know the object may skip it.</summary>
@@ -14,7 +14,7 @@ Public Interface IFileIO
 End Interface
 
 ''' <summary>Writes named values, in order; the reader takes them back by the same names in the same order.</summary>
-Public Interface IStreamWrite
+Partial Public Interface IStreamWrite
     ''' <summary>Opens a block (an object's data); closed by WriteEnd.</summary>
     Sub WriteStart(ByVal tag As String)
     Sub WriteEnd()
@@ -25,7 +25,7 @@ Public Interface IStreamWrite
 End Interface
 
 ''' <summary>Reads what an IStreamWrite wrote, by name and in the same order.</summary>
-Public Interface IStreamRead
+Partial Public Interface IStreamRead
     ''' <summary>Enters the next block and returns the tag it was written with.</summary>
     Function ReadStart() As String
     ''' <summary>Leaves the current block, passing over anything in it that was not read.</summary>
@@ -59,7 +59,7 @@ End Enum
 ''' <summary>
 ''' An IStreamWrite that writes to bytes (ToArray) or a file (SaveToFile).
 ''' </summary>
-Public Class cBinaryStreamWrite
+Partial Public Class cBinaryStreamWrite
     Implements IStreamWrite
 
     Private ReadOnly m_Buffer As New MemoryStream()
@@ -175,7 +175,7 @@ End Class
 ''' <summary>
 ''' An IStreamRead over the bytes that a cBinaryStreamWrite wrote.
 ''' </summary>
-Public Class cBinaryStreamRead
+Partial Public Class cBinaryStreamRead
     Implements IStreamRead
 
     Private ReadOnly m_Reader As BinaryReader

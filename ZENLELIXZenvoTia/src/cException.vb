@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The maker's exception: carries the kind of failure (eType) or the HRESULT that the code threw.
 ''' </summary>
-Public Class cException
+Partial Public Class cException
     Inherits ApplicationException
 
     ''' <summary>Kinds of failure named by the callers (several versions name the same kind differently).</summary>
@@ -152,7 +152,7 @@ Public Class cException
 End Class
 
 ''' <summary>COM-style result codes that the code throws through cException.</summary>
-Public NotInheritable Class HResults
+Partial Public NotInheritable Class HResults
     Public Const S_OK As Integer = 0
     Public Const E_POINTER As Integer = &H80004003
     Public Const E_FAIL As Integer = &H80004005

@@ -100,7 +100,7 @@ End Class
 
 ''' <summary>Gives a model class its fixed identity in files (a GUID text).</summary>
 <AttributeUsage(AttributeTargets.Class Or AttributeTargets.Struct, Inherited:=False)>
-Public Class cClassIDAttribute
+Partial Public Class cClassIDAttribute
     Inherits Attribute
 
     Private ReadOnly m_ClassID As String
@@ -170,7 +170,7 @@ Partial Public MustInherit Class cModelNamed
     Public Overridable Sub GetDescriptionList(ByVal PropertyName As String, ByRef DescriptionList As String(), Optional ByRef SortType As cComboBoxEditor.eSortType = cComboBoxEditor.eSortType.NONE)
     End Sub
 
-    Public Class cDescriptionAttribute : Inherits cDescriptionAttributeBase
+    Partial Public Class cDescriptionAttribute : Inherits cDescriptionAttributeBase
         Public Sub New(ByVal Description As String)
             MyBase.New(Description)
         End Sub
@@ -181,7 +181,7 @@ Partial Public MustInherit Class cModelNamed
         End Property
     End Class
 
-    Public Class cCategoryAttribute : Inherits cCategoryAttributeBase
+    Partial Public Class cCategoryAttribute : Inherits cCategoryAttributeBase
         Public Sub New(ByVal CategoryData As String)
             MyBase.New(CategoryData)
         End Sub

@@ -65,7 +65,7 @@ Partial Public Class cUnits
     End Property
 
     ''' <summary>Sizes of the units in base units (metre, newton, kelvin step).</summary>
-    Public NotInheritable Class Factor
+    Partial Public NotInheritable Class Factor
 
         ''' <summary>Metres in one unit.</summary>
         Public Shared Function Length(ByVal unit As eLength) As Double

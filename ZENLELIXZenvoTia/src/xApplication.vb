@@ -79,7 +79,7 @@ Partial Public NotInheritable Class cI18N
     End Function
 
     ''' <summary>The same translation, as the older callers name it.</summary>
-    Public NotInheritable Class Tr
+    Partial Public NotInheritable Class Tr
         Public Shared Function GT(ByVal text As String, Optional ByVal context As String = "") As String
             Return cI18N.GT(text, context)
         End Function
