@@ -1,6 +1,7 @@
 Imports Xunit
 Imports ZENLELIX.ZenvoTia
 
+<Collection("units")>
 Public Class UnitTests
     Implements IDisposable
 
