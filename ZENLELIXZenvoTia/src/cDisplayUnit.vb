@@ -381,14 +381,22 @@ Partial Public Class cDisplayUnit
         End Get
     End Property
 
-    ''' <summary>True where lengths of this kind are shown in feet and inches.</summary>
-    Public Property LengthUnitSpecial As Boolean
+    ''' <summary>True where values of this kind are lengths shown in feet (typed as feet and inches).</summary>
+    Public ReadOnly Property LengthUnitSpecial As Boolean
+        Get
+            Dim f, l As Integer
+            Return m_Units.Length = cUnits.eLength.Foot AndAlso Dimension(m_UnitType, f, l) = eDim.FL AndAlso f = 0 AndAlso l = 1
+        End Get
+    End Property
 
-    ''' <summary>Multiplier from database units to these display units.</summary>
+    ''' <summary>Multiplier from database units to these display units (for temperatures, of a difference).</summary>
     Public ReadOnly Property ConversionFactor As Double
         Get
-            If UnitsTypeIsText(m_UnitType) Then Return 1.0
-            Return GetValueInDisplayUnits(1.0, m_UnitType)
+            Select Case Dimension(m_UnitType, 0, 0)
+                Case eDim.Text : Return 1.0
+                Case eDim.Temperature : Return cUnits.Factor.Temperature(DatabaseUnits.Temperature) / cUnits.Factor.Temperature(m_Units.Temperature)
+                Case Else : Return DBToDisplayFactor(m_UnitType)
+            End Select
         End Get
     End Property
 End Class

@@ -58,7 +58,6 @@ End Class
 ''' <summary>The display units of a model, per kind of value (cDisplayUnit.eType).</summary>
 Partial Public Class cDisplayUnitSet
     Private ReadOnly m_Model As cModel
-    Private ReadOnly m_Items As New Dictionary(Of cDisplayUnit.eType, cDisplayUnit)
 
     Friend Sub New(ByVal model As cModel)
         m_Model = model
@@ -66,20 +65,14 @@ Partial Public Class cDisplayUnitSet
 
     ''' <summary>Every kind is shown in the model's database units until the user changes it.</summary>
     Public Sub InitializeDisplayUnitSet()
-        m_Items.Clear()
         Dim db = m_Model.DatabaseUnits
         cDisplayUnit.UpdateCurrentUnitsToDefaults(cDisplayUnit.eDefaultUnitsSetType.ProgramDefault, db.Length, db.Force, db.Temperature)
     End Sub
 
-    ''' <summary>The display unit of one kind of value.</summary>
+    ''' <summary>The present display unit of one kind of value.</summary>
     Public ReadOnly Property DisplayUnits(ByVal unitType As cDisplayUnit.eType) As cDisplayUnit
         Get
-            Dim item As cDisplayUnit = Nothing
-            If Not m_Items.TryGetValue(unitType, item) Then
-                item = New cDisplayUnit(unitType, cDisplayUnit.CurrentUnits)
-                m_Items(unitType) = item
-            End If
-            Return item
+            Return New cDisplayUnit(unitType, cDisplayUnit.CurrentUnits)
         End Get
     End Property
 End Class
