@@ -66,6 +66,23 @@ Partial Public Class cGlobalConverter
         Return TypeDescriptor.GetConverter(target).ConvertFromString(context, If(culture, CultureInfo.CurrentCulture), text)
     End Function
 
+    ' choices (enums, Yes/No) come from the property type's own converter
+    Public Overrides Function GetStandardValuesSupported(ByVal context As ITypeDescriptorContext) As Boolean
+        Dim t = PropertyTypeOf(context)
+        Return t IsNot Nothing AndAlso TypeDescriptor.GetConverter(t).GetStandardValuesSupported(context)
+    End Function
+
+    Public Overrides Function GetStandardValuesExclusive(ByVal context As ITypeDescriptorContext) As Boolean
+        Dim t = PropertyTypeOf(context)
+        Return t IsNot Nothing AndAlso TypeDescriptor.GetConverter(t).GetStandardValuesExclusive(context)
+    End Function
+
+    Public Overrides Function GetStandardValues(ByVal context As ITypeDescriptorContext) As StandardValuesCollection
+        Dim t = PropertyTypeOf(context)
+        If t Is Nothing Then Return Nothing
+        Return TypeDescriptor.GetConverter(t).GetStandardValues(context)
+    End Function
+
     Public Overrides Function GetPropertiesSupported(ByVal context As ITypeDescriptorContext) As Boolean
         Dim t = PropertyTypeOf(context)
         Return t IsNot Nothing AndAlso t.IsClass AndAlso t IsNot GetType(String)
