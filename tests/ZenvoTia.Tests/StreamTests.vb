@@ -8,6 +8,35 @@ Public Class StreamTests
         Circle = 2
     End Enum
 
+    ''' <summary>A structure saving itself, as the mesher's point and area records do.</summary>
+    Public Structure sPt
+        Implements IFileIO
+        Public X As Double
+        Public Tag As String
+
+        Private ReadOnly Property ClassID As String Implements IFileIO.ClassID
+            Get
+                Return "sPt"
+            End Get
+        End Property
+
+        Private ReadOnly Property CanSkip As Boolean Implements IFileIO.CanSkip
+            Get
+                Return False
+            End Get
+        End Property
+
+        Private Sub ReadSelf(ByVal stream As IStreamRead) Implements IFileIO.ReadSelf
+            stream.Read("X", X)
+            stream.Read("Tag", Tag)
+        End Sub
+
+        Private Sub WriteSelf(ByVal stream As IStreamWrite) Implements IFileIO.WriteSelf
+            stream.Write("X", X)
+            stream.Write("Tag", Tag)
+        End Sub
+    End Structure
+
     ''' <summary>A model object saving itself the way the parts' model classes do.</summary>
     Public Class cPart
         Inherits cModelBase
@@ -16,6 +45,7 @@ Public Class StreamTests
         Public Shape As eShape
         Public Stations As Double()
         Public Data As Byte()
+        Public Points As sPt()
         Public Children As New List(Of cPart)
         Public Parent As cPart
 
@@ -30,6 +60,7 @@ Public Class StreamTests
             stream.Read("Shape", Shape)
             stream.Read("Stations", Stations)
             stream.Read("Data", Data)
+            stream.ReadStr("Points", Points)
             stream.Read("Children", Children)
             stream.Read("Parent", Parent)
             stream.ReadEnd()
@@ -44,6 +75,7 @@ Public Class StreamTests
             stream.Write("Shape", Shape)
             stream.Write("Stations", Stations)
             stream.Write("Data", Data)
+            stream.WriteStr("Points", Points)
             stream.Write("Children", Children)
             stream.Write("Parent", Parent)
             stream.WriteEnd()
@@ -61,7 +93,7 @@ Public Class StreamTests
 
     <Fact>
     Public Sub ModelObject_WrittenThenRead_HoldsTheSameValues()
-        Dim part As New cPart With {.Name = "Deck", .Width = 12.5, .Shape = eShape.Circle, .Stations = {0.0, 3.5, 7.0}, .Data = {1, 2, 250}}
+        Dim part As New cPart With {.Name = "Deck", .Width = 12.5, .Shape = eShape.Circle, .Stations = {0.0, 3.5, 7.0}, .Data = {1, 2, 250}, .Points = {New sPt With {.X = 1.5, .Tag = "a"}, New sPt With {.X = -2.0}}}
         part.Children.Add(New cPart With {.Name = "Web", .Width = 0.75, .Shape = eShape.Box})
 
         Dim back = RoundTrip(part)
@@ -72,6 +104,11 @@ Public Class StreamTests
         Assert.Equal(eShape.Circle, back.Shape)
         Assert.Equal(New Double() {0.0, 3.5, 7.0}, back.Stations)
         Assert.Equal(New Byte() {1, 2, 250}, back.Data)
+        Assert.Equal(2, back.Points.Length)
+        Assert.Equal(1.5, back.Points(0).X)
+        Assert.Equal("a", back.Points(0).Tag)
+        Assert.Equal(-2.0, back.Points(1).X)
+        Assert.Null(back.Points(1).Tag)
         Assert.Single(back.Children)
         Assert.Equal("Web", back.Children(0).Name)
         Assert.Equal(0.75, back.Children(0).Width)
