@@ -182,7 +182,7 @@ Partial Public Class cUnitAttribute
     Public Property MaximumValue As Double
 
     ''' <summary>The unit kind of a property descriptor, NoUnit where it has no cUnit attribute.</summary>
-    Public Shared Function GetUnitType(ByVal pd As PropertyDescriptor) As cDisplayUnit.eType
+    Friend Shared Function GetUnitType(ByVal pd As PropertyDescriptor) As cDisplayUnit.eType
         If pd IsNot Nothing Then
             Dim a = TryCast(pd.Attributes(GetType(cUnitAttribute)), cUnitAttribute)
             If a IsNot Nothing Then Return a.UnitType

@@ -17,17 +17,7 @@ End Enum
 ''' <summary>How a dockable window is shown.</summary>
 Public Enum DockState
     Unknown = 0
-    Float = 1
-    DockTopAutoHide = 2
-    DockLeftAutoHide = 3
-    DockBottomAutoHide = 4
-    DockRightAutoHide = 5
     Document = 6
-    DockTop = 7
-    DockLeft = 8
-    DockBottom = 9
-    DockRight = 10
-    Hidden = 11
 End Enum
 
 ''' <summary>A dockable window (shown as a plain form).</summary>

@@ -100,7 +100,7 @@ Partial Public Class cCalculator
     End Sub
 
     ''' <summary>The value of an arithmetic expression; False when it is none.</summary>
-    Public Shared Function Evaluate(ByVal expression As String, ByRef value As Double) As Boolean
+    Friend Shared Function Evaluate(ByVal expression As String, ByRef value As Double) As Boolean
         If String.IsNullOrWhiteSpace(expression) Then Return False
         Try
             Using t As New DataTable()

@@ -57,7 +57,7 @@ Friend Enum eStreamItem As Byte
 End Enum
 
 ''' <summary>
-''' An IStreamWrite that writes to bytes (ToArray) or a file (SaveToFile).
+''' An IStreamWrite that writes to bytes (ToArray).
 ''' </summary>
 Partial Public Class cBinaryStreamWrite
     Implements IStreamWrite
@@ -95,10 +95,6 @@ Partial Public Class cBinaryStreamWrite
         m_Writer.Flush()
         Return m_Buffer.ToArray()
     End Function
-
-    Public Sub SaveToFile(ByVal filePath As String)
-        File.WriteAllBytes(filePath, ToArray())
-    End Sub
 
     Private Sub WriteHead(ByVal kind As eStreamItem, ByVal name As String)
         m_Writer.Write(CByte(kind))

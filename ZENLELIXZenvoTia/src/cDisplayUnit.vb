@@ -139,14 +139,14 @@ Partial Public Class cDisplayUnit
     Private Shared s_DefaultsSet As eDefaultUnitsSetType = eDefaultUnitsSetType.ProgramDefault
 
     ''' <summary>The present display units.</summary>
-    Public Shared ReadOnly Property CurrentUnits As cUnits
+    Friend Shared ReadOnly Property CurrentUnits As cUnits
         Get
             Return s_Current
         End Get
     End Property
 
     ''' <summary>The database units: those of the current model, else the display units.</summary>
-    Public Shared ReadOnly Property DatabaseUnits As cUnits
+    Friend Shared ReadOnly Property DatabaseUnits As cUnits
         Get
             Dim m = TryCast(xApplication.ObjectModel, cModel)
             If m IsNot Nothing Then Return m.DatabaseUnits
@@ -356,12 +356,6 @@ Partial Public Class cDisplayUnit
         m_UnitType = unitType
         m_Units = New cUnits(units.Length, units.Force, units.Temperature)
     End Sub
-
-    Public ReadOnly Property UnitType As eType
-        Get
-            Return m_UnitType
-        End Get
-    End Property
 
     Public ReadOnly Property Length As cUnits.eLength
         Get

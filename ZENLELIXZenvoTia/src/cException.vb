@@ -153,7 +153,6 @@ End Class
 
 ''' <summary>COM-style result codes that the code throws through cException.</summary>
 Partial Public NotInheritable Class HResults
-    Public Const S_OK As Integer = 0
     Public Const E_POINTER As Integer = &H80004003
     Public Const E_FAIL As Integer = &H80004005
 

@@ -115,7 +115,7 @@ Partial Public Class cClassIDAttribute
         End Get
     End Property
 
-    Public Shared Function GetClassID(ByVal t As Type) As String
+    Friend Shared Function GetClassID(ByVal t As Type) As String
         Dim a = DirectCast(Attribute.GetCustomAttribute(t, GetType(cClassIDAttribute), False), cClassIDAttribute)
         If a Is Nothing Then Return t.FullName
         Return a.ClassID

@@ -58,7 +58,7 @@ Partial Public Class cUnits
     End Sub
 
     ''' <summary>True for the SI length units (mm, cm, m).</summary>
-    Public ReadOnly Property IsMetric As Boolean
+    Friend ReadOnly Property IsMetric As Boolean
         Get
             Return Length = eLength.mm OrElse Length = eLength.cm OrElse Length = eLength.m
         End Get

@@ -58,24 +58,12 @@ End Class
 
 ''' <summary>Translation of the user interface texts.</summary>
 Partial Public NotInheritable Class cI18N
-    Private Shared ReadOnly s_Texts As New Dictionary(Of String, String)
-
-    ''' <summary>Adds a translation of text (in the given context, e.g. a class's full name).</summary>
-    Public Shared Sub AddTranslation(ByVal text As String, ByVal context As String, ByVal translated As String)
-        s_Texts(Key(text, context)) = translated
-    End Sub
-
-    ''' <summary>The translation of text in its context, else in no context, else the text itself.</summary>
+    ''' <summary>
+    ''' The text in the user's language, in its context (e.g. a class's full name). The programs'
+    ''' texts are English and the repository holds no other language, so the text is given back.
+    ''' </summary>
     Public Shared Function GT(ByVal text As String, Optional ByVal context As String = "") As String
-        If text Is Nothing Then Return Nothing
-        Dim result As String = Nothing
-        If s_Texts.TryGetValue(Key(text, context), result) Then Return result
-        If s_Texts.TryGetValue(Key(text, ""), result) Then Return result
         Return text
-    End Function
-
-    Private Shared Function Key(ByVal text As String, ByVal context As String) As String
-        Return If(context, "") & ChrW(1) & text
     End Function
 
     ''' <summary>The same translation, as the older callers name it.</summary>

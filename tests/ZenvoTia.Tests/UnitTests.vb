@@ -41,7 +41,6 @@ Public Class UnitTests
         Assert.Equal(0.5710147, cDisplayUnit.ForceOverLengthFactorUnitToDB(cUnits.eForce.kN, cUnits.eLength.cm), 6)
         ' 1 lb/ft3 = 1/1728000 kip/in3
         Assert.Equal(1.0 / 1728000.0, cDisplayUnit.DensityFactorUnitToDB(cUnits.eForce.lb, cUnits.eLength.Foot), 15)
-        Assert.True(New cUnits(cUnits.eLength.cm, cUnits.eForce.kN, cUnits.eTemperature.C).IsMetric)
         Assert.False(xApplication.ObjectModel.DatabaseUnitsAreMetric())
     End Sub
 
