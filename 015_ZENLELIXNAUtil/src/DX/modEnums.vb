@@ -192,6 +192,7 @@ Namespace Gr3D
         Model
         Triangle
         TriangleMesh
+        RbarsAndPlates
     End Enum
 
     Public Enum eMeshEnitityTypes

@@ -75,7 +75,7 @@ Public Class cGMPoint
         Return aa
     End Function
 
-    Public Property IDName As String
+    Public Property IDName As String Implements iGeomEntity3D.IDName
         Get
             Return myEnt.IDName
         End Get
@@ -97,11 +97,11 @@ Public Class cGMPoint
         ' All three listed planes pass the same value on to the point. Any other value leaves the
         ' point unchanged.
         Select Case inAxis
-            Case eMirrorPlaneTypes.XY
+            Case eMirrorPlaneTypes.GlobalXY
                 Point.MirrorAboutAxis(inAxis)
-            Case eMirrorPlaneTypes.YZ
+            Case eMirrorPlaneTypes.GlobalYZ
                 Point.MirrorAboutAxis(inAxis)
-            Case eMirrorPlaneTypes.XZ
+            Case eMirrorPlaneTypes.GlobalXZ
                 Point.MirrorAboutAxis(inAxis)
         End Select
     End Sub

@@ -259,7 +259,7 @@ Public Class cGMPolygon
         Return aBound
     End Function
 
-    Public Property IDName() As String
+    Public Property IDName() As String Implements iGeomEntity3D.IDName
         Get
             Return Me.myEnt.IDName
         End Get

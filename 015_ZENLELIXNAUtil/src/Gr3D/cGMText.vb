@@ -83,7 +83,7 @@ Public Class cGMText
 
     Public Property DisplayTag As String Implements iGeomEntity3D.DisplayTag
 
-    Public Property IDName As String
+    Public Property IDName As String Implements iGeomEntity3D.IDName
 
     Public Property IsAlive As Boolean Implements iGeomEntity3D.IsAlive
 

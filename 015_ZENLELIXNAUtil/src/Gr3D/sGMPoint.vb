@@ -179,7 +179,7 @@ Public Structure sGMPoint
         Return New sBounds3D(Me.X, Me.Y, Me.Z, Me.X, Me.Y, Me.Z)
     End Function
 
-    Public Property IDName() As String
+    Public Property IDName() As String Implements iGeomEntity3D.IDName
         Get
             Return Me.myEnt.IDName
         End Get

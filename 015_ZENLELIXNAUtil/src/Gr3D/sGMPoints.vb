@@ -122,7 +122,7 @@ Public Structure sGMPoints
     ''' <value></value>
     ''' <returns>The Requested Item</returns>
     ''' <remarks></remarks>
-    Public Property Item(ByVal Index As Integer) As iGeomEntity3D
+    Public Property Item(ByVal Index As Integer) As iGeomEntity3D Implements iGeomEntities3D.Item
         Get
             ' The point is boxed on the way out, so changes to the returned entity do not reach
             ' the list. Write back through the setter or SetPoint.

@@ -124,7 +124,7 @@ Public Structure sGMStrip
         Return aBound
     End Function
 
-    Public Property IDName() As String
+    Public Property IDName() As String Implements iGeomEntity3D.IDName
         Get
             Return Me.myEnt.IDName
         End Get

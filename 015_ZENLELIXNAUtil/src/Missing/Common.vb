@@ -1,0 +1,335 @@
+' The part's own common types that the files of ZENLELIX.NAUtil use and that stand nowhere else.
+Namespace Common
+
+    Public Enum FunctionResponse
+        None
+        OK
+        NotOK
+    End Enum
+
+    Public Enum ViewPlanes
+        XY
+        XZ
+        YZ
+        YX
+        ZX
+        ZY
+    End Enum
+
+    Public Enum UserResponseTypes
+        OK
+        Cancel
+    End Enum
+
+    Public Enum ExceptionActions
+        None
+        ShowMessage
+        Log
+        ShowMessageAndLog
+    End Enum
+
+    Public Enum ExceptionLevels
+        Info
+        Warning
+        [Error]
+        Fatal
+    End Enum
+
+    Public Enum eArrowHeadTypes
+        None
+        Simple
+        SimpleShort
+        Triangle
+        TriangleShort
+        Tick
+        Slash
+        BackSlash
+        Circle
+        Square
+        Parallel
+        HalfUp
+        HalfDn
+    End Enum
+
+    Public Enum eDataTypes
+        GenString
+        GenNumber
+        Length
+        AbsoluteDist
+        Coordinates
+        Area
+        LPower3
+        LPower4
+        LPower6
+        Force
+        Moment
+        Stress
+        StressByLength
+        ForceArea
+        ForceVolume
+        ForcePerBolt
+        Density
+        Temperature
+        Angle
+        Rotation
+        Strain
+        Percentage
+        RebarDia
+        RebarArea
+        RebarAreaPerL
+        RebarSpacing
+        XSSize
+        MouseCord
+        DrawingScale
+        BOQLength
+        BOQArea
+        BOQVol
+        BOQWeight
+        BOQWPerL
+        BOQWPerV
+        TrueFalse
+        YesNo
+    End Enum
+
+    Public Enum eLengthUnitType
+        Inch
+        Foot
+        Meter
+        Centimeter
+        Millimeter
+    End Enum
+
+    Public Enum eForceUnitType
+        lb
+        kip
+        N
+        kN
+        kgf
+        tonf
+    End Enum
+
+    Public Enum ObjectCompareResults
+        None
+        PartailMatch
+        ExactMatch
+    End Enum
+
+    ''' <summary>
+    ''' The base of the part's named model objects: an ID name, caption, GUID and alive flag on top
+    ''' of the core model base, and the stream read/write that cObject offers.
+    ''' </summary>
+    Public Class cBaseObject
+        Inherits ZENLELIX.ZenvoTia.cModelBase
+        Public IDName As String
+        Public Name As String
+        Public Caption As String
+        Public Guid As String = System.Guid.NewGuid.ToString
+        Public Alive As Boolean = True
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(ByVal DoInitialize As Boolean)
+            MyBase.New(DoInitialize)
+        End Sub
+
+        Public Overridable Function ReadFrom(ByVal stream As cXMLrw.Reader) As Boolean
+            stream.Read("IDName", IDName)
+            stream.Read("Caption", Caption)
+            Return True
+        End Function
+
+        Public Overridable Function WriteTo(ByVal stream As cXMLrw.Writer) As Boolean
+            stream.Write("IDName", IDName)
+            stream.Write("Caption", Caption)
+            Return True
+        End Function
+    End Class
+
+    ''' <summary>A set of named text parameters; NPoints and Points hold the point counts some shapes keep.</summary>
+    Public Structure sParameterInTextSet
+        Public NPoints As Integer
+        Public Points() As String
+    End Structure
+
+    ''' <summary>The application settings the drawing code reads: temporary and resource folders, text and arrow sizes, tolerances.</summary>
+    Public Class cApp
+        Public TempPath As String = IO.Path.GetTempPath
+        Public ResurcePath As String = AppDomain.CurrentDomain.BaseDirectory
+        Public CurrentTextSizeInInch As Double = 0.1
+        Public CurrentArrowSizeInInch As Double = 0.1
+        Public Tol As New sTolerances
+    End Class
+
+    Public Class sTolerances
+        Public PointMerge As Double = 0.001
+    End Class
+
+    ''' <summary>Application-wide helpers of the part: angles, number formatting and comparison.</summary>
+    Public Module xApp
+        Public App As New cApp
+        Public ObjectModel As Object
+        Public ForTesting As Boolean
+        Public Standalone As Boolean = True
+        Public Const PI180 As Double = 180.0 / Math.PI
+
+        Public Function DegToRad(ByVal inVal As Double) As Double
+            Return inVal * Math.PI / 180.0
+        End Function
+
+        Public Function RadToDeg(ByVal inVal As Double) As Double
+            Return inVal * 180.0 / Math.PI
+        End Function
+
+        ''' <summary>The angle of (inX, inY) from +X in radians, 0 to 2 pi.</summary>
+        Public Function CalculateAngle2D(ByVal inX As Double, ByVal inY As Double) As Double
+            Dim a As Double = Math.Atan2(inY, inX)
+            If a < 0 Then a += 2 * Math.PI
+            Return a
+        End Function
+
+        Public Function IsEqual(ByVal inA As Double, ByVal inB As Double) As Boolean
+            Return IsEqual(inA, inB, App.Tol.PointMerge)
+        End Function
+
+        Public Function IsEqual(ByVal inA As Double, ByVal inB As Double, ByVal inTol As Double) As Boolean
+            Return Math.Abs(inA - inB) <= inTol
+        End Function
+
+        ''' <summary>A double as text that reads back the same on any culture.</summary>
+        Public Function DblToStr(ByVal inVal As Double) As String
+            Return inVal.ToString("R", Globalization.CultureInfo.InvariantCulture)
+        End Function
+
+        Public Function FormatValue(ByVal inVal As Double, ByVal inItemType As eDataTypes) As String
+            Select Case inItemType
+                Case eDataTypes.GenNumber, eDataTypes.Percentage, eDataTypes.Strain
+                    Return inVal.ToString("0.####", Globalization.CultureInfo.InvariantCulture)
+                Case Else
+                    Return inVal.ToString("0.###", Globalization.CultureInfo.InvariantCulture)
+            End Select
+        End Function
+
+        ''' <summary>Two points match when both coordinates agree within the merge tolerance (and W too with inCheckW).</summary>
+        Public Function CompareObjectsMatch(ByVal inA As Gr2D.sPoint2D, ByVal inB As Gr2D.sPoint2D, ByVal inCheckW As Boolean) As Boolean
+            If Not IsEqual(inA.X, inB.X) OrElse Not IsEqual(inA.Y, inB.Y) Then Return False
+            Return Not inCheckW OrElse IsEqual(inA.W, inB.W)
+        End Function
+
+        ''' <summary>The numbers of a list "1,2 3;4" from index 1.</summary>
+        Public Function ParseListToArray(ByVal inText As String) As Integer()
+            Dim parts() As String = If(inText, "").Split(New Char() {","c, " "c, ";"c, ControlChars.Tab}, StringSplitOptions.RemoveEmptyEntries)
+            Dim outVals(parts.Length) As Integer
+            For i As Integer = 0 To parts.Length - 1
+                outVals(i + 1) = CInt(parts(i))
+            Next
+            Return outVals
+        End Function
+
+        Public Sub HandleException(ByVal ex As Exception, ByVal inCode As String, ByVal inMessage As String, ByVal inAction As ExceptionActions)
+            Dim aText As String = inCode & ": " & inMessage & " - " & ex.Message
+            If inAction = ExceptionActions.Log OrElse inAction = ExceptionActions.ShowMessageAndLog Then Trace.WriteLine(aText)
+            If inAction = ExceptionActions.ShowMessage OrElse inAction = ExceptionActions.ShowMessageAndLog Then
+                If Environment.UserInteractive AndAlso Not ForTesting Then MsgBox(aText)
+            End If
+        End Sub
+    End Module
+
+    Public Module xMath
+    End Module
+
+    Public Module xUnits
+    End Module
+
+End Namespace
+
+Namespace Common
+    Public Enum eBasicUnitTypes
+        None
+        Length
+        Area
+        Volume
+        Force
+        Moment
+        Stress
+        Weight
+    End Enum
+    Public Interface iDetPrefStructure
+        Sub UpdateFromDetPrefSets()
+    End Interface
+    Public Structure sDOUnitConvertors
+    End Structure
+    Public Structure sDODimDispFormat
+    End Structure
+    ''' <summary>One group of error messages, read from a "Messages" node (1-based Items).</summary>
+    Public Structure sErrorMessages
+        Public IDName As String
+        Public Items() As sErrorMessage
+
+        Public Function Count() As Integer
+            If Items Is Nothing Then Return 0
+            Return Items.GetUpperBound(0)
+        End Function
+
+        Public Sub ReadFromXML(ByRef inFile As cXMLFile, ByVal inEndTag As String)
+            ReDim Items(0)
+            Do While inFile.EOF = False
+                inFile.ReadNextLine()
+                Select Case inFile.TagText
+                    Case "IDName" : IDName = inFile.ValString
+                    Case "Message"
+                        ReDim Preserve Items(Items.GetUpperBound(0) + 1)
+                        Items(Items.GetUpperBound(0)).ReadFromXML(inFile, inFile.TagTextEnd)
+                    Case inEndTag
+                        Exit Do
+                End Select
+            Loop
+        End Sub
+    End Structure
+    Public Enum SizingDirectionTypes
+        All
+        AlongX
+        AlongY
+        AlongXY
+    End Enum
+    Public Class cProgramControl
+    End Class
+End Namespace
+
+Namespace Common
+    Public Enum ReportPageStyles
+        DesignReport
+    End Enum
+
+    ''' <summary>One page of an old-style report: its size and margins in inches and its style.</summary>
+    Public Class cReportPageOld
+        Inherits cBaseObject
+        Public PageWidth As Double
+        Public PageHeight As Double
+        Public MarginTop As Double
+        Public MarginLeft As Double
+        Public MarginRight As Double
+        Public MarginBottom As Double
+        Public Style As ReportPageStyles
+
+        Public Sub New()
+        End Sub
+
+        Public Sub New(ByVal inWidth As Double, ByVal inHeight As Double, ByVal inTop As Double, ByVal inLeft As Double,
+                       ByVal inRight As Double, ByVal inBottom As Double, ByVal inStyle As ReportPageStyles)
+            PageWidth = inWidth
+            PageHeight = inHeight
+            MarginTop = inTop
+            MarginLeft = inLeft
+            MarginRight = inRight
+            MarginBottom = inBottom
+            Style = inStyle
+        End Sub
+    End Class
+
+    ''' <summary>One old-style report held in cReportsOld.</summary>
+    Public Class cReportOld
+        Inherits cBaseObject
+    End Class
+End Namespace
