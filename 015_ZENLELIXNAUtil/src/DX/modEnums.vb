@@ -192,7 +192,6 @@ Namespace Gr3D
         Model
         Triangle
         TriangleMesh
-        RbarsAndPlates
     End Enum
 
     Public Enum eMeshEnitityTypes
@@ -200,6 +199,7 @@ Namespace Gr3D
         Quads
         Triangles
         TriangleMesh
+        RbarsAndPlates
     End Enum
 
 

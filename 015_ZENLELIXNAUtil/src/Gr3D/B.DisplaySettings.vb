@@ -110,7 +110,7 @@ Public Class cDisplaySettings
         ' the other units: for example, an axis length of 12 against 300, and a shrink offset of 3
         ' against 75. SlectedPipeDiaFactor has no unit and is 1 in both cases.
         Select Case xApp.DBLengthUnit
-            Case eLengthUnitType.Meters, eLengthUnitType.Foot
+            Case eLengthUnitType.Meter, eLengthUnitType.Foot
                 With Sizes
                     .ShrinkOffset = 3
                     .AxisLength = 12

@@ -59,7 +59,7 @@ Namespace Gr3D
     ''' </summary>
     Public Interface iGeomEntities3D
         Property Tag As String
-        Property Item(Index As Integer) As iGeomEntity3D
+        Default Property Item(Index As Integer) As iGeomEntity3D
         Sub Move(inDx As Double, inDy As Double, inDz As Double)
         Sub Scale(inSx As Double, inSy As Double, inSz As Double)
         Sub Rotate(inAxis As eAxisDirections, inAngle As Double)

@@ -164,6 +164,11 @@ Namespace Common
 
     Public Class sTolerances
         Public PointMerge As Double = 0.001
+
+        ''' <summary>Read as a number, the tolerances give the point merge distance.</summary>
+        Public Shared Widening Operator CType(ByVal inTol As sTolerances) As Double
+            Return inTol.PointMerge
+        End Operator
     End Class
 
     ''' <summary>Application-wide helpers of the part: angles, number formatting and comparison.</summary>
@@ -172,6 +177,24 @@ Namespace Common
         Public ObjectModel As Object
         Public ForTesting As Boolean
         Public Standalone As Boolean = True
+        ' The unit set of the application (a cWorkUnitsZENLELIX once the core units library is joined).
+        Public WorkUnits As Object
+        Public PresentUnits As New ZENLELIX.ZenvoTia.cUnits
+        Public DesignCodeUnits As New ZENLELIX.ZenvoTia.cUnits
+
+        Public ReadOnly Property DBLengthUnit As eLengthUnitType
+            Get
+                Return WorkUnits.DBLengthUnit
+            End Get
+        End Property
+
+        Public Function UnitLabel(ByVal inItemType As ZENLELIX.ZenvoTia.cDisplayUnit.eType) As String
+            Return WorkUnits.UnitLabel(inItemType)
+        End Function
+
+        Public Function FormatValue(ByVal inVal As Double, ByVal inItemType As ZENLELIX.ZenvoTia.cDisplayUnit.eType) As String
+            Return WorkUnits.ConvertUnitAndFormatNumber(inVal, inItemType)
+        End Function
         Public Const PI180 As Double = 180.0 / Math.PI
 
         Public Function DegToRad(ByVal inVal As Double) As Double
@@ -203,12 +226,7 @@ Namespace Common
         End Function
 
         Public Function FormatValue(ByVal inVal As Double, ByVal inItemType As eDataTypes) As String
-            Select Case inItemType
-                Case eDataTypes.GenNumber, eDataTypes.Percentage, eDataTypes.Strain
-                    Return inVal.ToString("0.####", Globalization.CultureInfo.InvariantCulture)
-                Case Else
-                    Return inVal.ToString("0.###", Globalization.CultureInfo.InvariantCulture)
-            End Select
+            Return WorkUnits.FormatValue(inVal, inItemType)
         End Function
 
         ''' <summary>Two points match when both coordinates agree within the merge tolerance (and W too with inCheckW).</summary>
@@ -332,4 +350,52 @@ Namespace Common
     Public Class cReportOld
         Inherits cBaseObject
     End Class
+End Namespace
+
+Namespace Common
+    Public Enum BasicShapeTypes
+        None
+        Rectangle
+        Circle
+        Ellipse
+        Triangle
+        Diamond
+        Hexagon
+    End Enum
+End Namespace
+
+Namespace Common
+    Public Enum HorAlignTypes
+        None
+        Left
+        Mid
+        Right
+        OutLeft
+        OutRight
+        FullAuto
+    End Enum
+End Namespace
+
+Namespace Common
+    Public Enum VerAlignTypes
+        None
+        Top
+        Mid
+        Bot
+        OutTop
+        OutBot
+        FullAuto
+    End Enum
+End Namespace
+
+Namespace Common
+    Public Enum GrEntityTypes
+        sPoint
+        sLine
+        sPolygon2D
+        sPolyline
+        sRectangle
+        sTextBox
+        sDimLine
+    End Enum
 End Namespace

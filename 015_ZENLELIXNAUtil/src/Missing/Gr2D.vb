@@ -15,46 +15,6 @@ Namespace Gr2D
         AboutY
     End Enum
 
-    Public Enum BasicShapeTypes
-        None
-        Rectangle
-        Circle
-        Ellipse
-        Triangle
-        Diamond
-        Hexagon
-    End Enum
-
-    Public Enum HorAlignTypes
-        None
-        Left
-        Mid
-        Right
-        OutLeft
-        OutRight
-        FullAuto
-    End Enum
-
-    Public Enum VerAlignTypes
-        None
-        Top
-        Mid
-        Bot
-        OutTop
-        OutBot
-        FullAuto
-    End Enum
-
-    Public Enum GrEntityTypes
-        sPoint
-        sLine
-        sPolygon
-        sPolyline
-        sRectangle
-        sTextBox
-        sDimLine
-    End Enum
-
     ''' <summary>A 2D extent; an empty one has Min above Max until Update widens it.</summary>
     Public Structure sBounds2D
         Public MinX As Double
@@ -103,6 +63,10 @@ Namespace Gr2D
             LineWidth = 1
             FillColor = inLineColor
             Outlined = True
+        End Sub
+
+        Public Sub New(ByVal inLineColor As Color, ByVal inLineWidth As Double)
+            Me.New(inLineColor, inLineWidth, inLineColor, False, True)
         End Sub
 
         Public Sub New(ByVal inLineColor As Color, ByVal inLineWidth As Double, ByVal inFillColor As Color, ByVal inFilled As Boolean, ByVal inOutlined As Boolean)
@@ -215,6 +179,20 @@ Namespace Gr2D
                 b.Update(inPt.X + dx * Math.Cos(a) - dy * Math.Sin(a), inPt.Y + dx * Math.Sin(a) + dy * Math.Cos(a))
             Next
             Return b
+        End Function
+
+        ''' <summary>The top-left device point of a text block of inSize whose alignment point is inPt (device Y runs down).</summary>
+        Public Function GetTextStartPoint(ByVal inPt As PointF, ByVal inSize As SizeF) As PointF
+            Dim x As Single = inPt.X, y As Single = inPt.Y
+            Select Case HAlign
+                Case HorAlignTypes.Mid : x -= inSize.Width / 2
+                Case HorAlignTypes.Right, HorAlignTypes.OutLeft : x -= inSize.Width
+            End Select
+            Select Case VAlign
+                Case VerAlignTypes.Mid : y -= inSize.Height / 2
+                Case VerAlignTypes.Bot, VerAlignTypes.OutTop : y -= inSize.Height
+            End Select
+            Return New PointF(x, y)
         End Function
 
         ''' <summary>The lower-left corner of a text block of inW by inH whose alignment point is inPt.</summary>
@@ -393,6 +371,11 @@ Namespace Gr2D
             Pt2.Rotate(inAngle)
         End Sub
 
+        Public Sub Rotate(ByVal inCX As Double, ByVal inCY As Double)
+            Pt1.Rotate(inCX, inCY)
+            Pt2.Rotate(inCX, inCY)
+        End Sub
+
         ''' <summary>
         ''' Intersects the two segments. Returns 0 and the point in outPts(0) when they cross within
         ''' both, 1 when the lines cross outside a segment, 2 when they are parallel.
@@ -413,18 +396,24 @@ Namespace Gr2D
     End Class
 
     ''' <summary>A list of 2D points held from index 1.</summary>
-    Public Class cPoints2D
+    Public Structure cPoints2D
         Public Points() As sPoint2D
-
-        Public Sub New()
-            ReDim Points(0)
-        End Sub
 
         Public Sub New(ByVal inCount As Integer)
             ReDim Points(inCount)
         End Sub
 
+        Default Public Property Item(ByVal Index As Integer) As sPoint2D
+            Get
+                Return Points(Index)
+            End Get
+            Set(value As sPoint2D)
+                Points(Index) = value
+            End Set
+        End Property
+
         Public Function Count() As Integer
+            If Points Is Nothing Then Return 0
             Return Points.GetUpperBound(0)
         End Function
 
@@ -434,24 +423,63 @@ Namespace Gr2D
             Next
         End Sub
 
+        ''' <summary>Turns the points about the origin by inAngle degrees, counter-clockwise.</summary>
         Public Sub Rotate(ByVal inAngle As Double)
             For i As Integer = 1 To Count()
                 Points(i).Rotate(inAngle)
             Next
         End Sub
-    End Class
+
+        Public Sub Rotate(ByVal inCX As Double, ByVal inCY As Double)
+            For i As Integer = 1 To Count()
+                Points(i).Rotate(inCX, inCY)
+            Next
+        End Sub
+    End Structure
+
+    ''' <summary>A list of 2D lines held from index 1.</summary>
+    Public Structure cLines2D
+        Public Lines() As cLine2D
+
+        Public Sub New(ByVal inCount As Integer)
+            ReDim Lines(inCount)
+        End Sub
+
+        Public Function Count() As Integer
+            If Lines Is Nothing Then Return 0
+            Return Lines.GetUpperBound(0)
+        End Function
+
+        Public Sub Move(ByVal inDx As Double, ByVal inDy As Double)
+            For i As Integer = 1 To Count()
+                If Lines(i) IsNot Nothing Then Lines(i).Move(inDx, inDy)
+            Next
+        End Sub
+
+        Public Sub Rotate(ByVal inAngle As Double)
+            For i As Integer = 1 To Count()
+                If Lines(i) IsNot Nothing Then Lines(i).Rotate(inAngle)
+            Next
+        End Sub
+
+        Public Sub Rotate(ByVal inCX As Double, ByVal inCY As Double)
+            For i As Integer = 1 To Count()
+                If Lines(i) IsNot Nothing Then Lines(i).Rotate(inCX, inCY)
+            Next
+        End Sub
+    End Structure
 
     ''' <summary>An open 2D polyline through Points (from index 1).</summary>
     Public Class cPolyLine2D
-        Inherits cPoints2D
+        Public Points As cPoints2D
         Public DrawProps As sDrawProperties
 
         Public Sub New()
-            MyBase.New()
+            Points = New cPoints2D(0)
         End Sub
 
         Public Sub New(ByVal inCount As Integer)
-            MyBase.New(inCount)
+            Points = New cPoints2D(inCount)
         End Sub
     End Class
 
@@ -469,6 +497,32 @@ Namespace Gr2D
         Public Sub New(ByVal inX1 As Double, ByVal inY1 As Double, ByVal inWidth As Double, ByVal inHeight As Double)
             X1 = inX1 : Y1 = inY1 : Width = inWidth : Height = inHeight
         End Sub
+
+        ''' <summary>A rectangle of inWidth by inHeight at the origin.</summary>
+        Public Sub New(ByVal inWidth As Double, ByVal inHeight As Double)
+            Me.New(0, 0, inWidth, inHeight)
+        End Sub
+
+        ''' <summary>An empty rectangle, drawn with a black outline when inDoInitialize is set.</summary>
+        Public Sub New(ByVal inDoInitialize As Boolean)
+            If inDoInitialize Then DrawProps = New sDrawProperties(Color.Black)
+        End Sub
+
+        Public Function GetX2() As Double
+            Return X1 + Width
+        End Function
+
+        Public Function GetY2() As Double
+            Return Y1 + Height
+        End Function
+
+        Public Function GetMidX() As Double
+            Return X1 + Width / 2
+        End Function
+
+        Public Function GetMidY() As Double
+            Return Y1 + Height / 2
+        End Function
 
         ''' <summary>From an attribute list X1, Y1, Width, Height (index 1 on).</summary>
         Public Sub New(ByVal inVals() As Double)
@@ -584,27 +638,27 @@ Namespace Gr2D
     End Structure
 
     Public Class cTextProperties
-        Implements ICloneable
+        Inherits Common.cBaseObject
         Public Props As sTextProperties
         Public Sub New()
         End Sub
         Public Sub New(ByVal inColor As Color, ByVal inName As String, ByVal inSize As Double)
             Props = New sTextProperties(inColor, inName, inSize)
         End Sub
-        Public Function Clone() As Object Implements ICloneable.Clone
+        Public Overrides Function Clone() As ZENLELIX.ZenvoTia.cModelBase
             Return New cTextProperties With {.Props = Props}
         End Function
     End Class
 
     Public Class cShapeDrawProperties
-        Implements ICloneable
+        Inherits Common.cBaseObject
         Public Props As sDrawProperties
         Public Sub New()
         End Sub
         Public Sub New(ByVal inColor As Color, ByVal inWidth As Double)
             Props = New sDrawProperties(inColor, inWidth, inColor, False, True)
         End Sub
-        Public Function Clone() As Object Implements ICloneable.Clone
+        Public Overrides Function Clone() As ZENLELIX.ZenvoTia.cModelBase
             Return New cShapeDrawProperties With {.Props = Props}
         End Function
     End Class

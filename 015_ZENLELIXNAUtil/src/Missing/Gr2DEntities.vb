@@ -209,26 +209,26 @@ Namespace Gr2D
 
     ''' <summary>A closed 2D polygon through Points (from index 1).</summary>
     Public Class cPolygon2D
-        Inherits cPoints2D
         Implements iGraphicEntity2D
 
+        Public Points As cPoints2D
         Public IDName As String
         Public DispTag As String
         Public DrawProps As sDrawProperties
         Private myAlive As Boolean = True
 
         Public Sub New()
-            MyBase.New()
+            Points = New cPoints2D(0)
         End Sub
 
         Public Sub New(ByVal inCount As Integer)
-            MyBase.New(inCount)
+            Points = New cPoints2D(inCount)
         End Sub
 
         Public Sub New(ByVal ParamArray inPts() As sPoint2D)
-            MyBase.New(inPts.Length)
+            Points = New cPoints2D(inPts.Length)
             For i As Integer = 0 To inPts.Length - 1
-                Points(i + 1) = inPts(i)
+                Points.Points(i + 1) = inPts(i)
             Next
         End Sub
 
@@ -240,12 +240,12 @@ Namespace Gr2D
 
         ''' <summary>Even-odd test of (inX, inY) against the polygon's edges.</summary>
         Public Function ContainsPoint(ByVal inX As Double, ByVal inY As Double) As Boolean
-            Dim n As Integer = Count()
+            Dim n As Integer = Points.Count()
             Dim inside As Boolean = False
             Dim j As Integer = n
             For i As Integer = 1 To n
-                If ((Points(i).Y > inY) <> (Points(j).Y > inY)) AndAlso
-                    inX < (Points(j).X - Points(i).X) * (inY - Points(i).Y) / (Points(j).Y - Points(i).Y) + Points(i).X Then
+                If ((Points.Points(i).Y > inY) <> (Points.Points(j).Y > inY)) AndAlso
+                    inX < (Points.Points(j).X - Points.Points(i).X) * (inY - Points.Points(i).Y) / (Points.Points(j).Y - Points.Points(i).Y) + Points.Points(i).X Then
                     inside = Not inside
                 End If
                 j = i
@@ -253,47 +253,47 @@ Namespace Gr2D
             Return inside
         End Function
 
-        Public Overloads Sub Move(ByVal inDx As Double, ByVal inDy As Double) Implements iGraphicEntity2D.Move
-            MyBase.Move(inDx, inDy)
+        Public Sub Move(ByVal inDx As Double, ByVal inDy As Double) Implements iGraphicEntity2D.Move
+            Points.Move(inDx, inDy)
         End Sub
 
-        Public Overloads Sub Rotate(ByVal inAngle As Double) Implements iGraphicEntity2D.Rotate
-            MyBase.Rotate(inAngle)
+        Public Sub Rotate(ByVal inAngle As Double) Implements iGraphicEntity2D.Rotate
+            Points.Rotate(inAngle)
         End Sub
 
-        Public Overloads Sub Rotate(ByVal inCX As Double, ByVal inCY As Double) Implements iGraphicEntity2D.Rotate
-            For i As Integer = 1 To Count()
-                Points(i).Rotate(inCX, inCY)
+        Public Sub Rotate(ByVal inCX As Double, ByVal inCY As Double) Implements iGraphicEntity2D.Rotate
+            For i As Integer = 1 To Points.Count()
+                Points.Points(i).Rotate(inCX, inCY)
             Next
         End Sub
 
         Public Sub Scale(ByVal inDx As Double, ByVal inDy As Double) Implements iGraphicEntity2D.Scale
-            For i As Integer = 1 To Count()
-                Points(i).Scale(inDx, inDy)
+            For i As Integer = 1 To Points.Count()
+                Points.Points(i).Scale(inDx, inDy)
             Next
         End Sub
 
         Public Sub FlipAboutAxis(ByVal inAxis As FlipAxisTypes) Implements iGraphicEntity2D.FlipAboutAxis
-            For i As Integer = 1 To Count()
-                Points(i).FlipAboutAxis(inAxis)
+            For i As Integer = 1 To Points.Count()
+                Points.Points(i).FlipAboutAxis(inAxis)
             Next
         End Sub
 
         Public Sub FlipAboutLine(ByVal inLine As cLine2D) Implements iGraphicEntity2D.FlipAboutLine
-            For i As Integer = 1 To Count()
-                Points(i).FlipAboutLine(inLine)
+            For i As Integer = 1 To Points.Count()
+                Points.Points(i).FlipAboutLine(inLine)
             Next
         End Sub
 
         Public Sub AlignFromOriginToLine(ByVal inRefLine As cLine2D) Implements iGraphicEntity2D.AlignFromOriginToLine
-            For i As Integer = 1 To Count()
-                Points(i).AlignFromOriginToLine(inRefLine)
+            For i As Integer = 1 To Points.Count()
+                Points.Points(i).AlignFromOriginToLine(inRefLine)
             Next
         End Sub
 
         Public Sub AlignFromLineToOrigin(ByVal inRefLine As cLine2D) Implements iGraphicEntity2D.AlignFromLineToOrigin
-            For i As Integer = 1 To Count()
-                Points(i).AlignFromLineToOrigin(inRefLine)
+            For i As Integer = 1 To Points.Count()
+                Points.Points(i).AlignFromLineToOrigin(inRefLine)
             Next
         End Sub
 
@@ -312,15 +312,15 @@ Namespace Gr2D
 
         Public Sub Clip(ByVal inPg As cPolygon2D, ByVal inRetain As ClipReturnTypes) Implements iGraphicEntity2D.Clip
             Dim inside As Boolean = True
-            For i As Integer = 1 To Count()
-                If Not inPg.ContainsPoint(Points(i).X, Points(i).Y) Then inside = False
+            For i As Integer = 1 To Points.Count()
+                If Not inPg.ContainsPoint(Points.Points(i).X, Points.Points(i).Y) Then inside = False
             Next
             myAlive = (inside = (inRetain = ClipReturnTypes.Inside))
         End Sub
 
         Public Sub UpdateBounds(ByRef inBound As sBounds2D) Implements iGraphicEntity2D.UpdateBounds
-            For i As Integer = 1 To Count()
-                inBound.Update(Points(i).X, Points(i).Y)
+            For i As Integer = 1 To Points.Count()
+                inBound.Update(Points.Points(i).X, Points.Points(i).Y)
             Next
         End Sub
 
@@ -342,10 +342,10 @@ Namespace Gr2D
         End Sub
 
         Public Sub Draw2D(ByVal inPaper As Graphics, ByVal inViewer As cGraphicViewerGDI) Implements iGraphicEntity2D.Draw2D
-            If Count() < 2 Then Exit Sub
-            Dim pts(Count() - 1) As PointF
-            For i As Integer = 1 To Count()
-                pts(i - 1) = inViewer.ProjectedToDevice(Points(i))
+            If Points.Count() < 2 Then Exit Sub
+            Dim pts(Points.Count() - 1) As PointF
+            For i As Integer = 1 To Points.Count()
+                pts(i - 1) = inViewer.ProjectedToDevice(Points.Points(i))
             Next
             If DrawProps.Filled Then inPaper.FillPolygon(DrawProps.GetBrush, pts)
             If DrawProps.Outlined Then inPaper.DrawPolygon(DrawProps.GetPen, pts)
@@ -353,20 +353,20 @@ Namespace Gr2D
 
         Public Sub WriteToXML(ByRef inFile As cXMLFile, ByVal inTabs As Integer) Implements iGraphicEntity2D.WriteToXML
             inFile.WriteNodeStart("Polygon2D", inTabs)
-            For i As Integer = 1 To Count()
-                Points(i).WriteAttributesToXML(inFile, inTabs + 1, "Pt")
+            For i As Integer = 1 To Points.Count()
+                Points.Points(i).WriteAttributesToXML(inFile, inTabs + 1, "Pt")
             Next
             inFile.WriteNodeEnd("Polygon2D", inTabs)
         End Sub
 
         Public Sub ReadFromXML(ByRef inFile As cXMLFile, ByVal inEndTag As String) Implements iGraphicEntity2D.ReadFromXML
-            ReDim Points(0)
+            Points = New cPoints2D(0)
             Do While Not inFile.EOF
                 inFile.ReadNextLine()
                 Select Case inFile.TagText
                     Case "Pt"
-                        ReDim Preserve Points(Points.GetUpperBound(0) + 1)
-                        Points(Points.GetUpperBound(0)) = New sPoint2D(inFile.AttributesDouble(","))
+                        ReDim Preserve Points.Points(Points.Points.GetUpperBound(0) + 1)
+                        Points.Points(Points.Points.GetUpperBound(0)) = New sPoint2D(inFile.AttributesDouble(","))
                     Case inEndTag, "/Polygon2D"
                         Exit Do
                 End Select
@@ -386,20 +386,20 @@ Namespace Gr2D
         End Function
 
         Public Function SelectInRectangle(ByVal inRect As cRectangle2D) As Boolean Implements iGraphicEntity2D.SelectInRectangle
-            For i As Integer = 1 To Count()
-                If Not Points(i).SelectInRectangle(inRect) Then Return False
+            For i As Integer = 1 To Points.Count()
+                If Not Points.Points(i).SelectInRectangle(inRect) Then Return False
             Next
-            Return Count() > 0
+            Return Points.Count() > 0
         End Function
 
         Public Function EntityType() As String Implements iGraphicEntity2D.EntityType
-            Return GrEntityTypes.sPolygon.ToString
+            Return GrEntityTypes.sPolygon2D.ToString
         End Function
 
         Public Function CompareTo(ByVal obj As Object) As Integer Implements IComparable.CompareTo
             Dim o As cPolygon2D = TryCast(obj, cPolygon2D)
             If o Is Nothing Then Return 1
-            Return Count().CompareTo(o.Count())
+            Return Points.Count().CompareTo(o.Points.Count())
         End Function
 
         Public Property DisplayTag As String Implements iGraphicEntity2D.DisplayTag

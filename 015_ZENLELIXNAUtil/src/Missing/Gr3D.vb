@@ -128,6 +128,23 @@ Namespace Gr3D
             Next
         End Sub
 
+        ''' <summary>Mirrors each entity; the list is always mirrored as one group about the global plane.</summary>
+        Public Sub MirrorAboutAxis(ByVal inAxis As eMirrorPlaneTypes, ByVal inFlipAsGroup As Boolean)
+            MirrorAboutAxis(inAxis)
+        End Sub
+
+        Public Sub Rotate(ByVal inAxis As eAxisDirections, ByVal inCX As Double, ByVal inCY As Double)
+            For Each e In Alive()
+                e.Rotate(inAxis, inCX, inCY)
+            Next
+        End Sub
+
+        Public Sub Rotate(ByVal inAngle As Double, ByVal inLine As sLine3D)
+            For Each e In Alive()
+                e.Rotate(inAngle, inLine)
+            Next
+        End Sub
+
         Public Sub Transform(ByVal inMat As sMatrix)
             For Each e In Alive()
                 e.Transform(inMat)
@@ -369,6 +386,10 @@ Namespace Gr3D
             UpdateNormals(False)
         End Sub
 
+        Public Sub New(ByVal inP1 As sPoint3D, ByVal inP2 As sPoint3D, ByVal inP3 As sPoint3D)
+            Me.New(inP1, inP2, inP3, "", "")
+        End Sub
+
         Public Sub New(ByVal inP1 As sPoint3D, ByVal inP2 As sPoint3D, ByVal inP3 As sPoint3D, ByVal inN1 As sPoint3D, ByVal inN2 As sPoint3D, ByVal inN3 As sPoint3D)
             Pt1 = inP1 : Pt2 = inP2 : Pt3 = inP3
             N1 = inN1 : N2 = inN2 : N3 = inN3
@@ -585,4 +606,11 @@ Namespace Gr3D
             Return c
         End Function
     End Structure
+End Namespace
+
+Namespace Gr3D
+    ''' <summary>A column's geometric model; its owner builds the entities, so a copy starts without any.</summary>
+    Public Class cColumn
+        Inherits cGeometricModel
+    End Class
 End Namespace
