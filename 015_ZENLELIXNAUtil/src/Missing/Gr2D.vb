@@ -365,7 +365,7 @@ Namespace Gr2D
             Pt2.Move(inDx, inDy)
         End Sub
 
-        ''' <summary>Rotates both ends about the origin by inAngle degrees, counter-clockwise.</summary>
+        ''' <summary>Rotates both ends about the origin by inAngle degrees, clockwise.</summary>
         Public Sub Rotate(ByVal inAngle As Double)
             Pt1.Rotate(inAngle)
             Pt2.Rotate(inAngle)
@@ -423,7 +423,7 @@ Namespace Gr2D
             Next
         End Sub
 
-        ''' <summary>Turns the points about the origin by inAngle degrees, counter-clockwise.</summary>
+        ''' <summary>Turns the points about the origin by inAngle degrees, clockwise.</summary>
         Public Sub Rotate(ByVal inAngle As Double)
             For i As Integer = 1 To Count()
                 Points(i).Rotate(inAngle)

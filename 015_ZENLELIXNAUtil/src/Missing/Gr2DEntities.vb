@@ -45,10 +45,10 @@ Namespace Gr2D
             Y *= inDy
         End Sub
 
-        ''' <summary>Turns the point about the origin by inAngle degrees, counter-clockwise.</summary>
+        ''' <summary>Turns the point about the origin by inAngle degrees, clockwise (a negative angle turns it counter-clockwise).</summary>
         Public Sub Rotate(ByVal inAngle As Double) Implements iGraphicEntity2D.Rotate
             Dim a As Double = inAngle * Math.PI / 180
-            Rotate(Math.Cos(a), -Math.Sin(a))
+            Rotate(Math.Cos(a), Math.Sin(a))
         End Sub
 
         ''' <summary>Turns the point clockwise by the angle whose cosine and sine are inCX and inCY.</summary>
@@ -69,13 +69,13 @@ Namespace Gr2D
         End Sub
 
         Public Sub AlignFromOriginToLine(ByVal inRefLine As cLine2D) Implements iGraphicEntity2D.AlignFromOriginToLine
-            Rotate(inRefLine.AngleDeg)
+            Rotate(-inRefLine.AngleDeg)
             Move(inRefLine.Pt1.X, inRefLine.Pt1.Y)
         End Sub
 
         Public Sub AlignFromLineToOrigin(ByVal inRefLine As cLine2D) Implements iGraphicEntity2D.AlignFromLineToOrigin
             Move(-inRefLine.Pt1.X, -inRefLine.Pt1.Y)
-            Rotate(-inRefLine.AngleDeg)
+            Rotate(inRefLine.AngleDeg)
         End Sub
 
         Public Sub CopyCurrentToPrevious(ByVal inDx As Double, ByVal inDy As Double) Implements iGraphicEntity2D.CopyCurrentToPrevious

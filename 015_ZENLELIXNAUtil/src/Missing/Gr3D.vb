@@ -378,12 +378,11 @@ Namespace Gr3D
         Public N2 As sPoint3D
         Public N3 As sPoint3D
 
-        ''' <summary>A triangle of the given parent, its corner normals set from the face.</summary>
+        ''' <summary>A triangle of the given parent; its normals stay zero until set or UpdateNormals.</summary>
         Public Sub New(ByVal inP1 As sPoint3D, ByVal inP2 As sPoint3D, ByVal inP3 As sPoint3D, ByVal inParentType As String, ByVal inParentID As String)
             Pt1 = inP1 : Pt2 = inP2 : Pt3 = inP3
             ParentType = inParentType
             ParentID = inParentID
-            UpdateNormals(False)
         End Sub
 
         Public Sub New(ByVal inP1 As sPoint3D, ByVal inP2 As sPoint3D, ByVal inP3 As sPoint3D)
@@ -395,11 +394,10 @@ Namespace Gr3D
             N1 = inN1 : N2 = inN2 : N3 = inN3
         End Sub
 
-        ''' <summary>Sets the three corner normals to the face normal (Pt2 - Pt1) x (Pt3 - Pt1), reversed with inReverse.</summary>
-        Public Sub UpdateNormals(ByVal inReverse As Boolean)
-            Dim v As sVector3 = mVectors3.PlaneNormal(Pt1, Pt2, Pt3, True)
-            Dim s As Double = If(inReverse, -1, 1)
-            Dim n As New sPoint3D(s * v.X, s * v.Y, s * v.Z)
+        ''' <summary>Sets the three corner normals to the face normal (Pt2 - Pt1) x (Pt3 - Pt1), of unit length with inNormalize.</summary>
+        Public Sub UpdateNormals(ByVal inNormalize As Boolean)
+            Dim v As sVector3 = mVectors3.PlaneNormal(Pt1, Pt2, Pt3, inNormalize)
+            Dim n As New sPoint3D(v.X, v.Y, v.Z)
             N1 = n : N2 = n : N3 = n
         End Sub
 
@@ -411,9 +409,14 @@ Namespace Gr3D
             Pt1 = inPts(0) : Pt2 = inPts(1) : Pt3 = inPts(2)
         End Sub
 
+        ''' <summary>Moves the corners by inMat and turns the normals by its rotation part alone.</summary>
         Public Overrides Sub Transform(ByVal inMat As sMatrix)
             MyBase.Transform(inMat)
-            UpdateNormals(False)
+            Dim o As New sPoint3D(0, 0, 0)
+            o.Transform(inMat)
+            N1.Transform(inMat) : N1.Move(-o.X, -o.Y, -o.Z)
+            N2.Transform(inMat) : N2.Move(-o.X, -o.Y, -o.Z)
+            N3.Transform(inMat) : N3.Move(-o.X, -o.Y, -o.Z)
         End Sub
 
         Public Overrides Function Clone() As iGeomEntity3D
