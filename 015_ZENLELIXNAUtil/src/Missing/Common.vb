@@ -156,7 +156,7 @@ Namespace Common
     ''' <summary>The application settings the drawing code reads: temporary and resource folders, text and arrow sizes, tolerances.</summary>
     Public Class cApp
         Public TempPath As String = IO.Path.GetTempPath
-        Public ResurcePath As String = AppDomain.CurrentDomain.BaseDirectory
+        Public ResurcePath As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(IO.Path.DirectorySeparatorChar)
         Public CurrentTextSizeInInch As Double = 0.1
         Public CurrentArrowSizeInInch As Double = 0.1
         Public Tol As New sTolerances
