@@ -27,8 +27,6 @@ Partial Class frmGRSelectedList
         Me.lstEnts = New System.Windows.Forms.ListBox()
         Me.cmdCancel = New System.Windows.Forms.Button()
         Me.sdf.SuspendLayout()
-        CType(Me.lstEnts, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.cmdCancel, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'sdf
@@ -68,8 +66,6 @@ Partial Class frmGRSelectedList
         Me.Name = "frmGRSelectedList"
         Me.Text = " Selection List"
         Me.sdf.ResumeLayout(False)
-        CType(Me.lstEnts, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.cmdCancel, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 
     End Sub

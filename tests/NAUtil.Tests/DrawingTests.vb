@@ -1,0 +1,50 @@
+''' <summary>cColorScaleSet (value to colour) and cEquationBox (text to MathML to layout).</summary>
+Public Class DrawingTests
+
+    <Fact>
+    Public Sub ColourScaleMapsValuesToBands()
+        Dim cs As New cColorScaleSet(1)
+        Dim n As Integer = cs.Count
+        cs.SetScaleRange(0, n)
+        ' Band i starts at i - 1: a value takes the first colour whose start lies above it.
+        Assert.Equal(cs.GetColor(1), cs.GetColor(-5.0))
+        Assert.Equal(cs.GetColor(n), cs.GetColor(n + 5.0))
+        Assert.Equal(cs.GetColor(3), cs.GetColor(1.5))
+        Assert.Equal(3, cs.GetColorIndex(1.5))
+        ' An unknown reference ID is grey, an index outside the scale is empty.
+        Assert.Equal(Color.LightGray, cs.GetColor("nowhere"))
+        Assert.Equal(Color.Empty, cs.GetColor(n + 1))
+        ' Equal ends collapse the scale to one colour.
+        cs.SetScaleRange(2, 2)
+        Assert.Equal(1, cs.Count)
+    End Sub
+
+    Private Shared Function Draw(ByVal inBox As cEquationBox) As cEquationBox
+        Using bmp As New Bitmap(200, 200), g As Graphics = Graphics.FromImage(bmp)
+            Dim v As New cGraphicViewerGDI With {.ProjectedBounds = New sBounds2D(0, 0, 10, 10), .DeviceWidth = 200, .DeviceHeight = 200}
+            inBox.Draw2D(g, v)
+        End Using
+        Return inBox
+    End Function
+
+    <Fact>
+    Public Sub EquationTextBecomesMathMLAndIsLaidOut()
+        Dim eq As New cEquationBox("a^2+b/c", New sPoint2D(1, 1), 0)
+        Assert.Contains("<msup>", eq.MathXML)
+        Assert.Contains("<mfrac>", eq.MathXML)
+        Draw(eq)
+        Assert.True(eq.Height > 0)
+        ' The fraction stacks its numerator over its denominator.
+        Assert.Equal(2, eq.NumberofLines)
+    End Sub
+
+    <Fact>
+    Public Sub BadEquationDrawsNothingInsteadOfFailing()
+        ' A superscript without its script cannot be parsed: the box keeps an empty equation.
+        Dim eq As New cEquationBox("a^", New sPoint2D(1, 1), 0)
+        Draw(eq)
+        Assert.Equal(0.0, eq.Height)
+        Assert.Equal(0, eq.NumberofLines)
+    End Sub
+
+End Class

@@ -1,0 +1,55 @@
+''' <summary>3D shape meshing (GetLocalMesh / GetGlobalMesh into cGMEntities), sMatrix and 3D geometry.</summary>
+Public Class MeshingTests
+
+    <Fact>
+    Public Sub CylinderMeshLiesOnItsSurfaceAroundTheAxis()
+        ' A tube of radius 2 from (0,0,0) to (10,0,0): 8 facets round, 2 bands along.
+        Dim cyl As New sCylinder(2, New sPoint3D(0, 0, 0), New sPoint3D(10, 0, 0))
+        Dim pref As New cMeshPreferences(8, 2, 32, 16, 32) With {.ParentType = "Pipe", .ParentID = "P1"}
+        Dim mesh As cGMEntities = cyl.GetGlobalMesh(pref)
+        Assert.Equal(2 * 8 * 2, mesh.Count)
+        For i As Integer = 1 To mesh.Count
+            Dim t As cGMTriangle = Assert.IsType(Of cGMTriangle)(mesh(i))
+            Assert.Equal("P1", t.ParentID)
+            For Each p As sPoint3D In {t.Pt1, t.Pt2, t.Pt3}
+                Assert.InRange(p.X, -0.0001, 10.0001)
+                Assert.Equal(2.0, Math.Sqrt(p.Y * p.Y + p.Z * p.Z), 4)
+            Next
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub BlockHasTwelveTrianglesAndQuadsMeshAsPolygons()
+        Dim tris As cGMEntities = New sBlock(2, 4, 6).GetTriangles(True)
+        Assert.Equal(12, tris.Count)
+        Dim b As New sBounds3D(0)
+        tris.UpdateBounds(b)
+        Assert.Equal(New Double() {-1, -2, -3, 1, 2, 3}, {b.MinX, b.MinY, b.MinZ, b.MaxX, b.MaxY, b.MaxZ})
+        ' A quad mesh of a cylinder gives four-point polygons, one a facet and band.
+        Dim pref As New cMeshPreferences(6, 1, 32, 16, 32) With {.MeshEtityType = eMeshEnitityTypes.Quads}
+        Dim quads As cGMEntities = New sCylinder(1, New sPoint3D(0, 0, 0), New sPoint3D(0, 0, 5)).GetGlobalMesh(pref)
+        Assert.Equal(6, quads.Count)
+        Assert.All(Enumerable.Range(1, quads.Count), Sub(i) Assert.Equal(4, DirectCast(quads(i), cGMPolygon).Points.GetUpperBound(0)))
+    End Sub
+
+    <Fact>
+    Public Sub MatrixTransformsAndGeometry()
+        ' Turning global Z to a unit direction and back leaves a point where it was.
+        Dim p As New sPoint3D(1, 2, 3)
+        Dim dirV As New sVector3(0.6, 0.8, 0)
+        p.Transform(sMatrix.GetMatrixForGlobalZToVector(dirV))
+        p.Transform(sMatrix.GetMatrixForVectorToGlobalZ(dirV))
+        Assert.Equal(1.0, p.X, 4) : Assert.Equal(2.0, p.Y, 4) : Assert.Equal(3.0, p.Z, 4)
+        ' Global Z sent to a vector along X lands on X.
+        Dim z As New sPoint3D(0, 0, 5)
+        z.Transform(sMatrix.GetMatrixForGlobalZToVector(New sVector3(1, 0, 0)))
+        Assert.Equal(5.0, Math.Abs(z.X), 4)
+        ' A plane through three points has the unit normal of their cross product.
+        Dim n As sVector3 = New sPlane(New sPoint3D(0, 0, 0), New sPoint3D(100, 0, 0), New sPoint3D(0, 100, 0)).ComputeNormal
+        Assert.Equal(1.0, Math.Abs(n.Z), 5)
+        Dim ln As New sLine3D(0, 0, 0, 3, 4, 0)
+        Assert.Equal(5.0, ln.Length, 6)
+        Assert.Equal(5.0, New sPoint3D(3, 4, 0).DistanceFromPoint(New sPoint3D(0, 0, 0)), 6)
+    End Sub
+
+End Class
