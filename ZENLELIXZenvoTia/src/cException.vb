@@ -32,6 +32,7 @@ Public Class cException
         NullParameter
         NullPointer
         NullPointerError
+        NullAddress
         NullReference
         NullStream
         NullStreamError
@@ -48,6 +49,7 @@ Public Class cException
         ArgumentInvalid
         BadArgument
         BadInput
+        InvalidInputData
         InvalidArguments
         ParameterError
         ' versions
