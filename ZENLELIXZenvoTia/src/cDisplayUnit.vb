@@ -181,9 +181,9 @@ Partial Public Class cDisplayUnit
                 Return eDim.Temperature
             Case eType.Length, eType.LengthL, eType.LENGTH_DISPLAY, eType.DELTA_LENGTH, eType.Coordinates, eType.COORD_DISP_LOCAL,
                  eType.Displacement, eType.ThickDim, eType.AbsoluteDistL1, eType.Unit_Length, eType.eLength, eType.LenStationUnits,
-                 eType.LengthUnitsAll, eType.length_in_
+                 eType.LengthUnitsAll, eType.length_in_, eType.LengthL2
                 l = 1
-            Case eType.LengthL2, eType.AreaM2, eType.RebarAR_M2 : l = 2
+            Case eType.AreaM2, eType.RebarAR_M2 : l = 2
             Case eType.RebarAPL_M2L1 : l = 1
             Case eType.LengthL3 : l = 3
             Case eType.LengthL4, eType.MomentOfInertia : l = 4

@@ -52,8 +52,8 @@ Namespace Common
     End Enum
 
     Public Enum eDataTypes
-        GenString
         GenNumber
+        GenString
         Length
         AbsoluteDist
         Coordinates
@@ -97,6 +97,26 @@ Namespace Common
         Meter
         Centimeter
         Millimeter
+        Unspecified
+        ' The names that callers of other versions give the same units.
+        Inches = Inch
+        [In] = Inch
+        eInch = Inch
+        EnglishInches = Inch
+        Feet = Foot
+        FT = Foot
+        eFoot = Foot
+        English = Foot
+        Meters = Meter
+        M = Meter
+        eM = Meter
+        Centimeters = Centimeter
+        CM = Centimeter
+        eCm = Centimeter
+        Millimeters = Millimeter
+        MM = Millimeter
+        eMM = Millimeter
+        EMPTY = Unspecified
     End Enum
 
     Public Enum eForceUnitType
@@ -106,6 +126,9 @@ Namespace Common
         kN
         kgf
         tonf
+        ' The names that callers of other versions give the same units.
+        Kg = kgf
+        Ton = tonf
     End Enum
 
     Public Enum ObjectCompareResults
@@ -195,6 +218,8 @@ Namespace Common
 
     ''' <summary>The application settings the drawing code reads: temporary and resource folders, text and arrow sizes, tolerances.</summary>
     Public Class cApp
+        ''' <summary>The drawing viewers' own cursors (zoom, pan), loaded by the program at its start.</summary>
+        Public Shared CustomCursors() As System.Windows.Forms.Cursor
         Public TempPath As String = IO.Path.GetTempPath
         Public ResurcePath As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(IO.Path.DirectorySeparatorChar)
         Public CurrentTextSizeInInch As Double = 0.1
@@ -214,12 +239,46 @@ Namespace Common
     ''' <summary>Application-wide helpers of the part: angles, number formatting and comparison.</summary>
     Public Module xApp
         Public App As New cApp
-        Public ObjectModel As Object
         Public ForTesting As Boolean
+        ''' <summary>Spring stiffness that stands for a rigid support.</summary>
+        Public RigidSpringK As Double = 5000000000.0
         Public Standalone As Boolean = True
         Public WorkUnits As New cWorkUnitsZENLELIX
         Public PresentUnits As New ZENLELIX.ZenvoTia.cUnits
         Public DesignCodeUnits As New ZENLELIX.ZenvoTia.cUnits
+
+        ''' <summary>The current object model of the program.</summary>
+        Public ReadOnly Property ObjectModel As Object
+            Get
+                Return ZENLELIX.ZenvoTia.xApplication.ObjectModel
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Starts the part's application state in the given units: a new object model in those
+        ''' database units, the same units for display and design, and the unit factors.
+        ''' </summary>
+        Public Sub InitializeApplication(ByVal inUnits As ZENLELIX.ZenvoTia.cUnits)
+            PresentUnits = inUnits
+            DesignCodeUnits = inUnits
+            Dim pc As New cProgramControlTools
+            pc.SetNewObjectModel(inUnits)
+            WorkUnits.CalculateUnitsFactors()
+        End Sub
+
+        ''' <summary>
+        ''' Roughly how many database length units make an inch (25 for millimetres, 1/12 for feet),
+        ''' to scale default sizes written in inches.
+        ''' </summary>
+        Public Function ApproxLFactor() As Double
+            Select Case WorkUnits.DBLengthUnit
+                Case eLengthUnitType.Foot : Return 1 / 12
+                Case eLengthUnitType.Meter : Return 0.025
+                Case eLengthUnitType.Centimeter : Return 2.5
+                Case eLengthUnitType.Millimeter : Return 25
+                Case Else : Return 1
+            End Select
+        End Function
 
         Public ReadOnly Property DBLengthUnit As eLengthUnitType
             Get
