@@ -157,6 +157,21 @@ Namespace Gr3D
             Next
         End Sub
 
+        Public Sub AssignDispTag(ByVal inTag As String)
+            For Each e In Alive()
+                e.DisplayTag = inTag
+            Next
+        End Sub
+
+        ''' <summary>The entities of one kind (the same objects, not copies).</summary>
+        Public Function GetEntities(ByVal inType As eGeomEntityTypes) As cGMEntities
+            Dim outEnts As New cGMEntities(0)
+            For Each e In Alive()
+                If e.EntityType = inType Then outEnts.Add(e)
+            Next
+            Return outEnts
+        End Function
+
         Public Sub UpdateBounds(ByRef inBound As sBounds3D)
             For Each e In Alive()
                 e.UpdateBounds(inBound)
