@@ -38,6 +38,7 @@ Partial Public Class cDXFWriter
 
     Public Overrides Function Initialize() As FunctionResponse
         ' TempDirectory must end with a path separator because names are simply appended.
+        TempDirectory = Common.xApp.App.TempPath
         myTempFile = TempDirectory & "TempDXF.DXF"
         myTempFileNo = FreeFile()
         FileOpen(myTempFileNo, myTempFile, OpenMode.Output)
