@@ -1,7 +1,6 @@
 Imports ZENLELIX.ZenvoTia
 
 ''' <summary>cWorkUnitsZENLELIX: the application's database and display units and conversions between them.</summary>
-<Collection("application units")>
 Public Class UnitsTests
 
     <Fact>
