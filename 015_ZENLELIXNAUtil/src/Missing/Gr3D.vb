@@ -461,6 +461,10 @@ Namespace Gr3D
             Me.New(New sPoint3D(inX1, inY1, inZ1), New sPoint3D(inX2, inY2, inZ2), inTag)
         End Sub
 
+        Public Function GetLength() As Double
+            Return Pt1.DistanceFromPoint(Pt2)
+        End Function
+
         Protected Overrides Function Corners() As sPoint3D()
             Return {Pt1, Pt2}
         End Function
