@@ -1,9 +1,9 @@
-' Stands in for the AutoCAD application's automation object (ProgID "AutoCAD.Application"), which
-' the DWG writer drives through CreateObject. It keeps the drawing in memory and SaveAs writes it as
-' a plain text listing: one line a layer, line type and entity.
+' Stands in for the AutoCAD application's automation object (ProgID "AutoCAD.Application.19", the
+' first one the DWG writer asks for through CreateObject). It keeps the drawing in memory and SaveAs
+' writes it as a plain text listing: one line a layer, line type and entity.
 Imports System.Runtime.InteropServices
 
-<ProgId("AutoCAD.Application"), ComVisible(True)>
+<ProgId("AutoCAD.Application.19"), ComVisible(True)>
 Public Class AcadApplication
     Public ReadOnly Property ActiveDocument As New AcadDocument
 
