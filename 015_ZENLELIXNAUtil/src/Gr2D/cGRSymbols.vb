@@ -99,7 +99,7 @@ Namespace Gr2D
   End Property
 
   Public Overrides Function Clone() As ZENLELIX.ZenvoTia.cModelBase
-    Dim rGr As cBaseObject = New cGrEntDimLine
+    Dim rGr As cBaseObject = New cGRSymSectionLine
     xApp.CloneObject(Me, rGr)
     Return rGr
   End Function

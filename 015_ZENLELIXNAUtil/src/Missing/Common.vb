@@ -240,6 +240,29 @@ Namespace Common
     Public Module xApp
         Public App As New cApp
         Public ForTesting As Boolean
+        ''' <summary>Side of the sizing handles of drawing entities, in drawing units.</summary>
+        Public SizingHandleSize As Double = 0.1
+        Private myObjectCount As Integer
+
+        ''' <summary>A new ID for inObj: its class name and a running number.</summary>
+        Public Function GenerateUniqueObjectID(ByVal inObj As Object) As String
+            myObjectCount += 1
+            Return inObj.GetType.Name & "-" & myObjectCount
+        End Function
+
+        ''' <summary>Copies the field values of inSource into inTarget, for every class of inSource's that inTarget also is.</summary>
+        Public Sub CloneObject(ByVal inSource As Object, ByVal inTarget As Object)
+            Dim t As Type = inSource.GetType
+            Do While t IsNot Nothing AndAlso t IsNot GetType(Object)
+                If t.IsInstanceOfType(inTarget) Then
+                    For Each f As Reflection.FieldInfo In t.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.DeclaredOnly)
+                        f.SetValue(inTarget, f.GetValue(inSource))
+                    Next
+                End If
+                t = t.BaseType
+            Loop
+        End Sub
+
         ''' <summary>Spring stiffness that stands for a rigid support.</summary>
         Public RigidSpringK As Double = 5000000000.0
         Public Standalone As Boolean = True

@@ -91,6 +91,13 @@ Namespace Gr2D
             If ub >= 7 Then LineStyle = CType(CInt(inAttrs(7)), DashStyle)
         End Sub
 
+        ''' <summary>Writes the properties as the attribute list that New(String()) reads back.</summary>
+        Public Sub WriteToXML(ByRef inFile As cXMLFile, ByVal inTabs As Integer)
+            inFile.WriteAttributeLine("DrawProperties", inTabs, "LineColor", LineColor.ToArgb.ToString, "LineWidth", xApp.DblToStr(LineWidth),
+                                      "FillColor", FillColor.ToArgb.ToString, "Filled", Filled.ToString, "Outlined", Outlined.ToString,
+                                      "Layer", Layer, "LineStyle", CInt(LineStyle).ToString)
+        End Sub
+
         Public Function GetPen() As Pen
             Dim aPen As New Pen(LineColor, CSng(Math.Max(LineWidth, 0)))
             aPen.DashStyle = LineStyle
@@ -290,6 +297,22 @@ Namespace Gr2D
             Return New RectangleF(x, y, ProjectedToDeviceW(inRect.Width), Math.Abs(ProjectedToDeviceH(inRect.Height)))
         End Function
 
+        ''' <summary>Writes inText with its lower-left corner at the projected point, on a box of the draw properties' fill with inBoxed.</summary>
+        Public Sub DrawTextAtPoint(ByVal inPaper As Graphics, ByVal inText As String, ByVal inTProps As sTextProperties, ByVal inPt As sPoint2D,
+                                   ByVal inBoxed As Boolean, ByVal inDProps As sDrawProperties)
+            If String.IsNullOrEmpty(inText) Then Exit Sub
+            Using aFont As Font = inTProps.GetFont(), aBrush As Brush = inTProps.GetBrush()
+                Dim sz As SizeF = inPaper.MeasureString(inText, aFont)
+                Dim p As PointF = ProjectedToDevice(inPt)
+                p.Y -= sz.Height
+                If inBoxed Then
+                    inPaper.FillRectangle(inDProps.GetBrush, p.X, p.Y, sz.Width, sz.Height)
+                    inPaper.DrawRectangle(inDProps.GetPen, p.X, p.Y, sz.Width, sz.Height)
+                End If
+                inPaper.DrawString(inText, aFont, aBrush, p)
+            End Using
+        End Sub
+
         Public Function DeviceToProjectedX(ByVal inX As Double) As Double
             Return inX / ScaleFactor + ProjectedBounds.MinX
         End Function
@@ -348,6 +371,19 @@ Namespace Gr2D
         End Function
 
         ''' <summary>True when the line runs towards +X, or straight up when it is vertical.</summary>
+        Public Function GetMidPoint() As sPoint2D
+            Return New sPoint2D((Pt1.X + Pt2.X) / 2, (Pt1.Y + Pt2.Y) / 2)
+        End Function
+
+        ''' <summary>True when (inX, inY) lies within the point merge tolerance of the segment.</summary>
+        Public Function SelectAtPoint(ByVal inX As Double, ByVal inY As Double) As Boolean
+            Dim dx As Double = Pt2.X - Pt1.X, dy As Double = Pt2.Y - Pt1.Y
+            Dim l2 As Double = dx * dx + dy * dy
+            Dim t As Double = If(l2 = 0, 0, Math.Max(0, Math.Min(1, ((inX - Pt1.X) * dx + (inY - Pt1.Y) * dy) / l2)))
+            Dim px As Double = Pt1.X + t * dx - inX, py As Double = Pt1.Y + t * dy - inY
+            Return Math.Sqrt(px * px + py * py) <= xApp.App.Tol.PointMerge
+        End Function
+
         Public Function IsAlongPositiveX() As Boolean
             If Pt2.X > Pt1.X Then Return True
             If Pt2.X = Pt1.X Then Return Pt2.Y >= Pt1.Y
