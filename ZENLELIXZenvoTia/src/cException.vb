@@ -32,7 +32,6 @@ Partial Public Class cException
         NullParameter
         NullPointer
         NullPointerError
-        NullAddress
         NullReference
         NullStream
         NullStreamError
@@ -49,7 +48,6 @@ Partial Public Class cException
         ArgumentInvalid
         BadArgument
         BadInput
-        InvalidInputData
         InvalidArguments
         ParameterError
         InvalidInputData

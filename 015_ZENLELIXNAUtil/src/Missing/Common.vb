@@ -149,24 +149,14 @@ Namespace Common
         Public Guid As String = System.Guid.NewGuid.ToString
         Public Alive As Boolean = True
 
-        ''' <summary>Set to have InitializeModelDependentItems run its model-dependent part again.</summary>
-        Protected Property ForceInitializeModelDependentItems As Boolean
-
         ''' <summary>A new object; derived classes initialize it themselves.</summary>
         Public Sub New()
-            MyBase.New()
+            MyBase.New(False)
         End Sub
 
         ''' <summary>A new object, given its default values when DoInitialize is set.</summary>
         Public Sub New(ByVal DoInitialize As Boolean)
-            MyBase.New()
-            If DoInitialize Then Initialize()
-        End Sub
-
-        ''' <summary>Gives the object its default values: a copy from nothing, then the model-dependent items.</summary>
-        Public Sub Initialize()
-            InitializeMeFrom(Nothing)
-            InitializeModelDependentItems()
+            MyBase.New(DoInitialize)
         End Sub
 
         ''' <summary>Copies the base values of inValue (nothing: keeps the defaults).</summary>
@@ -178,23 +168,6 @@ Namespace Common
             Name = src.Name
             Caption = src.Caption
             Alive = src.Alive
-        End Sub
-
-        ''' <summary>Sets the items that depend on the model the object belongs to; the base has none.</summary>
-        Protected Overridable Sub InitializeModelDependentItems()
-            ForceInitializeModelDependentItems = False
-        End Sub
-
-        ''' <summary>Checks the object's data; the base data needs no check.</summary>
-        Public Overridable Sub CheckSelf()
-        End Sub
-
-        ''' <summary>Links child objects to this container; the base holds none.</summary>
-        Protected Sub SetContainers()
-        End Sub
-
-        ''' <summary>Brings derived values up to date after a change; the base keeps none.</summary>
-        Protected Sub CommonToUpdate()
         End Sub
 
         Public Overridable Function ReadFrom(ByVal stream As cXMLrw.Reader) As Boolean
