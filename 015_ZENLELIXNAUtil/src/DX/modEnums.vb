@@ -199,6 +199,7 @@ Namespace Gr3D
         Quads
         Triangles
         TriangleMesh
+        RbarsAndPlates
     End Enum
 
 
