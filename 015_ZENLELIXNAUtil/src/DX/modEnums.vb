@@ -192,6 +192,7 @@ Namespace Gr3D
         Model
         Triangle
         TriangleMesh
+        GMLine = Line : GMTriangle = Triangle
     End Enum
 
     Public Enum eMeshEnitityTypes
@@ -235,6 +236,7 @@ Namespace Gr3D
         Rendered
         Developed
         FEMesh
+        WireFrameView = WireMesh : RenderedView = Rendered
     End Enum
 
     Public Enum eResultDisplayTypes
@@ -503,6 +505,7 @@ Namespace Gr3D
         <System.ComponentModel.Description("Delta T1")> DeltaT1
         <System.ComponentModel.Description("Delta T2")> DeltaT2
         <System.ComponentModel.Description("Objects Color")> ObjectColor
+        FrameProperty = FrameSection : AreaProperty = SoilSpringsPerAreaUnit : ColorByBridgeObjID = ObjectColor
     End Enum
 
 #End Region

@@ -117,6 +117,8 @@ Namespace Common
         MM = Millimeter
         eMM = Millimeter
         EMPTY = Unspecified
+        in_ = Inch : english_in = Inch : eLum_Inches = Inch : english_ft = Foot : SI_m = Meter : eLum_Meters = Meter
+        SI_cm = Centimeter : zCentimeter = Centimeter : eLum_Centimeters = Centimeter : SI_mm = Millimeter : eLum_Millimeters = Millimeter : eLum_unitless = Unspecified
     End Enum
 
     Public Enum eForceUnitType
@@ -129,6 +131,7 @@ Namespace Common
         ' The names that callers of other versions give the same units.
         Kg = kgf
         Ton = tonf
+        Pound = lb : UsTon = kip : KilogramSecondDeg2 = N : Kiloton = kN : Kilogram = kgf : MetricTon = tonf
     End Enum
 
     Public Enum ObjectCompareResults
