@@ -114,6 +114,7 @@ Namespace Gr2D
         DrawObject
         DrawDimLine3Pt
         DrawArc3Pt
+        Pan = MovePan : grViewerModePan = MovePan : RubberBandZoom = ZoomWindow : RUBBERZOOM = ZoomWindow : grViewerModeRubberBandZoom = ZoomWindow
     End Enum
 
     ''' <summary>

@@ -660,7 +660,7 @@ Namespace Gr2D
 
     ''' <summary>A 2D view of a 3D model: the entities projected on one plane.</summary>
     Public Structure sView2D
-        Public Caption As String
+        Public Caption As cViewCaption
         Public Lines As List(Of cLine2D)
         Public Areas As List(Of cPolygon2D)
         Public DimLines As List(Of cDimLine2D)
