@@ -163,7 +163,7 @@ Public Class ColumnUniform
                         DirectCast(Cols(ii), cGMTriangle).UpdateNormals(True)
                     Next
             End Select
-            OutEnts.Add(DirectCast(Cols, iGeomEntities3D))
+            OutEnts.Add(Cols)
             ' The color is stored as ToArgb, which puts red in bits 16-23. Do not mix it with
             ' values from ColorToRGB.
             OutEnts.AssignColor(xApp.DisplayOptions.GetSystemColorOf(eStandardMatUsage.Column, 1).ToArgb)

@@ -219,7 +219,7 @@ Public Class Footing
         Dim mPlate As New Gr3D.sPlateRectangle(LengthLx, LengthLy, thickness, _
                                             New Gr3D.sPoint3D(0.0, 0.0, 0.0), New Gr3D.sPoint3D(0.0, 0.0, 1.0), 0.0)
 
-        Dim mPrefs As Gr3D.cMeshPrefs = inDS.MeshPrefs
+        Dim mPrefs As Gr3D.cMeshPreferences = inDS.MeshPrefs
         Dim mItem As Gr3D.cGMEntities = mPlate.GetLocalMesh(mPrefs)
         mItem.Move(LengthLx / 2.0, 0, -Thickness / 2.0)
         ' Offsets are applied in local terms first, then the global origin X0, Y0, Z0.
@@ -227,7 +227,7 @@ Public Class Footing
         mItem.Move(X0, Y0, Z0)
         mItem.AssignColor(xApp.DisplayOptions.GetSystemColorOf(eStandardMatUsage.PileCap).ToArgb)
         mItem.AssignDispTag("FOOTING")
-        mList.Add(CType(mItem, Gr3D.iGeomEntities3D))
+        mList.Add(mItem)
 
         Return mList
     End Function

@@ -313,7 +313,7 @@ Namespace Gr2D
     End Class
 
     ''' <summary>A section cut mark: a line with its caption and the tag of the member it cuts.</summary>
-    Public Structure sSectionCut2D
+    Public Class sSectionCut2D
         Public CLine As cLine2D
         Public MembTag As String
         Public Caption As String
@@ -347,7 +347,7 @@ Namespace Gr2D
             inViewer.DrawTextAtPoint(inPaper, Caption, TextProps, CLine.Pt1, False, DrawProps)
             inViewer.DrawTextAtPoint(inPaper, Caption, TextProps, CLine.Pt2, False, DrawProps)
         End Sub
-    End Structure
+    End Class
 
     ''' <summary>A callout: a leader through Points (from index 1) and its text box, placed at TextOffset along the first leg.</summary>
     Public Class cCallOut2D

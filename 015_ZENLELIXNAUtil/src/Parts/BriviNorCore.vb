@@ -42,6 +42,30 @@ Namespace Gr2D
         End Sub
     End Class
 
+    ''' <summary>Which side of a section line is looked at.</summary>
+    Public Enum SectionDirectionTypes
+        View
+        Reverse
+    End Enum
+
+    ''' <summary>The mark at an end of a section line.</summary>
+    Public Enum SectionMarkTypes
+        None
+        Up_to_Observer
+        Down_from_Observer
+    End Enum
+
+    Partial Public Class sSectionCut2D
+        Public EndSymb As SectionMarkTypes
+    End Class
+
+    Partial Public Class cGraphicEntity
+        ''' <summary>Moves the entity in its plane; a 2D entity ignores inDz.</summary>
+        Public Sub Move(ByVal inDx As Double, ByVal inDy As Double, ByVal inDz As Double)
+            Move(inDx, inDy)
+        End Sub
+    End Class
+
     Partial Public Class cDimLine2D
         ''' <summary>A dimension line given caption first: measures inPt1 to inPt2 at the offset of inPt3.</summary>
         Public Sub New(ByVal inCaption As String, ByVal inPt1 As sPoint2D, ByVal inPt2 As sPoint2D, ByVal inPt3 As sPoint2D)
@@ -84,6 +108,17 @@ Namespace Gr2D
         ''' <summary>Adds an entity; inKey names it (empty: unnamed).</summary>
         Public Overloads Sub Add(ByVal inObject As Object, ByVal inKey As String)
             MyBase.Add(inObject)
+        End Sub
+
+        ''' <summary>Moves every entity in the list (inDz is ignored in the plane).</summary>
+        Public Sub Move(ByVal inDx As Double, ByVal inDy As Double, Optional ByVal inDz As Double = 0)
+            For Each o In Me
+                If TypeOf o Is cGraphicEntity Then
+                    DirectCast(o, cGraphicEntity).Move(inDx, inDy)
+                ElseIf TypeOf o Is cGraphicObjects Then
+                    DirectCast(o, cGraphicObjects).Move(inDx, inDy)
+                End If
+            Next
         End Sub
 
         Public Sub Draw2D(ByVal inPaper As Graphics, ByVal inViewer As cGraphicViewerGDI)
