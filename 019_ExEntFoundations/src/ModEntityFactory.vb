@@ -307,7 +307,7 @@ NextFrameProp:
                         End If
                     End If
                 End If
-                inSapModel.FrameObj.SetAutoMesh(pName, True)
+                inSapModel.FrameObj.SetAutoMesh(pName, True, True, True, 0, 0)
                 ' Auto offset is off, so the model's end offsets are used exactly as given.
                 inSapModel.FrameObj.SetEndLengthOffset(pName, False, gGPoint.Offseti, gGPoint.Offsetj, 0.5)
                 ' Releases are set only when all four release arrays are present; otherwise the

@@ -436,4 +436,8 @@ Public Interface cFrameObj
     <DispId(103)>
     Function DeleteLoadPointWithGUID(ByVal Name As String, ByVal GUID As String) As Integer
 
+    ''' <summary>Marks the frame as a part of a bridge object's foundation (019's foundations set it, as on areas).</summary>
+    <DispId(104)>
+    Function SetBridgeObjectFoundationFlag(ByVal Name As String, ByVal BObjName As String, ByVal SpanIndex As Integer, ByVal FoundationIndex As Integer, ByVal Part As eBridgeObjectFoundationPart, Optional ByVal ItemType As eItemType = eItemType.Objects) As Integer
+
 End Interface

@@ -537,6 +537,10 @@ Friend Class wFrameObj
 		DeleteLoadPointWithGUID = ObjInner.DeleteLoadPointWithGUID(Name, GUID)
 	End Function
 
+	Private Function SetBridgeObjectFoundationFlag(ByVal Name As String, ByVal BObjName As String, ByVal SpanIndex As Integer, ByVal FoundationIndex As Integer, ByVal Part As eBridgeObjectFoundationPart, Optional ByVal ItemType As eItemType = eItemType.Objects) As Integer Implements cFrameObj.SetBridgeObjectFoundationFlag
+		SetBridgeObjectFoundationFlag = ObjInner.SetBridgeObjectFoundationFlag(Name, BObjName, SpanIndex, FoundationIndex, Part, ItemType)
+	End Function
+
 	''' <summary>
 	''' Overloads are chosen by the argument's declared type. An argument typed String selects the
 	''' channel constructor below, and other types select this one.
