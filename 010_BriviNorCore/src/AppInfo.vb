@@ -42,8 +42,9 @@ Public Class AppInfo
 End Class
 
 ''' <summary>
-''' One-time set-up of the library's shared state (xApp: display settings and options) before the
-''' factory makes or edits an entity.
+''' One-time set-up of the library's shared state before the factory makes or edits an entity: the
+''' working model (its database units, kN-m-C unless the program has opened one) and xApp's display
+''' settings and options.
 ''' </summary>
 Public Class AppHandler
 
@@ -55,6 +56,9 @@ Public Class AppHandler
 
     Public Shared Sub InitializeApplication()
         If IsInitialized Then Return
+        If ZENLELIX.ZenvoTia.xApplication.ObjectModel Is Nothing Then
+            ZENLELIX.NAUtil.Common.xApp.InitializeApplication(New ZENLELIX.ZenvoTia.cUnits(ZENLELIX.ZenvoTia.cUnits.eLength.m, ZENLELIX.ZenvoTia.cUnits.eForce.kN, ZENLELIX.ZenvoTia.cUnits.eTemperature.C))
+        End If
         xApp.Initialize()
     End Sub
 
