@@ -48,6 +48,11 @@ Public Class FoundationData
     Public ReadOnly Groups As New Dictionary(Of String, List(Of String))(StringComparer.OrdinalIgnoreCase)
     Public ReadOnly BridgeFlags As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
 
+    ''' <summary>A new model holds the program's default concrete material, as the program's new models do.</summary>
+    Public Sub New()
+        Materials.Add(New Material With {.Name = "4000Psi", .MatType = 2, .Grade = "f'c 4000 psi", .GUID = Guid.NewGuid().ToString()})
+    End Sub
+
     Private Shared ReadOnly s_Data As New ConditionalWeakTable(Of HostModel, FoundationData)
 
     ''' <summary>The foundation data of a host model.</summary>
@@ -68,6 +73,11 @@ Partial Public Class Handlers
             Return FoundationData.Of(Model)
         End Get
     End Property
+
+    ''' <summary>Writes a ByRef enum result in the caller's enum type (the proxy returns it as typed).</summary>
+    Private Shared Sub SetEnumOut(ByVal a As Object(), ByVal i As Integer, ByVal value As Integer)
+        If a(i) IsNot Nothing AndAlso a(i).GetType().IsEnum Then a(i) = [Enum].ToObject(a(i).GetType(), value) Else a(i) = value
+    End Sub
 
     Private Shared Function Arg(ByVal a As Object(), ByVal i As Integer, ByVal defaultValue As Object) As Object
         If a.Length > i AndAlso a(i) IsNot Nothing Then Return a(i)
@@ -119,7 +129,7 @@ Partial Public Class Handlers
     Public Function PropMaterial_GetMaterial(ByVal a As Object()) As Object
         Dim m = Found.Materials.Find(Function(x) String.Equals(x.Name, CStr(a(0)), StringComparison.OrdinalIgnoreCase))
         If m Is Nothing Then Return 1
-        a(1) = m.MatType
+        SetEnumOut(a, 1, m.MatType)
         If a.Length > 2 Then a(2) = -1
         If a.Length > 3 Then a(3) = ""
         If a.Length > 4 Then a(a.Length - 1) = m.GUID
@@ -150,7 +160,7 @@ Partial Public Class Handlers
     Public Function PropFrame_GetTypeOAPI(ByVal a As Object()) As Object
         Dim s As FoundationData.Section = Nothing
         If Not Found.Sections.TryGetValue(CStr(a(0)), s) Then Return 1
-        a(1) = s.PropType
+        SetEnumOut(a, 1, s.PropType)
         Return 0
     End Function
 

@@ -49,25 +49,24 @@ Public Class FoundationEditorDriver
         m_Timer.Start()
     End Sub
 
+    ''' <summary>Acts on the top dialog (the last form shown) once it can take a click.</summary>
     Private Sub OnTick(sender As Object, e As EventArgs)
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-            If Not f.Visible OrElse m_Done.Contains(f) Then Continue For
-            m_Done.Add(f)
-            Seen.Add(f.GetType().Name)
-            Dim list = TryCast(f.Controls.Find("lstTemplates", True).FirstOrDefault, ListView)
-            If list IsNot Nothing Then
-                For Each item As ListViewItem In list.Items
-                    item.Selected = String.Equals(item.Text, m_Template, StringComparison.OrdinalIgnoreCase)
-                Next
-            End If
-            Dim ok = TryCast(f.Controls.Find("cmdOK", True).FirstOrDefault, Button)
-            If ok IsNot Nothing Then
-                ok.PerformClick()
-            Else
-                f.DialogResult = DialogResult.OK
-                f.Close()
-            End If
-        Next
+        Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible)
+        If f Is Nothing Then Return
+        If m_Done.Add(f) Then Seen.Add(f.GetType().Name)
+        Dim list = TryCast(f.Controls.Find("lstTemplates", True).FirstOrDefault, ListView)
+        If list IsNot Nothing Then
+            For Each item As ListViewItem In list.Items
+                item.Selected = String.Equals(item.Text, m_Template, StringComparison.OrdinalIgnoreCase)
+            Next
+        End If
+        Dim ok = TryCast(f.Controls.Find("cmdOK", True).FirstOrDefault, Button)
+        If ok Is Nothing Then
+            f.DialogResult = DialogResult.OK
+            f.Close()
+        ElseIf ok.CanSelect Then
+            ok.PerformClick()
+        End If
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -111,7 +110,7 @@ Public Module FoundationsJob
         If Not obj.isActive Then Return 4
         callback.Entities.Add(obj)
         Dim placed As Object = obj.myEntity
-        placed.ApplyToSapModel()
+        placed.GetType().GetMethod("ApplyToSapModel").Invoke(placed, Nothing)
 
         Dim found = FoundationData.Of(app.Model)
         out.WriteLine("Model: {0} joints, {1} frames, {2} frame springs, {3} shells, {4} area springs, {5} restraints", app.Model.Joints.Count, app.Model.Frames.Count, found.FrameSprings.Count, found.Areas.Count, found.AreaSprings.Count, found.Restraints.Count + found.JointSprings.Count)
