@@ -9,7 +9,10 @@ Imports ZenleLixExternalEntity
 ' placed in the (stand-in) model. The factory is global, as in the program.
 Public Class FoundationTests
 
-    Private Shared Function NewHost() As HostApp
+    ' One program, one model: the library binds its materials to the first model it is given.
+    Private Shared ReadOnly Host As HostApp = StartHost()
+
+    Private Shared Function StartHost() As HostApp
         Dim file = IO.Path.GetTempFileName()
         IO.File.WriteAllText(file, "UNITS kN_m_C" & vbLf)
         Return HostApp.Start(file)
@@ -33,7 +36,7 @@ Public Class FoundationTests
 
     <Fact>
     Public Sub FactoryLoadsFromTheProgramFolder()
-        Dim app = NewHost()
+        Dim app = Host
         Dim callback As New FoundationCallback
         Assert.True(cFactoryManagement.LoadGlobalFactory(SapModelOf(app), callback))
         Assert.Equal("ExEnt_Foundations.cEntityFactory", cFactoryManagement.GlobalFactory.GetType().FullName)
@@ -42,7 +45,7 @@ Public Class FoundationTests
 
     <Fact>
     Public Sub PropertySavedWithTheModelReadsBackTheSameTemplate()
-        LoadFactory(NewHost())
+        LoadFactory(Host)
         Dim prop As New cEntityWrapper(eEntityType.FoundationProperty, False)
         Assert.True(prop.isActive)
         Dim template As New PilePier With {.NPilesX = 3, .PileLength = 17.5}
@@ -64,7 +67,7 @@ Public Class FoundationTests
 
     <Fact>
     Public Sub HostPlacesAPilePierFoundationWithSpringsAndSupports()
-        Dim app = NewHost()
+        Dim app = Host
         Dim log As New IO.StringWriter
         Assert.Equal(0, FoundationsJob.Run(app, "Pile Pier", log))
 
@@ -97,7 +100,7 @@ Public Class FoundationTests
 
     <Fact>
     Public Sub UnknownEntityTypeLeavesTheWrapperInactive()
-        LoadFactory(NewHost())
+        LoadFactory(Host)
         Assert.Null(cFactoryManagement.GlobalFactory.GetNew(eEntityType.BridgeBentProperty))
         Dim w As New cEntityWrapper(eEntityType.BridgeBentProperty, False)
         Assert.False(w.isActive)
