@@ -6,7 +6,7 @@ Public Class ValidationAttribute
     ''' Copies the given types into a new list; Nothing or an empty array gives an empty list,
     ''' never Nothing.
     ''' </summary>
-    Public Sub New(validationRuleTypes As Type())
+    Public Sub New(ParamArray validationRuleTypes As Type())
         MyBase.New()
         m_ValidationRuleTypes = New List(Of Type)
         If validationRuleTypes Is Nothing OrElse validationRuleTypes.Count <= 0 Then

@@ -86,6 +86,10 @@ Public MustInherit Class ViewModelBase
         AddHandler PointPickingEnded, AddressOf ReenableWindow
     End Sub
 
+    Protected Sub CreateView(ByVal windowEnum As ClassEnum)
+        CreateView(windowEnum, Nothing)
+    End Sub
+
     Public Overridable Function GetView(ByVal windowEnum As ClassEnum) As ViewBase
         If windowEnum.Equals(ViewEnumBase.Dummy1) Then
         ElseIf windowEnum.Equals(ViewEnumBase.Dummy2) Then
@@ -1869,6 +1873,7 @@ Public MustInherit Class ViewModelBase
         AlwaysEnabled
         AlwaysDisabled
         BasedOnModelIsUnlocked
+        [ReadOnly] = AlwaysDisabled
     End Enum
 #End Region
 End Class

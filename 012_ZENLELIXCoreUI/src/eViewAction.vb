@@ -21,4 +21,45 @@ Public Enum eViewAction
   ''' An uninitialized value is 0, meaning DoNotShow; NotSpecified must be assigned explicitly.
   ''' </summary>
   NotSpecified = -1
+  ''' <summary>
+  ''' No view is created; the view model only carries out its actions (as scripted).
+  ''' </summary>
+  NoAction = -2
+
+  ' Other names the dialogs use for the same actions.
+  Modal = ShowModal
+  Nonmodal = ShowNonmodal
+  Modeless = ShowNonmodal
+  Show = ShowNonmodal
+  Add = ShowModal
+  Addnew = ShowModal
+  eAdd = ShowModal
+  [New] = ShowModal
+  Create = ShowModal
+  Edit = ShowModal
+  Modify = ShowModal
+  Properties = ShowModal
+  View = ShowModal
+  ViewOpen = ShowModal
+  [ReadOnly] = ShowModal
+  Settings = ShowModal
+  Duplicate = ShowModal
+  eDuplicate = ShowModal
+  [Default] = NotSpecified
+  NotDefined = NotSpecified
+  NotInitialized = NotSpecified
+  NotSet = NotSpecified
+  Undefined = NotSpecified
+  Unknown = NotSpecified
+  Unset = NotSpecified
+  IN_VALID_VALUE = NotSpecified
+  NotOK = NotSpecified
+  None = NoAction
+  NoViewAction = NoAction
+  NoViewActions = NoAction
+  NoUseViewAction = NoAction
+  ViewActionNone = NoAction
+  DoNothing = NoAction
+  Null = NoAction
+  SaveDefault = NoAction
 End Enum
