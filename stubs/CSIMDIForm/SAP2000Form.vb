@@ -1,0 +1,2 @@
+Public Class cPlaceholder
+End Class
