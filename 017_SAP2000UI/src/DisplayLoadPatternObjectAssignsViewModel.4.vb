@@ -617,71 +617,50 @@ Partial Public Class DisplayLoadPatternObjectAssignsViewModel
 
 
   ''' <summary>
-  ''' Each read returns a new DelegateCommand. All eight select commands route to
-  ''' SelectAllLoadsForObjectType and differ only in the object type passed.
+  ''' Each read returns a new DelegateCommand. All eight select commands route to the
+  ''' SelectAll...LoadCheckBoxes subs and differ only in the object type.
   ''' </summary>
   Public ReadOnly Property SelectAllJointLoadCheckBoxesCommand As DelegateCommand
     Get
       Return New DelegateCommand(AddressOf SelectAllJointLoadCheckBoxes)
     End Get
   End Property
-  Sub SelectAllJointLoadCheckBoxes()
-    SelectAllLoadsForObjectType(eObjectType.Joint)
-  End Sub
 
   Public ReadOnly Property SelectAllFrameLoadCheckBoxesCommand As DelegateCommand
     Get
       Return New DelegateCommand(AddressOf SelectAllFrameLoadCheckBoxes)
     End Get
   End Property
-  Sub SelectAllFrameLoadCheckBoxes()
-    SelectAllLoadsForObjectType(eObjectType.Frame)
-  End Sub
 
   Public ReadOnly Property SelectAllCableLoadCheckBoxesCommand As DelegateCommand
     Get
       Return New DelegateCommand(AddressOf SelectAllCableLoadCheckBoxes)
     End Get
   End Property
-  Sub SelectAllCableLoadCheckBoxes()
-    SelectAllLoadsForObjectType(eObjectType.Cable)
-  End Sub
 
   Public ReadOnly Property SelectAllTendonLoadCheckBoxesCommand As DelegateCommand
     Get
       Return New DelegateCommand(AddressOf SelectAllTendonLoadCheckBoxes)
     End Get
   End Property
-  Sub SelectAllTendonLoadCheckBoxes()
-    SelectAllLoadsForObjectType(eObjectType.Tendon)
-  End Sub
 
   Public ReadOnly Property SelectAllAreaLoadCheckBoxesCommand As DelegateCommand
     Get
       Return New DelegateCommand(AddressOf SelectAllAreaLoadCheckBoxes)
     End Get
   End Property
-  Sub SelectAllAreaLoadCheckBoxes()
-    SelectAllLoadsForObjectType(eObjectType.Area)
-  End Sub
 
   Public ReadOnly Property SelectAllSolidLoadCheckBoxesCommand As DelegateCommand
     Get
       Return New DelegateCommand(AddressOf SelectAllSolidLoadCheckBoxes)
     End Get
   End Property
-  Sub SelectAllSolidLoadCheckBoxes()
-    SelectAllLoadsForObjectType(eObjectType.Solid)
-  End Sub
 
   Public ReadOnly Property SelectAllLinkLoadCheckBoxesCommand As DelegateCommand
     Get
       Return New DelegateCommand(AddressOf SelectAllLinkLoadCheckBoxes)
     End Get
   End Property
-  Sub SelectAllLinkLoadCheckBoxes()
-    SelectAllLoadsForObjectType(eObjectType.Link)
-  End Sub
 
   ''' <summary>
   ''' Passes All instead of looping over the individual object types, so this covers every tab in a
@@ -692,9 +671,6 @@ Partial Public Class DisplayLoadPatternObjectAssignsViewModel
       Return New DelegateCommand(AddressOf SelectAllLoadCheckBoxes)
     End Get
   End Property
-  Sub SelectAllLoadCheckBoxes()
-    SelectAllLoadsForObjectType(eObjectType.All)
-  End Sub
 
 #End Region ' Select/Deselect All
 

@@ -20,6 +20,22 @@ Public MustInherit Class ViewModelBaseAssign
         Delete = 3
     End Enum
 
+    Public Class cDescriptionAttribute
+
+        Inherits ZENLELIX.ZenvoTia.cDescriptionAttributeBase
+
+        Public Sub New(ByVal Description As String)
+            MyBase.New(Description)
+        End Sub
+
+        Protected Overrides ReadOnly Property MyType As Type
+            Get
+                Return GetType(ViewModelBaseAssign)
+            End Get
+        End Property
+
+    End Class
+
     Public Sub New()
         Me.New(eViewAction.Default)
     End Sub

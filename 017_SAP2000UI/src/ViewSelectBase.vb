@@ -2,7 +2,7 @@ Imports System.Windows.Controls
 Imports ZENLELIX.Core.UI
 Namespace SAP2000UI
 Public MustInherit Class ViewSelectBase
-    Inherits ViewBase
+    Inherits ZENLELIX.Core.UI.ViewBase
 
     Public Sub New()
     End Sub
