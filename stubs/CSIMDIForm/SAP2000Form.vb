@@ -1,6 +1,6 @@
 ' Stands in for the main program's data types (CSIMDIForm.SAP2000Form): the structures that its
 ' dialogs (017_SAP2000UI) exchange with the program through SAPData and the callbacks, with the
-' members the dialogs use.
+' members the dialogs use. Initialize makes a structure's arrays; Clone copies it with its own arrays.
 Public Class SAP2000Form
 
     Public Enum Axis
@@ -11,206 +11,1183 @@ Public Class SAP2000Form
 
     Public Structure ANALYSISCASEARRAY
         Public Name As String
+        Public alive As Boolean
+        Public caseType As Integer
+        Public resultsavailable As Boolean
+        Public j1Step As Integer
+        Public j2Step As Integer
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As ANALYSISCASEARRAY
+            Dim copy As ANALYSISCASEARRAY = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure CABLEPROPERTYARRAY
-        Public Name As String
+        Public name As String
+        Public alive As Boolean
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As CABLEPROPERTYARRAY
+            Dim copy As CABLEPROPERTYARRAY = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure COMBOARRAY
         Public Name As String
+        Public alive As Boolean
+        Public doublevalue As Boolean
+        Public multiStep As Boolean
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As COMBOARRAY
+            Dim copy As COMBOARRAY = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure CONSTRAINTARRAY
-        Public Name As String
+        Public name As String
+        Public alive As Boolean
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As CONSTRAINTARRAY
+            Dim copy As CONSTRAINTARRAY = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure COORDSYSTEMARRAY
-        Public Name As String
+        Public csname As String
+        Public alive As Boolean
+        Public CoordType As Integer
+        Public T As Double(,)
+        Public Ux As Double
+        Public Uy As Double
+        Public UZ As Double
+
+        Public Sub Initialize()
+            ReDim T(3, 3)
+        End Sub
+
+        Public Function Clone() As COORDSYSTEMARRAY
+            Dim copy As COORDSYSTEMARRAY = Me
+            If T IsNot Nothing Then copy.T = CType(T.Clone(), Double(,))
+            Return copy
+        End Function
     End Structure
 
     Public Structure DesignRequestTYP
         Public Name As String
+        Public alive As Boolean
+        Public ResultsReady As Integer
+        Public type As Integer
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As DesignRequestTYP
+            Dim copy As DesignRequestTYP = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure GROUPARRAY
-        Public Name As String
+        Public gname As String
+        Public alive As Boolean
+        Public SpecifiedForSelection As Boolean
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As GROUPARRAY
+            Dim copy As GROUPARRAY = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure LOADPATTERNARRAY
         Public Name As String
+        Public alive As Boolean
+        Public type As Integer
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As LOADPATTERNARRAY
+            Dim copy As LOADPATTERNARRAY = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure NLLINKFDPROPARRAY
-        Public Name As String
+        Public name As String
+        Public alive As Boolean
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As NLLINKFDPROPARRAY
+            Dim copy As NLLINKFDPROPARRAY = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure NLLINKPROPARRAY
-        Public Name As String
+        Public name As String
+        Public alive As Boolean
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As NLLINKPROPARRAY
+            Dim copy As NLLINKPROPARRAY = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure PATTERNARRAY
         Public Name As String
+        Public alive As Boolean
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As PATTERNARRAY
+            Dim copy As PATTERNARRAY = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure SECTIONARRAY
-        Public Name As String
+        Public sname As String
+        Public alive As Boolean
+        Public param As Double()
+        Public sh As Integer
+        Public NumberTendonLayoutData As Integer
+        Public TendonLayoutData As S_TendonLayoutData()
+        Public m_TendonLayoutData As S_TendonLayoutData()
+
+        Public Sub Initialize()
+            ReDim param(10)
+            ReDim TendonLayoutData(1)
+            For i As Integer = 0 To UBound(TendonLayoutData)
+                TendonLayoutData(i).Initialize()
+            Next
+            ReDim m_TendonLayoutData(1)
+            For i As Integer = 0 To UBound(m_TendonLayoutData)
+                m_TendonLayoutData(i).Initialize()
+            Next
+        End Sub
+
+        Public Function Clone() As SECTIONARRAY
+            Dim copy As SECTIONARRAY = Me
+            If param IsNot Nothing Then copy.param = CType(param.Clone(), Double())
+            If TendonLayoutData IsNot Nothing Then
+                copy.TendonLayoutData = CType(TendonLayoutData.Clone(), S_TendonLayoutData())
+                For i As Integer = 0 To UBound(TendonLayoutData)
+                    copy.TendonLayoutData(i) = TendonLayoutData(i).Clone()
+                Next
+            End If
+            If m_TendonLayoutData IsNot Nothing Then
+                copy.m_TendonLayoutData = CType(m_TendonLayoutData.Clone(), S_TendonLayoutData())
+                For i As Integer = 0 To UBound(m_TendonLayoutData)
+                    copy.m_TendonLayoutData(i) = m_TendonLayoutData(i).Clone()
+                Next
+            End If
+            Return copy
+        End Function
     End Structure
 
     Public Structure SHELLSECTIONARRAY
-        Public Name As String
+        Public name As String
+        Public alive As Boolean
+        Public ElementType As Integer
+        Public Layer As S_ShellLayer()
+        Public Mindex As Integer
+        Public NumberLayers As Integer
+        Public SType As Integer
+        Public type As Integer
+
+        Public Sub Initialize()
+            ReDim Layer(0)
+            For i As Integer = 0 To UBound(Layer)
+                Layer(i).Initialize()
+            Next
+        End Sub
+
+        Public Function Clone() As SHELLSECTIONARRAY
+            Dim copy As SHELLSECTIONARRAY = Me
+            If Layer IsNot Nothing Then
+                copy.Layer = CType(Layer.Clone(), S_ShellLayer())
+                For i As Integer = 0 To UBound(Layer)
+                    copy.Layer(i) = Layer(i).Clone()
+                Next
+            End If
+            Return copy
+        End Function
     End Structure
 
     Public Structure SOLIDPROPERTYARRAY
-        Public Name As String
+        Public name As String
+        Public alive As Boolean
+        Public color As Integer
+        Public Incompatible As Integer
+        Public Matang As Double()
+        Public Mindex As Integer
+        Public notes As String
+
+        Public Sub Initialize()
+            ReDim Matang(3)
+        End Sub
+
+        Public Function Clone() As SOLIDPROPERTYARRAY
+            Dim copy As SOLIDPROPERTYARRAY = Me
+            If Matang IsNot Nothing Then copy.Matang = CType(Matang.Clone(), Double())
+            Return copy
+        End Function
     End Structure
 
     Public Structure S_AREAOBJECTS
-        Public Name As String
+        Public name As String
+        Public alive As Boolean
+        Public Ang As Double
+        Public numpnts As Integer
+        Public Offset As Double()
+        Public point As Integer()
+        Public prop As Integer
+        Public Selected As Boolean
+
+        Public Sub Initialize()
+            ReDim Offset(100)
+            ReDim point(100)
+        End Sub
+
+        Public Function Clone() As S_AREAOBJECTS
+            Dim copy As S_AREAOBJECTS = Me
+            If Offset IsNot Nothing Then copy.Offset = CType(Offset.Clone(), Double())
+            If point IsNot Nothing Then copy.point = CType(point.Clone(), Integer())
+            Return copy
+        End Function
     End Structure
 
     Public Structure S_BridgeLayout
-        Public Name As String
+        Public name As String
+        Public alive As Boolean
+        Public BridgeLayoutPoint As S_BridgeLayoutPoint()
+        Public csys As Integer
+        Public gx As Double
+        Public gy As Double
+        Public gz As Double
+        Public HorizLayout As Double
+        Public NumberBridgeLayoutPoints As Integer
+        Public VertLayout As Double
+
+        Public Sub Initialize()
+            ReDim BridgeLayoutPoint(0)
+            For i As Integer = 0 To UBound(BridgeLayoutPoint)
+                BridgeLayoutPoint(i).Initialize()
+            Next
+        End Sub
+
+        Public Function Clone() As S_BridgeLayout
+            Dim copy As S_BridgeLayout = Me
+            If BridgeLayoutPoint IsNot Nothing Then
+                copy.BridgeLayoutPoint = CType(BridgeLayoutPoint.Clone(), S_BridgeLayoutPoint())
+                For i As Integer = 0 To UBound(BridgeLayoutPoint)
+                    copy.BridgeLayoutPoint(i) = BridgeLayoutPoint(i).Clone()
+                Next
+            End If
+            Return copy
+        End Function
+    End Structure
+
+    Public Structure S_BridgeLayoutPoint
+        Public x As Double
+        Public y As Double
+        Public z As Double
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As S_BridgeLayoutPoint
+            Dim copy As S_BridgeLayoutPoint = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure S_BridgeMiscParameters
-        Public Name As String
+        Public BridgeCurveMaxSubtendedAngle As Double
+        Public NorthDirAngle As Double
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As S_BridgeMiscParameters
+            Dim copy As S_BridgeMiscParameters = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure S_FrameHingeAssign
-        Public Name As String
+        Public ExpectedHingeLength As Double
+        Public ExpectedHingeLengthRelative As Double
+        Public HingeDistributionType As Integer
+        Public IntegrationType As Integer
+        Public IsHingesAtTwoEnds As Boolean
+        Public IsRelativeExpectedHingeLength As Boolean
+        Public MaxSpacing As Double
+        Public NumberOfHinges As Integer
+        Public OneHinge As S_Hinge
+        Public SpacingType As Integer
+
+        Public Sub Initialize()
+            OneHinge.Initialize()
+        End Sub
+
+        Public Function Clone() As S_FrameHingeAssign
+            Dim copy As S_FrameHingeAssign = Me
+            copy.OneHinge = OneHinge.Clone()
+            Return copy
+        End Function
     End Structure
 
     Public Structure S_Hinge
-        Public Name As String
+        Public AutoHingeType As Integer
+        Public ipropass As Integer
+        Public bSaveFiberResults As Boolean
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As S_Hinge
+            Dim copy As S_Hinge = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure S_HingeOverwrites
-        Public Name As String
+        Public AutoSubdivideRelLength As Double
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As S_HingeOverwrites
+            Dim copy As S_HingeOverwrites = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure S_HingeProp
-        Public Name As String
+        Public name As String
+        Public alive As Boolean
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As S_HingeProp
+            Dim copy As S_HingeProp = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure S_LINEOBJECTS
-        Public Name As String
+        Public name As String
+        Public alive As Boolean
+        Public AutoMeshMaxLength As Double
+        Public automeshn As Integer
+        Public LineType As Integer
+        Public MaxSegSize As Double
+        Public MinSections As Integer
+        Public RZ As Double
+        Public ServCompResist As Double
+        Public ServTensResist As Double
+        Public SkewI As Double
+        Public SkewJ As Double
+        Public UltiCompResist As Double
+        Public UltiTensResist As Double
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As S_LINEOBJECTS
+            Dim copy As S_LINEOBJECTS = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure S_LoadPatternObjectAssignData
-        Public Name As String
+        Public areaPorePressureDisplayType As Integer
+        Public areaStrainComponent As Integer
+        Public areaSurfacePressureDisplayType As Integer
+        Public areaSurfacePressureFace As Integer
+        Public areaTemperatureDisplayType As Integer
+        Public areaTemperatureGradient33DisplayType As Integer
+        Public areaUniformLoadContourDirection As Integer
+        Public areaUniformLoadDisplayType As Integer
+        Public areaUniformToFrameContourDirection As Integer
+        Public areaUniformToFrameDisplayType As Integer
+        Public areaUniformToFrameDistribution As Integer
+        Public areaWindPressureCoefficientDisplayType As Integer
+        Public areaWindPressureCoefficientSurface As Integer
+        Public cableShowSpanLoadingValues As Boolean
+        Public cableTemperatureDisplayType As Integer
+        Public coordSystem As Integer
+        Public displayGroup As Integer
+        Public displayLoadsOnTheseObjects As Integer
+        Public frameShowSpanLoadingValues As Boolean
+        Public frameSpanWaveLoadStep As Integer
+        Public frameStrainComponent As Integer
+        Public frameTemperatureDisplayType As Integer
+        Public frameTemperatureGradient22DisplayType As Integer
+        Public frameTemperatureGradient33DisplayType As Integer
+        Public isAreaGravityMultiplier As Boolean
+        Public isAreaPorePressure As Boolean
+        Public isAreaRotateLoad As Boolean
+        Public isAreaStrainLoad As Boolean
+        Public isAreaSurfacePressure As Boolean
+        Public isAreaTemperature As Boolean
+        Public isAreaTemperatureGradient33 As Boolean
+        Public isAreaUniformLoad As Boolean
+        Public isAreaUniformToFrameLoad As Boolean
+        Public isAreaWindPressureCoefficient As Boolean
+        Public isCableDeformationLoad As Boolean
+        Public isCableGravityMultiplier As Boolean
+        Public isCableSpanLoadingForce As Boolean
+        Public isCableSpanLoadingMoment As Boolean
+        Public isCableStrainLoad As Boolean
+        Public isCableTargetForce As Boolean
+        Public isCableTemperature As Boolean
+        Public isFrameDeformationLoad As Boolean
+        Public isFrameGravityMultiplier As Boolean
+        Public isFrameOpenStructureWindLoad As Boolean
+        Public isFrameSpanLoadingForce As Boolean
+        Public isFrameSpanLoadingMoment As Boolean
+        Public isFrameSpanWaveLoad As Boolean
+        Public isFrameStrainLoad As Boolean
+        Public isFrameTargetForce As Boolean
+        Public isFrameTemperature As Boolean
+        Public isFrameTemperatureGradient22 As Boolean
+        Public isFrameTemperatureGradient33 As Boolean
+        Public isJointDisplacements As Boolean
+        Public isJointForces As Boolean
+        Public isLinkGravityMultiplier As Boolean
+        Public isSolidGravityMultiplier As Boolean
+        Public isSolidPorePressure As Boolean
+        Public isSolidStrainLoad As Boolean
+        Public isSolidSurfacePressure As Boolean
+        Public isSolidTemperature As Boolean
+        Public isTendonAppliedLoadData As Boolean
+        Public isTendonCalculatedLoadData As Boolean
+        Public isTendonDeformationLoad As Boolean
+        Public isTendonGravityMultiplier As Boolean
+        Public isTendonStrainLoad As Boolean
+        Public isTendonTargetForce As Boolean
+        Public isTendonTemperature As Boolean
+        Public jointShowLoadingValues As Boolean
+        Public loadPattern As Integer
+        Public solidPorePressureDisplayType As Integer
+        Public solidStrainComponent As Integer
+        Public solidSurfacePressureDisplayType As Integer
+        Public solidSurfacePressureFace As Integer
+        Public solidTemperatureDisplayType As Integer
+        Public tendonShowCalculatedLoadingValues As Boolean
+        Public tendonTemperatureDisplayType As Integer
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As S_LoadPatternObjectAssignData
+            Dim copy As S_LoadPatternObjectAssignData = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure S_Material
         Public Name As String
+        Public alive As Boolean
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As S_Material
+            Dim copy As S_Material = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure S_NLLINKOBJECTS
-        Public Name As String
+        Public name As String
+        Public alive As Boolean
+        Public Ang As Double
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As S_NLLINKOBJECTS
+            Dim copy As S_NLLINKOBJECTS = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure S_POINTOBJECTS
         Public Name As String
+        Public alive As Boolean
+        Public a As Double
+        Public B As Double
+        Public c As Double
+        Public x As Double
+        Public y As Double
+        Public z As Double
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As S_POINTOBJECTS
+            Dim copy As S_POINTOBJECTS = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure S_SOLIDOBJECTS
-        Public Name As String
+        Public name As String
+        Public alive As Boolean
+        Public a As Double
+        Public B As Double
+        Public c As Double
+        Public automeshmaxsize1 As Double
+        Public automeshmaxsize2 As Double
+        Public automeshmaxsize3 As Double
+        Public automeshn1 As Integer
+        Public automeshn2 As Integer
+        Public automeshn3 As Integer
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As S_SOLIDOBJECTS
+            Dim copy As S_SOLIDOBJECTS = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure S_ShellEdgeRelease
-        Public Name As String
+        Public Alive As Boolean
+        Public IsReleased As Boolean()
+        Public SpringStiffness As Double()
+
+        Public Sub Initialize()
+            ReDim IsReleased(6)
+            ReDim SpringStiffness(6)
+        End Sub
+
+        Public Function Clone() As S_ShellEdgeRelease
+            Dim copy As S_ShellEdgeRelease = Me
+            If IsReleased IsNot Nothing Then copy.IsReleased = CType(IsReleased.Clone(), Boolean())
+            If SpringStiffness IsNot Nothing Then copy.SpringStiffness = CType(SpringStiffness.Clone(), Double())
+            Return copy
+        End Function
+    End Structure
+
+    Public Structure S_ShellLayer
+        Public name As String
+        Public NumIntegrationPts As Integer
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As S_ShellLayer
+            Dim copy As S_ShellLayer = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure S_TendonLayoutData
-        Public Name As String
+        Public m_BottomCoverThickness As Double
+        Public m_DebondingDataSymmetrical As Boolean
+        Public m_DebondingDistanceLeftEnd As Double
+        Public m_DebondingDistanceRightEnd As Double
+        Public m_HarpingDataSymmetrical As Boolean
+        Public m_HarpingDistanceLeftEnd As Double
+        Public m_HarpingDistanceRightEnd As Double
+        Public m_IsDebondingDistanceRelative As Boolean
+        Public m_IsHarpingDistanceRelative As Boolean
+        Public m_SavedTendonLayoutExist As Boolean
+        Public m_TendonSectionName As String
+        Public m_TendonSpacing As Double
+        Public m_TendonType As Integer
+        Public m_PickData As S_TendonPickData
+        Public BotHorizFromCenter As Double
+        Public BotVertSpacing As Double
+        Public SideCover As Double
+        Public TopCoverThickness As Double
+        Public TopHorizFromCenter As Double
+        Public TopHorizSpacing As Double
+        Public NumberTendonLoads As Integer
+        Public TendonLoads As S_TendonLoad()
+
+        Public Property BottomCoverThickness As Double
+            Get
+                Return m_BottomCoverThickness
+            End Get
+            Set(value As Double)
+                m_BottomCoverThickness = value
+            End Set
+        End Property
+
+        Public Property DebondingDataSymmetrical As Boolean
+            Get
+                Return m_DebondingDataSymmetrical
+            End Get
+            Set(value As Boolean)
+                m_DebondingDataSymmetrical = value
+            End Set
+        End Property
+
+        Public Property DebondingDistanceLeftEnd As Double
+            Get
+                Return m_DebondingDistanceLeftEnd
+            End Get
+            Set(value As Double)
+                m_DebondingDistanceLeftEnd = value
+            End Set
+        End Property
+
+        Public Property DebondingDistanceRightEnd As Double
+            Get
+                Return m_DebondingDistanceRightEnd
+            End Get
+            Set(value As Double)
+                m_DebondingDistanceRightEnd = value
+            End Set
+        End Property
+
+        Public Property HarpingDataSymmetrical As Boolean
+            Get
+                Return m_HarpingDataSymmetrical
+            End Get
+            Set(value As Boolean)
+                m_HarpingDataSymmetrical = value
+            End Set
+        End Property
+
+        Public Property HarpingDistanceLeftEnd As Double
+            Get
+                Return m_HarpingDistanceLeftEnd
+            End Get
+            Set(value As Double)
+                m_HarpingDistanceLeftEnd = value
+            End Set
+        End Property
+
+        Public Property HarpingDistanceRightEnd As Double
+            Get
+                Return m_HarpingDistanceRightEnd
+            End Get
+            Set(value As Double)
+                m_HarpingDistanceRightEnd = value
+            End Set
+        End Property
+
+        Public Property IsDebondingDistanceRelative As Boolean
+            Get
+                Return m_IsDebondingDistanceRelative
+            End Get
+            Set(value As Boolean)
+                m_IsDebondingDistanceRelative = value
+            End Set
+        End Property
+
+        Public Property IsHarpingDistanceRelative As Boolean
+            Get
+                Return m_IsHarpingDistanceRelative
+            End Get
+            Set(value As Boolean)
+                m_IsHarpingDistanceRelative = value
+            End Set
+        End Property
+
+        Public Property SavedTendonLayoutExist As Boolean
+            Get
+                Return m_SavedTendonLayoutExist
+            End Get
+            Set(value As Boolean)
+                m_SavedTendonLayoutExist = value
+            End Set
+        End Property
+
+        Public Property TendonSectionName As String
+            Get
+                Return m_TendonSectionName
+            End Get
+            Set(value As String)
+                m_TendonSectionName = value
+            End Set
+        End Property
+
+        Public Property TendonSpacing As Double
+            Get
+                Return m_TendonSpacing
+            End Get
+            Set(value As Double)
+                m_TendonSpacing = value
+            End Set
+        End Property
+
+        Public Property TendonType As Integer
+            Get
+                Return m_TendonType
+            End Get
+            Set(value As Integer)
+                m_TendonType = value
+            End Set
+        End Property
+
+        Public Property PickData As S_TendonPickData
+            Get
+                Return m_PickData
+            End Get
+            Set(value As S_TendonPickData)
+                m_PickData = value
+            End Set
+        End Property
+
+        Public Sub Initialize()
+            m_PickData.Initialize()
+            ReDim TendonLoads(1)
+            For i As Integer = 0 To UBound(TendonLoads)
+                TendonLoads(i).Initialize()
+            Next
+        End Sub
+
+        Public Function Clone() As S_TendonLayoutData
+            Dim copy As S_TendonLayoutData = Me
+            copy.m_PickData = m_PickData.Clone()
+            If TendonLoads IsNot Nothing Then
+                copy.TendonLoads = CType(TendonLoads.Clone(), S_TendonLoad())
+                For i As Integer = 0 To UBound(TendonLoads)
+                    copy.TendonLoads(i) = TendonLoads(i).Clone()
+                Next
+            End If
+            Return copy
+        End Function
     End Structure
 
     Public Structure S_TendonLoad
-        Public Name As String
+        Public Alive As Boolean
+        Public LoadPattern As Integer
+        Public LoadPatternName As String
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As S_TendonLoad
+            Dim copy As S_TendonLoad = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure S_TendonPickData
-        Public Name As String
+        Public m_SavedTendonsExist As Boolean
+        Public StraightTendonRow As List(Of Integer)
+        Public StraightTendonColumn As List(Of Integer)
+        Public StraightTendonLeftX As List(Of Double)
+        Public StraightTendonLeftY As List(Of Double)
+        Public HarpedTendonLeftX As List(Of Double)
+        Public HarpedTendonLeftY As List(Of Double)
+        Public HarpedCorrespondingStraightTendonLeftX As List(Of Double)
+        Public HarpedCorrespondingStraightTendonLeftY As List(Of Double)
+        Public DebondedTendonLeftX As List(Of Double)
+        Public DebondedTendonLeftY As List(Of Double)
+        Public StraightTendonMiddleX As List(Of Double)
+        Public StraightTendonMiddleY As List(Of Double)
+        Public HarpedTendonMiddleX As List(Of Double)
+        Public HarpedTendonMiddleY As List(Of Double)
+        Public HarpedCorrespondingStraightTendonMiddleX As List(Of Double)
+        Public HarpedCorrespondingStraightTendonMiddleY As List(Of Double)
+        Public DebondedTendonMiddleX As List(Of Double)
+        Public DebondedTendonMiddleY As List(Of Double)
+        Public StraightTendonRightX As List(Of Double)
+        Public StraightTendonRightY As List(Of Double)
+        Public HarpedTendonRightX As List(Of Double)
+        Public HarpedTendonRightY As List(Of Double)
+        Public HarpedCorrespondingStraightTendonRightX As List(Of Double)
+        Public HarpedCorrespondingStraightTendonRightY As List(Of Double)
+        Public DebondedTendonRightX As List(Of Double)
+        Public DebondedTendonRightY As List(Of Double)
+        Public DebondedTendonLeftLength As List(Of Double)
+        Public DebondedTendonRightLength As List(Of Double)
+
+        Public Property SavedTendonsExist As Boolean
+            Get
+                Return m_SavedTendonsExist
+            End Get
+            Set(value As Boolean)
+                m_SavedTendonsExist = value
+            End Set
+        End Property
+
+        Public Sub Initialize()
+            StraightTendonRow = New List(Of Integer)
+            StraightTendonColumn = New List(Of Integer)
+            StraightTendonLeftX = New List(Of Double)
+            StraightTendonLeftY = New List(Of Double)
+            HarpedTendonLeftX = New List(Of Double)
+            HarpedTendonLeftY = New List(Of Double)
+            HarpedCorrespondingStraightTendonLeftX = New List(Of Double)
+            HarpedCorrespondingStraightTendonLeftY = New List(Of Double)
+            DebondedTendonLeftX = New List(Of Double)
+            DebondedTendonLeftY = New List(Of Double)
+            StraightTendonMiddleX = New List(Of Double)
+            StraightTendonMiddleY = New List(Of Double)
+            HarpedTendonMiddleX = New List(Of Double)
+            HarpedTendonMiddleY = New List(Of Double)
+            HarpedCorrespondingStraightTendonMiddleX = New List(Of Double)
+            HarpedCorrespondingStraightTendonMiddleY = New List(Of Double)
+            DebondedTendonMiddleX = New List(Of Double)
+            DebondedTendonMiddleY = New List(Of Double)
+            StraightTendonRightX = New List(Of Double)
+            StraightTendonRightY = New List(Of Double)
+            HarpedTendonRightX = New List(Of Double)
+            HarpedTendonRightY = New List(Of Double)
+            HarpedCorrespondingStraightTendonRightX = New List(Of Double)
+            HarpedCorrespondingStraightTendonRightY = New List(Of Double)
+            DebondedTendonRightX = New List(Of Double)
+            DebondedTendonRightY = New List(Of Double)
+            DebondedTendonLeftLength = New List(Of Double)
+            DebondedTendonRightLength = New List(Of Double)
+        End Sub
+
+        Public Function Clone() As S_TendonPickData
+            Dim copy As S_TendonPickData = Me
+            If StraightTendonRow IsNot Nothing Then copy.StraightTendonRow = New List(Of Integer)(StraightTendonRow)
+            If StraightTendonColumn IsNot Nothing Then copy.StraightTendonColumn = New List(Of Integer)(StraightTendonColumn)
+            If StraightTendonLeftX IsNot Nothing Then copy.StraightTendonLeftX = New List(Of Double)(StraightTendonLeftX)
+            If StraightTendonLeftY IsNot Nothing Then copy.StraightTendonLeftY = New List(Of Double)(StraightTendonLeftY)
+            If HarpedTendonLeftX IsNot Nothing Then copy.HarpedTendonLeftX = New List(Of Double)(HarpedTendonLeftX)
+            If HarpedTendonLeftY IsNot Nothing Then copy.HarpedTendonLeftY = New List(Of Double)(HarpedTendonLeftY)
+            If HarpedCorrespondingStraightTendonLeftX IsNot Nothing Then copy.HarpedCorrespondingStraightTendonLeftX = New List(Of Double)(HarpedCorrespondingStraightTendonLeftX)
+            If HarpedCorrespondingStraightTendonLeftY IsNot Nothing Then copy.HarpedCorrespondingStraightTendonLeftY = New List(Of Double)(HarpedCorrespondingStraightTendonLeftY)
+            If DebondedTendonLeftX IsNot Nothing Then copy.DebondedTendonLeftX = New List(Of Double)(DebondedTendonLeftX)
+            If DebondedTendonLeftY IsNot Nothing Then copy.DebondedTendonLeftY = New List(Of Double)(DebondedTendonLeftY)
+            If StraightTendonMiddleX IsNot Nothing Then copy.StraightTendonMiddleX = New List(Of Double)(StraightTendonMiddleX)
+            If StraightTendonMiddleY IsNot Nothing Then copy.StraightTendonMiddleY = New List(Of Double)(StraightTendonMiddleY)
+            If HarpedTendonMiddleX IsNot Nothing Then copy.HarpedTendonMiddleX = New List(Of Double)(HarpedTendonMiddleX)
+            If HarpedTendonMiddleY IsNot Nothing Then copy.HarpedTendonMiddleY = New List(Of Double)(HarpedTendonMiddleY)
+            If HarpedCorrespondingStraightTendonMiddleX IsNot Nothing Then copy.HarpedCorrespondingStraightTendonMiddleX = New List(Of Double)(HarpedCorrespondingStraightTendonMiddleX)
+            If HarpedCorrespondingStraightTendonMiddleY IsNot Nothing Then copy.HarpedCorrespondingStraightTendonMiddleY = New List(Of Double)(HarpedCorrespondingStraightTendonMiddleY)
+            If DebondedTendonMiddleX IsNot Nothing Then copy.DebondedTendonMiddleX = New List(Of Double)(DebondedTendonMiddleX)
+            If DebondedTendonMiddleY IsNot Nothing Then copy.DebondedTendonMiddleY = New List(Of Double)(DebondedTendonMiddleY)
+            If StraightTendonRightX IsNot Nothing Then copy.StraightTendonRightX = New List(Of Double)(StraightTendonRightX)
+            If StraightTendonRightY IsNot Nothing Then copy.StraightTendonRightY = New List(Of Double)(StraightTendonRightY)
+            If HarpedTendonRightX IsNot Nothing Then copy.HarpedTendonRightX = New List(Of Double)(HarpedTendonRightX)
+            If HarpedTendonRightY IsNot Nothing Then copy.HarpedTendonRightY = New List(Of Double)(HarpedTendonRightY)
+            If HarpedCorrespondingStraightTendonRightX IsNot Nothing Then copy.HarpedCorrespondingStraightTendonRightX = New List(Of Double)(HarpedCorrespondingStraightTendonRightX)
+            If HarpedCorrespondingStraightTendonRightY IsNot Nothing Then copy.HarpedCorrespondingStraightTendonRightY = New List(Of Double)(HarpedCorrespondingStraightTendonRightY)
+            If DebondedTendonRightX IsNot Nothing Then copy.DebondedTendonRightX = New List(Of Double)(DebondedTendonRightX)
+            If DebondedTendonRightY IsNot Nothing Then copy.DebondedTendonRightY = New List(Of Double)(DebondedTendonRightY)
+            If DebondedTendonLeftLength IsNot Nothing Then copy.DebondedTendonLeftLength = New List(Of Double)(DebondedTendonLeftLength)
+            If DebondedTendonRightLength IsNot Nothing Then copy.DebondedTendonRightLength = New List(Of Double)(DebondedTendonRightLength)
+            Return copy
+        End Function
     End Structure
 
     Public Structure S_WaveOverwrite
-        Public Name As String
-    End Structure
+        Public DimForLocal2Force As Double
+        Public DimForLocal3Force As Double
+        Public DragCoeff As Double
+        Public ElemIsFlooded As Boolean
+        Public ElemLoadedByWave As Boolean
+        Public ElemLoadedByWind As Boolean
+        Public IceThickness As Double
+        Public InertiaCoeff As Double
+        Public LoadDiscretization As Double
+        Public MarineGrowth As Double
+        Public ShapeCoeff As Double
+        Public ShieldingFactor As Double
 
-    Public Structure S_WindOverwrite
-        Public Name As String
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As S_WaveOverwrite
+            Dim copy As S_WaveOverwrite = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure TENDONPROPERTYARRAY
-        Public Name As String
+        Public name As String
+        Public alive As Boolean
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As TENDONPROPERTYARRAY
+            Dim copy As TENDONPROPERTYARRAY = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure TYDefLoad
-        Public Name As String
+        Public d As Double()
+        Public dof As Boolean()
+        Public lc As Integer
+
+        Public Sub Initialize()
+            ReDim d(6)
+            ReDim dof(6)
+        End Sub
+
+        Public Function Clone() As TYDefLoad
+            Dim copy As TYDefLoad = Me
+            If d IsNot Nothing Then copy.d = CType(d.Clone(), Double())
+            If dof IsNot Nothing Then copy.dof = CType(dof.Clone(), Boolean())
+            Return copy
+        End Function
     End Structure
 
     Public Structure TYELEMTEMP
-        Public Name As String
+        Public V As Double
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As TYELEMTEMP
+            Dim copy As TYELEMTEMP = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure TYFFireProofing
-        Public Name As String
-    End Structure
+        Public type As Integer
+        Public Thickness As Double
+        Public Perimeter As Double
+        Public density As Double
+        Public TF As Boolean
+        Public IncludeInSelfWeight As Boolean
+        Public IncludeInGravityLoads As Boolean
+        Public IncludeInThisLoadPattern As Integer
 
-    Public Structure TYFFixity
-        Public Name As String
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As TYFFireProofing
+            Dim copy As TYFFireProofing = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure TYFMass
-        Public Name As String
+        Public mpl As Double
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As TYFMass
+            Dim copy As TYFMass = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure TYFModifier
-        Public Name As String
+        Public sf As Double()
+
+        Public Sub Initialize()
+            ReDim sf(8)
+        End Sub
+
+        Public Function Clone() As TYFModifier
+            Dim copy As TYFModifier = Me
+            If sf IsNot Nothing Then copy.sf = CType(sf.Clone(), Double())
+            Return copy
+        End Function
     End Structure
 
     Public Structure TYFOffset
-        Public Name As String
-    End Structure
+        Public P As Double
 
-    Public Structure TYFSpring
-        Public Name As String
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As TYFOffset
+            Dim copy As TYFOffset = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure TYPDFORCE
-        Public Name As String
-    End Structure
+        Public P As Double
 
-    Public Structure TYPOINTELEMENT
-        Public Name As String
-    End Structure
+        Public Sub Initialize()
+        End Sub
 
-    Public Structure TYPTLoad
-        Public Name As String
+        Public Function Clone() As TYPDFORCE
+            Dim copy As TYPDFORCE = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure TYPanelZone
-        Public Name As String
+        Public Connectivity As Integer
+        Public doubler As Double
+        Public LinkProp As Integer
+        Public LocalAxisAngle As Double
+        Public LocalAxisFrom As Integer
+        Public MajorConstant As Double
+        Public MinorConstant As Double
+        Public type As Integer
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As TYPanelZone
+            Dim copy As TYPanelZone = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure TYSSpring
-        Public Name As String
+        Public Ang As Double
+        Public csys As Integer
+        Public dir As Integer
+        Public Face As Integer
+        Public LinkProp As Integer
+        Public OutWard As Boolean
+        Public s As Double
+        Public SimpleSpringType As Integer
+        Public SpringLocalOneType As Integer
+        Public type As Integer
+        Public vecx As Double
+        Public vecy As Double
+        Public vecz As Double
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As TYSSpring
+            Dim copy As TYSSpring = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure TYShModifier
-        Public Name As String
+        Public sf As Double()
+
+        Public Sub Initialize()
+            ReDim sf(10)
+        End Sub
+
+        Public Function Clone() As TYShModifier
+            Dim copy As TYShModifier = Me
+            If sf IsNot Nothing Then copy.sf = CType(sf.Clone(), Double())
+            Return copy
+        End Function
     End Structure
 
     Public Structure TYSpring
-        Public Name As String
+        Public name As String
+        Public alive As Boolean
+        Public jn As Integer
+        Public U1 As Double
+        Public U2 As Double
+        Public U3 As Double
+        Public R1 As Double
+        Public R2 As Double
+        Public R3 As Double
+        Public U1U2 As Double
+        Public U1U3 As Double
+        Public U1R1 As Double
+        Public U1R2 As Double
+        Public U1R3 As Double
+        Public U2U3 As Double
+        Public U2R1 As Double
+        Public U2R2 As Double
+        Public U2R3 As Double
+        Public U3R1 As Double
+        Public U3R2 As Double
+        Public U3R3 As Double
+        Public R1R2 As Double
+        Public R1R3 As Double
+        Public R2R3 As Double
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As TYSpring
+            Dim copy As TYSpring = Me
+            Return copy
+        End Function
     End Structure
 
     Public Structure TYTFLoad
-        Public Name As String
+        Public dof As Boolean()
+        Public F As Double()
+        Public lc As Integer
+        Public RD As Double()
+
+        Public Sub Initialize()
+            ReDim dof(6)
+            ReDim F(6)
+            ReDim RD(6)
+        End Sub
+
+        Public Function Clone() As TYTFLoad
+            Dim copy As TYTFLoad = Me
+            If dof IsNot Nothing Then copy.dof = CType(dof.Clone(), Boolean())
+            If F IsNot Nothing Then copy.F = CType(F.Clone(), Double())
+            If RD IsNot Nothing Then copy.RD = CType(RD.Clone(), Double())
+            Return copy
+        End Function
     End Structure
 
     Public Structure TYVectorSpecification
-        Public Name As String
+        Public csys As Integer
+        Public dir1 As Integer
+        Public dir2 As Integer
+        Public Point1 As Integer
+        Public Point2 As Integer
+        Public vectoption As Integer
+        Public vecx As Double
+        Public vecy As Double
+        Public vecz As Double
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As TYVectorSpecification
+            Dim copy As TYVectorSpecification = Me
+            Return copy
+        End Function
     End Structure
+
+    ' Passed between the program and the dialogs as a whole; the dialogs use none of its members.
+    Public Class S_WindOverwrite
+    End Class
+
+    ' Passed between the program and the dialogs as a whole; the dialogs use none of its members.
+    Public Class TYPOINTELEMENT
+    End Class
+
+    ' Passed between the program and the dialogs as a whole; the dialogs use none of its members.
+    Public Class TYPTLoad
+    End Class
+
+    ' Passed between the program and the dialogs as a whole; the dialogs use none of its members.
+    Public Class TYFFixity
+    End Class
+
+    ' Passed between the program and the dialogs as a whole; the dialogs use none of its members.
+    Public Class TYFSpring
+    End Class
 
 End Class
