@@ -254,6 +254,16 @@ Public MustInherit Class ViewModelBase
         RaiseEvent PropertyChanged(oneDataGridColumnInfo, New PropertyChangedEventArgs(cReflectionHelper.GetPropertyName(Of cDataGridColumnInfo, String)(Function(obj As cDataGridColumnInfo) obj.HeaderTextWithUnitsShowUnitless)))
     End Sub
 
+    Protected Sub OnPropertyChanged(Of T, TProperty)(ByVal propertyExpression As System.Linq.Expressions.Expression(Of Func(Of T, TProperty)))
+        'the property is named by a lambda, for example Function(obj As MyViewModel) obj.MyProperty
+        OnPropertyChanged(cReflectionHelper.GetPropertyName(propertyExpression))
+    End Sub
+
+    Protected Sub OnPropertyChanged(Of TProperty)(ByVal propertyExpression As System.Linq.Expressions.Expression(Of Func(Of TProperty)))
+        'the property is named by a lambda without parameter, for example Function() MyProperty
+        OnPropertyChanged(cReflectionHelper.GetPropertyName(propertyExpression))
+    End Sub
+
     Protected Function SetProperty(Of T)(ByRef field As T, ByVal value As T, Optional ByVal propertyName As String = Nothing) As Boolean
         ' No event is raised and False is returned when the values are equal by Object.Equals,
         ' including when both are Nothing.

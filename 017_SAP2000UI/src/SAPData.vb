@@ -190,30 +190,6 @@ Public Module SAPData
 
 #Region "   LOAD CASES"
     ''' <summary>
-    ''' Values are explicit and start at 1, so an unset (zero) eLoadCaseType matches no member.
-    ''' Friend limits its use to this assembly.
-    ''' </summary>
-    Friend Enum eLoadCaseType
-        CASE_LINEAR_STATIC = 1
-        CASE_NONLINEAR_STATIC = 2
-        CASE_MODAL = 3
-        CASE_RESPONSE_SPECTRUM = 4
-        CASE_LINEAR_HISTORY = 5
-        CASE_NONLINEAR_HISTORY = 6
-        CASE_LINEAR_DYNAMIC = 7
-        CASE_NONLINEAR_DYNAMIC = 8
-        CASE_MOVING_LOAD = 9
-        CASE_BUCKLING = 10
-        CASE_STEADY_STATE = 11
-        CASE_POWER_SPECTRAL_DENSITY = 12
-        CASE_LINEAR_STATIC_MULTISTEP = 13
-        CASE_HYPERSTATIC = 14
-        CASE_EXTERNAL_RESULTS = 15
-
-        CASE_NONLINEAR_STATIC_STAGED = 16
-        CASE_NONLINEAR_STATIC_MULTISTEP = 17
-    End Enum
-    ''' <summary>
     ''' Zero marks an analysis case and one a combination, so the two must stay distinct.
     ''' </summary>
     Public Const RESPONSE_CASE_ANALYSIS = 0

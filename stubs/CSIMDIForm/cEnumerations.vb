@@ -1,6 +1,7 @@
 ' Stands in for the main program's data types (CSIMDIForm): the load case types that its
 ' dialogs (017_SAP2000UI) name. The program knows each case type under several spellings; every
-' spelling is one name of the same value.
+' spelling is one name of the same value (the CASE_ names are those of the copy that stood in
+' 017's SAPData).
 Public Class cEnumerations
 
     Public Enum eLoadCaseType
@@ -115,6 +116,23 @@ Public Class cEnumerations
         hyperstaticNonlinear = Hyperstatic
         HYPERDYNAMIC = Hyperstatic
         HYPERDYNAMIC_MULTISTEP = Hyperstatic
+        CASE_LINEAR_STATIC = LinearStatic
+        CASE_NONLINEAR_STATIC = NonLinearStatic
+        CASE_MODAL = Modal
+        CASE_RESPONSE_SPECTRUM = Response_Spectrum
+        CASE_LINEAR_HISTORY = LinearModHistory
+        CASE_NONLINEAR_HISTORY = NLModHistory
+        CASE_LINEAR_DYNAMIC = LinearDirectHistory
+        CASE_NONLINEAR_DYNAMIC = NLDirectHistory
+        CASE_MOVING_LOAD = MovingLoad
+        CASE_BUCKLING = Buckling
+        CASE_STEADY_STATE = SteadyState
+        CASE_POWER_SPECTRAL_DENSITY = PowerSpectralDensity
+        CASE_LINEAR_STATIC_MULTISTEP = LinearMultiStepStatic
+        CASE_HYPERSTATIC = Hyperstatic
+        CASE_EXTERNAL_RESULTS = ExternalResults
+        CASE_NONLINEAR_STATIC_STAGED = StagedConstruction
+        CASE_NONLINEAR_STATIC_MULTISTEP = NLMultiStepStatic
     End Enum
 
 End Class
