@@ -158,6 +158,15 @@ Public MustInherit Class ViewModelBaseAssign
         End If
     End Sub
 
+    Protected Function CheckPointObjectIsValid(index As Integer) As Boolean
+        If index > 0 And index <= SAPData.NumberPointObjects Then
+            If SAPData.PointObjects(index).alive Then
+                Return True
+            End If
+        End If
+        Return False
+    End Function
+
     Public Overrides Sub RemoveEventHandlers()
         MyBase.RemoveEventHandlers()
 

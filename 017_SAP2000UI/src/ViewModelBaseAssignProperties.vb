@@ -68,6 +68,15 @@ Public MustInherit Class ViewModelBaseAssignProperties
         OnPropertyChanged(GetPropertyName(Of ViewModelBaseAssignProperties, String)(Function(obj) obj.SelectedName))
     End Sub
 
+    ''' <summary>
+    ''' The program's properties changed: the name list is filled again, keeping the selection.
+    ''' </summary>
+    Protected Sub PropertiesChanged()
+        _NameList.Clear()
+        FillNameList(_NameList, New List(Of String))
+        UpdateApply()
+    End Sub
+
     Protected MustOverride Sub CreateTheView()
     Protected MustOverride Sub Define()
     Protected MustOverride Sub SetAllowNone()

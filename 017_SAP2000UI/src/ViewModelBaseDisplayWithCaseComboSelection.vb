@@ -25,7 +25,7 @@ Public MustInherit Class ViewModelBaseDisplayWithCaseComboSelection
     End Enum
 
     Public Enum eTHDisplayType
-        <System.ComponentModel.Description("Relative Displacement")>
+        <cDescription("Relative Displacement")>
         RelativeDisplacement = 1
     End Enum
 
@@ -535,6 +535,76 @@ Public MustInherit Class ViewModelBaseDisplayWithCaseComboSelection
         End If
         Apply()
     End Sub
+#End Region
+
+#Region " Step labels, animation and time history "
+    ''' <summary>
+    ''' A multivalued case whose shown step has a label from the program.
+    ''' </summary>
+    Public ReadOnly Property CaseWithStepLabelSelected As Boolean
+        Get
+            Return IsMultivalued AndAlso GetOneStepLabel <> ""
+        End Get
+    End Property
+
+    Public ReadOnly Property CaseWithStepLabelHasEnvelopesSelected As Boolean
+        Get
+            Return CaseWithStepLabelSelected AndAlso Not MultiValueTypeIsSteps
+        End Get
+    End Property
+
+    Public ReadOnly Property CaseWithStepLabelHasStepsSelected As Boolean
+        Get
+            Return CaseWithStepLabelSelected AndAlso MultiValueTypeIsSteps
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Whether the program can animate the results of the selected case or combination.
+    ''' </summary>
+    Public ReadOnly Property CaseComboCanBeAnimated As Boolean
+        Get
+            Dim caseComboIndex As Integer
+            Dim responseCaseType As Integer
+            Dim value As Boolean = False
+            If CallBackDefinitions.GetCaseOrCombo(_SelectedCaseComboName, caseComboIndex, responseCaseType) Then
+                CallBackDefinitions.GetCaseComboCanBeAnimated(responseCaseType, caseComboIndex, value)
+            End If
+            Return value
+        End Get
+    End Property
+
+    Public ReadOnly Property IsTimeHistoryCase As Boolean
+        Get
+            Return SelectedCaseIs(cEnumerations.eLoadCaseType.LinearModHistory, cEnumerations.eLoadCaseType.NLModHistory,
+                                  cEnumerations.eLoadCaseType.LinearDirectHistory, cEnumerations.eLoadCaseType.NLDirectHistory)
+        End Get
+    End Property
+
+    Protected _SelectedTHDisplayTypeName As String = cEnumTypeConverter.GetEnumDescription(eTHDisplayType.RelativeDisplacement, False)
+
+    ''' <summary>
+    ''' The descriptions of the time history display types.
+    ''' </summary>
+    Public ReadOnly Property THDisplayTypeNameList As List(Of String)
+        Get
+            Dim names As New List(Of String)
+            For Each oneType As eTHDisplayType In [Enum].GetValues(GetType(eTHDisplayType))
+                names.Add(cEnumTypeConverter.GetEnumDescription(oneType, False))
+            Next
+            Return names
+        End Get
+    End Property
+
+    Public Property SelectedTHDisplayTypeName As String
+        Get
+            Return _SelectedTHDisplayTypeName
+        End Get
+        Set(value As String)
+            _SelectedTHDisplayTypeName = value
+            OnPropertyChanged(cReflectionHelper.GetPropertyName(Of ViewModelBaseDisplayWithCaseComboSelection, String)(Function(obj) obj.SelectedTHDisplayTypeName))
+        End Set
+    End Property
 #End Region
 
     Public ReadOnly Property ApplyCommand As ApplyCommandDelegate

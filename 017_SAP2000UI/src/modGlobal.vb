@@ -5,6 +5,7 @@ Module modGlobal
     Public Const LINETYPE_CURVED As Integer = 1
     Public Const LINETYPE_CABLE As Integer = 2
     Public Const LINETYPE_TENDON As Integer = 3
+    Public Const kEmptyString As String = ""
 
     ''' <summary>
     ''' True when the two names match after trimming, ignoring case by invariant rules; Nothing is
