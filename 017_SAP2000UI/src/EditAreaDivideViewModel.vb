@@ -609,7 +609,7 @@ Public Class EditAreaDivideViewModel
     ''' ApplyCommandDelegate.CanExecute.
     ''' </summary>
     Protected Overrides Function NumberSelectedObjects() As Integer
-        Return SAPData.NumberSelectedAreaObjects()
+        Return SAPData.NumberSelectedAreaObjects
     End Function
 
     ''' <summary>

@@ -66,5 +66,12 @@ Module modGlobal
     End Function
 
 
+    ''' <summary>
+    ''' The angle of the point (x, y) from the x axis, in radians (-pi to pi).
+    ''' </summary>
+    Friend Function ATN2(y As Double, x As Double) As Double
+        Return Math.Atan2(y, x)
+    End Function
+
 End Module
 End Namespace

@@ -281,6 +281,19 @@ Public Class SAP2000Form
         End Function
     End Structure
 
+    Public Structure S_BridgeHorizLayout
+        Public EndStation As Double
+        Public EndBearing As Double
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As S_BridgeHorizLayout
+            Dim copy As S_BridgeHorizLayout = Me
+            Return copy
+        End Function
+    End Structure
+
     Public Structure S_BridgeLayout
         Public name As String
         Public alive As Boolean
@@ -289,14 +302,22 @@ Public Class SAP2000Form
         Public gx As Double
         Public gy As Double
         Public gz As Double
-        Public HorizLayout As Double
+        Public HorizLayout As S_BridgeHorizLayout()
         Public NumberBridgeLayoutPoints As Integer
-        Public VertLayout As Double
+        Public VertLayout As S_BridgeVertLayout()
 
         Public Sub Initialize()
             ReDim BridgeLayoutPoint(0)
             For i As Integer = 0 To UBound(BridgeLayoutPoint)
                 BridgeLayoutPoint(i).Initialize()
+            Next
+            ReDim HorizLayout(1)
+            For i As Integer = 0 To UBound(HorizLayout)
+                HorizLayout(i).Initialize()
+            Next
+            ReDim VertLayout(1)
+            For i As Integer = 0 To UBound(VertLayout)
+                VertLayout(i).Initialize()
             Next
         End Sub
 
@@ -308,6 +329,18 @@ Public Class SAP2000Form
                     copy.BridgeLayoutPoint(i) = BridgeLayoutPoint(i).Clone()
                 Next
             End If
+            If HorizLayout IsNot Nothing Then
+                copy.HorizLayout = CType(HorizLayout.Clone(), S_BridgeHorizLayout())
+                For i As Integer = 0 To UBound(HorizLayout)
+                    copy.HorizLayout(i) = HorizLayout(i).Clone()
+                Next
+            End If
+            If VertLayout IsNot Nothing Then
+                copy.VertLayout = CType(VertLayout.Clone(), S_BridgeVertLayout())
+                For i As Integer = 0 To UBound(VertLayout)
+                    copy.VertLayout(i) = VertLayout(i).Clone()
+                Next
+            End If
             Return copy
         End Function
     End Structure
@@ -316,6 +349,8 @@ Public Class SAP2000Form
         Public x As Double
         Public y As Double
         Public z As Double
+        Public station As Double
+        Public ShowThisPoint As Boolean
 
         Public Sub Initialize()
         End Sub
@@ -335,6 +370,18 @@ Public Class SAP2000Form
 
         Public Function Clone() As S_BridgeMiscParameters
             Dim copy As S_BridgeMiscParameters = Me
+            Return copy
+        End Function
+    End Structure
+
+    Public Structure S_BridgeVertLayout
+        Public EndGrade As Double
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As S_BridgeVertLayout
+            Dim copy As S_BridgeVertLayout = Me
             Return copy
         End Function
     End Structure
@@ -516,6 +563,7 @@ Public Class SAP2000Form
     Public Structure S_Material
         Public Name As String
         Public alive As Boolean
+        Public mtype As Integer
 
         Public Sub Initialize()
         End Sub
@@ -799,34 +847,34 @@ Public Class SAP2000Form
 
     Public Structure S_TendonPickData
         Public m_SavedTendonsExist As Boolean
-        Public StraightTendonRow As List(Of Integer)
-        Public StraightTendonColumn As List(Of Integer)
-        Public StraightTendonLeftX As List(Of Double)
-        Public StraightTendonLeftY As List(Of Double)
-        Public HarpedTendonLeftX As List(Of Double)
-        Public HarpedTendonLeftY As List(Of Double)
-        Public HarpedCorrespondingStraightTendonLeftX As List(Of Double)
-        Public HarpedCorrespondingStraightTendonLeftY As List(Of Double)
-        Public DebondedTendonLeftX As List(Of Double)
-        Public DebondedTendonLeftY As List(Of Double)
-        Public StraightTendonMiddleX As List(Of Double)
-        Public StraightTendonMiddleY As List(Of Double)
-        Public HarpedTendonMiddleX As List(Of Double)
-        Public HarpedTendonMiddleY As List(Of Double)
-        Public HarpedCorrespondingStraightTendonMiddleX As List(Of Double)
-        Public HarpedCorrespondingStraightTendonMiddleY As List(Of Double)
-        Public DebondedTendonMiddleX As List(Of Double)
-        Public DebondedTendonMiddleY As List(Of Double)
-        Public StraightTendonRightX As List(Of Double)
-        Public StraightTendonRightY As List(Of Double)
-        Public HarpedTendonRightX As List(Of Double)
-        Public HarpedTendonRightY As List(Of Double)
-        Public HarpedCorrespondingStraightTendonRightX As List(Of Double)
-        Public HarpedCorrespondingStraightTendonRightY As List(Of Double)
-        Public DebondedTendonRightX As List(Of Double)
-        Public DebondedTendonRightY As List(Of Double)
-        Public DebondedTendonLeftLength As List(Of Double)
-        Public DebondedTendonRightLength As List(Of Double)
+        Public StraightTendonRow As Integer()
+        Public StraightTendonColumn As Integer()
+        Public StraightTendonLeftX As Double()
+        Public StraightTendonLeftY As Double()
+        Public HarpedTendonLeftX As Double()
+        Public HarpedTendonLeftY As Double()
+        Public HarpedCorrespondingStraightTendonLeftX As Double()
+        Public HarpedCorrespondingStraightTendonLeftY As Double()
+        Public DebondedTendonLeftX As Double()
+        Public DebondedTendonLeftY As Double()
+        Public StraightTendonMiddleX As Double()
+        Public StraightTendonMiddleY As Double()
+        Public HarpedTendonMiddleX As Double()
+        Public HarpedTendonMiddleY As Double()
+        Public HarpedCorrespondingStraightTendonMiddleX As Double()
+        Public HarpedCorrespondingStraightTendonMiddleY As Double()
+        Public DebondedTendonMiddleX As Double()
+        Public DebondedTendonMiddleY As Double()
+        Public StraightTendonRightX As Double()
+        Public StraightTendonRightY As Double()
+        Public HarpedTendonRightX As Double()
+        Public HarpedTendonRightY As Double()
+        Public HarpedCorrespondingStraightTendonRightX As Double()
+        Public HarpedCorrespondingStraightTendonRightY As Double()
+        Public DebondedTendonRightX As Double()
+        Public DebondedTendonRightY As Double()
+        Public DebondedTendonLeftLength As Double()
+        Public DebondedTendonRightLength As Double()
 
         Public Property SavedTendonsExist As Boolean
             Get
@@ -838,66 +886,66 @@ Public Class SAP2000Form
         End Property
 
         Public Sub Initialize()
-            StraightTendonRow = New List(Of Integer)
-            StraightTendonColumn = New List(Of Integer)
-            StraightTendonLeftX = New List(Of Double)
-            StraightTendonLeftY = New List(Of Double)
-            HarpedTendonLeftX = New List(Of Double)
-            HarpedTendonLeftY = New List(Of Double)
-            HarpedCorrespondingStraightTendonLeftX = New List(Of Double)
-            HarpedCorrespondingStraightTendonLeftY = New List(Of Double)
-            DebondedTendonLeftX = New List(Of Double)
-            DebondedTendonLeftY = New List(Of Double)
-            StraightTendonMiddleX = New List(Of Double)
-            StraightTendonMiddleY = New List(Of Double)
-            HarpedTendonMiddleX = New List(Of Double)
-            HarpedTendonMiddleY = New List(Of Double)
-            HarpedCorrespondingStraightTendonMiddleX = New List(Of Double)
-            HarpedCorrespondingStraightTendonMiddleY = New List(Of Double)
-            DebondedTendonMiddleX = New List(Of Double)
-            DebondedTendonMiddleY = New List(Of Double)
-            StraightTendonRightX = New List(Of Double)
-            StraightTendonRightY = New List(Of Double)
-            HarpedTendonRightX = New List(Of Double)
-            HarpedTendonRightY = New List(Of Double)
-            HarpedCorrespondingStraightTendonRightX = New List(Of Double)
-            HarpedCorrespondingStraightTendonRightY = New List(Of Double)
-            DebondedTendonRightX = New List(Of Double)
-            DebondedTendonRightY = New List(Of Double)
-            DebondedTendonLeftLength = New List(Of Double)
-            DebondedTendonRightLength = New List(Of Double)
+            ReDim StraightTendonRow(0)
+            ReDim StraightTendonColumn(0)
+            ReDim StraightTendonLeftX(0)
+            ReDim StraightTendonLeftY(0)
+            ReDim HarpedTendonLeftX(0)
+            ReDim HarpedTendonLeftY(0)
+            ReDim HarpedCorrespondingStraightTendonLeftX(0)
+            ReDim HarpedCorrespondingStraightTendonLeftY(0)
+            ReDim DebondedTendonLeftX(0)
+            ReDim DebondedTendonLeftY(0)
+            ReDim StraightTendonMiddleX(0)
+            ReDim StraightTendonMiddleY(0)
+            ReDim HarpedTendonMiddleX(0)
+            ReDim HarpedTendonMiddleY(0)
+            ReDim HarpedCorrespondingStraightTendonMiddleX(0)
+            ReDim HarpedCorrespondingStraightTendonMiddleY(0)
+            ReDim DebondedTendonMiddleX(0)
+            ReDim DebondedTendonMiddleY(0)
+            ReDim StraightTendonRightX(0)
+            ReDim StraightTendonRightY(0)
+            ReDim HarpedTendonRightX(0)
+            ReDim HarpedTendonRightY(0)
+            ReDim HarpedCorrespondingStraightTendonRightX(0)
+            ReDim HarpedCorrespondingStraightTendonRightY(0)
+            ReDim DebondedTendonRightX(0)
+            ReDim DebondedTendonRightY(0)
+            ReDim DebondedTendonLeftLength(0)
+            ReDim DebondedTendonRightLength(0)
         End Sub
 
         Public Function Clone() As S_TendonPickData
             Dim copy As S_TendonPickData = Me
-            If StraightTendonRow IsNot Nothing Then copy.StraightTendonRow = New List(Of Integer)(StraightTendonRow)
-            If StraightTendonColumn IsNot Nothing Then copy.StraightTendonColumn = New List(Of Integer)(StraightTendonColumn)
-            If StraightTendonLeftX IsNot Nothing Then copy.StraightTendonLeftX = New List(Of Double)(StraightTendonLeftX)
-            If StraightTendonLeftY IsNot Nothing Then copy.StraightTendonLeftY = New List(Of Double)(StraightTendonLeftY)
-            If HarpedTendonLeftX IsNot Nothing Then copy.HarpedTendonLeftX = New List(Of Double)(HarpedTendonLeftX)
-            If HarpedTendonLeftY IsNot Nothing Then copy.HarpedTendonLeftY = New List(Of Double)(HarpedTendonLeftY)
-            If HarpedCorrespondingStraightTendonLeftX IsNot Nothing Then copy.HarpedCorrespondingStraightTendonLeftX = New List(Of Double)(HarpedCorrespondingStraightTendonLeftX)
-            If HarpedCorrespondingStraightTendonLeftY IsNot Nothing Then copy.HarpedCorrespondingStraightTendonLeftY = New List(Of Double)(HarpedCorrespondingStraightTendonLeftY)
-            If DebondedTendonLeftX IsNot Nothing Then copy.DebondedTendonLeftX = New List(Of Double)(DebondedTendonLeftX)
-            If DebondedTendonLeftY IsNot Nothing Then copy.DebondedTendonLeftY = New List(Of Double)(DebondedTendonLeftY)
-            If StraightTendonMiddleX IsNot Nothing Then copy.StraightTendonMiddleX = New List(Of Double)(StraightTendonMiddleX)
-            If StraightTendonMiddleY IsNot Nothing Then copy.StraightTendonMiddleY = New List(Of Double)(StraightTendonMiddleY)
-            If HarpedTendonMiddleX IsNot Nothing Then copy.HarpedTendonMiddleX = New List(Of Double)(HarpedTendonMiddleX)
-            If HarpedTendonMiddleY IsNot Nothing Then copy.HarpedTendonMiddleY = New List(Of Double)(HarpedTendonMiddleY)
-            If HarpedCorrespondingStraightTendonMiddleX IsNot Nothing Then copy.HarpedCorrespondingStraightTendonMiddleX = New List(Of Double)(HarpedCorrespondingStraightTendonMiddleX)
-            If HarpedCorrespondingStraightTendonMiddleY IsNot Nothing Then copy.HarpedCorrespondingStraightTendonMiddleY = New List(Of Double)(HarpedCorrespondingStraightTendonMiddleY)
-            If DebondedTendonMiddleX IsNot Nothing Then copy.DebondedTendonMiddleX = New List(Of Double)(DebondedTendonMiddleX)
-            If DebondedTendonMiddleY IsNot Nothing Then copy.DebondedTendonMiddleY = New List(Of Double)(DebondedTendonMiddleY)
-            If StraightTendonRightX IsNot Nothing Then copy.StraightTendonRightX = New List(Of Double)(StraightTendonRightX)
-            If StraightTendonRightY IsNot Nothing Then copy.StraightTendonRightY = New List(Of Double)(StraightTendonRightY)
-            If HarpedTendonRightX IsNot Nothing Then copy.HarpedTendonRightX = New List(Of Double)(HarpedTendonRightX)
-            If HarpedTendonRightY IsNot Nothing Then copy.HarpedTendonRightY = New List(Of Double)(HarpedTendonRightY)
-            If HarpedCorrespondingStraightTendonRightX IsNot Nothing Then copy.HarpedCorrespondingStraightTendonRightX = New List(Of Double)(HarpedCorrespondingStraightTendonRightX)
-            If HarpedCorrespondingStraightTendonRightY IsNot Nothing Then copy.HarpedCorrespondingStraightTendonRightY = New List(Of Double)(HarpedCorrespondingStraightTendonRightY)
-            If DebondedTendonRightX IsNot Nothing Then copy.DebondedTendonRightX = New List(Of Double)(DebondedTendonRightX)
-            If DebondedTendonRightY IsNot Nothing Then copy.DebondedTendonRightY = New List(Of Double)(DebondedTendonRightY)
-            If DebondedTendonLeftLength IsNot Nothing Then copy.DebondedTendonLeftLength = New List(Of Double)(DebondedTendonLeftLength)
-            If DebondedTendonRightLength IsNot Nothing Then copy.DebondedTendonRightLength = New List(Of Double)(DebondedTendonRightLength)
+            If StraightTendonRow IsNot Nothing Then copy.StraightTendonRow = CType(StraightTendonRow.Clone(), Integer())
+            If StraightTendonColumn IsNot Nothing Then copy.StraightTendonColumn = CType(StraightTendonColumn.Clone(), Integer())
+            If StraightTendonLeftX IsNot Nothing Then copy.StraightTendonLeftX = CType(StraightTendonLeftX.Clone(), Double())
+            If StraightTendonLeftY IsNot Nothing Then copy.StraightTendonLeftY = CType(StraightTendonLeftY.Clone(), Double())
+            If HarpedTendonLeftX IsNot Nothing Then copy.HarpedTendonLeftX = CType(HarpedTendonLeftX.Clone(), Double())
+            If HarpedTendonLeftY IsNot Nothing Then copy.HarpedTendonLeftY = CType(HarpedTendonLeftY.Clone(), Double())
+            If HarpedCorrespondingStraightTendonLeftX IsNot Nothing Then copy.HarpedCorrespondingStraightTendonLeftX = CType(HarpedCorrespondingStraightTendonLeftX.Clone(), Double())
+            If HarpedCorrespondingStraightTendonLeftY IsNot Nothing Then copy.HarpedCorrespondingStraightTendonLeftY = CType(HarpedCorrespondingStraightTendonLeftY.Clone(), Double())
+            If DebondedTendonLeftX IsNot Nothing Then copy.DebondedTendonLeftX = CType(DebondedTendonLeftX.Clone(), Double())
+            If DebondedTendonLeftY IsNot Nothing Then copy.DebondedTendonLeftY = CType(DebondedTendonLeftY.Clone(), Double())
+            If StraightTendonMiddleX IsNot Nothing Then copy.StraightTendonMiddleX = CType(StraightTendonMiddleX.Clone(), Double())
+            If StraightTendonMiddleY IsNot Nothing Then copy.StraightTendonMiddleY = CType(StraightTendonMiddleY.Clone(), Double())
+            If HarpedTendonMiddleX IsNot Nothing Then copy.HarpedTendonMiddleX = CType(HarpedTendonMiddleX.Clone(), Double())
+            If HarpedTendonMiddleY IsNot Nothing Then copy.HarpedTendonMiddleY = CType(HarpedTendonMiddleY.Clone(), Double())
+            If HarpedCorrespondingStraightTendonMiddleX IsNot Nothing Then copy.HarpedCorrespondingStraightTendonMiddleX = CType(HarpedCorrespondingStraightTendonMiddleX.Clone(), Double())
+            If HarpedCorrespondingStraightTendonMiddleY IsNot Nothing Then copy.HarpedCorrespondingStraightTendonMiddleY = CType(HarpedCorrespondingStraightTendonMiddleY.Clone(), Double())
+            If DebondedTendonMiddleX IsNot Nothing Then copy.DebondedTendonMiddleX = CType(DebondedTendonMiddleX.Clone(), Double())
+            If DebondedTendonMiddleY IsNot Nothing Then copy.DebondedTendonMiddleY = CType(DebondedTendonMiddleY.Clone(), Double())
+            If StraightTendonRightX IsNot Nothing Then copy.StraightTendonRightX = CType(StraightTendonRightX.Clone(), Double())
+            If StraightTendonRightY IsNot Nothing Then copy.StraightTendonRightY = CType(StraightTendonRightY.Clone(), Double())
+            If HarpedTendonRightX IsNot Nothing Then copy.HarpedTendonRightX = CType(HarpedTendonRightX.Clone(), Double())
+            If HarpedTendonRightY IsNot Nothing Then copy.HarpedTendonRightY = CType(HarpedTendonRightY.Clone(), Double())
+            If HarpedCorrespondingStraightTendonRightX IsNot Nothing Then copy.HarpedCorrespondingStraightTendonRightX = CType(HarpedCorrespondingStraightTendonRightX.Clone(), Double())
+            If HarpedCorrespondingStraightTendonRightY IsNot Nothing Then copy.HarpedCorrespondingStraightTendonRightY = CType(HarpedCorrespondingStraightTendonRightY.Clone(), Double())
+            If DebondedTendonRightX IsNot Nothing Then copy.DebondedTendonRightX = CType(DebondedTendonRightX.Clone(), Double())
+            If DebondedTendonRightY IsNot Nothing Then copy.DebondedTendonRightY = CType(DebondedTendonRightY.Clone(), Double())
+            If DebondedTendonLeftLength IsNot Nothing Then copy.DebondedTendonLeftLength = CType(DebondedTendonLeftLength.Clone(), Double())
+            If DebondedTendonRightLength IsNot Nothing Then copy.DebondedTendonRightLength = CType(DebondedTendonRightLength.Clone(), Double())
             Return copy
         End Function
     End Structure
@@ -1014,13 +1062,15 @@ Public Class SAP2000Form
     End Structure
 
     Public Structure TYFOffset
-        Public P As Double
+        Public P As Double(,)
 
         Public Sub Initialize()
+            ReDim P(2, 2)
         End Sub
 
         Public Function Clone() As TYFOffset
             Dim copy As TYFOffset = Me
+            If P IsNot Nothing Then copy.P = CType(P.Clone(), Double(,))
             Return copy
         End Function
     End Structure
@@ -1052,6 +1102,18 @@ Public Class SAP2000Form
 
         Public Function Clone() As TYPanelZone
             Dim copy As TYPanelZone = Me
+            Return copy
+        End Function
+    End Structure
+
+    Public Structure TYSMass
+        Public mpa As Double
+
+        Public Sub Initialize()
+        End Sub
+
+        Public Function Clone() As TYSMass
+            Dim copy As TYSMass = Me
             Return copy
         End Function
     End Structure

@@ -1,4 +1,4 @@
-' Stands in for the main program's data types (CSIMDIForm): the load case types that its
+' Stands in for the main program's data types (CSIMDIForm): the load case and other types that its
 ' dialogs (017_SAP2000UI) name. The program knows each case type under several spellings; every
 ' spelling is one name of the same value (the CASE_ names are those of the copy that stood in
 ' 017's SAPData).
@@ -134,5 +134,35 @@ Public Class cEnumerations
         CASE_NONLINEAR_STATIC_STAGED = StagedConstruction
         CASE_NONLINEAR_STATIC_MULTISTEP = NLMultiStepStatic
     End Enum
+
+    Public Enum eLoadPatternType
+        Prestress = 1
+        eLPTYPE_PRESTRESS = Prestress
+        TRANSFER_DL = 2
+    End Enum
+
+    ''' <summary>
+    ''' Whether a response name is an analysis case or a combination.
+    ''' </summary>
+    Public Enum eCaseOrCombo
+        IsCase = 0
+    End Enum
+
+    Public Enum eShellType
+        Plane = 1
+    End Enum
+
+    Public Enum eSectionType
+        PrecastBox = 1
+    End Enum
+
+    ''' <summary>
+    ''' A design request whose results are all available.
+    ''' </summary>
+    Public Const Results_AllOK As Integer = 1
+    ''' <summary>
+    ''' The design request type of member rating.
+    ''' </summary>
+    Public Const design_CN_176_2003 As Integer = 1
 
 End Class
