@@ -73,7 +73,7 @@ Public Class AssignJointRestraintsViewModel
 
         Set(ByVal value As Boolean)
             _U1 = value
-            MyBase.OnPropertyChanged(Function(obj) obj.U1)
+            MyBase.OnPropertyChanged(Function(obj As AssignJointRestraintsViewModel) obj.U1)
         End Set
     End Property
 
@@ -84,7 +84,7 @@ Public Class AssignJointRestraintsViewModel
 
         Set(ByVal value As Boolean)
             _U2 = value
-            MyBase.OnPropertyChanged(Function(obj) obj.U2)
+            MyBase.OnPropertyChanged(Function(obj As AssignJointRestraintsViewModel) obj.U2)
         End Set
     End Property
 
@@ -95,7 +95,7 @@ Public Class AssignJointRestraintsViewModel
 
         Set(ByVal value As Boolean)
             _U3 = value
-            MyBase.OnPropertyChanged(Function(obj) obj.U3)
+            MyBase.OnPropertyChanged(Function(obj As AssignJointRestraintsViewModel) obj.U3)
         End Set
     End Property
 
@@ -106,7 +106,7 @@ Public Class AssignJointRestraintsViewModel
 
         Set(ByVal value As Boolean)
             _R1 = value
-            MyBase.OnPropertyChanged(Function(obj) obj.R1)
+            MyBase.OnPropertyChanged(Function(obj As AssignJointRestraintsViewModel) obj.R1)
         End Set
     End Property
 
@@ -117,7 +117,7 @@ Public Class AssignJointRestraintsViewModel
 
         Set(ByVal value As Boolean)
             _R2 = value
-            MyBase.OnPropertyChanged(Function(obj) obj.R2)
+            MyBase.OnPropertyChanged(Function(obj As AssignJointRestraintsViewModel) obj.R2)
         End Set
     End Property
 
@@ -128,7 +128,7 @@ Public Class AssignJointRestraintsViewModel
 
         Set(ByVal value As Boolean)
             _R3 = value
-            MyBase.OnPropertyChanged(Function(obj) obj.R3)
+            MyBase.OnPropertyChanged(Function(obj As AssignJointRestraintsViewModel) obj.R3)
         End Set
     End Property
 
@@ -362,7 +362,7 @@ Public Class AssignJointRestraintsViewModel
         Me.ApplyCommand.RaiseCanExecuteChanged()
         ' Raising a change for ApplyCommand makes bindings read the property again, which creates
         ' a new command and queries CanExecute on it.
-        MyBase.OnPropertyChanged(Function(obj) obj.ApplyCommand)
+        MyBase.OnPropertyChanged(Function(obj As AssignJointRestraintsViewModel) obj.ApplyCommand)
     End Sub
 
     ''' <summary>

@@ -5,19 +5,31 @@ Imports ZENLELIX.Core.UI.ViewModelBase.cValueBase
 Namespace SAP2000UI
 ''' <summary>
 ''' Base of the Assign Loads target force dialogs (frame, cable): a load pattern and, for each force
-''' component the element takes, whether it is included, its target value and its relative
-''' location. Built like AssignLoadsGravityBaseViewModel.
+''' component the element takes (axial, shears, torsion, moments), whether it is included, its target
+''' value and its relative location. Built like AssignLoadsGravityBaseViewModel.
 ''' </summary>
 Public MustInherit Class AssignLoadsTargetForceBaseViewModel
     Inherits ViewModelBaseAssign
 
 #Region " Member Variables "
     Protected _IncludeAxial As Boolean
+    Protected _IncludeShear22 As Boolean
+    Protected _IncludeShear33 As Boolean
     Protected _IncludeTorsion As Boolean
+    Protected _IncludeMoment22 As Boolean
+    Protected _IncludeMoment33 As Boolean
     Protected _Axial As cValueDouble
     Protected _AxialRelLoc As cValueDouble
+    Protected _Shear22 As cValueDouble
+    Protected _Shear22RelLoc As cValueDouble
+    Protected _Shear33 As cValueDouble
+    Protected _Shear33RelLoc As cValueDouble
     Protected _Torsion As cValueDouble
     Protected _TorsionRelLoc As cValueDouble
+    Protected _Moment22 As cValueDouble
+    Protected _Moment22RelLoc As cValueDouble
+    Protected _Moment33 As cValueDouble
+    Protected _Moment33RelLoc As cValueDouble
     Protected _LoadPatternNameList As List(Of String) = New List(Of String)
     Protected _SelectedLoadPatternName As String
     Protected _ApplyOption As eApplyOption
@@ -32,12 +44,12 @@ Public MustInherit Class AssignLoadsTargetForceBaseViewModel
     Protected MustOverride Function GetSavedSelectedLoadPatternName() As String
     Protected MustOverride Function GetSavedAxial() As Double
     Protected MustOverride Function GetSavedAxialRelLoc() As Double
-    Protected MustOverride Function GetSavedTorsion() As Double
-    Protected MustOverride Function GetSavedTorsionRelLoc() As Double
     Protected MustOverride Function GetSavedShear22() As Double
     Protected MustOverride Function GetSavedShear22RelLoc() As Double
     Protected MustOverride Function GetSavedShear33() As Double
     Protected MustOverride Function GetSavedShear33RelLoc() As Double
+    Protected MustOverride Function GetSavedTorsion() As Double
+    Protected MustOverride Function GetSavedTorsionRelLoc() As Double
     Protected MustOverride Function GetSavedMoment22() As Double
     Protected MustOverride Function GetSavedMoment22RelLoc() As Double
     Protected MustOverride Function GetSavedMoment33() As Double
@@ -52,16 +64,6 @@ Public MustInherit Class AssignLoadsTargetForceBaseViewModel
         Set(value As Boolean)
             _IncludeAxial = value
             OnPropertyChanged(cReflectionHelper.GetPropertyName(Of AssignLoadsTargetForceBaseViewModel, Boolean)(Function(obj) obj.IncludeAxial))
-        End Set
-    End Property
-
-    Public Property IncludeTorsion As Boolean
-        Get
-            Return _IncludeTorsion
-        End Get
-        Set(value As Boolean)
-            _IncludeTorsion = value
-            OnPropertyChanged(cReflectionHelper.GetPropertyName(Of AssignLoadsTargetForceBaseViewModel, Boolean)(Function(obj) obj.IncludeTorsion))
         End Set
     End Property
 
@@ -83,6 +85,72 @@ Public MustInherit Class AssignLoadsTargetForceBaseViewModel
         End Get
     End Property
 
+    Public Property IncludeShear22 As Boolean
+        Get
+            Return _IncludeShear22
+        End Get
+        Set(value As Boolean)
+            _IncludeShear22 = value
+            OnPropertyChanged(cReflectionHelper.GetPropertyName(Of AssignLoadsTargetForceBaseViewModel, Boolean)(Function(obj) obj.IncludeShear22))
+        End Set
+    End Property
+
+    <UnitType(cDisplayUnit.eType.FORCE)>
+    <MultiValueConverter(GetType(TextBoxUnitConverter))>
+    <Validation(GetType(ValueMustBeInput_ValidationRule), GetType(ValueMustPassCheckNum_ValidationRule))>
+    Public ReadOnly Property Shear22 As cValueDouble
+        Get
+            Return _Shear22
+        End Get
+    End Property
+
+    <UnitType(cDisplayUnit.eType.UNITLESS_RATIO)>
+    <MultiValueConverter(GetType(TextBoxUnitConverter))>
+    <Validation(GetType(ValueMustBeInput_ValidationRule), GetType(BetweenZeroAndOneInclusive_ValidationRule))>
+    Public ReadOnly Property Shear22RelLoc As cValueDouble
+        Get
+            Return _Shear22RelLoc
+        End Get
+    End Property
+
+    Public Property IncludeShear33 As Boolean
+        Get
+            Return _IncludeShear33
+        End Get
+        Set(value As Boolean)
+            _IncludeShear33 = value
+            OnPropertyChanged(cReflectionHelper.GetPropertyName(Of AssignLoadsTargetForceBaseViewModel, Boolean)(Function(obj) obj.IncludeShear33))
+        End Set
+    End Property
+
+    <UnitType(cDisplayUnit.eType.FORCE)>
+    <MultiValueConverter(GetType(TextBoxUnitConverter))>
+    <Validation(GetType(ValueMustBeInput_ValidationRule), GetType(ValueMustPassCheckNum_ValidationRule))>
+    Public ReadOnly Property Shear33 As cValueDouble
+        Get
+            Return _Shear33
+        End Get
+    End Property
+
+    <UnitType(cDisplayUnit.eType.UNITLESS_RATIO)>
+    <MultiValueConverter(GetType(TextBoxUnitConverter))>
+    <Validation(GetType(ValueMustBeInput_ValidationRule), GetType(BetweenZeroAndOneInclusive_ValidationRule))>
+    Public ReadOnly Property Shear33RelLoc As cValueDouble
+        Get
+            Return _Shear33RelLoc
+        End Get
+    End Property
+
+    Public Property IncludeTorsion As Boolean
+        Get
+            Return _IncludeTorsion
+        End Get
+        Set(value As Boolean)
+            _IncludeTorsion = value
+            OnPropertyChanged(cReflectionHelper.GetPropertyName(Of AssignLoadsTargetForceBaseViewModel, Boolean)(Function(obj) obj.IncludeTorsion))
+        End Set
+    End Property
+
     <UnitType(cDisplayUnit.eType.MOMENT)>
     <MultiValueConverter(GetType(TextBoxUnitConverter))>
     <Validation(GetType(ValueMustBeInput_ValidationRule), GetType(ValueMustPassCheckNum_ValidationRule))>
@@ -98,6 +166,62 @@ Public MustInherit Class AssignLoadsTargetForceBaseViewModel
     Public ReadOnly Property TorsionRelLoc As cValueDouble
         Get
             Return _TorsionRelLoc
+        End Get
+    End Property
+
+    Public Property IncludeMoment22 As Boolean
+        Get
+            Return _IncludeMoment22
+        End Get
+        Set(value As Boolean)
+            _IncludeMoment22 = value
+            OnPropertyChanged(cReflectionHelper.GetPropertyName(Of AssignLoadsTargetForceBaseViewModel, Boolean)(Function(obj) obj.IncludeMoment22))
+        End Set
+    End Property
+
+    <UnitType(cDisplayUnit.eType.MOMENT)>
+    <MultiValueConverter(GetType(TextBoxUnitConverter))>
+    <Validation(GetType(ValueMustBeInput_ValidationRule), GetType(ValueMustPassCheckNum_ValidationRule))>
+    Public ReadOnly Property Moment22 As cValueDouble
+        Get
+            Return _Moment22
+        End Get
+    End Property
+
+    <UnitType(cDisplayUnit.eType.UNITLESS_RATIO)>
+    <MultiValueConverter(GetType(TextBoxUnitConverter))>
+    <Validation(GetType(ValueMustBeInput_ValidationRule), GetType(BetweenZeroAndOneInclusive_ValidationRule))>
+    Public ReadOnly Property Moment22RelLoc As cValueDouble
+        Get
+            Return _Moment22RelLoc
+        End Get
+    End Property
+
+    Public Property IncludeMoment33 As Boolean
+        Get
+            Return _IncludeMoment33
+        End Get
+        Set(value As Boolean)
+            _IncludeMoment33 = value
+            OnPropertyChanged(cReflectionHelper.GetPropertyName(Of AssignLoadsTargetForceBaseViewModel, Boolean)(Function(obj) obj.IncludeMoment33))
+        End Set
+    End Property
+
+    <UnitType(cDisplayUnit.eType.MOMENT)>
+    <MultiValueConverter(GetType(TextBoxUnitConverter))>
+    <Validation(GetType(ValueMustBeInput_ValidationRule), GetType(ValueMustPassCheckNum_ValidationRule))>
+    Public ReadOnly Property Moment33 As cValueDouble
+        Get
+            Return _Moment33
+        End Get
+    End Property
+
+    <UnitType(cDisplayUnit.eType.UNITLESS_RATIO)>
+    <MultiValueConverter(GetType(TextBoxUnitConverter))>
+    <Validation(GetType(ValueMustBeInput_ValidationRule), GetType(BetweenZeroAndOneInclusive_ValidationRule))>
+    Public ReadOnly Property Moment33RelLoc As cValueDouble
+        Get
+            Return _Moment33RelLoc
         End Get
     End Property
 
@@ -140,7 +264,7 @@ Public MustInherit Class AssignLoadsTargetForceBaseViewModel
 #End Region
 
     Protected Overrides Sub UnitsWereChanged()
-        For Each oneValue As cValueDouble In {_Axial, _Torsion}
+        For Each oneValue As cValueDouble In {_Axial, _Shear22, _Shear33, _Torsion, _Moment22, _Moment33}
             If oneValue IsNot Nothing Then OnPropertyChanged(oneValue)
         Next
     End Sub
@@ -151,8 +275,12 @@ Public MustInherit Class AssignLoadsTargetForceBaseViewModel
 
     Protected Overridable Sub ResetFormToDefaultValues()
         _IncludeAxial = False
+        _IncludeShear22 = False
+        _IncludeShear33 = False
         _IncludeTorsion = False
-        For Each oneValue As cValueDouble In {_Axial, _AxialRelLoc, _Torsion, _TorsionRelLoc}
+        _IncludeMoment22 = False
+        _IncludeMoment33 = False
+        For Each oneValue As cValueDouble In {_Axial, _AxialRelLoc, _Shear22, _Shear22RelLoc, _Shear33, _Shear33RelLoc, _Torsion, _TorsionRelLoc, _Moment22, _Moment22RelLoc, _Moment33, _Moment33RelLoc}
             If oneValue IsNot Nothing Then oneValue.Value = 0
         Next
         _ApplyOption = eApplyOption.Replace
@@ -197,10 +325,26 @@ Public MustInherit Class AssignLoadsTargetForceBaseViewModel
                 MyBase.SetTextBoxDouble(oneTextBox, propertyName, lViewModelType, propertyName, GetSavedAxial(), _Axial)
             Case "AxialRelLoc"
                 MyBase.SetTextBoxDouble(oneTextBox, propertyName, lViewModelType, propertyName, GetSavedAxialRelLoc(), _AxialRelLoc)
+            Case "Shear22"
+                MyBase.SetTextBoxDouble(oneTextBox, propertyName, lViewModelType, propertyName, GetSavedShear22(), _Shear22)
+            Case "Shear22RelLoc"
+                MyBase.SetTextBoxDouble(oneTextBox, propertyName, lViewModelType, propertyName, GetSavedShear22RelLoc(), _Shear22RelLoc)
+            Case "Shear33"
+                MyBase.SetTextBoxDouble(oneTextBox, propertyName, lViewModelType, propertyName, GetSavedShear33(), _Shear33)
+            Case "Shear33RelLoc"
+                MyBase.SetTextBoxDouble(oneTextBox, propertyName, lViewModelType, propertyName, GetSavedShear33RelLoc(), _Shear33RelLoc)
             Case "Torsion"
                 MyBase.SetTextBoxDouble(oneTextBox, propertyName, lViewModelType, propertyName, GetSavedTorsion(), _Torsion)
             Case "TorsionRelLoc"
                 MyBase.SetTextBoxDouble(oneTextBox, propertyName, lViewModelType, propertyName, GetSavedTorsionRelLoc(), _TorsionRelLoc)
+            Case "Moment22"
+                MyBase.SetTextBoxDouble(oneTextBox, propertyName, lViewModelType, propertyName, GetSavedMoment22(), _Moment22)
+            Case "Moment22RelLoc"
+                MyBase.SetTextBoxDouble(oneTextBox, propertyName, lViewModelType, propertyName, GetSavedMoment22RelLoc(), _Moment22RelLoc)
+            Case "Moment33"
+                MyBase.SetTextBoxDouble(oneTextBox, propertyName, lViewModelType, propertyName, GetSavedMoment33(), _Moment33)
+            Case "Moment33RelLoc"
+                MyBase.SetTextBoxDouble(oneTextBox, propertyName, lViewModelType, propertyName, GetSavedMoment33RelLoc(), _Moment33RelLoc)
             Case Else
                 Return False
         End Select

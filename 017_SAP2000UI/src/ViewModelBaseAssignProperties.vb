@@ -24,6 +24,10 @@ Public MustInherit Class ViewModelBaseAssignProperties
     Protected _SelectedName As String = ""
     Protected _AllowNone As Boolean
 
+    Public Sub New()
+        Me.New(eViewAction.Default)
+    End Sub
+
     Public Sub New(ByVal viewAction As eViewAction)
         MyBase.New(viewAction)
         SetAllowNone()

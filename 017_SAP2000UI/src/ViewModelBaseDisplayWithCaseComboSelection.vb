@@ -436,39 +436,39 @@ Public MustInherit Class ViewModelBaseDisplayWithCaseComboSelection
         End Get
     End Property
 
-    Public ReadOnly Property ShowStepNumberTextBox As Visibility
+    Public ReadOnly Property ShowStepNumberTextBox As Boolean
         Get
-            Return If(IsStepNumber, Visibility.Visible, Visibility.Collapsed)
+            Return IsStepNumber
         End Get
     End Property
 
-    Public ReadOnly Property ShowModeNumberTextBox As Visibility
+    Public ReadOnly Property ShowModeNumberTextBox As Boolean
         Get
-            Return If(IsModeNumber, Visibility.Visible, Visibility.Collapsed)
+            Return IsModeNumber
         End Get
     End Property
 
-    Public ReadOnly Property ShowTimeStepTextBox As Visibility
+    Public ReadOnly Property ShowTimeStepTextBox As Boolean
         Get
-            Return If(IsTimeStep, Visibility.Visible, Visibility.Collapsed)
+            Return IsTimeStep
         End Get
     End Property
 
-    Public ReadOnly Property ShowFrequencyTextBox As Visibility
+    Public ReadOnly Property ShowFrequencyTextBox As Boolean
         Get
-            Return If(IsFrequency, Visibility.Visible, Visibility.Collapsed)
+            Return IsFrequency
         End Get
     End Property
 
-    Public ReadOnly Property ShowRMSTextBox As Visibility
+    Public ReadOnly Property ShowRMSTextBox As Boolean
         Get
-            Return If(IsRMS, Visibility.Visible, Visibility.Collapsed)
+            Return IsRMS
         End Get
     End Property
 
-    Public ReadOnly Property ShowUpDownButton As Visibility
+    Public ReadOnly Property ShowUpDownButton As Boolean
         Get
-            Return If(IsStepNumber OrElse IsModeNumber, Visibility.Visible, Visibility.Collapsed)
+            Return IsStepNumber OrElse IsModeNumber
         End Get
     End Property
 
