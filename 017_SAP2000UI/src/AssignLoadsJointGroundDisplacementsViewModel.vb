@@ -518,7 +518,7 @@ Public Class AssignLoadsJointGroundDisplacementsViewModel
             End If
         Next ii
         ' sort the label names alphabetically
-        SortListBoxLabels(_LoadPatternNameList)
+        fFormBaseZero.SortListBoxLabels(_LoadPatternNameList)
         ' find the index of the live name in the everything list
         If _LoadPatternNameList.Count > 0 Then
             ' Built after sorting, so index entries follow the sorted display order.
@@ -612,7 +612,7 @@ Public Class AssignLoadsJointGroundDisplacementsViewModel
             If CoordSystem(ii).alive = True Then _CoordSystemNameList.Add(CoordSystem(ii).csname)
         Next ii
         ' sort the combo box names in ASCII order
-        SortListBoxLabels(_CoordSystemNameList)
+        fFormBaseZero.SortListBoxLabels(_CoordSystemNameList)
         If _CoordSystemNameList.Count > 0 Then
             ReDim _CoordSystemIndexList(0 To _CoordSystemNameList.Count - 1)
             For ii As Integer = 0 To _CoordSystemNameList.Count - 1

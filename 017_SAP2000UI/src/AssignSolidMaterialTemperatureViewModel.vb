@@ -158,7 +158,7 @@ Namespace SAP2000UI
 					_JointPatternNameList.Add(SAPData.Pattern(j).Name)
 				End If
 			Next
-			SortListBoxLabels(_JointPatternNameList)
+			fFormBaseZero.SortListBoxLabels(_JointPatternNameList)
 			'
 			' Create index list for Joint Patterns
 			'

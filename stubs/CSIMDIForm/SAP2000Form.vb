@@ -829,6 +829,14 @@ Public Class SAP2000Form
             End If
             Return copy
         End Function
+
+        ''' <summary>
+        ''' Starts the tendon layout of a frame section: empty data that names the section.
+        ''' </summary>
+        Public Sub InitializeForSection(ByVal section As SECTIONARRAY)
+            Initialize()
+            m_TendonSectionName = section.sname
+        End Sub
     End Structure
 
     Public Structure S_TendonLoad
