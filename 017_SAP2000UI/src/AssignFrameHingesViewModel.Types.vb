@@ -17,6 +17,30 @@ Namespace SAP2000UI
             AssignExisting = 6
         End Enum
 
+        ''' <summary>
+        ''' The automatic hinge of a hinge assignment; None (-1) marks an assignment without one.
+        ''' </summary>
+        Public Enum eAutoHingeType
+            None = -1
+            M3S2 = 0
+        End Enum
+
+        ''' <summary>
+        ''' The kinds of defined hinge properties that a nonlinear beam/column hinge may use.
+        ''' </summary>
+        Public Enum eHingeType
+            Steel2Dand3D = 1
+            Concrete2Dand3D = 2
+            AASHTOsteel2D = 3
+            AASHTOconcrete2D = 4
+            AASHTOsteel3D = 5
+            AASHTOconcrete3D = 6
+            Shear2D = 7
+            Rubber2D = 8
+            UserNonlinear2D = 9
+            Shear3D = 10
+        End Enum
+
         Public Enum eIntegrationType
             <cDescription("Gauss-Lobatto, 5 Points")> GaussLobatto5point = 1
         End Enum

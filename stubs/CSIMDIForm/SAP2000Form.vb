@@ -438,6 +438,7 @@ Public Class SAP2000Form
     Public Structure S_HingeProp
         Public name As String
         Public alive As Boolean
+        Public type As Integer
 
         Public Sub Initialize()
         End Sub
