@@ -6,7 +6,7 @@ Imports System.Runtime.InteropServices
 
 Imports ZENLELIX.Serializer
 Imports ZENLELIX.Units
-Imports ZenleLixAPIv1
+Imports BelvoTec
 
 Namespace CytaBex
 ''' <summary>
@@ -126,7 +126,7 @@ Friend Class LoadAssignment
         End With
     End Sub
 
-    Public Sub Deserialize(ByVal stream As cReadStream)
+    Public Sub Deserialize(ByVal stream As cReadStream) Implements iSerializableObj.Deserialize
         If stream Is Nothing Then Throw New ArgumentNullException()
         With stream
             Dim version As Integer
