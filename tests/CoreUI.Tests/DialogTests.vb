@@ -1,0 +1,124 @@
+Imports Xunit
+Imports ZENLELIX.Core.UI
+Imports ZENLELIX.ZenvoTia
+Imports CSIMDIForm.SAP2000Form
+Imports SAP2000UI
+
+''' <summary>
+''' One dialog of each group, driven through its view model without a window (eViewAction.NoAction):
+''' OK must hand the program, through the CallBackDefinitions delegate, the assignment made in it.
+''' </summary>
+Public Class DialogTests
+
+    Public Sub New()
+        ZENLELIX.Core.UI.ViewModelBase.ModelIsUnlockedShared = True
+        CallBackDefinitions.GetIndex = Function(arrayName, num, xName)
+                                           'the 1-based index of the name, 0 for none (slot 0 is never used)
+                                           Select Case arrayName
+                                               Case "LoadPattern" : If SAPData.LoadPattern IsNot Nothing Then Return Math.Max(0, Array.FindIndex(SAPData.LoadPattern, Function(p) p.Name = xName))
+                                               Case "CoordSystem" : If SAPData.CoordSystem IsNot Nothing Then Return Math.Max(0, Array.FindIndex(SAPData.CoordSystem, Function(c) c.csname = xName))
+                                           End Select
+                                           Return 0
+                                       End Function
+        CallBackDefinitions.GetLoadPatterns = Function(ByRef n As Integer, ByRef patterns As LOADPATTERNARRAY())
+                                                  n = 2
+                                                  ReDim patterns(2)
+                                                  patterns(1) = New LOADPATTERNARRAY With {.Name = "DEAD", .alive = True}
+                                                  patterns(2) = New LOADPATTERNARRAY With {.Name = "LIVE", .alive = True}
+                                                  Return True
+                                              End Function
+        CallBackDefinitions.GetCoordSystems = Function(ByRef n As Integer, ByRef systems As COORDSYSTEMARRAY())
+                                                  n = 1
+                                                  ReDim systems(1)
+                                                  systems(1) = New COORDSYSTEMARRAY With {.csname = "GLOBAL", .alive = True}
+                                                  Return True
+                                              End Function
+    End Sub
+
+    <Fact>
+    Public Sub AssignCableReverseConnectivityOKSendsTheOrientation()
+        Dim sent As Integer = -1
+        SAPData.NumberSelectedCableObjects = 2
+        CallBackDefinitions.AssignCableReverseConnectivity = Function(orientation)
+                                                                 sent = orientation
+                                                                 Return True
+                                                             End Function
+        Dim vm As New AssignCableReverseConnectivityViewModel(eViewAction.NoAction)
+        vm.KeepAssignsInThisOrientation = AssignCableReverseConnectivityViewModel.eKeepAssignsInThisOrientation.LocalOrientation
+        vm.OKCommand.Execute(Nothing)
+        Assert.Equal(1, sent)
+    End Sub
+
+    <Fact>
+    Public Sub AssignCableGravityLoadsOKSendsPatternAndMultipliers()
+        Dim sent As Object() = Nothing
+        SAPData.NumberSelectedCableObjects = 1
+        CallBackDefinitions.AssignLoadsCableGravity = Function(pattern, cSys, x, y, z, applyOption)
+                                                          sent = New Object() {pattern, cSys, x, y, z, applyOption}
+                                                          Return True
+                                                      End Function
+        Dim vm As New AssignLoadsCableGravityViewModel(eViewAction.NoAction)
+        vm.SelectedLoadPatternName = "LIVE"
+        vm.MultiplierX = New ZENLELIX.Core.UI.ViewModelBase.cValueDouble(0, cDisplayUnit.eType.NONE)
+        vm.MultiplierY = New ZENLELIX.Core.UI.ViewModelBase.cValueDouble(0, cDisplayUnit.eType.NONE)
+        vm.MultiplierZ = New ZENLELIX.Core.UI.ViewModelBase.cValueDouble(-1.5, cDisplayUnit.eType.NONE)
+        vm.ApplyOption = ViewModelBaseAssign.eApplyOption.Delete
+        vm.OKCommand.Execute(Nothing)
+        Assert.Equal(New Object() {2, 1, 0.0, 0.0, -1.5, ViewModelBaseAssign.eApplyOption.Delete}, sent)
+    End Sub
+
+    <Fact>
+    Public Sub DisplayTendonMiscAssignsOKSendsTheAssignmentType()
+        Dim sent As Integer = -1
+        CallBackDefinitions.GetTendonObjectsExist = Function() True
+        CallBackDefinitions.GetTendonTensionCompressionLimitAssignsExist = Function() True
+        CallBackDefinitions.GetTendonMaterialTemperatureAssignsExist = Function() True
+        CallBackDefinitions.GetTendonVehRespCompAssignsExist = Function() True
+        CallBackDefinitions.DisplayMiscellaneousAssignsTendons = Function(assignmentType)
+                                                                     sent = assignmentType
+                                                                     Return True
+                                                                 End Function
+        Dim vm As New DisplayMiscAssignsTendonObjectsViewModel(eViewAction.NoAction)
+        vm.AssignmentType = DisplayMiscAssignsTendonObjectsViewModel.eAssignmentType.LocalAxes
+        vm.OKCommand.Execute(Nothing)
+        Assert.Equal(3, sent)
+    End Sub
+
+    <Fact>
+    Public Sub EditPointMergeOKSendsTheTolerance()
+        Dim sent As Double = -1
+        SAPData.NumberSelectedPointObjects = 3
+        If xApplication.ObjectModels.Count = 0 Then xApplication.ObjectModels.Add(New cModel) : xApplication.CurrentObjectModelIndex = 0
+        CallBackDefinitions.EditPointMerge = Function(tolerance)
+                                                 sent = tolerance
+                                                 Return True
+                                             End Function
+        Dim vm As New EditPointMergeViewModel(eViewAction.NoAction)
+        vm.MergeTolerance = New ZENLELIX.Core.UI.ViewModelBase.cValueDouble(0.02, cDisplayUnit.eType.Length)
+        vm.OKCommand.Execute(Nothing)
+        Assert.Equal(0.02, sent)
+    End Sub
+
+    <Fact>
+    Public Sub LayoutLinesOKSendsTheLinesWithTheDeletedOneDead()
+        Dim sent As S_BridgeLayout() = Nothing
+        CallBackDefinitions.GetLayoutLines = Function(ByRef n As Integer, ByRef lines As S_BridgeLayout())
+                                                 n = 1
+                                                 ReDim lines(1)
+                                                 lines(1) = New S_BridgeLayout With {.name = "BLL1", .alive = True}
+                                                 Return True
+                                             End Function
+        CallBackDefinitions.GetBridgeMiscParameters = Function(ByRef p As S_BridgeMiscParameters) True
+        CallBackDefinitions.OKToDeleteLayoutLine = Function(n As Integer, ByRef msg As String) True
+        CallBackDefinitions.SetLayoutLines = Function(ByRef n As Integer, ByRef lines As S_BridgeLayout())
+                                                 sent = lines
+                                                 Return True
+                                             End Function
+        Dim vm As New LayoutLinesViewModel(eViewAction.NoAction)
+        vm.DeleteCommand.Execute(Nothing)
+        vm.OKCommand.Execute(Nothing)
+        Assert.Equal("BLL1", sent(1).name)
+        Assert.False(sent(1).alive)
+    End Sub
+
+End Class
