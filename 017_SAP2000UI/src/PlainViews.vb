@@ -650,4 +650,8 @@ Public Class VerticalLayoutQuickStartView
     Inherits PlainViewBase
 End Class
 
+Public Class AssignLoadsTendonTargetForceView
+    Inherits PlainViewBase
+End Class
+
 End Namespace

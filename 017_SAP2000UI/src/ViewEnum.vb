@@ -101,6 +101,7 @@ Public Class ViewEnum
     Public Shared AssignLoadsTendonDeformation As New ClassEnum(92, "AssignLoadsTendonDeformation")
     Public Shared AssignLoadsTendonGravity As New ClassEnum(93, "AssignLoadsTendonGravity")
     Public Shared AssignLoadsTendonStrain As New ClassEnum(94, "AssignLoadsTendonStrain")
+    Public Shared AssignLoadsTendonTargetForce As New ClassEnum(195, "AssignLoadsTendonTargetForce")
     Public Shared AssignLoadsTendonStress As New ClassEnum(95, "AssignLoadsTendonStress")
     Public Shared AssignLoadsTendonTemperature As New ClassEnum(96, "AssignLoadsTendonTemperature")
     Public Shared AssignSolidAutoMesh As New ClassEnum(97, "AssignSolidAutoMesh")

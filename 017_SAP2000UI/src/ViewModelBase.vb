@@ -341,6 +341,8 @@ Public MustInherit Class ViewModelBase
 
         ElseIf windowEnum.Equals(ViewEnum.AssignLoadsTendonStrain) Then
             returnView = New AssignLoadsTendonStrainView
+        ElseIf windowEnum.Equals(ViewEnum.AssignLoadsTendonTargetForce) Then
+            returnView = New AssignLoadsTendonTargetForceView
 
         ElseIf windowEnum.Equals(ViewEnum.AssignLoadsTendonDeformation) Then
             returnView = New AssignLoadsTendonDeformationView
@@ -712,7 +714,7 @@ Public MustInherit Class ViewModelBase
     ''' </summary>
     ''' <param name="textToTranslate">The text to translate. ( <see cref="String"/> )</param>
     ''' <returns>The translated text <see cref="String"/>.</returns>
-    Friend Function GetTranslation(textToTranslate As String) As String
+    Protected Friend Function GetTranslation(textToTranslate As String) As String
         ' Uses the overridable TranslationKey. In a derived view model that overrides it, the same
         ' English text can resolve differently here than in the common strings below, which always
         ' pass "ViewModelBase".
@@ -725,7 +727,7 @@ Public MustInherit Class ViewModelBase
     ''' <param name="textToTranslate">To text to translate <see cref="String"/>.</param>
     ''' <param name="translationKey">The translation key <see cref="String"/>.</param>
     ''' <returns>The translated Text <see cref="String"/>.</returns>
-    Friend Function GetTranslation(textToTranslate As String, translationKey As String) As String
+    Protected Friend Function GetTranslation(textToTranslate As String, translationKey As String) As String
         ' Every translation in this class goes through this callback. It must be assigned before
         ' any caption property is read, because invoking a delegate that is Nothing throws a
         ' NullReferenceException. No result is kept here, so each property read calls the callback
