@@ -35,6 +35,11 @@ Public Class ValidationRuleTests
     End Sub
 
     <Fact>
+    Public Sub NumericRuleRejectsTextThatIsNoNumber()
+        Assert.False(IsValid(GetType(GreaterThanOrEqualToZero_ValidationRule), "abc"))
+    End Sub
+
+    <Fact>
     Public Sub TextRulesRejectEmptyAndOverlongText()
         Assert.True(IsValid(GetType(ValueMustBeInput_ValidationRule), "Group1"))
         Assert.False(IsValid(GetType(ValueMustBeInput_ValidationRule), ""))
