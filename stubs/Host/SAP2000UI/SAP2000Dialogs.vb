@@ -76,9 +76,37 @@ Public Module SAP2000Dialogs
                                                            line.Initialize()
                                                            Return True
                                                        End Function
+        CallBackDefinitions.GetPointObjects = Function(ByRef n As Integer, ByRef points As S_POINTOBJECTS())
+                                                  n = model.Joints.Count
+                                                  ReDim points(n)
+                                                  For i As Integer = 1 To n
+                                                      Dim j = model.Joints(i - 1)
+                                                      points(i) = New S_POINTOBJECTS With {.Name = j.Name, .alive = True, .x = j.X, .y = j.Y, .z = j.Z}
+                                                  Next
+                                                  Return True
+                                              End Function
+        CallBackDefinitions.GetLineObjects = Function(ByRef n As Integer, ByRef lines As S_LINEOBJECTS())
+                                                 n = model.Frames.Count
+                                                 ReDim lines(n)
+                                                 For i As Integer = 1 To n
+                                                     lines(i) = New S_LINEOBJECTS With {.name = model.Frames(i - 1).Name, .alive = True, .LineType = 0}
+                                                 Next
+                                                 Return True
+                                             End Function
+        CallBackDefinitions.GetAreaObjects = Function(ByRef n As Integer, ByRef areas As S_AREAOBJECTS()) NoObjects(n, areas)
+        CallBackDefinitions.GetSolidObjects = Function(ByRef n As Integer, ByRef solids As S_SOLIDOBJECTS()) NoObjects(n, solids)
+        CallBackDefinitions.GetNLLinkObjects = Function(ByRef n As Integer, ByRef links As S_NLLINKOBJECTS()) NoObjects(n, links)
+        CallBackDefinitions.SelectByLabels = Function(selectType, objectType, singleLabel, startLabel, endLabel, increment, labels, isDeselect) Record("SelectByLabels", selectType, objectType, singleLabel, startLabel, endLabel, increment, String.Join(",", labels), isDeselect)
         CallBackDefinitions.GetBridgeMiscParameters = Function(ByRef p As S_BridgeMiscParameters) True
         CallBackDefinitions.OKToDeleteLayoutLine = Function(n As Integer, ByRef msg As String) True
     End Sub
+
+    ''' <summary>The model has no objects of this kind.</summary>
+    Private Function NoObjects(Of T)(ByRef n As Integer, ByRef objects As T()) As Boolean
+        n = 0
+        ReDim objects(0)
+        Return True
+    End Function
 
     Private Function Record(ByVal callback As String, ParamArray values As Object()) As Boolean
         Assignments.Add(callback & " " & String.Join(" ", values))
@@ -86,7 +114,7 @@ Public Module SAP2000Dialogs
     End Function
 
     ''' <summary>
-    ''' Starts one dialog of a group (Assign, AssignLoads, Display, Edit, LayoutLines) as the program does, on
+    ''' Starts one dialog of a group (Assign, AssignLoads, Select, Display, Edit, LayoutLines) as the program does, on
     ''' an STA thread, and prints what it handed over; returns 0, or 1 for an unknown group.
     ''' </summary>
     Public Function Run(ByVal app As HostApp, ByVal group As String) As Integer
@@ -95,6 +123,7 @@ Public Module SAP2000Dialogs
         Select Case group
             Case "Assign" : start = Function() New AssignCableReverseConnectivityViewModel(eViewAction.ShowModal)
             Case "AssignLoads" : start = Function() New AssignLoadsCableGravityViewModel(eViewAction.ShowModal)
+            Case "Select" : start = Function() New SelectLabelsViewModel(eViewAction.ShowModal)
             Case "Display" : start = Function() New DisplayMiscAssignsTendonObjectsViewModel(eViewAction.ShowModal)
             Case "Edit" : start = Function() New EditPointMergeViewModel(eViewAction.ShowModal)
             Case "LayoutLines" : start = Function() New LayoutLinesViewModel(eViewAction.ShowModal)
