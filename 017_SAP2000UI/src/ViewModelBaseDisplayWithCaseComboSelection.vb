@@ -613,6 +613,24 @@ Public MustInherit Class ViewModelBaseDisplayWithCaseComboSelection
         End Get
     End Property
 
+    ''' <summary>
+    ''' Binds the text boxes of the values every dialog of this kind has: phase angle, step, mode, time,
+    ''' frequency and RMS.
+    ''' </summary>
+    Public Overrides Function SetTextBox(ByRef oneTextBox As System.Windows.Controls.TextBox, propertyName As String) As Boolean
+        If oneTextBox Is Nothing Then Return False
+        Dim thisType As Type = GetType(ViewModelBaseDisplayWithCaseComboSelection)
+        Select Case propertyName
+            Case NameOf(PhaseAngle) : Return SetTextBoxDouble(oneTextBox, propertyName, thisType, propertyName, GetSavedPhaseAngle(), _PhaseAngle)
+            Case NameOf(StepNumber) : Return SetTextBoxInteger(oneTextBox, propertyName, thisType, propertyName, GetSavedStepNumber(), _StepNumber)
+            Case NameOf(ModeNumber) : Return SetTextBoxInteger(oneTextBox, propertyName, thisType, propertyName, GetSavedModeNumber(), _ModeNumber)
+            Case NameOf(TimeStep) : Return SetTextBoxDouble(oneTextBox, propertyName, thisType, propertyName, GetSavedTimeStep(), _TimeStep)
+            Case NameOf(Frequency) : Return SetTextBoxDouble(oneTextBox, propertyName, thisType, propertyName, GetSavedFrequency(), _Frequency)
+            Case NameOf(RMS) : Return SetTextBoxDouble(oneTextBox, propertyName, thisType, propertyName, GetSavedRMS(), _RMS)
+        End Select
+        Return False
+    End Function
+
     Public Overrides Sub RemoveEventHandlers()
         MyBase.RemoveEventHandlers()
         RemoveHandler Events.AnalysisCasesChanged, AddressOf CasesOrCombosChanged
