@@ -11,6 +11,13 @@ Partial Public Class cDisplayUnit
     ''' 23 rotations, 33 force per length, 36 moment per length, 43 stresses, 44 strains); the others start at 200.</remarks>
     Public Enum eType
         NoUnit = 0
+        ' no unit given (the callers' names for it)
+        NONE = 0
+        NULL_TYPE = 0
+        [Global] = 0
+        Unknown = 0
+        UNDEFINED = 0
+        NoType = 0
         Unitless = 1
         Force = 2
         Length = 3
@@ -46,17 +53,11 @@ Partial Public Class cDisplayUnit
         ' plain numbers
         UNITLESS_RATIO
         NoDimensions
-        NONE
         None_
-        NoType
-        NULL_TYPE
         NotApplicable
         NoConversion
         NoFormatSpecified
         Generic
-        [Global]
-        Unknown
-        UNDEFINED
         Number
         [Integer]
         GenNumber
@@ -138,14 +139,14 @@ Partial Public Class cDisplayUnit
     Private Shared s_DefaultsSet As eDefaultUnitsSetType = eDefaultUnitsSetType.ProgramDefault
 
     ''' <summary>The present display units.</summary>
-    Public Shared ReadOnly Property CurrentUnits As cUnits
+    Friend Shared ReadOnly Property CurrentUnits As cUnits
         Get
             Return s_Current
         End Get
     End Property
 
     ''' <summary>The database units: those of the current model, else the display units.</summary>
-    Public Shared ReadOnly Property DatabaseUnits As cUnits
+    Friend Shared ReadOnly Property DatabaseUnits As cUnits
         Get
             Dim m = TryCast(xApplication.ObjectModel, cModel)
             If m IsNot Nothing Then Return m.DatabaseUnits
@@ -181,9 +182,9 @@ Partial Public Class cDisplayUnit
                 Return eDim.Temperature
             Case eType.Length, eType.LengthL, eType.LENGTH_DISPLAY, eType.DELTA_LENGTH, eType.Coordinates, eType.COORD_DISP_LOCAL,
                  eType.Displacement, eType.ThickDim, eType.AbsoluteDistL1, eType.Unit_Length, eType.eLength, eType.LenStationUnits,
-                 eType.LengthUnitsAll, eType.length_in_
+                 eType.LengthUnitsAll, eType.length_in_, eType.LengthL2
                 l = 1
-            Case eType.LengthL2, eType.AreaM2, eType.RebarAR_M2 : l = 2
+            Case eType.AreaM2, eType.RebarAR_M2 : l = 2
             Case eType.RebarAPL_M2L1 : l = 1
             Case eType.LengthL3 : l = 3
             Case eType.LengthL4, eType.MomentOfInertia : l = 4
@@ -319,16 +320,18 @@ Partial Public Class cDisplayUnit
     End Function
 
     ''' <summary>
-    ''' True when the text is a number. With allowFeetInch, feet-inch text such as 4'6" or 4'-6 is
-    ''' also taken; with allowBlank, an empty text passes.
+    ''' True when the text is a value: a number (a whole number where mustBeWhole, as for counts),
+    ''' or, unless plainNumberOnly, feet-inch text such as 5' or 4'6".
     ''' </summary>
-    Public Shared Function CheckNum(ByVal inText As String, ByVal allowFeetInch As Boolean, ByVal allowBlank As Boolean) As Boolean
+    Public Shared Function CheckNum(ByVal inText As String, ByVal mustBeWhole As Boolean, ByVal plainNumberOnly As Boolean) As Boolean
         Dim s = If(inText, "").Trim()
-        If s = "" Then Return allowBlank
+        If s = "" Then Return False
         Dim d As Double
-        If Double.TryParse(s, NumberStyles.Float Or NumberStyles.AllowThousands, CultureInfo.CurrentCulture, d) Then Return True
-        If allowFeetInch Then Return ParseFeetInch(s, d)
-        Return False
+        If Double.TryParse(s, NumberStyles.Float Or NumberStyles.AllowThousands, CultureInfo.CurrentCulture, d) Then
+            Return Not mustBeWhole OrElse d = Math.Truncate(d)
+        End If
+        If plainNumberOnly Then Return False
+        Return ParseFeetInch(s, d) AndAlso (Not mustBeWhole OrElse d = Math.Truncate(d))
     End Function
 
     ''' <summary>Reads feet-inch text (4'6", 4'-6, 4', 6") as feet.</summary>
@@ -354,12 +357,6 @@ Partial Public Class cDisplayUnit
         m_Units = New cUnits(units.Length, units.Force, units.Temperature)
     End Sub
 
-    Public ReadOnly Property UnitType As eType
-        Get
-            Return m_UnitType
-        End Get
-    End Property
-
     Public ReadOnly Property Length As cUnits.eLength
         Get
             Return m_Units.Length
@@ -378,14 +375,22 @@ Partial Public Class cDisplayUnit
         End Get
     End Property
 
-    ''' <summary>True where lengths of this kind are shown in feet and inches.</summary>
-    Public Property LengthUnitSpecial As Boolean
+    ''' <summary>True where values of this kind are lengths shown in feet (typed as feet and inches).</summary>
+    Public ReadOnly Property LengthUnitSpecial As Boolean
+        Get
+            Dim f, l As Integer
+            Return m_Units.Length = cUnits.eLength.Foot AndAlso Dimension(m_UnitType, f, l) = eDim.FL AndAlso f = 0 AndAlso l = 1
+        End Get
+    End Property
 
-    ''' <summary>Multiplier from database units to these display units.</summary>
+    ''' <summary>Multiplier from database units to these display units (for temperatures, of a difference).</summary>
     Public ReadOnly Property ConversionFactor As Double
         Get
-            If UnitsTypeIsText(m_UnitType) Then Return 1.0
-            Return GetValueInDisplayUnits(1.0, m_UnitType)
+            Select Case Dimension(m_UnitType, 0, 0)
+                Case eDim.Text : Return 1.0
+                Case eDim.Temperature : Return cUnits.Factor.Temperature(DatabaseUnits.Temperature) / cUnits.Factor.Temperature(m_Units.Temperature)
+                Case Else : Return DBToDisplayFactor(m_UnitType)
+            End Select
         End Get
     End Property
 End Class

@@ -58,14 +58,14 @@ Partial Public Class cUnits
     End Sub
 
     ''' <summary>True for the SI length units (mm, cm, m).</summary>
-    Public ReadOnly Property IsMetric As Boolean
+    Friend ReadOnly Property IsMetric As Boolean
         Get
             Return Length = eLength.mm OrElse Length = eLength.cm OrElse Length = eLength.m
         End Get
     End Property
 
     ''' <summary>Sizes of the units in base units (metre, newton, kelvin step).</summary>
-    Public NotInheritable Class Factor
+    Partial Public NotInheritable Class Factor
 
         ''' <summary>Metres in one unit.</summary>
         Public Shared Function Length(ByVal unit As eLength) As Double

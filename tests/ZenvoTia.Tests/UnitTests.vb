@@ -1,6 +1,7 @@
 Imports Xunit
 Imports ZENLELIX.ZenvoTia
 
+<Collection("units")>
 Public Class UnitTests
     Implements IDisposable
 
@@ -40,7 +41,6 @@ Public Class UnitTests
         Assert.Equal(0.5710147, cDisplayUnit.ForceOverLengthFactorUnitToDB(cUnits.eForce.kN, cUnits.eLength.cm), 6)
         ' 1 lb/ft3 = 1/1728000 kip/in3
         Assert.Equal(1.0 / 1728000.0, cDisplayUnit.DensityFactorUnitToDB(cUnits.eForce.lb, cUnits.eLength.Foot), 15)
-        Assert.True(New cUnits(cUnits.eLength.cm, cUnits.eForce.kN, cUnits.eTemperature.C).IsMetric)
         Assert.False(xApplication.ObjectModel.DatabaseUnitsAreMetric())
     End Sub
 
@@ -54,13 +54,14 @@ Public Class UnitTests
     End Sub
 
     <Fact>
-    Public Sub CheckNum_TakesNumbersAndFeetInchOnlyWhenAllowed()
-        Assert.True(cDisplayUnit.CheckNum("12.5", False, False))
+    Public Sub CheckNum_TakesNumbers_WholeNumbers_AndFeetInchUnlessPlainOnly()
+        Assert.True(cDisplayUnit.CheckNum("12.5", False, True))
         Assert.False(cDisplayUnit.CheckNum("12a", False, False))
         Assert.False(cDisplayUnit.CheckNum("", False, False))
-        Assert.True(cDisplayUnit.CheckNum("", False, True))
-        Assert.False(cDisplayUnit.CheckNum("4'6""", False, False))
-        Assert.True(cDisplayUnit.CheckNum("4'6""", True, False))
+        Assert.False(cDisplayUnit.CheckNum("12.5", True, False))
+        Assert.True(cDisplayUnit.CheckNum("12", True, True))
+        Assert.True(cDisplayUnit.CheckNum("4'6""", False, False))
+        Assert.False(cDisplayUnit.CheckNum("4'6""", False, True))
         Assert.Equal(4.5, xMath.CDblX("4'6"""))
     End Sub
 End Class
