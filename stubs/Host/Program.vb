@@ -1,7 +1,7 @@
 ' Stand-in for the main analysis program (not in this repository). Start:
 '     mono Host.exe [model file]       (default: example.model.txt beside Host.exe)
 '     mono Host.exe model-file PART    (PART: CytaBex, TableRowDetails: opens that part as the program would)
-'     Host.exe model-file Dialogs GROUP (Windows: a WPF dialog of 017; GROUP: Assign, AssignLoads, Select, Display, Edit, LayoutLines)
+'     Host.exe model-file Dialogs GROUP (Windows: a WPF dialog of 017; GROUP: Assign, AssignLoads, Select, Display, Edit, LayoutLines, View, Tendons)
 ' It loads the model and prints, for each load case, the superposed joint displacements.
 ' Hosted parts are started from here the way the main program would start them.
 

@@ -14,6 +14,9 @@ Public Module SAP2000Dialogs
     ''' <summary>The layout lines of the bridge model (none until the Layout Lines dialog defines some).</summary>
     Private s_LayoutLines As S_BridgeLayout() = {Nothing}
 
+    ''' <summary>The 3D view of the program's window: plan, elevation and aperture angles (the default 3-d view).</summary>
+    Private s_ViewAngles As Double() = {225.0, 35.0, 60.0}
+
     ''' <summary>
     ''' Connects the dialogs to the program: the licence check (always refused), the model's load patterns and
     ''' load cases, and the Assign/Edit/Display callbacks of the dialogs that Run starts.
@@ -99,7 +102,78 @@ Public Module SAP2000Dialogs
         CallBackDefinitions.SelectByLabels = Function(selectType, objectType, singleLabel, startLabel, endLabel, increment, labels, isDeselect) Record("SelectByLabels", selectType, objectType, singleLabel, startLabel, endLabel, increment, String.Join(",", labels), isDeselect)
         CallBackDefinitions.GetBridgeMiscParameters = Function(ByRef p As S_BridgeMiscParameters) True
         CallBackDefinitions.OKToDeleteLayoutLine = Function(n As Integer, ByRef msg As String) True
+        CallBackDefinitions.GetCurrentWindow3DViewSettings = Function(ByRef plan As Double, ByRef elevation As Double, ByRef aperture As Double)
+                                                                 plan = s_ViewAngles(0) : elevation = s_ViewAngles(1) : aperture = s_ViewAngles(2)
+                                                                 Return True
+                                                             End Function
+        CallBackDefinitions.Set3DView = Function(plan, elevation, aperture)
+                                            s_ViewAngles = {plan, elevation, aperture}
+                                            Return Record("Set3DView", plan, elevation, aperture)
+                                        End Function
+        CallBackDefinitions.InitializeSet3DViewDrawing = Function(plan As Double, elevation As Double, aperture As Double, ByRef xMin As Double, ByRef yMin As Double, ByRef xMax As Double, ByRef yMax As Double, ByRef ic As Integer(), ByRef jc As Integer(), ByRef kc As Integer(), ByRef lc As Integer(), ByRef colors As String(), ByRef x As Double(), ByRef y As Double(), ByRef axisX As Double(), ByRef axisY As Double())
+                                                             Return ProjectModelBox(model, plan, elevation, xMin, yMin, xMax, yMax, ic, jc, kc, lc, colors, x, y, axisX, axisY)
+                                                         End Function
     End Sub
+
+    ''' <summary>
+    ''' The Set 3D View preview: the model's bounding box seen from the plan and elevation angles (degrees) in
+    ''' parallel projection (the aperture is not used). Corners 1-8 projected to x, y and their extent; faces 1-6
+    ''' (corners ic, jc, lc, kc in turn) from the farthest to the nearest, so nearer faces are drawn over farther
+    ''' ones; the projected global X, Y and Z axes 1-3.
+    ''' </summary>
+    Private Function ProjectModelBox(ByVal model As HostModel, ByVal plan As Double, ByVal elevation As Double, ByRef xMin As Double, ByRef yMin As Double, ByRef xMax As Double, ByRef yMax As Double, ByRef ic As Integer(), ByRef jc As Integer(), ByRef kc As Integer(), ByRef lc As Integer(), ByRef colors As String(), ByRef x As Double(), ByRef y As Double(), ByRef axisX As Double(), ByRef axisY As Double()) As Boolean
+        Dim t As Double = plan * Math.PI / 180.0, p As Double = elevation * Math.PI / 180.0
+        Dim right As Double() = {-Math.Sin(t), Math.Cos(t), 0.0}
+        Dim up As Double() = {-Math.Sin(p) * Math.Cos(t), -Math.Sin(p) * Math.Sin(t), Math.Cos(p)}
+        Dim toEye As Double() = {Math.Cos(p) * Math.Cos(t), Math.Cos(p) * Math.Sin(t), Math.Sin(p)}
+        Dim lo As Double() = {0.0, 0.0, 0.0}, hi As Double() = {1.0, 1.0, 1.0}
+        If model.Joints.Count > 0 Then
+            lo = {model.Joints.Min(Function(j) j.X), model.Joints.Min(Function(j) j.Y), model.Joints.Min(Function(j) j.Z)}
+            hi = {model.Joints.Max(Function(j) j.X), model.Joints.Max(Function(j) j.Y), model.Joints.Max(Function(j) j.Z)}
+        End If
+        ' corner k (1-8): bit 0 of k-1 takes the high x, bit 1 the high y, bit 2 the high z
+        Dim corners(8)() As Double
+        ReDim x(8), y(8), axisX(3), axisY(3)
+        For k As Integer = 1 To 8
+            corners(k) = {If(((k - 1) And 1) = 0, lo(0), hi(0)), If(((k - 1) And 2) = 0, lo(1), hi(1)), If(((k - 1) And 4) = 0, lo(2), hi(2))}
+            x(k) = Dot(corners(k), right)
+            y(k) = Dot(corners(k), up)
+        Next
+        xMin = x.Skip(1).Min() : xMax = x.Skip(1).Max() : yMin = y.Skip(1).Min() : yMax = y.Skip(1).Max()
+        For i As Integer = 1 To 3
+            axisX(i) = right(i - 1)
+            axisY(i) = up(i - 1)
+        Next
+        ' the faces x low/high, y low/high, z low/high, each coloured after its axis
+        Dim faces As Integer()() = {New Integer() {1, 3, 7, 5}, New Integer() {2, 4, 8, 6}, New Integer() {1, 2, 6, 5}, New Integer() {3, 4, 8, 7}, New Integer() {1, 2, 4, 3}, New Integer() {5, 6, 8, 7}}
+        Dim faceColors As String() = {"LightPink", "LightPink", "LightGreen", "LightGreen", "LightBlue", "LightBlue"}
+        Dim order As Integer() = Enumerable.Range(0, 6).OrderBy(Function(f) faces(f).Sum(Function(c) Dot(corners(c), toEye))).ToArray()
+        ReDim ic(6), jc(6), kc(6), lc(6), colors(6)
+        For n As Integer = 1 To 6
+            Dim face As Integer() = faces(order(n - 1))
+            ic(n) = face(0) : jc(n) = face(1) : lc(n) = face(2) : kc(n) = face(3)
+            colors(n) = faceColors(order(n - 1))
+        Next
+        Return True
+    End Function
+
+    Private Function Dot(ByVal a As Double(), ByVal b As Double()) As Double
+        Return a(0) * b(0) + a(1) * b(1) + a(2) * b(2)
+    End Function
+
+    ''' <summary>
+    ''' A tendon load of a frame section's tendon layout, edited as the layout dialog does: the dialog sets its load
+    ''' pattern (the first of the model until then) and hands the load back.
+    ''' </summary>
+    Private Function EditTendonLoad() As Object
+        Dim load As New S_TendonLoad
+        load.Initialize()
+        load.Alive = True
+        load.LoadPattern = 1
+        Dim viewModel As New FrameSectionTendonLoadViewModel(Nothing, load, eViewAction.ShowModal)
+        If Not viewModel.ViewCancelled Then Record("TendonLoad", load.LoadPattern, load.LoadPatternName)
+        Return viewModel
+    End Function
 
     ''' <summary>The model has no objects of this kind.</summary>
     Private Function NoObjects(Of T)(ByRef n As Integer, ByRef objects As T()) As Boolean
@@ -114,7 +188,7 @@ Public Module SAP2000Dialogs
     End Function
 
     ''' <summary>
-    ''' Starts one dialog of a group (Assign, AssignLoads, Select, Display, Edit, LayoutLines) as the program does, on
+    ''' Starts one dialog of a group (Assign, AssignLoads, Select, Display, Edit, LayoutLines, View, Tendons) as the program does, on
     ''' an STA thread, and prints what it handed over; returns 0, or 1 for an unknown group.
     ''' </summary>
     Public Function Run(ByVal app As HostApp, ByVal group As String) As Integer
@@ -127,6 +201,8 @@ Public Module SAP2000Dialogs
             Case "Display" : start = Function() New DisplayMiscAssignsTendonObjectsViewModel(eViewAction.ShowModal)
             Case "Edit" : start = Function() New EditPointMergeViewModel(eViewAction.ShowModal)
             Case "LayoutLines" : start = Function() New LayoutLinesViewModel(eViewAction.ShowModal)
+            Case "View" : start = Function() New Set3DViewViewModel(eViewAction.ShowModal)
+            Case "Tendons" : start = AddressOf EditTendonLoad
             Case Else
                 Console.WriteLine("Unknown dialog group {0}", group)
                 Return 1
