@@ -121,4 +121,58 @@ Public Class DialogTests
         Assert.False(sent(1).alive)
     End Sub
 
+    <Fact>
+    Public Sub SelectByJointSupportSendsTheChosenDegreesOfFreedom()
+        Dim sent As Object() = Nothing
+        CallBackDefinitions.SelectByAssignmentJointSupport = Function(cSys, u1, u2, u3, r1, r2, r3, restraints, jointSprings, lineSprings, areaSprings, solidSprings, links, isDeselect)
+                                                                 sent = New Object() {cSys, u3, r1, isDeselect}
+                                                                 Return True
+                                                             End Function
+        Dim vm As New SelectAssignmentJointSupportViewModel(eViewAction.NoAction)
+        vm.SelectedCoordSystemName = "GLOBAL"
+        vm.U3 = True
+        vm.R1 = False
+        vm.DeselectCommand.Execute(Nothing)
+        Assert.Equal(New Object() {"GLOBAL", True, False, True}, sent)
+    End Sub
+
+    ''' <summary>
+    ''' View > Set Display Options. (Set 3D View, Set Limits and Set 2D View look up their canvases in the view in
+    ''' their constructors, so they cannot be driven without a window.)
+    ''' </summary>
+    <Fact>
+    Public Sub DisplayOptionsOKSendsTheOptionsForTheCurrentWindow()
+        Dim sent As Object() = Nothing
+        CallBackDefinitions.GetViewMenuDisplayOptionsFromCurrentWindow = Function() True
+        CallBackDefinitions.GetPointObjectsExist = Function() True
+        CallBackDefinitions.GetFrameObjectsExist = Function() True
+        CallBackDefinitions.GetCableObjectsExist = Function() False
+        CallBackDefinitions.GetTendonObjectsExist = Function() False
+        CallBackDefinitions.GetAreaObjectsExist = Function() False
+        CallBackDefinitions.GetSolidObjectsExist = Function() False
+        CallBackDefinitions.GetLinkObjectsOrLinkElementsExist = Function() False
+        CallBackDefinitions.GetJointRestraintAssignsExist = Function() True
+        CallBackDefinitions.GetJointSpringAssignsExist = Function() False
+        CallBackDefinitions.GetFrameReleasesPartialFixityAssignsExist = Function() False
+        CallBackDefinitions.SetViewMenuDisplayOptions = Function(a1, a2, a3, a4, a5, a6, frameLabels, a8, a9, a10, a11, a12, a13, a14, a15, a16, a17, a18, a19, a20, a21,
+                                                                 a22, a23, a24, a25, a26, a27, a28, a29, a30, a31, a32, a33, a34, a35, a36, a37, a38, a39, a40, a41, allWindows)
+                                                            sent = New Object() {frameLabels, allWindows}
+                                                            Return True
+                                                        End Function
+        Dim vm As New DisplayOptionsViewModel(eViewAction.NoAction)
+        vm.FrameLabels = True
+        vm.OKCommand.Execute(Nothing)
+        Assert.Equal(New Object() {True, False}, sent)
+    End Sub
+
+    <Fact>
+    Public Sub TendonLoadOKTakesTheChosenLoadPattern()
+        Dim load As New S_TendonLoad With {.Alive = True, .LoadPattern = 1}
+        Dim vm As New FrameSectionTendonLoadViewModel(Nothing, load, eViewAction.NoAction)
+        vm.SelectedLoadPatternName = "LIVE"
+        vm.OKCommand.Execute(Nothing)
+        Assert.Equal(2, vm.OneTendonLoad.LoadPattern)
+        Assert.Equal("LIVE", vm.OneTendonLoad.LoadPatternName)
+    End Sub
+
 End Class
