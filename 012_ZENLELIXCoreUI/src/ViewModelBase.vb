@@ -86,6 +86,10 @@ Public MustInherit Class ViewModelBase
         AddHandler PointPickingEnded, AddressOf ReenableWindow
     End Sub
 
+    Protected Sub CreateView(ByVal windowEnum As ClassEnum)
+        CreateView(windowEnum, Nothing)
+    End Sub
+
     Public Overridable Function GetView(ByVal windowEnum As ClassEnum) As ViewBase
         If windowEnum.Equals(ViewEnumBase.Dummy1) Then
         ElseIf windowEnum.Equals(ViewEnumBase.Dummy2) Then
@@ -248,6 +252,16 @@ Public MustInherit Class ViewModelBase
         RaiseEvent PropertyChanged(oneDataGridColumnInfo, New PropertyChangedEventArgs(cReflectionHelper.GetPropertyName(Of cDataGridColumnInfo, String)(Function(obj As cDataGridColumnInfo) obj.HeaderText)))
         RaiseEvent PropertyChanged(oneDataGridColumnInfo, New PropertyChangedEventArgs(cReflectionHelper.GetPropertyName(Of cDataGridColumnInfo, String)(Function(obj As cDataGridColumnInfo) obj.HeaderTextWithUnits)))
         RaiseEvent PropertyChanged(oneDataGridColumnInfo, New PropertyChangedEventArgs(cReflectionHelper.GetPropertyName(Of cDataGridColumnInfo, String)(Function(obj As cDataGridColumnInfo) obj.HeaderTextWithUnitsShowUnitless)))
+    End Sub
+
+    Protected Sub OnPropertyChanged(Of T, TProperty)(ByVal propertyExpression As System.Linq.Expressions.Expression(Of Func(Of T, TProperty)))
+        'the property is named by a lambda, for example Function(obj As MyViewModel) obj.MyProperty
+        OnPropertyChanged(cReflectionHelper.GetPropertyName(propertyExpression))
+    End Sub
+
+    Protected Sub OnPropertyChanged(Of TProperty)(ByVal propertyExpression As System.Linq.Expressions.Expression(Of Func(Of TProperty)))
+        'the property is named by a lambda without parameter, for example Function() MyProperty
+        OnPropertyChanged(cReflectionHelper.GetPropertyName(propertyExpression))
     End Sub
 
     Protected Function SetProperty(Of T)(ByRef field As T, ByVal value As T, Optional ByVal propertyName As String = Nothing) As Boolean
@@ -1869,6 +1883,7 @@ Public MustInherit Class ViewModelBase
         AlwaysEnabled
         AlwaysDisabled
         BasedOnModelIsUnlocked
+        [ReadOnly] = AlwaysDisabled
     End Enum
 #End Region
 End Class

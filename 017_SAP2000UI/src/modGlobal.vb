@@ -5,6 +5,7 @@ Module modGlobal
     Public Const LINETYPE_CURVED As Integer = 1
     Public Const LINETYPE_CABLE As Integer = 2
     Public Const LINETYPE_TENDON As Integer = 3
+    Public Const kEmptyString As String = ""
 
     ''' <summary>
     ''' True when the two names match after trimming, ignoring case by invariant rules; Nothing is
@@ -64,6 +65,13 @@ Module modGlobal
 
     End Function
 
+
+    ''' <summary>
+    ''' The angle of the point (x, y) from the x axis, in radians (-pi to pi).
+    ''' </summary>
+    Friend Function ATN2(y As Double, x As Double) As Double
+        Return Math.Atan2(y, x)
+    End Function
 
 End Module
 End Namespace
