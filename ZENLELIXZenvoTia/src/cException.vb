@@ -32,6 +32,8 @@ Public Class cException
         NullParameter
         NullPointer
         NullPointerError
+        NullAddress
+        InvalidInputData
         NullReference
         NullStream
         NullStreamError
