@@ -9,7 +9,7 @@ Imports System.ComponentModel
 Imports System.Drawing.Design
 
 <cClassID("55991e85-f2e9-4ca2-9ddf-bf82433a1347")> _
-<TypeConverterAttribute(GetType(PropertyNameSorter))> _
+<TypeConverterAttribute(GetType(cBridgePier.PropertyNameSorter))> _
 Public Class cBridgePier
     Inherits cBridgeComponent
 

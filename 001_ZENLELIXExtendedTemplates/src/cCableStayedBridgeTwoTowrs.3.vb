@@ -24,7 +24,6 @@ Partial Public Class cCableStayedBridgeTwoTowrs
 #Region " Declaration "
 #End Region
 
-  <NonSerialized()>
   Private m_Groups As List(Of cStageGroup)    'Groups
 
 #Region " Update "

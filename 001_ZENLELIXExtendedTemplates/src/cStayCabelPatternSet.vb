@@ -252,14 +252,14 @@ Public Class cStayCablePatternSet
 
   End Function
 
-  Public Overrides Function GetFrameObjects(inOpts As sSAPMeshOptions, inMod As LorbeTor.cSapModel) As cSAPFrames
+  Public Overrides Function GetFrameObjects(inOpts As sSAPMeshOptions, inMod As cSapModel) As cSAPFrames
     Dim ipList As New cSAPFrames
     ipList.AddRange(m_BackSpanSet.GetFrameObjects(inOpts, inMod))
     ipList.AddRange(m_MainSpanSet.GetFrameObjects(inOpts, inMod))
     Return ipList
   End Function
 
-  Public Overrides Function GetCableObjects(inOpts As sSAPMeshOptions, inMod As LorbeTor.cSapModel) As cSAPCables
+  Public Overrides Function GetCableObjects(inOpts As sSAPMeshOptions, inMod As cSapModel) As cSAPCables
     Dim ipList As New cSAPCables
     ipList.AddRange(m_BackSpanSet.GetCableObjects(inOpts, inMod))
     ipList.AddRange(m_MainSpanSet.GetCableObjects(inOpts, inMod))

@@ -56,13 +56,13 @@ Public Enum BridgeDeckXSTypes
 End Enum
 Public Enum BridgePierType
     <Description("Solid Rectangular Pier")>
-    RectSolid
+    eRectSolid
     <Description("Hollow Rectangular Pier")>
-    RectHollow
+    eRectHollow
     <Description("Solid Circular Pier")>
-    CircularSolid
+    eCircularSolid
     <Description("Hollow Circular Pier")>
-    CircularHollow
+    eCircularHollow
 End Enum
 Public Enum BridgePylonTypes
     <Description("Single Leg")>

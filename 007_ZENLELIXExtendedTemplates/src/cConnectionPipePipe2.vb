@@ -6,7 +6,7 @@ Imports ZENLELIX.ZenvoTia
 ''' at Angle1 and Angle2 (degrees). Setters that check a value silently ignore a refused value and
 ''' do not throw. They test it against the other current fields, so the order of edits matters.
 ''' </summary>
-<TypeConverter(GetType(PropertyNameSorter))>
+<TypeConverter(GetType(cConnectionPipePipe2.PropertyNameSorter))>
 <cClassIDAttribute("9ff337ca-e9bb-4417-bf83-2c1467b0a87d")>
 Public Class cConnectionPipePipe2
   Inherits cTemplateComponent

@@ -382,14 +382,14 @@ Public Class cConnectionPipeRectPlate
 #Region "Sub Property Object"
 
   <Browsable(False)>
-    Public Overrides Property SubPropertyObjects As System.Collections.Generic.List(Of ZENLELIX.ZenvoTia.cSubProperyObject)
+    Public Overrides Property SubPropertyObjects As System.Collections.Generic.List(Of cSubProperyObject)
         Get
             ' A new list and wrapper are built on every read, and the setter discards its value.
             Dim Temp As New System.Collections.Generic.List(Of cSubProperyObject)
             Temp.Add(New cTabProperties(Me, "Properties"))
             Return Temp
         End Get
-        Set(value As System.Collections.Generic.List(Of ZENLELIX.ZenvoTia.cSubProperyObject))
+        Set(value As System.Collections.Generic.List(Of cSubProperyObject))
         End Set
     End Property
 

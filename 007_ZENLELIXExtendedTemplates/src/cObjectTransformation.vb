@@ -338,7 +338,7 @@ Public Class cObjectTransformation
     ''' </summary>
     <TypeConverter(GetType(cTabProperties.PropertyNameSorter))>
     Private Class cTabProperties
-        Inherits ZenvoTia.cSubProperyObject
+        Inherits cSubProperyObject
 
         ''' <summary>
         ''' Every property shown in the grid falls under this one category.

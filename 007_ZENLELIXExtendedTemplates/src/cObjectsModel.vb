@@ -64,7 +64,7 @@ Public Class cObjectsModel
     Public Overridable Function GetRestraintsForSAP(ByVal inOpts As sSAPMeshOptions) As cSAPRestraints
         Return New cSAPRestraints
     End Function
-    Public Overridable Function GetGridsForSAP(ByVal inOpts As sSAPMeshOptions) As SAP.cSAPGrids
+    Public Overridable Function GetGridsForSAP(ByVal inOpts As sSAPMeshOptions) As cSAPGrids
         Return New cSAPGrids
     End Function
     ''' <summary>

@@ -7,7 +7,7 @@ Imports System.Linq.Expressions
 ''' A mitred pipe template: two straight legs joined at a bend angle of up to 160 degrees. Setters
 ''' silently refuse values that break the size rules.
 ''' </summary>
-<TypeConverter(GetType(PropertyNameSorter))>
+<TypeConverter(GetType(cPipeBentSharply.PropertyNameSorter))>
 <cClassID("8b50c630-b84f-42b2-9110-eb0e3c6ad7e9")>
 Public Class cPipeBentSharply : Inherits cTemplateComponent
     Private Const s_ClassVersion As Integer = 1

@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports ZENLELIX.ZenvoTia
 Imports ZENLELIX.NAUtil
 
-<TypeConverter(GetType(PropertyNameSorter))>
+<TypeConverter(GetType(cPipingConnection.PropertyNameSorter))>
 <cClassIDAttribute("3d93e10c-8c64-46c2-952c-df76dd1241df")>
 Public Class cPipingConnection
     Inherits cTemplateComponent

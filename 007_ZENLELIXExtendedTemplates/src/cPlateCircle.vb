@@ -4,7 +4,7 @@ Imports ZENLELIX.ZenvoTia
 Imports ZENLELIX.NAUtil.Gr3D
 Imports SharpDX.Direct3D11
 
-<TypeConverter(GetType(PropertyNameSorter))>
+<TypeConverter(GetType(cPlateCircle.PropertyNameSorter))>
 <cClassIDAttribute("ae4b4da0-b88b-4545-84f8-63544b94182a")>
 Public Class cPlateCircle
     Inherits cTemplateComponent

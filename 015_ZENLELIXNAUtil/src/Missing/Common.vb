@@ -119,12 +119,10 @@ Namespace Common
     ''' of the core model base, and the stream read/write that cObject offers.
     ''' </summary>
     Public Class cBaseObject
-        Inherits ZENLELIX.ZenvoTia.cModelBase
+        Inherits ZENLELIX.ZenvoTia.cModelNamed
         Public IDName As String
-        Public Name As String
         Public Caption As String
         Public Guid As String = System.Guid.NewGuid.ToString
-        Public Alive As Boolean = True
 
         Public Sub New()
             MyBase.New()
