@@ -2,7 +2,6 @@ Imports System.Drawing.Design
 Imports ZENLELIX.ZenvoTia
 Imports ZENLELIX.NAUtil
 
-#If False Then ' cSoilDataForKEditor and cCableDiametersEditor are built from 001's fuller copies (StayCablePattern.vb)
 Public Class cSoilDataForKEditor
 
 
@@ -83,7 +82,6 @@ Public Class cCableDiametersEditor
     End Function
 
 End Class
-#End If
 
 Public Class cSoilDataForK
     Public Layers As List(Of cSoilKVal)
