@@ -33,7 +33,6 @@ Public Class cException
         NullPointer
         NullPointerError
         NullAddress
-        InvalidInputData
         NullReference
         NullStream
         NullStreamError
@@ -50,6 +49,7 @@ Public Class cException
         ArgumentInvalid
         BadArgument
         BadInput
+        InvalidInputData
         InvalidArguments
         ParameterError
         ' versions

@@ -9,14 +9,6 @@ Partial Public Class cModelNamed
 
     Private m_Name As String = ""
 
-    Public Sub New()
-        MyBase.New()
-    End Sub
-
-    Public Sub New(ByVal DoInitialize As Boolean)
-        MyBase.New(DoInitialize)
-    End Sub
-
     ''' <summary>False once the object is deleted from its model.</summary>
     Public Alive As Boolean = True
 
