@@ -156,6 +156,7 @@ Namespace Gr3D
         Y
         Z
         Line
+        eXaxis = X : eYaxis = Y : eZaxis = Z : Dir_X = X : Dir_Y = Y : Dir_Z = Z : Dir_Undefinded = Line
     End Enum
 
 #End Region
@@ -192,6 +193,7 @@ Namespace Gr3D
         Model
         Triangle
         TriangleMesh
+        GMTriangle = Triangle : GMLine = Line : AreaEntity = Area : eTriangle = Triangle : ePolygon = Polyline
     End Enum
 
     Public Enum eMeshEnitityTypes
@@ -235,6 +237,7 @@ Namespace Gr3D
         Rendered
         Developed
         FEMesh
+        WireFrameView = WireMesh : RenderedView = Rendered
     End Enum
 
     Public Enum eResultDisplayTypes
@@ -503,6 +506,7 @@ Namespace Gr3D
         <System.ComponentModel.Description("Delta T1")> DeltaT1
         <System.ComponentModel.Description("Delta T2")> DeltaT2
         <System.ComponentModel.Description("Objects Color")> ObjectColor
+        Load = LoadAssigns : ColorByBridgeObjID = ObjectColor
     End Enum
 
 #End Region

@@ -97,6 +97,13 @@ Namespace Common
         Meter
         Centimeter
         Millimeter
+        ' the names the template library (001/007) and the bridge classes give the same units
+        Inches = Inch : [In] = Inch : eIN = Inch : eInch = Inch : eInches = Inch : USInch = Inch : EnglishInches = Inch : eLum_Inches = Inch
+        Feet = Foot : Ft = Foot : uFt = Foot : eFT = Foot : eFeet = Foot : eFoot = Foot : USFeet = Foot : English = Foot : FeetInch = Foot
+        Meters = Meter : M = Meter : eM = Meter : eMeters = Meter : eLum_Meters = Meter
+        Centimeters = Centimeter : CM = Centimeter : eCM = Centimeter : eCentimeters = Centimeter : eLum_Centimeters = Centimeter
+        Millimeters = Millimeter : MM = Millimeter : eMM = Millimeter : eMillimeters = Millimeter : eLum_Millimeters = Millimeter
+        Unspecified = -1 : eLum_unitless = -1
     End Enum
 
     Public Enum eForceUnitType
@@ -218,6 +225,54 @@ Namespace Common
         Public WorkUnits As New cWorkUnitsZENLELIX
         Public PresentUnits As New ZENLELIX.ZenvoTia.cUnits
         Public DesignCodeUnits As New ZENLELIX.ZenvoTia.cUnits
+
+        ''' <summary>Stiffness given to a support degree of freedom that is held rigidly.</summary>
+        Public RigidSpringK As Double = 10000000000.0
+
+        ''' <summary>Starts the part's units: the model's database units, also shown and used for design.</summary>
+        Public Sub InitializeApplication(ByVal inDBUnits As ZENLELIX.ZenvoTia.cUnits)
+            ObjectModel = New ZENLELIX.ZenvoTia.cModel With {.DatabaseUnits = inDBUnits}
+            PresentUnits = inDBUnits
+            DesignCodeUnits = inDBUnits
+            WorkUnits.CalculateUnitsFactors()
+        End Sub
+
+        Private ReadOnly Property DBUnits As ZENLELIX.ZenvoTia.cUnits
+            Get
+                Dim m = TryCast(ObjectModel, ZENLELIX.ZenvoTia.cModel)
+                Return If(m Is Nothing, New ZENLELIX.ZenvoTia.cUnits, m.DatabaseUnits)
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Database length units per unit of the presets: presets are written in inches for US
+        ''' units and in metres for SI units (in 1, ft 1/12, m 1, cm 100, mm 1000).
+        ''' </summary>
+        Public Function GetLengthFactor() As Double
+            Dim u = DBUnits
+            Dim baseUnit = If(u.IsMetric, ZENLELIX.ZenvoTia.cUnits.eLength.m, ZENLELIX.ZenvoTia.cUnits.eLength.inch)
+            Return ZENLELIX.ZenvoTia.cUnits.Factor.Length(baseUnit) / ZENLELIX.ZenvoTia.cUnits.Factor.Length(u.Length)
+        End Function
+
+        ''' <summary>Database force units per unit of the presets (kip for US units, kN for SI units).</summary>
+        Public Function GetForceFactor() As Double
+            Dim u = DBUnits
+            Dim baseUnit = If(u.IsMetric, ZENLELIX.ZenvoTia.cUnits.eForce.kN, ZENLELIX.ZenvoTia.cUnits.eForce.kip)
+            Return ZENLELIX.ZenvoTia.cUnits.Factor.Force(baseUnit) / ZENLELIX.ZenvoTia.cUnits.Factor.Force(u.Force)
+        End Function
+
+        ''' <summary>The length part of a stiffness preset (force per length): the length factor.</summary>
+        Public Function GetForceLengthFactor() As Double
+            Return GetLengthFactor()
+        End Function
+
+        ''' <summary>
+        ''' Approximate database units per inch of the template presets: the standard template size
+        ''' in database units over 48 (so 1 in inches, 1/12 in feet, 25 in millimetres).
+        ''' </summary>
+        Public Function ApproxLFactor() As Double
+            Return ZENLELIX.ZenvoTia.cUnits.Factor.TemplateLengths(DBUnits.Length) / 48.0
+        End Function
 
         Public ReadOnly Property DBLengthUnit As eLengthUnitType
             Get

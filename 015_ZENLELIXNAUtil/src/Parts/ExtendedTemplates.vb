@@ -1,0 +1,38 @@
+' Members of ZENLELIX.NAUtil that the template library (001 + 007 ExtendedTemplates) uses.
+Namespace Gr3D
+
+    Partial Public Class cGMEntities
+        ''' <summary>The entities of one kind (e.g. the triangles of a mesh) as a new list; the entities themselves are shared.</summary>
+        Public Function GetEntities(ByVal inType As eGeomEntityTypes) As cGMEntities
+            Dim outEnts As New cGMEntities
+            For i As Integer = 1 To Count()
+                If Items(i) IsNot Nothing AndAlso Items(i).EntityType = inType Then outEnts.Add(Items(i))
+            Next
+            Return outEnts
+        End Function
+
+        ''' <summary>
+        ''' Places entities built along local Z from the origin on the line from inP1 to inP2: local Z
+        ''' turns to the line's direction and the origin moves to inP1.
+        ''' </summary>
+        Public Sub AlignWithLine(ByVal inP1 As sPoint3D, ByVal inP2 As sPoint3D)
+            Dim refLine As New sLine3D(inP1, inP2)
+            For i As Integer = 1 To Count()
+                If Items(i) IsNot Nothing Then Items(i).AlignFromOriginToLine(refLine)
+            Next
+        End Sub
+    End Class
+
+    Partial Public Class cGMTriangle
+        ''' <summary>The unit normal of the face with its corners taken counter-clockwise (Pt1, Pt2, Pt3).</summary>
+        Public Function ComputeNormalCCW() As sVector3
+            Return mVectors3.PlaneNormal(Pt1, Pt2, Pt3, True)
+        End Function
+    End Class
+
+    Partial Public Class cGMLine
+        Public Function GetLength() As Double
+            Return Math.Sqrt((Pt2.X - Pt1.X) ^ 2 + (Pt2.Y - Pt1.Y) ^ 2 + (Pt2.Z - Pt1.Z) ^ 2)
+        End Function
+    End Class
+End Namespace
