@@ -545,7 +545,7 @@ Partial Public Class cCableStayedBridgeTwoTowrs
             ' m_PierType must be one of the four handled types. Otherwise aPier stays Nothing
             ' and GetCLine below throws a NullReferenceException.
             Dim aPier As cBridgePier = Nothing
-            Dim newNode As cFooting
+            Dim newNode As cFoundation
             Dim NewFtng As cBridgeComponent
             Select Case m_PierType
                 Case = BridgePierType.eCircularHollow '//circularhollow
@@ -634,9 +634,9 @@ Partial Public Class cCableStayedBridgeTwoTowrs
                 Case = ePierFoundationTypes.Fixed '//fixed
                     newNode = New cFootingFixed("FootingL" & (i + 1).ToString, DeckW, SpanW, PierW,
                                                   PierCline.Pt1.X, PierCline.Pt1.Y, PierCline.Pt2.Z)
-                    CType(newNode, cFooting).FootingType = m_PierFootingType
+                    newNode.FootingType = m_PierFootingType
                     m_PierFtngsStart.Add(newNode)
-                    aPier.Footing = CType(newNode, cFooting)
+                    aPier.Footing = newNode
             End Select
         Next
 
@@ -645,7 +645,7 @@ Partial Public Class cCableStayedBridgeTwoTowrs
         For i = 0 To m_PiersEnd.Count - 1
 
             Dim aPier As cBridgePier = Nothing
-            Dim newNode As cFooting
+            Dim newNode As cFoundation
             Dim NewFtng As cBridgeComponent
             Select Case m_PierType
                 Case = BridgePierType.eCircularHollow '//circularhollow
@@ -722,7 +722,7 @@ Partial Public Class cCableStayedBridgeTwoTowrs
                                                   PierCline.Pt1.X,
                                                   PierCline.Pt1.Y, PierCline.Pt2.Z)
                     m_PierFtngsEnd.Add(newNode)
-                    aPier.Footing = CType(newNode, cFooting)
+                    aPier.Footing = newNode
             End Select
 
         Next

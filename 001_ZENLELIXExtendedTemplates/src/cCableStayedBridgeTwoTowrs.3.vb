@@ -321,7 +321,7 @@ Partial Public Class cCableStayedBridgeTwoTowrs
   ''' </summary>
   Public Function GetTriangles(ByVal inDispSetting As cDisplaySettings) As cGMEntities
     Dim lMEshPattern As String = Me.Name
-    MeshTriangleCount = 0
+    xApp.MeshTriangleCount = 0
     Dim lEnts As New cGMEntities()
     For lObjIdx As Integer = 0 To m_Objects.Count - 1
       Dim lObj As cBridgeComponent = m_Objects(lObjIdx)
@@ -339,7 +339,7 @@ Partial Public Class cCableStayedBridgeTwoTowrs
 
   Public Function GetLines(ByVal inDispSetting As cDisplaySettings) As cGMEntities
     Dim lMEshPattern As String = Me.Name
-    MeshTriangleCount = 0
+    xApp.MeshTriangleCount = 0
     Dim lEnts As New cGMEntities()
     For lObjIdx As Integer = 0 To m_Objects.Count - 1
       Dim lObj As cBridgeComponent = m_Objects(lObjIdx)
@@ -380,10 +380,10 @@ Partial Public Class cCableStayedBridgeTwoTowrs
     'Rename objects according to construction sequence
     '-Pylon Foundations
     For ltFtngIdx As Integer = 0 To m_PylonFtngs1.Count - 1
-      m_PylonFtngs1(ltFtngIdx).StageGroup.Name() = "Pylon-1 Foundation"
+      m_PylonFtngs1(ltFtngIdx).StageGroup.Name = "Pylon-1 Foundation"
     Next ltFtngIdx
     For rtFtngIdx As Integer = 0 To m_PylonFtngs2.Count - 1
-      m_PylonFtngs2(rtFtngIdx).StageGroup.Name() = "Pylon-2 Foundation"
+      m_PylonFtngs2(rtFtngIdx).StageGroup.Name = "Pylon-2 Foundation"
     Next rtFtngIdx
 
     '-pier Foundations
@@ -393,20 +393,20 @@ Partial Public Class cCableStayedBridgeTwoTowrs
     lTotalCnt = 0
     For sPierFtngIdx As Integer = 0 To m_PierFtngsStart.Count - 1
       lTotalCnt = lTotalCnt + 1
-      m_PierFtngsStart(sPierFtngIdx).StageGroup.Name() = "Approch Pier Foundation - P" & lTotalCnt
+      m_PierFtngsStart(sPierFtngIdx).StageGroup.Name = "Approch Pier Foundation - P" & lTotalCnt
     Next sPierFtngIdx
     For ePierFtngIdx As Integer = 0 To m_PierFtngsEnd.Count - 1
       lTotalCnt = lTotalCnt + 1
-      m_PierFtngsEnd(ePierFtngIdx).StageGroup.Name() = "Approch Pier Foundation - P" & lTotalCnt
+      m_PierFtngsEnd(ePierFtngIdx).StageGroup.Name = "Approch Pier Foundation - P" & lTotalCnt
     Next ePierFtngIdx
 
-    m_Pylon1.StageGroup.Name() = "Pylon-1"
-    m_Pylon2.StageGroup.Name() = "Pylon-2"
-    m_CableSetPier1.BackSpanSet.StageGroup.Name() = "Cable Set P-1 Back"
-    m_CableSetPier1.MainSpanSet.StageGroup.Name() = "Cable Set P-1 Main"
-    m_CableSetPier2.BackSpanSet.StageGroup.Name() = "Cable Set P-2 Back"
-    m_CableSetPier2.MainSpanSet.StageGroup.Name() = "Cable Set P-2 Main"
-    m_Deck.StageGroup.Name() = "Deck"
+    m_Pylon1.StageGroup.Name = "Pylon-1"
+    m_Pylon2.StageGroup.Name = "Pylon-2"
+    m_CableSetPier1.BackSpanSet.StageGroup.Name = "Cable Set P-1 Back"
+    m_CableSetPier1.MainSpanSet.StageGroup.Name = "Cable Set P-1 Main"
+    m_CableSetPier2.BackSpanSet.StageGroup.Name = "Cable Set P-2 Back"
+    m_CableSetPier2.MainSpanSet.StageGroup.Name = "Cable Set P-2 Main"
+    m_Deck.StageGroup.Name = "Deck"
 
     'This must be in order
     m_Objects.Clear()

@@ -568,7 +568,7 @@ Public Class cGirderSlabDeck : Inherits cBridgeDeck
                     lT(2) = m_TopThickness
                     lT(3) = m_TopThickness
 
-                    Dim lSR As New cSapArea(lPts, lT, m_Material, Me.Name + "-TopSlab")
+                    Dim lSR As New cSapArea(lPts, lT, "", m_Material, Me.Name + "-TopSlab")
                     lSR.AddGroup(lGroupID)
                     lSapObjs.Add(lSR)
                 Next
@@ -588,7 +588,7 @@ Public Class cGirderSlabDeck : Inherits cBridgeDeck
                 lT1(1) = m_GirderWidth
                 lT1(2) = m_GirderWidth
                 lT1(3) = m_GirderWidth
-                Dim lSR2 As New cSapArea(lPts1, lT1, m_Material, Me.Name + "-Girder")
+                Dim lSR2 As New cSapArea(lPts1, lT1, "", m_Material, Me.Name + "-Girder")
                 lSR2.AddGroup(lGroupID)
                 lSapObjs.Add(lSR2)
                 'Girder at right edge.
@@ -603,7 +603,7 @@ Public Class cGirderSlabDeck : Inherits cBridgeDeck
                 lPts1.Add(New sPoint3D(lX2, lY(4), lZ)) 'left edge + g width
                 lPts1.Add(New sPoint3D(lX1, lY(4), lZ)) 'left edge + g width
 
-                lSR2 = New cSapArea(lPts1, lT1, m_Material, Me.Name + "-Girder")
+                lSR2 = New cSapArea(lPts1, lT1, "", m_Material, Me.Name + "-Girder")
                 lSR2.AddGroup(lGroupID)
                 lSapObjs.Add(lSR2)
 
@@ -620,7 +620,7 @@ Public Class cGirderSlabDeck : Inherits cBridgeDeck
                     lPts1.Add(New sPoint3D(lX2, 0, lZ)) 'left edge + g width
                     lPts1.Add(New sPoint3D(lX1, 0, lZ)) 'left edge + g width
 
-                    lSR2 = New cSapArea(lPts1, lT1, m_Material, Me.Name + "-Girder")
+                    lSR2 = New cSapArea(lPts1, lT1, "", m_Material, Me.Name + "-Girder")
                     lSR2.AddGroup(lGroupID)
                     lSapObjs.Add(lSR2)
 
@@ -678,7 +678,7 @@ Public Class cGirderSlabDeck : Inherits cBridgeDeck
                     lT(2) = m_TransBeamWidth
                     lT(3) = m_TransBeamWidth
 
-                    Dim lSR As New cSapArea(lPts, lT, m_Material, Me.Name + "-TopSlab")
+                    Dim lSR As New cSapArea(lPts, lT, "", m_Material, Me.Name + "-TopSlab")
                     lSR.AddGroup(lGroupID)
                     lSapObjs.Add(lSR)
 

@@ -520,7 +520,7 @@ Public Class cSingleCellBoxDeck
                     shellT = GetShellthickness(plnX.Tag)  'convert the tag into shell thivkness
                     ' Every area from this deck is named after the deck with the suffix
                     ' "-Girder", whatever part of the section it models.
-                    Dim NewA As New cSapArea(ptList, shellT, m_Material, Name & "-" & "Girder")
+                    Dim NewA As New cSapArea(ptList, shellT, "", m_Material, Name & "-" & "Girder")
                     NewA.AddGroup(GrpID)
                     retAreas.Add(NewA)
                 Next

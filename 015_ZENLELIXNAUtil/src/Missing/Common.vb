@@ -113,6 +113,8 @@ Namespace Common
         kN
         kgf
         tonf
+        ' the names the bridge classes give the same units
+        Pound = lb : UsTon = kip : Kilogram = N : Kiloton = kN : KilogramSecondDeg2 = kgf : MetricTon = tonf
     End Enum
 
     Public Enum ObjectCompareResults
