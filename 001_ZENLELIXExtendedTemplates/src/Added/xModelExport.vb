@@ -1,0 +1,134 @@
+Imports SAP2000v20
+
+''' <summary>
+''' Writes a template's analysis model (cSapModel: materials, frame, shell and cable properties,
+''' groups, frames, cables, shells and restraints) into the running program through its API.
+''' The two export handlers differ only in the API library they reach the program through; the
+''' cable object and frame properties are the library's own, so they come in as functions.
+''' </summary>
+Friend Class cModelExport
+    Public SapModel As SAP2000v20.cSapModel
+    Public PointObj As cPointObj
+    Public FrameObj As cFrameObj
+    Public AreaObj As cAreaObj
+    Public PropMaterial As cPropMaterial
+    Public PropArea As cPropArea
+    Public PropCable As cPropCable
+    Public GroupDef As cGroup
+    ''' <summary>Frame property name, material name, property: sets the section; 0 on success.</summary>
+    Public SetFrameSection As Func(Of String, String, cSAPFrameProp, Integer)
+    ''' <summary>End coordinates (XI YI ZI XJ YJ ZJ), property name, user name: adds the cable; 0 on success.</summary>
+    Public AddCable As Func(Of Double(), String, String, Integer)
+    ''' <summary>User name of a cable, group: assigns the cable to the group; 0 on success.</summary>
+    Public AssignCableGroup As Func(Of String, String, Integer)
+
+    ''' <summary>Number of API calls that failed (nonzero return).</summary>
+    Public Failures As Integer
+
+    Private Sub Check(ByVal inRet As Integer)
+        If inRet <> 0 Then Failures += 1
+    End Sub
+
+    Private Shared Function MaterialName(ByVal inMat As cSAPMaterial) As String
+        Return If(inMat Is Nothing, "Default", inMat.Name)
+    End Function
+
+    ''' <summary>Writes the whole model; returns the number of failed calls (0: all written).</summary>
+    Public Function Write(ByVal inModel As cSapModel) As Integer
+        If inModel Is Nothing Then Throw New ArgumentNullException("inModel")
+        Failures = 0
+
+        If inModel.Materails IsNot Nothing Then
+            For Each m As cSAPMaterial In inModel.Materails
+                Dim name As String = ""
+                Check(PropMaterial.AddMaterial(name, CType(CInt(m.MatType), eMatType), m.Region, m.Stndard, m.Grade, m.Name))
+            Next
+        End If
+        If inModel.FrameProps IsNot Nothing Then
+            For Each p As cSAPFrameProp In inModel.FrameProps
+                Check(SetFrameSection(p.Name, MaterialName(p.MatProp), p))
+            Next
+        End If
+        If inModel.AreaProps IsNot Nothing Then
+            For Each p As cSAPAreaProp In inModel.AreaProps
+                Check(PropArea.SetShell(p.Name, p.ShellType, MaterialName(p.MatProp), p.MatAng, p.Thickness, p.Bending))
+            Next
+        End If
+        ' (The bridge program's API has no cable property object: its cables keep the property name.)
+        If inModel.CableProps IsNot Nothing AndAlso PropCable IsNot Nothing Then
+            For Each p As cSAPCableProp In inModel.CableProps
+                ' T3 is the cable diameter; the program takes the cross-section area.
+                Check(PropCable.SetProp(p.Name, MaterialName(p.MatProp), Math.PI * p.T3 * p.T3 / 4.0))
+            Next
+        End If
+        If inModel.Groups IsNot Nothing Then
+            For Each g As cSAPGroup In inModel.Groups
+                Check(GroupDef.SetGroup(g.Name))
+            Next
+        End If
+
+        If inModel.Frames IsNot Nothing Then
+            For Each f As cSAPFrame In inModel.Frames
+                Dim name As String = ""
+                Dim prop As String = If(f.FrameProp Is Nothing, "Default", f.FrameProp.Name)
+                Dim ret As Integer = FrameObj.AddByCoord(f.X1, f.Y1, f.Z1, f.X2, f.Y2, f.Z2, name, prop, f.Name)
+                Check(ret)
+                If ret = 0 AndAlso f.Groups IsNot Nothing Then
+                    For Each g In f.Groups
+                        Check(FrameObj.SetGroupAssign(name, g))
+                    Next
+                End If
+            Next
+        End If
+        If inModel.Cables IsNot Nothing Then
+            For Each c As cSAPCable In inModel.Cables
+                Dim prop As String = If(c.CableProp Is Nothing, "Default", c.CableProp.Name)
+                Dim ret As Integer = AddCable(New Double() {c.X1, c.Y1, c.Z1, c.X2, c.Y2, c.Z2}, prop, c.Name)
+                Check(ret)
+                If ret = 0 AndAlso c.Groups IsNot Nothing Then
+                    For Each g In c.Groups
+                        Check(AssignCableGroup(c.Name, g))
+                    Next
+                End If
+            Next
+        End If
+        If inModel.Areas IsNot Nothing Then
+            For Each a As cSapArea In inModel.Areas
+                ' The area's corners are kept from index 1.
+                Dim n As Integer = a.Points.Length - 1
+                Dim x(n - 1), y(n - 1), z(n - 1) As Double
+                For i As Integer = 1 To n
+                    x(i - 1) = a.Points(i).X : y(i - 1) = a.Points(i).Y : z(i - 1) = a.Points(i).Z
+                Next
+                Dim name As String = ""
+                Dim prop As String = If(a.AreaProp Is Nothing, "Default", a.AreaProp.Name)
+                Dim ret As Integer = AreaObj.AddByCoord(n, x, y, z, name, prop, a.Name)
+                Check(ret)
+                If ret = 0 AndAlso a.Groups IsNot Nothing Then
+                    For Each g In a.Groups
+                        Check(AreaObj.SetGroupAssign(name, g))
+                    Next
+                End If
+            Next
+        End If
+        If inModel.Restraints IsNot Nothing Then
+            For Each r As cSAPRestraint In inModel.Restraints
+                Dim name As String = ""
+                Check(PointObj.AddCartesian(r.Point.X, r.Point.Y, r.Point.Z, name))
+                ' GetAsArray holds U1 U2 U3 R1 R2 R3 in its first six places.
+                Dim value() As Boolean = r.GetAsArray().Take(6).ToArray
+                Check(PointObj.SetRestraint(name, value))
+            Next
+        End If
+        Return Failures
+    End Function
+
+    ''' <summary>
+    ''' The application object that the program registered for its process (progID:pid) when the
+    ''' running object table of the system is not to be had; Nothing when none is registered.
+    ''' </summary>
+    Friend Shared Function FindRegisteredProgram(ByVal inProgID As String, Optional ByVal inProcessID As Integer = 0) As Object
+        If inProcessID = 0 Then inProcessID = Process.GetCurrentProcess.Id
+        Return AppDomain.CurrentDomain.GetData(inProgID & ":" & inProcessID.ToString)
+    End Function
+End Class
