@@ -1,6 +1,6 @@
 ' Stand-in for the main analysis program (not in this repository). Start:
 '     mono Host.exe [model file]       (default: example.model.txt beside Host.exe)
-'     mono Host.exe model-file PART    (PART: CytaBex, TableRowDetails: opens that part as the program would)
+'     mono Host.exe model-file PART    (PART: CytaBex, TableRowDetails, Foundations, Templates [CableStayed|Piping|ModelList]: opens that part as the program would)
 ' It loads the model and prints, for each load case, the superposed joint displacements.
 ' Hosted parts are started from here the way the main program would start them.
 
@@ -10,6 +10,7 @@ Module Program
         Dim app = HostApp.Start(file)
         If args.Length > 1 AndAlso args(1) = "CytaBex" Then Return CytaBexStart.Run(app)
         If args.Length > 1 AndAlso args(1) = "TableRowDetails" Then TableRowDetails.ShowTableRowDetails(app) : Return 0
+        If args.Length > 1 AndAlso args(1) = "Templates" Then Return TemplatesStart.Run(app, If(args.Length > 2, args(2), "CableStayed"))
         If args.Length > 1 AndAlso args(1) = "Foundations" Then Return FoundationsJob.Run(app, If(args.Length > 2, args(2), "Pile Pier"), Console.Out)
         Dim m = app.Model
         Console.WriteLine("Model {0}: {1} joints, {2} frames, {3} load patterns, {4} load cases ({5})", m.FileName, m.Joints.Count, m.Frames.Count, m.Patterns.Count, m.Cases.Count, m.Units)

@@ -124,11 +124,14 @@ Friend Class cModelExport
     End Function
 
     ''' <summary>
-    ''' The application object that the program registered for its process (progID:pid) when the
-    ''' running object table of the system is not to be had; Nothing when none is registered.
+    ''' The program's application object for the API interface inOAPIType, as the program of process
+    ''' inProcessID registered it under inProgID (the running-object-table entry "progID:pid"; where
+    ''' the system has no such table the program keeps the entry in its process's application domain,
+    ''' as a function from the API interface asked for to its object). Nothing when none is registered.
     ''' </summary>
-    Friend Shared Function FindRegisteredProgram(ByVal inProgID As String, Optional ByVal inProcessID As Integer = 0) As Object
+    Friend Shared Function FindRegisteredProgram(ByVal inOAPIType As Type, ByVal inProgID As String, Optional ByVal inProcessID As Integer = 0) As Object
         If inProcessID = 0 Then inProcessID = Process.GetCurrentProcess.Id
-        Return AppDomain.CurrentDomain.GetData(inProgID & ":" & inProcessID.ToString)
+        Dim entry = TryCast(AppDomain.CurrentDomain.GetData(inProgID & ":" & inProcessID.ToString), Func(Of Type, Object))
+        Return If(entry Is Nothing, Nothing, entry(inOAPIType))
     End Function
 End Class

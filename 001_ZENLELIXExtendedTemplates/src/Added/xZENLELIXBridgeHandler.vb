@@ -9,7 +9,7 @@ Public Class xZENLELIXBridgeHandler
     Public Shared Function ExportToSAPModel(ByVal inModel As cSapModel, ByVal inProgramName As String, ByVal inProcessID As Integer, ByVal inDBUnits As Integer, ByVal inNewModel As Boolean) As Integer
         Dim helper As BelvoTec.cHelper = New BelvoTec.Helper
         Dim oapi As BelvoTec.cOAPI = helper.GetObjectProcess(inProgramName, inProcessID)
-        If oapi Is Nothing Then oapi = TryCast(cModelExport.FindRegisteredProgram(inProgramName, inProcessID), BelvoTec.cOAPI)
+        If oapi Is Nothing Then oapi = TryCast(cModelExport.FindRegisteredProgram(GetType(BelvoTec.cOAPI), inProgramName, inProcessID), BelvoTec.cOAPI)
         Return Export(oapi, inModel, inDBUnits, inNewModel)
     End Function
 
@@ -17,7 +17,7 @@ Public Class xZENLELIXBridgeHandler
     Public Shared Function ExportToSAPModel(ByVal inModel As cSapModel, ByVal inNewModel As Boolean) As Integer
         Dim helper As BelvoTec.cHelper = New BelvoTec.Helper
         Dim oapi As BelvoTec.cOAPI = helper.GetObject(ProgID)
-        If oapi Is Nothing Then oapi = TryCast(cModelExport.FindRegisteredProgram(ProgID), BelvoTec.cOAPI)
+        If oapi Is Nothing Then oapi = TryCast(cModelExport.FindRegisteredProgram(GetType(BelvoTec.cOAPI), ProgID), BelvoTec.cOAPI)
         Return Export(oapi, inModel, 0, inNewModel)
     End Function
 
