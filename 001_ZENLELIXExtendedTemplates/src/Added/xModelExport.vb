@@ -17,8 +17,10 @@ Friend Class cModelExport
     Public GroupDef As cGroup
     ''' <summary>Frame property name, material name, property: sets the section; 0 on success.</summary>
     Public SetFrameSection As Func(Of String, String, cSAPFrameProp, Integer)
-    ''' <summary>End coordinates (XI YI ZI XJ YJ ZJ), property name, user name: adds the cable; 0 on success.</summary>
-    Public AddCable As Func(Of Double(), String, String, Integer)
+    ''' <summary>Adds a cable: end coordinates (XI YI ZI XJ YJ ZJ), property name, user name, ByRef the name given; 0 on success.</summary>
+    Public AddCable As AddCableFunction
+
+    Public Delegate Function AddCableFunction(ByVal inEnds As Double(), ByVal inProp As String, ByVal inUserName As String, ByRef outName As String) As Integer
     ''' <summary>User name of a cable, group: assigns the cable to the group; 0 on success.</summary>
     Public AssignCableGroup As Func(Of String, String, Integer)
 
@@ -28,6 +30,15 @@ Friend Class cModelExport
     Private Sub Check(ByVal inRet As Integer)
         If inRet <> 0 Then Failures += 1
     End Sub
+
+    ''' <summary>
+    ''' The user name to give an object: its own name the first time it is used; a blank (the
+    ''' program names the object) for a blank or repeated name, since a user name names one object.
+    ''' </summary>
+    Private Shared Function UserName(ByVal inName As String, ByVal inUsed As HashSet(Of String)) As String
+        If String.IsNullOrEmpty(inName) OrElse Not inUsed.Add(inName) Then Return ""
+        Return inName
+    End Function
 
     Private Shared Function MaterialName(ByVal inMat As cSAPMaterial) As String
         Return If(inMat Is Nothing, "Default", inMat.Name)
@@ -67,11 +78,12 @@ Friend Class cModelExport
             Next
         End If
 
+        Dim usedNames As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
         If inModel.Frames IsNot Nothing Then
             For Each f As cSAPFrame In inModel.Frames
                 Dim name As String = ""
                 Dim prop As String = If(f.FrameProp Is Nothing, "Default", f.FrameProp.Name)
-                Dim ret As Integer = FrameObj.AddByCoord(f.X1, f.Y1, f.Z1, f.X2, f.Y2, f.Z2, name, prop, f.Name)
+                Dim ret As Integer = FrameObj.AddByCoord(f.X1, f.Y1, f.Z1, f.X2, f.Y2, f.Z2, name, prop, UserName(f.Name, usedNames))
                 Check(ret)
                 If ret = 0 AndAlso f.Groups IsNot Nothing Then
                     For Each g In f.Groups
@@ -80,18 +92,21 @@ Friend Class cModelExport
                 End If
             Next
         End If
+        usedNames.Clear()
         If inModel.Cables IsNot Nothing Then
             For Each c As cSAPCable In inModel.Cables
                 Dim prop As String = If(c.CableProp Is Nothing, "Default", c.CableProp.Name)
-                Dim ret As Integer = AddCable(New Double() {c.X1, c.Y1, c.Z1, c.X2, c.Y2, c.Z2}, prop, c.Name)
+                Dim name As String = ""
+                Dim ret As Integer = AddCable(New Double() {c.X1, c.Y1, c.Z1, c.X2, c.Y2, c.Z2}, prop, UserName(c.Name, usedNames), name)
                 Check(ret)
                 If ret = 0 AndAlso c.Groups IsNot Nothing Then
                     For Each g In c.Groups
-                        Check(AssignCableGroup(c.Name, g))
+                        Check(AssignCableGroup(name, g))
                     Next
                 End If
             Next
         End If
+        usedNames.Clear()
         If inModel.Areas IsNot Nothing Then
             For Each a As cSapArea In inModel.Areas
                 ' The area's corners are kept from index 1.
@@ -102,7 +117,7 @@ Friend Class cModelExport
                 Next
                 Dim name As String = ""
                 Dim prop As String = If(a.AreaProp Is Nothing, "Default", a.AreaProp.Name)
-                Dim ret As Integer = AreaObj.AddByCoord(n, x, y, z, name, prop, a.Name)
+                Dim ret As Integer = AreaObj.AddByCoord(n, x, y, z, name, prop, UserName(a.Name, usedNames))
                 Check(ret)
                 If ret = 0 AndAlso a.Groups IsNot Nothing Then
                     For Each g In a.Groups

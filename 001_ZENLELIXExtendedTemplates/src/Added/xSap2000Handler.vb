@@ -31,7 +31,7 @@ Public Class xSap2000Handler
         Dim propFrame = sm.PropFrame
         Dim cableObj = sm.CableObj
         exp.SetFrameSection = Function(n, m, p) SetSection(propFrame, n, m, p)
-        exp.AddCable = Function(c, prop, user) cableObj.AddByCoord(c(0), c(1), c(2), c(3), c(4), c(5), "", prop, user)
+        exp.AddCable = Function(c, prop, user, ByRef name) cableObj.AddByCoord(c(0), c(1), c(2), c(3), c(4), c(5), name, prop, user)
         exp.AssignCableGroup = Function(n, g) cableObj.SetGroupAssign(n, g)
         Dim ret = exp.Write(inModel)
         sm.View.RefreshView()
