@@ -16,10 +16,17 @@ Public Class BridgeTemplateTests
         Return DirectCast(f.Controls.Find(name, True)(0), T)
     End Function
 
-    ''' <summary>Types text into a box and leaves it, as the user does.</summary>
-    Private Shared Sub Enter(ByVal box As TextBox, ByVal text As String)
-        box.Text = text
-        GetType(Control).GetMethod("OnLeave", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(box, New Object() {EventArgs.Empty})
+    Private Shared Sub Raise(ByVal c As Control, ByVal onEvent As String)
+        GetType(Control).GetMethod(onEvent, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, New Object() {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Enters a box, types text and leaves it, as the user does.</summary>
+    Private Shared Sub Enter(ByVal f As Form, ByVal box As String, ByVal text As String)
+        Dim b = Ctl(Of TextBox)(f, box)
+        Raise(b, "OnEnter")
+        b.Text = text
+        Raise(b, "OnLeave")
+        Raise(b, "OnLostFocus")
     End Sub
 
     Private Shared Function Open(ByVal app As HostApp) As fCableStayedMain2Towers
@@ -29,33 +36,71 @@ Public Class BridgeTemplateTests
         Return f
     End Function
 
-    Private Shared Sub PressOK(ByVal f As Form)
+    ''' <summary>Presses OK; returns the model the template exported (as the form built it).</summary>
+    Private Shared Function PressOK(ByVal f As fCableStayedMain2Towers) As cSapModel
         Ctl(Of Button)(f, "cmdOK").PerformClick()
         Application.DoEvents()
-    End Sub
-
-    ''' <summary>What the template exports: the model OK writes.</summary>
-    Private Shared Function Exported(ByVal f As fCableStayedMain2Towers) As cSapModel
+        Assert.Equal(DialogResult.OK, f.DialogResult)
         Return f.GetModelForSAP()
     End Function
+
+    Private Shared Function LengthX(ByVal m As HostModel) As Double
+        Return m.Joints.Max(Function(j) j.X) - m.Joints.Min(Function(j) j.X)
+    End Function
+
+    ''' <summary>The program's model holds what the template exported, object for object.</summary>
+    Private Shared Sub AssertWritten(ByVal expected As cSapModel, ByVal m As HostModel)
+        Assert.Equal(expected.Frames.Count, m.Frames.Count)
+        Assert.Equal(expected.Cables.Count, TemplateData.Of(m).Cables.Count)
+        Assert.Equal(expected.Areas.Count, FoundationData.Of(m).Areas.Count)
+        Assert.Equal(expected.Restraints.Count, FoundationData.Of(m).Restraints.Count)
+    End Sub
 
     <Fact>
     Public Sub DefaultBridgeIsWrittenIntoTheProgram()
         Dim app = NewHost()
-        Dim f = Open(app)
-        Dim expected = Exported(f)
-        Console.WriteLine(String.Join(",", expected.Frames.GroupBy(Function(x) x.Name).Where(Function(g) g.Count > 1).Select(Function(g) g.Key & "x" & g.Count)))
-        Console.WriteLine(String.Join(",", expected.Areas.GroupBy(Function(x) x.Name).Where(Function(g) g.Count > 1).Select(Function(g) g.Key & "x" & g.Count).Take(10)))
-        Console.WriteLine(String.Join(",", expected.Cables.GroupBy(Function(x) x.Name).Where(Function(g) g.Count > 1).Select(Function(g) g.Key & "x" & g.Count).Take(10)))
-        PressOK(f)
+        Dim expected = PressOK(Open(app))
+        AssertWritten(expected, app.Model)
+        Assert.Equal(156, app.Model.Frames.Count)
+        Assert.Equal(80, TemplateData.Of(app.Model).Cables.Count)
+        Assert.Equal(1474, FoundationData.Of(app.Model).Areas.Count)
+        Assert.Equal(1985, app.Model.Joints.Count)
+        ' spans 500 + 1000 + 500 ft, with the approach piers' footings reaching past both ends
+        Assert.Equal(2033.34, LengthX(app.Model), 2)
+    End Sub
 
-        Assert.Equal(DialogResult.OK, f.DialogResult)
-        Dim m = app.Model
-        Assert.Equal(expected.Frames.Count, m.Frames.Count)
-        Assert.Equal(expected.Cables.Count, TemplateData.Of(m).Cables.Count)
-        Assert.Equal(expected.Areas.Count, FoundationData.Of(m).Areas.Count)
-        Assert.True(m.Frames.Count > 0 AndAlso TemplateData.Of(m).Cables.Count > 0 AndAlso FoundationData.Of(m).Areas.Count > 0)
-        Assert.True(m.Joints.Count > 0)
-        Assert.Equal(expected.Restraints.Count, FoundationData.Of(m).Restraints.Count)
+    <Fact>
+    Public Sub ChangedSpansGiveTheLongerBridge()
+        Dim app = NewHost()
+        Dim f = Open(app)
+        Enter(f, "txtL1", "600")
+        Enter(f, "txtLc", "1400")
+        Enter(f, "txtL2", "700")
+        Dim expected = PressOK(f)
+        AssertWritten(expected, app.Model)
+        Assert.Equal(2700 + 33.34, LengthX(app.Model), 2)
+    End Sub
+
+    ''' <summary>Closes the program's message box (titled title) once it shows; returns the timer doing so.</summary>
+    Private Shared Function CloseMessageBox(ByVal title As String) As Timer
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each w As Form In Application.OpenForms.Cast(Of Form).ToList
+                                   If w.Text = title Then w.Close()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    <Fact>
+    Public Sub SpanThatIsNoNumberIsRefusedAndTheLastValueKept()
+        Dim f = Open(NewHost())
+        Dim before = Ctl(Of TextBox)(f, "txtL1").Text
+        Using CloseMessageBox("Invalid Value")
+            Enter(f, "txtL1", "12x")
+        End Using
+        Assert.Equal(before, Ctl(Of TextBox)(f, "txtL1").Text)
+        f.Close()
     End Sub
 End Class
