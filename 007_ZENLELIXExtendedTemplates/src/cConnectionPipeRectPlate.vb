@@ -343,7 +343,7 @@ Public Class cConnectionPipeRectPlate
     Dim_B = m_PipeLen - Dim_B
 
     DivL = Gr3D.mPipingMeshing.CalculateDivLForMeshSize(Dim_B, m_MeshSizeLong, 4, 1)
-    DivT = Gr3D.mPipingMeshing.CalculateDivTForMeshSize(PipeR, 0, 360, m_MeshSizeLong, 16, 8)
+    DivT = xMeshing.CalculateDivTForMeshSize(PipeR, 0, 360, m_MeshSizeLong, 16, 8)
 
     SubMesh = xMeshing.MeshCircularPipeGraded(PipeR, Dim_B, DivR, DivT, DivL, True, m_PipeThickness, 0, 360)
 

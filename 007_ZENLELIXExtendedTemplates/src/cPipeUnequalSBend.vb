@@ -229,8 +229,8 @@ Public Class cPipeUnequalSBend
 		ents.Add(arcEnts)
 
 		If m_Length1 > 0 Then
-			NumOnLength = NAUtil.xMeshing.GetLinearMeshNumber(m_Length1, Me.m_MeshSizeLong, 1, 100000)
-			arcEnts = NAUtil.xMeshing.MeshCircularPipe(radius, m_Length1, NumRadial, NumOnLength, m_Thickness, 0, 360, False)
+			NumOnLength = xMeshing.GetLinearMeshNumber(m_Length1, Me.m_MeshSizeLong, 1, 100000)
+			arcEnts = xMeshing.MeshCircularPipe(radius, m_Length1, NumRadial, NumOnLength, m_Thickness, 0, 360, False)
 			' Leg 1 is shifted to y = -2R, leg 2 to y = +2R, matching the two arcs offset by
 			' -R and +R.
 			arcEnts.Move(-m_Length1, -m_Radius * 2, 0)
@@ -238,8 +238,8 @@ Public Class cPipeUnequalSBend
 		End If
 
 		If m_Length2 > 0 Then
-			NumOnLength = NAUtil.xMeshing.GetLinearMeshNumber(m_Length2, Me.m_MeshSizeLong, 1, 100000)
-			arcEnts = NAUtil.xMeshing.MeshCircularPipe(radius, m_Length2, NumRadial, NumOnLength, m_Thickness, 0, 360, False)
+			NumOnLength = xMeshing.GetLinearMeshNumber(m_Length2, Me.m_MeshSizeLong, 1, 100000)
+			arcEnts = xMeshing.MeshCircularPipe(radius, m_Length2, NumRadial, NumOnLength, m_Thickness, 0, 360, False)
 			arcEnts.Move(0, bendradius * 2, 0)
 			ents.Add(arcEnts)
 		End If

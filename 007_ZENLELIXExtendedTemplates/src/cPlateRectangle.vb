@@ -229,8 +229,8 @@ Public Class cPlateRectangle
     Dim ivNuHeight As Integer = xMeshing.GetLinearMeshNumber(Me.m_Height, Me.m_MaxMeshSizeH, 2, 100000)
 
     'setting the mesh size
-    Dim ivUDB1() As Double = mPipingMeshing.GenerateRegularInterval(0.0, 1.0, ivNuLengthTop)
-    Dim ivUDB2() As Double = mPipingMeshing.GenerateRegularInterval(0.0, 1.0, ivNuHeight)
+    Dim ivUDB1() As Double = xMeshing.GenerateRegularInterval(0.0, 1.0, ivNuLengthTop)
+    Dim ivUDB2() As Double = xMeshing.GenerateRegularInterval(0.0, 1.0, ivNuHeight)
 
     ' Defining edge geometry. 
     ' Defining the top edge of the rectangle with centrre line along the X-axis

@@ -473,6 +473,83 @@ Namespace Gr3D
             Return inVal * Math.PI / 180.0
         End Function
 
+        ' ---- used by the template library's meshing (001/007 ExtendedTemplates) ----
+
+        ''' <summary>
+        ''' Divisions of a length inL for elements no longer than inMeshSize: at least inMinDiv, and
+        ''' rounded up to a multiple of inMultipleOf. Example: 10, 3, 4, 1 gives 4; 10, 3, 1, 2 gives 4.
+        ''' </summary>
+        Public Function CalculateDivLForMeshSize(ByVal inL As Double, ByVal inMeshSize As Double, ByVal inMinDiv As Integer, Optional ByVal inMultipleOf As Integer = 1) As Integer
+            Dim n As Integer = inMinDiv
+            If inMeshSize > 0 Then n = Math.Max(n, CInt(Math.Ceiling(Math.Abs(inL) / inMeshSize - 0.000000001)))
+            If n < 1 Then n = 1
+            If inMultipleOf > 1 AndAlso n Mod inMultipleOf <> 0 Then n += inMultipleOf - n Mod inMultipleOf
+            Return n
+        End Function
+
+        ''' <summary>The points (from index 1) of inLine at the unit parameters inU (from index 1).</summary>
+        Public Function PathFromLineUsingUnitInterval(ByVal inLine As cGMLine, ByVal inU() As Double) As sPoint3D()
+            Dim n As Integer = inU.GetUpperBound(0)
+            Dim pts(n) As sPoint3D
+            For i As Integer = 1 To n
+                Dim f As Double = inU(i)
+                pts(i) = New sPoint3D(inLine.Pt1.X + f * (inLine.Pt2.X - inLine.Pt1.X), inLine.Pt1.Y + f * (inLine.Pt2.Y - inLine.Pt1.Y), inLine.Pt1.Z + f * (inLine.Pt2.Z - inLine.Pt1.Z))
+            Next
+            Return pts
+        End Function
+
+        ''' <summary>
+        ''' The points (from index 1) of the elliptic arc of radii inRx, inRy about the origin in the XY
+        ''' plane, from inStart to inEnd degrees, at the unit parameters inU (from index 1).
+        ''' </summary>
+        Public Function PathFromArcUsingUnitInterval(ByVal inRx As Double, ByVal inRy As Double, ByVal inStart As Double, ByVal inEnd As Double, ByVal inU() As Double) As sPoint3D()
+            Dim n As Integer = inU.GetUpperBound(0)
+            Dim pts(n) As sPoint3D
+            For i As Integer = 1 To n
+                Dim a As Double = DegToRad(inStart + (inEnd - inStart) * inU(i))
+                pts(i) = New sPoint3D(inRx * Math.Cos(a), inRy * Math.Sin(a), 0)
+            Next
+            Return pts
+        End Function
+
+        ''' <summary>
+        ''' The grid of points (from index 1, 1) filling the region bounded by four paths: inP1 (v = 0)
+        ''' and inP2 (v = 1) along u, inP3 (u = 0) and inP4 (u = 1) along v, by transfinite (Coons)
+        ''' interpolation at the unit parameters inU and inV; the grid's edges are the paths.
+        ''' </summary>
+        Public Function GenPointsInRegionFromBoundary(ByVal inP1() As sPoint3D, ByVal inP2() As sPoint3D, ByVal inP3() As sPoint3D, ByVal inP4() As sPoint3D, ByVal inU() As Double, ByVal inV() As Double) As sPoint3D(,)
+            Dim nu As Integer = inU.GetUpperBound(0), nv As Integer = inV.GetUpperBound(0)
+            Dim pts(nu, nv) As sPoint3D
+            Dim c00 = inP1(1), c10 = inP1(nu), c01 = inP2(1), c11 = inP2(nu)
+            For i As Integer = 1 To nu
+                Dim u As Double = (inU(i) - inU(1)) / (inU(nu) - inU(1))
+                For j As Integer = 1 To nv
+                    Dim v As Double = (inV(j) - inV(1)) / (inV(nv) - inV(1))
+                    Dim x = (1 - v) * inP1(i).X + v * inP2(i).X + (1 - u) * inP3(j).X + u * inP4(j).X - ((1 - u) * (1 - v) * c00.X + u * (1 - v) * c10.X + (1 - u) * v * c01.X + u * v * c11.X)
+                    Dim y = (1 - v) * inP1(i).Y + v * inP2(i).Y + (1 - u) * inP3(j).Y + u * inP4(j).Y - ((1 - u) * (1 - v) * c00.Y + u * (1 - v) * c10.Y + (1 - u) * v * c01.Y + u * v * c11.Y)
+                    Dim z = (1 - v) * inP1(i).Z + v * inP2(i).Z + (1 - u) * inP3(j).Z + u * inP4(j).Z - ((1 - u) * (1 - v) * c00.Z + u * (1 - v) * c10.Z + (1 - u) * v * c01.Z + u * v * c11.Z)
+                    pts(i, j) = New sPoint3D(x, y, z)
+                Next
+            Next
+            Return pts
+        End Function
+
+        ''' <summary>The quads (or, without inQuads, two triangles each) between neighbouring grid points (from index 1, 1).</summary>
+        Public Function GenerateMeshFromPointArray(ByVal inPts(,) As sPoint3D, ByVal inQuads As Boolean, ByVal inTag As String) As cGMEntities
+            Dim ents As New cGMEntities
+            For i As Integer = 1 To inPts.GetUpperBound(0) - 1
+                For j As Integer = 1 To inPts.GetUpperBound(1) - 1
+                    If inQuads Then
+                        ents.Add(New cGMPolygon(inPts(i, j), inPts(i + 1, j), inPts(i + 1, j + 1), inPts(i, j + 1)))
+                    Else
+                        ents.Add(New cGMTriangle(inPts(i, j), inPts(i + 1, j), inPts(i + 1, j + 1), "", inTag))
+                        ents.Add(New cGMTriangle(inPts(i, j), inPts(i + 1, j + 1), inPts(i, j + 1), "", inTag))
+                    End If
+                Next
+            Next
+            Return ents
+        End Function
+
         ''' <summary>inNDiv + 1 points (from index 1) on a circle of radius inR about the origin in the XY plane, inStart to inEnd degrees.</summary>
         Public Function GenPathCircleArcXY(ByVal inR As Double, ByVal inStart As Double, ByVal inEnd As Double, ByVal inNDiv As Integer) As sPoint3D()
             If inNDiv < 1 Then inNDiv = 1
