@@ -252,7 +252,7 @@ Public Class cPlateRectangle
     Dim ivPLI() As sPoint3D = mPipingMeshing.PathFromLineUsingUnitInterval(ivRightLI, ivUDB2)
     ' The arguments go in pairs: the two width edges, then the two height edges, then the
     ' intervals matching each pair.
-    Dim ivMyPoints As sPoint3D() = mPipingMeshing.GenPointsInRegionFromBoundary(ivPTB, ivPT, ivPL, ivPLI, ivUDB1, ivUDB2)
+    Dim ivMyPoints As sPoint3D(,) = mPipingMeshing.GenPointsInRegionFromBoundary(ivPTB, ivPT, ivPL, ivPLI, ivUDB1, ivUDB2)
     ' Thickness is handed to the area mesh here. It does not change the in-plane point layout.
     Return xMeshing.GenerateAreaMeshFromPointArray(ivMyPoints, Me.m_Thickness)
 

@@ -616,7 +616,7 @@ Public Class fPipingMain
 		Dim tImages As Integer = RGB(119, 136, 153)
 		Dim TColor As Integer = RGB(100, 136, 180)
 
-		Dim LineColor As Integer = vbRed
+		Dim LineColor As Integer = RGB(255, 0, 0)
 		Dim tClearColor As Integer = RGB(240, 240, 240)
 
 		Dim tLayerImage1 As Bitmap = GetImageWithFillColor1(tImages, 32)

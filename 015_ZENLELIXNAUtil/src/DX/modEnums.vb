@@ -157,7 +157,7 @@ Namespace Gr3D
         Z
         Line
         eXaxis = X : eYaxis = Y : eZaxis = Z : Dir_X = X : Dir_Y = Y : Dir_Z = Z : Dir_Undefinded = Line
-        X_Axis = X : Y_Axis = Y : Z_Axis = Z : Axis1 = X : Axis2 = Y : Axis3 = Z : AxisY = Y : eY = Y : YMinus = Y : ZMinus = Z
+        X_Axis = X : Y_Axis = Y : Z_Axis = Z : RotateZ = Z : Axis1 = X : Axis2 = Y : Axis3 = Z : AxisY = Y : eY = Y : YMinus = Y : ZMinus = Z
     End Enum
 
 #End Region

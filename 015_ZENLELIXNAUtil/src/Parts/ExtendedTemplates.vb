@@ -53,3 +53,12 @@ Namespace Common
         End Sub
     End Class
 End Namespace
+
+Namespace Gr3D
+    Partial Public Class cGMLine
+        ''' <summary>A line with both ends at the origin, to be set through Pt1 and Pt2.</summary>
+        Public Sub New()
+            Me.New(New sPoint3D(0, 0, 0), New sPoint3D(0, 0, 0), "")
+        End Sub
+    End Class
+End Namespace
