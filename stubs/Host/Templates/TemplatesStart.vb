@@ -42,6 +42,15 @@ Public Module TemplatesStart
             .SAP2000DataBaseUnits = CInt(dbUnits), .LengthUnit = u.Length, .ForceUnit = u.Force, .TempratureUnit = u.Temperature}
     End Function
 
+    ''' <summary>The piping template, set up as the program opens it.</summary>
+    Public Function PipingForm(ByVal app As HostApp) As fPipingMain
+        Register(app)
+        Dim dbUnits = DatabaseUnits(app)
+        Dim u = CoreUnits(dbUnits)
+        Return New fPipingMain With {.ProcessProgramName = ProgID, .ProcessID = Process.GetCurrentProcess.Id.ToString,
+            .SAP2000DataBaseUnits = CInt(dbUnits), .LengthUnit = u.Length, .ForceUnit = u.Force, .TempratureUnit = u.Temperature}
+    End Function
+
     ''' <summary>Opens a front door as a dialog; returns 0 when the user confirmed it.</summary>
     Public Function Run(ByVal app As HostApp, ByVal which As String) As Integer
         Application.EnableVisualStyles()
@@ -52,6 +61,8 @@ Public Module TemplatesStart
                 Dim ok = list.ShowDialog() = DialogResult.OK
                 If ok Then Console.WriteLine("Test model: {0}", list.Model)
                 Return If(ok, 0, 1)
+            Case "Piping"
+                f = PipingForm(app)
             Case Else
                 f = CableStayedForm(app)
         End Select
