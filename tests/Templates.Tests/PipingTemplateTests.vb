@@ -2,6 +2,9 @@ Imports Xunit
 Imports ZENLELIX.ExtendedTemplates
 Imports ZENLELIX.NAUtil.Gr3D
 
+' The forms share one window loop and the program registers one API object for the process.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ' The piping template as the program opens it (TemplatesStart): components are added through the
 ' component editor; OK writes the template's shells into the (stand-in) program through the API.
 Public Class PipingTemplateTests
