@@ -63,3 +63,17 @@ Public Class PipingTemplateTests
         Assert.True(app.Model.Joints.Count >= expected)
     End Sub
 End Class
+
+' The test-model list (fModelList) as the program opens it.
+Public Class ModelListTests
+    <Fact>
+    Public Sub PickedModelIsTheOneSelected()
+        Dim f As New fModelList
+        f.Show()
+        Dim combo = DirectCast(f.Controls.Find("cboModels", True)(0), ComboBox)
+        combo.SelectedIndex = 2
+        DirectCast(f.Controls.Find("btnOK", True)(0), Button).PerformClick()
+        Assert.Equal(CType(2, eTestModels), f.Model)
+        f.Close()
+    End Sub
+End Class
