@@ -52,8 +52,8 @@ Namespace Common
     End Enum
 
     Public Enum eDataTypes
-        GenString
         GenNumber
+        GenString
         Length
         AbsoluteDist
         Coordinates
@@ -97,13 +97,29 @@ Namespace Common
         Meter
         Centimeter
         Millimeter
+        Unspecified
+        ' The names that callers of other versions give the same units.
+        Inches = Inch
+        [In] = Inch
+        eInch = Inch
+        EnglishInches = Inch
+        Feet = Foot
+        FT = Foot
+        eFoot = Foot
+        English = Foot
+        Meters = Meter
+        M = Meter
+        eM = Meter
+        Centimeters = Centimeter
+        CM = Centimeter
+        eCm = Centimeter
+        Millimeters = Millimeter
+        MM = Millimeter
+        eMM = Millimeter
+        EMPTY = Unspecified
         ' the names the template library (001/007) and the bridge classes give the same units
-        Inches = Inch : [In] = Inch : eIN = Inch : eInch = Inch : eInches = Inch : USInch = Inch : EnglishInches = Inch : eLum_Inches = Inch
-        Feet = Foot : Ft = Foot : uFt = Foot : eFT = Foot : eFeet = Foot : eFoot = Foot : USFeet = Foot : English = Foot : FeetInch = Foot
-        Meters = Meter : M = Meter : eM = Meter : eMeters = Meter : eLum_Meters = Meter
-        Centimeters = Centimeter : CM = Centimeter : eCM = Centimeter : eCentimeters = Centimeter : eLum_Centimeters = Centimeter
-        Millimeters = Millimeter : MM = Millimeter : eMM = Millimeter : eMillimeters = Millimeter : eLum_Millimeters = Millimeter
-        Unspecified = -1 : eLum_unitless = -1
+        eIN = Inch : eInches = Inch : USInch = Inch : eLum_Inches = Inch : uFt = Foot : eFT = Foot : eFeet = Foot : USFeet = Foot : FeetInch = Foot
+        eMeters = Meter : eLum_Meters = Meter : eCentimeters = Centimeter : eLum_Centimeters = Centimeter : eMillimeters = Millimeter : eLum_Millimeters = Millimeter : eLum_unitless = Unspecified
     End Enum
 
     Public Enum eForceUnitType
@@ -113,6 +129,9 @@ Namespace Common
         kN
         kgf
         tonf
+        ' The names that callers of other versions give the same units.
+        Kg = kgf
+        Ton = tonf
         ' the names the bridge classes give the same units
         Pound = lb : UsTon = kip : Kilogram = N : Kiloton = kN : KilogramSecondDeg2 = kgf : MetricTon = tonf
     End Enum
@@ -133,24 +152,14 @@ Namespace Common
         Public Caption As String
         Public Guid As String = System.Guid.NewGuid.ToString
 
-        ''' <summary>Set to have InitializeModelDependentItems run its model-dependent part again.</summary>
-        Protected Property ForceInitializeModelDependentItems As Boolean
-
         ''' <summary>A new object; derived classes initialize it themselves.</summary>
         Public Sub New()
-            MyBase.New()
+            MyBase.New(False)
         End Sub
 
         ''' <summary>A new object, given its default values when DoInitialize is set.</summary>
         Public Sub New(ByVal DoInitialize As Boolean)
-            MyBase.New()
-            If DoInitialize Then Initialize()
-        End Sub
-
-        ''' <summary>Gives the object its default values: a copy from nothing, then the model-dependent items.</summary>
-        Public Sub Initialize()
-            InitializeMeFrom(Nothing)
-            InitializeModelDependentItems()
+            MyBase.New(DoInitialize)
         End Sub
 
         ''' <summary>Copies the base values of inValue (nothing: keeps the defaults).</summary>
@@ -162,23 +171,6 @@ Namespace Common
             Name = src.Name
             Caption = src.Caption
             Alive = src.Alive
-        End Sub
-
-        ''' <summary>Sets the items that depend on the model the object belongs to; the base has none.</summary>
-        Protected Overridable Sub InitializeModelDependentItems()
-            ForceInitializeModelDependentItems = False
-        End Sub
-
-        ''' <summary>Checks the object's data; the base data needs no check.</summary>
-        Public Overridable Sub CheckSelf()
-        End Sub
-
-        ''' <summary>Links child objects to this container; the base holds none.</summary>
-        Protected Sub SetContainers()
-        End Sub
-
-        ''' <summary>Brings derived values up to date after a change; the base keeps none.</summary>
-        Protected Sub CommonToUpdate()
         End Sub
 
         Public Overridable Function ReadFrom(ByVal stream As cXMLrw.Reader) As Boolean
@@ -202,6 +194,8 @@ Namespace Common
 
     ''' <summary>The application settings the drawing code reads: temporary and resource folders, text and arrow sizes, tolerances.</summary>
     Public Class cApp
+        ''' <summary>The drawing viewers' own cursors (zoom, pan), loaded by the program at its start.</summary>
+        Public Shared CustomCursors() As System.Windows.Forms.Cursor
         Public TempPath As String = IO.Path.GetTempPath
         Public ResurcePath As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(IO.Path.DirectorySeparatorChar)
         Public CurrentTextSizeInInch As Double = 0.1
@@ -221,23 +215,71 @@ Namespace Common
     ''' <summary>Application-wide helpers of the part: angles, number formatting and comparison.</summary>
     Public Module xApp
         Public App As New cApp
-        Public ObjectModel As Object
         Public ForTesting As Boolean
+        ''' <summary>Side of the sizing handles of drawing entities, in drawing units.</summary>
+        Public SizingHandleSize As Double = 0.1
+        Private myObjectCount As Integer
+
+        ''' <summary>A new ID for inObj: its class name and a running number.</summary>
+        Public Function GenerateUniqueObjectID(ByVal inObj As Object) As String
+            myObjectCount += 1
+            Return inObj.GetType.Name & "-" & myObjectCount
+        End Function
+
+        ''' <summary>Copies the field values of inSource into inTarget, for every class of inSource's that inTarget also is.</summary>
+        Public Sub CloneObject(ByVal inSource As Object, ByVal inTarget As Object)
+            Dim t As Type = inSource.GetType
+            Do While t IsNot Nothing AndAlso t IsNot GetType(Object)
+                If t.IsInstanceOfType(inTarget) Then
+                    For Each f As Reflection.FieldInfo In t.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.DeclaredOnly)
+                        f.SetValue(inTarget, f.GetValue(inSource))
+                    Next
+                End If
+                t = t.BaseType
+            Loop
+        End Sub
+
+        ''' <summary>Spring stiffness that stands for a rigid support.</summary>
+        Public RigidSpringK As Double = 5000000000.0
         Public Standalone As Boolean = True
         Public WorkUnits As New cWorkUnitsZENLELIX
         Public PresentUnits As New ZENLELIX.ZenvoTia.cUnits
         Public DesignCodeUnits As New ZENLELIX.ZenvoTia.cUnits
 
-        ''' <summary>Stiffness given to a support degree of freedom that is held rigidly.</summary>
-        Public RigidSpringK As Double = 10000000000.0
+        ''' <summary>The current object model of the program.</summary>
+        Public ReadOnly Property ObjectModel As Object
+            Get
+                Return ZENLELIX.ZenvoTia.xApplication.ObjectModel
+            End Get
+        End Property
 
-        ''' <summary>Starts the part's units: the model's database units, also shown and used for design.</summary>
-        Public Sub InitializeApplication(ByVal inDBUnits As ZENLELIX.ZenvoTia.cUnits)
-            ObjectModel = New ZENLELIX.ZenvoTia.cModel With {.DatabaseUnits = inDBUnits}
-            PresentUnits = inDBUnits
-            DesignCodeUnits = inDBUnits
+        ''' <summary>
+        ''' Starts the part's application state in the given units: a new object model in those
+        ''' database units, the same units for display and design, and the unit factors.
+        ''' </summary>
+        Public Sub InitializeApplication(ByVal inUnits As ZENLELIX.ZenvoTia.cUnits)
+            PresentUnits = inUnits
+            DesignCodeUnits = inUnits
+            Dim pc As New cProgramControlTools
+            pc.SetNewObjectModel(inUnits)
             WorkUnits.CalculateUnitsFactors()
         End Sub
+
+        ''' <summary>
+        ''' Roughly how many database length units make an inch (25 for millimetres, 1/12 for feet),
+        ''' to scale default sizes written in inches.
+        ''' </summary>
+        Public Function ApproxLFactor() As Double
+            Select Case WorkUnits.DBLengthUnit
+                Case eLengthUnitType.Foot : Return 1 / 12
+                Case eLengthUnitType.Meter : Return 0.025
+                Case eLengthUnitType.Centimeter : Return 2.5
+                Case eLengthUnitType.Millimeter : Return 25
+                Case Else : Return 1
+            End Select
+        End Function
+
+        ' ---- unit factors of the presets (used by the bridge and template classes) ----
 
         Private ReadOnly Property DBUnits As ZENLELIX.ZenvoTia.cUnits
             Get
@@ -266,14 +308,6 @@ Namespace Common
         ''' <summary>The length part of a stiffness preset (force per length): the length factor.</summary>
         Public Function GetForceLengthFactor() As Double
             Return GetLengthFactor()
-        End Function
-
-        ''' <summary>
-        ''' Approximate database units per inch of the template presets: the standard template size
-        ''' in database units over 48 (so 1 in inches, 1/12 in feet, 25 in millimetres).
-        ''' </summary>
-        Public Function ApproxLFactor() As Double
-            Return ZENLELIX.ZenvoTia.cUnits.Factor.TemplateLengths(DBUnits.Length) / 48.0
         End Function
 
         Public ReadOnly Property DBLengthUnit As eLengthUnitType

@@ -157,6 +157,21 @@ Namespace Gr3D
             Next
         End Sub
 
+        Public Sub AssignDispTag(ByVal inTag As String)
+            For Each e In Alive()
+                e.DisplayTag = inTag
+            Next
+        End Sub
+
+        ''' <summary>The entities of one kind (the same objects, not copies).</summary>
+        Public Function GetEntities(ByVal inType As eGeomEntityTypes) As cGMEntities
+            Dim outEnts As New cGMEntities(0)
+            For Each e In Alive()
+                If e.EntityType = inType Then outEnts.Add(e)
+            Next
+            Return outEnts
+        End Function
+
         Public Sub UpdateBounds(ByRef inBound As sBounds3D)
             For Each e In Alive()
                 e.UpdateBounds(inBound)
@@ -445,6 +460,10 @@ Namespace Gr3D
         Public Sub New(ByVal inX1 As Double, ByVal inY1 As Double, ByVal inZ1 As Double, ByVal inX2 As Double, ByVal inY2 As Double, ByVal inZ2 As Double, ByVal inTag As String)
             Me.New(New sPoint3D(inX1, inY1, inZ1), New sPoint3D(inX2, inY2, inZ2), inTag)
         End Sub
+
+        Public Function GetLength() As Double
+            Return Pt1.DistanceFromPoint(Pt2)
+        End Function
 
         Protected Overrides Function Corners() As sPoint3D()
             Return {Pt1, Pt2}
