@@ -288,20 +288,24 @@ Namespace Common
             End Get
         End Property
 
+        Private Function IsMetric(ByVal u As ZENLELIX.ZenvoTia.cUnits) As Boolean
+            Return u.Length = ZENLELIX.ZenvoTia.cUnits.eLength.mm OrElse u.Length = ZENLELIX.ZenvoTia.cUnits.eLength.cm OrElse u.Length = ZENLELIX.ZenvoTia.cUnits.eLength.m
+        End Function
+
         ''' <summary>
         ''' Database length units per unit of the presets: presets are written in inches for US
         ''' units and in metres for SI units (in 1, ft 1/12, m 1, cm 100, mm 1000).
         ''' </summary>
         Public Function GetLengthFactor() As Double
             Dim u = DBUnits
-            Dim baseUnit = If(u.IsMetric, ZENLELIX.ZenvoTia.cUnits.eLength.m, ZENLELIX.ZenvoTia.cUnits.eLength.inch)
+            Dim baseUnit = If(IsMetric(u), ZENLELIX.ZenvoTia.cUnits.eLength.m, ZENLELIX.ZenvoTia.cUnits.eLength.inch)
             Return ZENLELIX.ZenvoTia.cUnits.Factor.Length(baseUnit) / ZENLELIX.ZenvoTia.cUnits.Factor.Length(u.Length)
         End Function
 
         ''' <summary>Database force units per unit of the presets (kip for US units, kN for SI units).</summary>
         Public Function GetForceFactor() As Double
             Dim u = DBUnits
-            Dim baseUnit = If(u.IsMetric, ZENLELIX.ZenvoTia.cUnits.eForce.kN, ZENLELIX.ZenvoTia.cUnits.eForce.kip)
+            Dim baseUnit = If(IsMetric(u), ZENLELIX.ZenvoTia.cUnits.eForce.kN, ZENLELIX.ZenvoTia.cUnits.eForce.kip)
             Return ZENLELIX.ZenvoTia.cUnits.Factor.Force(baseUnit) / ZENLELIX.ZenvoTia.cUnits.Factor.Force(u.Force)
         End Function
 

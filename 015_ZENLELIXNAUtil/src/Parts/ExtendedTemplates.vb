@@ -2,15 +2,6 @@
 Namespace Gr3D
 
     Partial Public Class cGMEntities
-        ''' <summary>The entities of one kind (e.g. the triangles of a mesh) as a new list; the entities themselves are shared.</summary>
-        Public Function GetEntities(ByVal inType As eGeomEntityTypes) As cGMEntities
-            Dim outEnts As New cGMEntities
-            For i As Integer = 1 To Count()
-                If Items(i) IsNot Nothing AndAlso Items(i).EntityType = inType Then outEnts.Add(Items(i))
-            Next
-            Return outEnts
-        End Function
-
         ''' <summary>
         ''' Places entities built along local Z from the origin on the line from inP1 to inP2: local Z
         ''' turns to the line's direction and the origin moves to inP1.
@@ -30,11 +21,6 @@ Namespace Gr3D
         End Function
     End Class
 
-    Partial Public Class cGMLine
-        Public Function GetLength() As Double
-            Return Math.Sqrt((Pt2.X - Pt1.X) ^ 2 + (Pt2.Y - Pt1.Y) ^ 2 + (Pt2.Z - Pt1.Z) ^ 2)
-        End Function
-    End Class
 End Namespace
 
 Namespace Common
