@@ -103,4 +103,23 @@ Public Class BridgeTemplateTests
         Assert.Equal(before, Ctl(Of TextBox)(f, "txtL1").Text)
         f.Close()
     End Sub
+    ''' <summary>The form's buttons open the parametric view, the model view (without the renderer) and the component details.</summary>
+    <Fact>
+    Public Sub ViewsOpenFromTheForm()
+        Dim f = Open(NewHost())
+        For Each pair In {Tuple.Create("cmdParamDef", "Parametric View"), Tuple.Create("cmdModel", "Model View"), Tuple.Create("cmdComponents", "Component Details")}
+            Dim shown As Boolean = False
+            Dim t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   For Each w As Form In Application.OpenForms.Cast(Of Form).ToList
+                                       If w.Text = pair.Item2 Then shown = True : w.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            Ctl(Of Button)(f, pair.Item1).PerformClick()
+            t.Dispose()
+            Assert.True(shown, pair.Item2)
+        Next
+        f.Close()
+    End Sub
 End Class
