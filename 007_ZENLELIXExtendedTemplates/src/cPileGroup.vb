@@ -316,7 +316,7 @@ Imports ZENLELIX.ZenvoTia
         geoMesh.AssignColor(xApp.DisplaySettings.GetColorForObjectTag(Me, BridgeObjectDisplayTags.Piles))
         Return geoMesh
     End Function
-    Public Overloads Function GetFrameObjects() As List(Of cSAPFrame)
+    Public Overrides Function GetFrameObjects() As List(Of cSAPFrame)
         Dim objs As New List(Of cSAPFrame)
         'PileLength was divided into layers of soil in the pile dialog, get'em and create frames.  H1 could be > total length
         m_SoilData.FixLayers(m_PileLength) ' reset H1 to make sure we have the same total length as H1
@@ -390,7 +390,7 @@ Imports ZENLELIX.ZenvoTia
         Next
         Return objs
     End Function
-    Public Overloads Function GetShellObjects() As cSAPShells
+    Public Overrides Function GetShellObjects() As cSAPShells
         Dim shellz As New cSAPShells
         Dim halfXSpacing As Double = (m_NPilesX - 1) * m_PileSpacingX / 2.0
         Dim halfYSpacing As Double = (m_NPilesY - 1) * m_PileSpacingY / 2.0
@@ -426,7 +426,7 @@ Imports ZENLELIX.ZenvoTia
         Next
         Return shellz
     End Function
-    Public Overloads Function GetRestraints() As List(Of cSAPRestraint)
+    Public Overrides Function GetRestraints() As List(Of cSAPRestraint)
         Dim restraints As New List(Of cSAPRestraint)
         Dim halfXSpacing As Double = (m_NPilesX - 1) * m_PileSpacingX / 2.0
         Dim halfYSpacing As Double = (m_NPilesY - 1) * m_PileSpacingY / 2.0
