@@ -52,9 +52,7 @@ Public Class PipingTemplateTests
         Dim pipe = DirectCast(list.Items(0), cTemplateComponent)
         Dim expected = Polygons(pipe)
 
-        ' OK, as its button raises it
-        Dim ok = Ctl(Of Button)(f, "btnOK")
-        f.GetType().GetMethod("btnOK_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {ok, EventArgs.Empty})
+        Ctl(Of Button)(f, "btnOK").PerformClick()
         Application.DoEvents()
 
         Assert.Equal(DialogResult.OK, f.DialogResult)
