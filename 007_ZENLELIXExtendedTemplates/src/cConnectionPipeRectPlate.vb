@@ -343,7 +343,7 @@ Public Class cConnectionPipeRectPlate
     Dim_B = m_PipeLen - Dim_B
 
     DivL = Gr3D.mPipingMeshing.CalculateDivLForMeshSize(Dim_B, m_MeshSizeLong, 4, 1)
-    DivT = Gr3D.mPipingMeshing.CalculateDivTForMeshSize(PipeR, 0, 360, m_MeshSizeLong, 16, 8)
+    DivT = xMeshing.CalculateDivTForMeshSize(PipeR, 0, 360, m_MeshSizeLong, 16, 8)
 
     SubMesh = xMeshing.MeshCircularPipeGraded(PipeR, Dim_B, DivR, DivT, DivL, True, m_PipeThickness, 0, 360)
 
@@ -382,14 +382,14 @@ Public Class cConnectionPipeRectPlate
 #Region "Sub Property Object"
 
   <Browsable(False)>
-    Public Overrides Property SubPropertyObjects As System.Collections.Generic.List(Of ZENLELIX.ZenvoTia.cSubProperyObject)
+    Public Overrides Property SubPropertyObjects As System.Collections.Generic.List(Of cSubProperyObject)
         Get
             ' A new list and wrapper are built on every read, and the setter discards its value.
             Dim Temp As New System.Collections.Generic.List(Of cSubProperyObject)
             Temp.Add(New cTabProperties(Me, "Properties"))
             Return Temp
         End Get
-        Set(value As System.Collections.Generic.List(Of ZENLELIX.ZenvoTia.cSubProperyObject))
+        Set(value As System.Collections.Generic.List(Of cSubProperyObject))
         End Set
     End Property
 

@@ -229,8 +229,8 @@ Public Class cPlateRectangle
     Dim ivNuHeight As Integer = xMeshing.GetLinearMeshNumber(Me.m_Height, Me.m_MaxMeshSizeH, 2, 100000)
 
     'setting the mesh size
-    Dim ivUDB1() As Double = mPipingMeshing.GenerateRegularInterval(0.0, 1.0, ivNuLengthTop)
-    Dim ivUDB2() As Double = mPipingMeshing.GenerateRegularInterval(0.0, 1.0, ivNuHeight)
+    Dim ivUDB1() As Double = xMeshing.GenerateRegularInterval(0.0, 1.0, ivNuLengthTop)
+    Dim ivUDB2() As Double = xMeshing.GenerateRegularInterval(0.0, 1.0, ivNuHeight)
 
     ' Defining edge geometry. 
     ' Defining the top edge of the rectangle with centrre line along the X-axis
@@ -252,7 +252,7 @@ Public Class cPlateRectangle
     Dim ivPLI() As sPoint3D = mPipingMeshing.PathFromLineUsingUnitInterval(ivRightLI, ivUDB2)
     ' The arguments go in pairs: the two width edges, then the two height edges, then the
     ' intervals matching each pair.
-    Dim ivMyPoints As sPoint3D() = mPipingMeshing.GenPointsInRegionFromBoundary(ivPTB, ivPT, ivPL, ivPLI, ivUDB1, ivUDB2)
+    Dim ivMyPoints As sPoint3D(,) = mPipingMeshing.GenPointsInRegionFromBoundary(ivPTB, ivPT, ivPL, ivPLI, ivUDB1, ivUDB2)
     ' Thickness is handed to the area mesh here. It does not change the in-plane point layout.
     Return xMeshing.GenerateAreaMeshFromPointArray(ivMyPoints, Me.m_Thickness)
 

@@ -157,6 +157,8 @@ Namespace Gr3D
         Y
         Z
         Line
+        eXaxis = X : eYaxis = Y : eZaxis = Z : Dir_X = X : Dir_Y = Y : Dir_Z = Z : Dir_Undefinded = Line
+        X_Axis = X : Y_Axis = Y : Z_Axis = Z : RotateZ = Z : Axis1 = X : Axis2 = Y : Axis3 = Z : AxisY = Y : eY = Y : YMinus = Y : ZMinus = Z
     End Enum
 
 #End Region
@@ -193,7 +195,7 @@ Namespace Gr3D
         Model
         Triangle
         TriangleMesh
-        GMLine = Line : GMTriangle = Triangle
+        GMTriangle = Triangle : GMLine = Line : AreaEntity = Area : eTriangle = Triangle : ePolygon = Polyline
     End Enum
 
     Public Enum eMeshEnitityTypes
@@ -389,6 +391,7 @@ Namespace Gr3D
         LocalYZ
         LocalXY
         UserPlane
+        XYPlane = GlobalXY : XZPlane = GlobalXZ : YZPlane = GlobalYZ
     End Enum
 
     Public Enum eStandardPlaneTypes
@@ -506,7 +509,7 @@ Namespace Gr3D
         <System.ComponentModel.Description("Delta T1")> DeltaT1
         <System.ComponentModel.Description("Delta T2")> DeltaT2
         <System.ComponentModel.Description("Objects Color")> ObjectColor
-        FrameProperty = FrameSection : AreaProperty = SoilSpringsPerAreaUnit : ColorByBridgeObjID = ObjectColor
+        FrameProperty = FrameSection : AreaProperty = SoilSpringsPerAreaUnit : Load = LoadAssigns : ColorByBridgeObjID = ObjectColor
     End Enum
 
 #End Region

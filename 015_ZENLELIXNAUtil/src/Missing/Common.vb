@@ -119,6 +119,8 @@ Namespace Common
         EMPTY = Unspecified
         in_ = Inch : english_in = Inch : eLum_Inches = Inch : english_ft = Foot : SI_m = Meter : eLum_Meters = Meter
         SI_cm = Centimeter : zCentimeter = Centimeter : eLum_Centimeters = Centimeter : SI_mm = Millimeter : eLum_Millimeters = Millimeter : eLum_unitless = Unspecified
+        eIN = Inch : eInches = Inch : USInch = Inch : uFt = Foot : eFT = Foot : eFeet = Foot : USFeet = Foot : FeetInch = Foot
+        eMeters = Meter : eCentimeters = Centimeter : eMillimeters = Millimeter
     End Enum
 
     Public Enum eForceUnitType
@@ -131,7 +133,8 @@ Namespace Common
         ' The names that callers of other versions give the same units.
         Kg = kgf
         Ton = tonf
-        Pound = lb : UsTon = kip : KilogramSecondDeg2 = N : Kiloton = kN : Kilogram = kgf : MetricTon = tonf
+        ' the names the bridge classes give the same units
+        Pound = lb : UsTon = kip : Kilogram = N : Kiloton = kN : KilogramSecondDeg2 = kgf : MetricTon = tonf
     End Enum
 
     Public Enum ObjectCompareResults
@@ -145,12 +148,10 @@ Namespace Common
     ''' of the core model base, and the stream read/write that cObject offers.
     ''' </summary>
     Public Class cBaseObject
-        Inherits ZENLELIX.ZenvoTia.cModelBase
+        Inherits ZENLELIX.ZenvoTia.cModelNamed
         Public IDName As String
-        Public Name As String
         Public Caption As String
         Public Guid As String = System.Guid.NewGuid.ToString
-        Public Alive As Boolean = True
 
         ''' <summary>A new object; derived classes initialize it themselves.</summary>
         Public Sub New()
@@ -277,6 +278,41 @@ Namespace Common
                 Case eLengthUnitType.Millimeter : Return 25
                 Case Else : Return 1
             End Select
+        End Function
+
+        ' ---- unit factors of the presets (used by the bridge and template classes) ----
+
+        Private ReadOnly Property DBUnits As ZENLELIX.ZenvoTia.cUnits
+            Get
+                Dim m = TryCast(ObjectModel, ZENLELIX.ZenvoTia.cModel)
+                Return If(m Is Nothing, New ZENLELIX.ZenvoTia.cUnits, m.DatabaseUnits)
+            End Get
+        End Property
+
+        Private Function IsMetric(ByVal u As ZENLELIX.ZenvoTia.cUnits) As Boolean
+            Return u.Length = ZENLELIX.ZenvoTia.cUnits.eLength.mm OrElse u.Length = ZENLELIX.ZenvoTia.cUnits.eLength.cm OrElse u.Length = ZENLELIX.ZenvoTia.cUnits.eLength.m
+        End Function
+
+        ''' <summary>
+        ''' Database length units per unit of the presets: presets are written in inches for US
+        ''' units and in metres for SI units (in 1, ft 1/12, m 1, cm 100, mm 1000).
+        ''' </summary>
+        Public Function GetLengthFactor() As Double
+            Dim u = DBUnits
+            Dim baseUnit = If(IsMetric(u), ZENLELIX.ZenvoTia.cUnits.eLength.m, ZENLELIX.ZenvoTia.cUnits.eLength.inch)
+            Return ZENLELIX.ZenvoTia.cUnits.Factor.Length(baseUnit) / ZENLELIX.ZenvoTia.cUnits.Factor.Length(u.Length)
+        End Function
+
+        ''' <summary>Database force units per unit of the presets (kip for US units, kN for SI units).</summary>
+        Public Function GetForceFactor() As Double
+            Dim u = DBUnits
+            Dim baseUnit = If(IsMetric(u), ZENLELIX.ZenvoTia.cUnits.eForce.kN, ZENLELIX.ZenvoTia.cUnits.eForce.kip)
+            Return ZENLELIX.ZenvoTia.cUnits.Factor.Force(baseUnit) / ZENLELIX.ZenvoTia.cUnits.Factor.Force(u.Force)
+        End Function
+
+        ''' <summary>The length part of a stiffness preset (force per length): the length factor.</summary>
+        Public Function GetForceLengthFactor() As Double
+            Return GetLengthFactor()
         End Function
 
         Public ReadOnly Property DBLengthUnit As eLengthUnitType

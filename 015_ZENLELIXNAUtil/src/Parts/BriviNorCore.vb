@@ -3,23 +3,8 @@ Imports System.Windows.Forms
 
 ' Members of NAUtil that only 010 BriviNorCore uses: the sketches of the foundation templates
 ' (rectangles, circles, texts, images and dimension lines in a graphic model) and the GDI viewer
-' that shows them in the template editor's picture boxes.
-
-Namespace Common
-    Partial Public Class cBaseObject
-        ''' <summary>True while the object is picked in a view.</summary>
-        Public Selected As Boolean
-
-        ''' <summary>A copy of value's name and caption (no defaults applied).</summary>
-        Public Sub New(ByVal value As cBaseObject)
-            MyBase.New(False)
-            If value IsNot Nothing Then
-                IDName = value.IDName
-                Caption = value.Caption
-            End If
-        End Sub
-    End Class
-End Namespace
+' that shows them in the template editor's picture boxes. (cBaseObject.Selected and its copy constructor,
+' which 010 uses too, are in ExtendedTemplates.vb.)
 
 Namespace Gr2D
 
