@@ -745,7 +745,7 @@ Public Class cBridgeDeck
         tmpMesh = inXS.GetLocalMesh(inDS.MeshPrefs)
         tmpMesh.AlignWithLine(m_CLPath(1), m_CLPath(cntPts))
         ' The colour comes from the display settings for the Deck tag of this object.
-        tmpMesh.AssignColor(xApp.DisplaySettings.GetColorForObjectTag(Me, BridgeObjectDisplayTags.Deck))
+        tmpMesh.AssignColor(xApp.DisplaySettings.GetColorForObjectTag(Me, BriviNor.Core.BridgeObjectDisplayTags.Deck))
         tmpVEs.Add(tmpMesh)
         Return tmpVEs
     End Function

@@ -177,7 +177,7 @@ Public Class cPierCircularSolid
                                      New Double() {1, m_XSDiaTop / m_XSDiaBot}, True)
         Dim newMesh As cGMEntities = pxs.GetGlobalMesh(inDS.MeshPrefs, ep)
         gmEntities.Add(newMesh)
-        gmEntities.AssignColor(xApp.DisplaySettings.GetColorForObjectTag(Me, BridgeObjectDisplayTags.Pier))
+        gmEntities.AssignColor(xApp.DisplaySettings.GetColorForObjectTag(Me, BriviNor.Core.BridgeObjectDisplayTags.Pier))
         ' Rotate while the mesh still sits on the local origin, then move it. Reversing the
         ' order would swing the pier around the global origin.
         gmEntities.Transform(sMatrix.RotationZ(xApp.DegToRad(Me.m_AngZ)))

@@ -216,7 +216,7 @@ Public Class cPierRectSolid
         Dim g0 As NAUtil.Gr3D.cGMEntities = XS.GetGlobalMesh(inDS.MeshPrefs, ExtParam)
 
         outG3D.Add(g0)
-        outG3D.AssignColor(xApp.DisplaySettings.GetColorForObjectTag(Me, BridgeObjectDisplayTags.Pier))
+        outG3D.AssignColor(xApp.DisplaySettings.GetColorForObjectTag(Me, BriviNor.Core.BridgeObjectDisplayTags.Pier))
 
         outG3D.Transform(NAUtil.Gr3D.sMatrix.RotationZ(xApp.DegToRad(m_AngZ)))
         ' The rotation above runs first so the pier turns about its own vertical axis at the

@@ -526,12 +526,12 @@ Public Class cPylonAFrame
         ' H2, so it spans symmetrically about the axis.
         gmBeam.Transform(sMatrix.RotationY(-Math.PI / 2.0R))
         gmBeam.Move(-m_WidthBot / 2.0R + tanAng1 * m_BeamBotHeight, 0.0R, m_BeamBotHeight)
-        gmBeam.AssignColor(xApp.DisplaySettings.GetColorForObjectTag(Me, BridgeObjectDisplayTags.Beam))
+        gmBeam.AssignColor(xApp.DisplaySettings.GetColorForObjectTag(Me, BriviNor.Core.BridgeObjectDisplayTags.Beam))
         RetMesh.Add(gmBeam)
 
 
         '------------
-        RetMesh.AssignColor(xApp.DisplaySettings.GetColorForObjectTag(Me, BridgeObjectDisplayTags.Pylon))
+        RetMesh.AssignColor(xApp.DisplaySettings.GetColorForObjectTag(Me, BriviNor.Core.BridgeObjectDisplayTags.Pylon))
         ' The whole assembly is built in local coordinates with z up and the legs in the XZ
         ' plane. It is rotated about the local origin by m_AngZ and only then moved to (X0,
         ' Y0, Z0). Every part must therefore be added to RetMesh before this line.

@@ -203,7 +203,7 @@ Public Class cPlateCircleHoleCircle : Inherits ZENLELIX.ExtendedTemplates.cTempl
     End Function
 
     <System.ComponentModel.Browsable(False)>
-    Public Overrides Property SubPropertyObjects() As Generic.List(Of ZENLELIX.ExtendedTemplates.cSubProperyObject)
+    Public Overrides Property SubPropertyObjects() As Generic.List(Of BriviNor.Core.cSubProperyObject)
         Get
             ' A new wrapper is built on each get. It holds no values of its own, and every edit
             ' passes through to this object.
@@ -729,7 +729,7 @@ Public Class cPlateCircleHoleRectangle : Inherits ZENLELIX.ExtendedTemplates.cTe
     End Function
 
     <System.ComponentModel.Browsable(False)>
-    Public Overrides Property SubPropertyObjects() As Generic.List(Of ZENLELIX.ExtendedTemplates.cSubProperyObject)
+    Public Overrides Property SubPropertyObjects() As Generic.List(Of BriviNor.Core.cSubProperyObject)
         Get
             ' A new wrapper is built on each get. It holds no values of its own, and every edit
             ' passes through to this object.

@@ -4,6 +4,6 @@ Namespace Global.ZENLELIX.CSINABase32
     ''' (view setting, object colours) under the name the template forms use.
     ''' </summary>
     Public Class cDisplaySettingsPiping
-        Inherits ZENLELIX.ExtendedTemplates.DisplaySettings
+        Inherits BriviNor.Core.DisplaySettings
     End Class
 End Namespace

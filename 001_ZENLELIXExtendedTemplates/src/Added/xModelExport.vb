@@ -45,7 +45,7 @@ Friend Class cModelExport
     End Function
 
     ''' <summary>Writes the whole model; returns the number of failed calls (0: all written).</summary>
-    Public Function Write(ByVal inModel As cSapModel) As Integer
+    Public Function Write(ByVal inModel As BriviNor.Core.cSapModel) As Integer
         If inModel Is Nothing Then Throw New ArgumentNullException("inModel")
         Failures = 0
 

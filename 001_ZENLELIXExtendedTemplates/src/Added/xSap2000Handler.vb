@@ -6,19 +6,19 @@ Public Class xSap2000Handler
     Public Const ProgID As String = "ZENLELIX.SAP2000.API.SapObject"
 
     ''' <summary>Exports to the program running as inProgramName in process inProcessID, in its database units inDBUnits (eUnits).</summary>
-    Public Shared Function ExportToSAPModel(ByVal inModel As cSapModel, ByVal inProgramName As String, ByVal inProcessID As Integer, ByVal inDBUnits As Integer, ByVal inNewModel As Boolean) As Integer
+    Public Shared Function ExportToSAPModel(ByVal inModel As BriviNor.Core.cSapModel, ByVal inProgramName As String, ByVal inProcessID As Integer, ByVal inDBUnits As Integer, ByVal inNewModel As Boolean) As Integer
         Dim oapi = TryCast(cModelExport.FindRegisteredProgram(GetType(SAP2000v20.cOAPI), inProgramName, inProcessID), SAP2000v20.cOAPI)
         Return Export(oapi, inModel, inDBUnits, inNewModel)
     End Function
 
     ''' <summary>Exports to the active program, in its present units.</summary>
-    Public Shared Function ExportToSAPModel(ByVal inModel As cSapModel, ByVal inNewModel As Boolean) As Integer
+    Public Shared Function ExportToSAPModel(ByVal inModel As BriviNor.Core.cSapModel, ByVal inNewModel As Boolean) As Integer
         Dim oapi As SAP2000v20.cOAPI = New SAP2000v20.Helper().GetObject(ProgID)
         If oapi Is Nothing Then oapi = TryCast(cModelExport.FindRegisteredProgram(GetType(SAP2000v20.cOAPI), ProgID), SAP2000v20.cOAPI)
         Return Export(oapi, inModel, 0, inNewModel)
     End Function
 
-    Private Shared Function Export(ByVal inOAPI As SAP2000v20.cOAPI, ByVal inModel As cSapModel, ByVal inDBUnits As Integer, ByVal inNewModel As Boolean) As Integer
+    Private Shared Function Export(ByVal inOAPI As SAP2000v20.cOAPI, ByVal inModel As BriviNor.Core.cSapModel, ByVal inDBUnits As Integer, ByVal inNewModel As Boolean) As Integer
         If inOAPI Is Nothing Then
             xApp.ShowMessage("The analysis program is not running; the model was not exported.")
             Return 1

@@ -6,7 +6,7 @@ Public Class xZENLELIXBridgeHandler
     Public Const ProgID As String = "ZENLELIX.SAP2000.API.SapObject"
 
     ''' <summary>Exports to the program running as inProgramName in process inProcessID, in its database units inDBUnits (eUnits).</summary>
-    Public Shared Function ExportToSAPModel(ByVal inModel As cSapModel, ByVal inProgramName As String, ByVal inProcessID As Integer, ByVal inDBUnits As Integer, ByVal inNewModel As Boolean) As Integer
+    Public Shared Function ExportToSAPModel(ByVal inModel As BriviNor.Core.cSapModel, ByVal inProgramName As String, ByVal inProcessID As Integer, ByVal inDBUnits As Integer, ByVal inNewModel As Boolean) As Integer
         Dim helper As BelvoTec.cHelper = New BelvoTec.Helper
         Dim oapi As BelvoTec.cOAPI = helper.GetObjectProcess(inProgramName, inProcessID)
         If oapi Is Nothing Then oapi = TryCast(cModelExport.FindRegisteredProgram(GetType(BelvoTec.cOAPI), inProgramName, inProcessID), BelvoTec.cOAPI)
@@ -14,14 +14,14 @@ Public Class xZENLELIXBridgeHandler
     End Function
 
     ''' <summary>Exports to the active program, in its present units.</summary>
-    Public Shared Function ExportToSAPModel(ByVal inModel As cSapModel, ByVal inNewModel As Boolean) As Integer
+    Public Shared Function ExportToSAPModel(ByVal inModel As BriviNor.Core.cSapModel, ByVal inNewModel As Boolean) As Integer
         Dim helper As BelvoTec.cHelper = New BelvoTec.Helper
         Dim oapi As BelvoTec.cOAPI = helper.GetObject(ProgID)
         If oapi Is Nothing Then oapi = TryCast(cModelExport.FindRegisteredProgram(GetType(BelvoTec.cOAPI), ProgID), BelvoTec.cOAPI)
         Return Export(oapi, inModel, 0, inNewModel)
     End Function
 
-    Private Shared Function Export(ByVal inOAPI As BelvoTec.cOAPI, ByVal inModel As cSapModel, ByVal inDBUnits As Integer, ByVal inNewModel As Boolean) As Integer
+    Private Shared Function Export(ByVal inOAPI As BelvoTec.cOAPI, ByVal inModel As BriviNor.Core.cSapModel, ByVal inDBUnits As Integer, ByVal inNewModel As Boolean) As Integer
         If inOAPI Is Nothing Then
             xApp.ShowMessage("The bridge program is not running; the model was not exported.")
             Return 1
