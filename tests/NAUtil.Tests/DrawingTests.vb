@@ -47,4 +47,23 @@ Public Class DrawingTests
         Assert.Equal(0, eq.NumberofLines)
     End Sub
 
+    <Fact>
+    Public Sub FractionDrawsItsNumeratorAboveTheBar()
+        Using bmp As New Bitmap(200, 200), g As Graphics = Graphics.FromImage(bmp)
+            g.Clear(Color.White)
+            Dim v As New cGraphicViewerGDI With {.ProjectedBounds = New sBounds2D(0, 0, 10, 10), .DeviceWidth = 200, .DeviceHeight = 200}
+            Dim eq As New cEquationBox("<w*L^2>/8", 1, 5, New sTextProperties(Color.Black, "Arial", 14))
+            eq.Draw2D(g, v)
+            ' Ink per row; the bar is the row with the most. w·L² has more ink than 8.
+            Dim ink(199) As Integer
+            For y As Integer = 0 To 199
+                For x As Integer = 0 To 199
+                    If bmp.GetPixel(x, y).GetBrightness < 0.5 Then ink(y) += 1
+                Next
+            Next
+            Dim bar As Integer = Array.IndexOf(ink, ink.Max)
+            Assert.True(ink.Take(bar).Sum > 2 * ink.Skip(bar + 1).Sum)
+        End Using
+    End Sub
+
 End Class

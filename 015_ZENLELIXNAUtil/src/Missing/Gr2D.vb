@@ -280,7 +280,7 @@ Namespace Gr2D
         End Function
 
         Public Function ProjectedToDeviceH(ByVal inH As Double) As Single
-            Return CSng(-inH * ScaleFactor)
+            Return CSng(inH * ScaleFactor)
         End Function
 
         Public Function ProjectedToDevice(ByVal inPt As sPoint2D) As PointF
@@ -326,7 +326,7 @@ Namespace Gr2D
         End Function
 
         Public Function DeviceToProjectedH(ByVal inH As Double) As Double
-            Return -inH / ScaleFactor
+            Return inH / ScaleFactor
         End Function
     End Class
 
