@@ -1,6 +1,6 @@
 ' Stands in for the AutoCAD application's automation object (ProgID "AutoCAD.Application.19", the
 ' first one the DWG writer asks for through CreateObject). It keeps the drawing in memory and SaveAs
-' writes it as a plain text listing: one line a layer, line type and entity.
+' writes it as a plain text listing: one line a layer, line type and entity, with what is set on it.
 Imports System.Runtime.InteropServices
 
 <ProgId("AutoCAD.Application.19"), ComVisible(True)>
@@ -67,6 +67,7 @@ Public Class AcadEntity
     Public Property Layer As String = "0"
     Public Property Linetype As String = "ByLayer"
     Public ReadOnly Property TrueColor As New AcadAcCmColor
+    Public Property Closed As Boolean
     Public Property TextString As String = ""
     Public Property Height As Double
     Public Property Rotation As Double
@@ -80,8 +81,15 @@ Public Class AcadEntity
         Coordinates = inCoords
     End Sub
 
+    ''' <summary>Kind, layer, colour, line type, coordinates, Closed and each of the sizes, turns and attachment set, then the text.</summary>
     Public Function Describe() As String
-        Dim c As String = String.Join(" ", Coordinates.Select(Function(v) v.ToString("R", Globalization.CultureInfo.InvariantCulture)))
+        Dim f As Func(Of Double, String) = Function(v) v.ToString("R", Globalization.CultureInfo.InvariantCulture)
+        Dim c As String = String.Join(" ", Coordinates.Select(f))
+        If Closed Then c &= " Closed"
+        If Height <> 0 Then c &= " Height=" & f(Height)
+        If Rotation <> 0 Then c &= " Rotation=" & f(Rotation)
+        If TextHeight <> 0 Then c &= " TextHeight=" & f(TextHeight)
+        If AttachmentPoint <> 0 Then c &= " AttachmentPoint=" & AttachmentPoint
         Dim t As String = If(TextOverride <> "", TextOverride, TextString)
         Return Kind & " " & Layer & " " & TrueColor.ColorIndex & " " & Linetype & " " & c & If(t <> "", " """ & t & """", "")
     End Function

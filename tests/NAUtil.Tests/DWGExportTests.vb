@@ -5,14 +5,14 @@ Public Class DWGExportTests
 
     <Fact>
     Public Sub DrivesTheCADProgramAndSavesTheDrawing()
-        ' CreateObject finds the stand-in's ProgID among the loaded assemblies.
-        Reflection.Assembly.Load("AutoCADStandIn")
+        ' CreateObject finds the stand-in's ProgID in AutoCADStandIn.dll, which the build puts beside this library.
         Dim f As String = Path.Combine(Path.GetTempPath, "nautil_" & Guid.NewGuid.ToString("N") & ".dwg")
         Dim dp As New sDrawProperties(Color.Red) With {.Layer = "Beams"}
         Dim w As New cDWGWriter(f, {"", "Beams"}, {"", "5"})
         Assert.Equal(FunctionResponse.OK, w.Initialize())
         w.WriteLine2D(New cLine2D(0, 0, 10, 0) With {.DrawProps = dp})
         w.WriteCircle2D(New sPoint2D(5, 5), 2, dp)
+        w.WritePolygon2D(New cPolygon2D(New sPoint2D(0, 0), New sPoint2D(4, 0), New sPoint2D(4, 3)) With {.DrawProps = dp})
         w.WriteDimLine2D(New cDimLine2D(New sPoint2D(0, 0), New sPoint2D(10, 0), New sPoint2D(5, 2), "10") With {.DrawProps = dp})
         w.FinalizeWrite()
         Dim lines() As String = File.ReadAllLines(f)
@@ -22,7 +22,8 @@ Public Class DWGExportTests
         Assert.Contains(lines, Function(l) l.StartsWith("LINE Beams ") AndAlso l.EndsWith(" 0 0 0 10 0 0"))
         ' The writer gives the circle no layer, so it stays on the CAD program's layer 0.
         Assert.Contains("CIRCLE 0 256 ByLayer 5 5 0 2", lines)
-        Assert.Contains("DIMALIGNED Beams 256 ByLayer 0 2 0 10 2 0 10 0 0 ""10""", lines)
+        Assert.Contains("POLYLINE Beams 256 ByLayer 0 0 0 4 0 0 4 3 0 Closed", lines)
+        Assert.Contains(lines, Function(l) l.StartsWith("DIMALIGNED Beams 256 ByLayer 0 2 0 10 2 0 10 0 0 TextHeight=0.06") AndAlso l.EndsWith(" ""10"""))
     End Sub
 
 End Class
