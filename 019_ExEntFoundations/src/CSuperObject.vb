@@ -137,7 +137,7 @@ Public Class CSuperObject
     ''' <summary>
     ''' Overridable; this version applies nothing and returns 1.
     ''' </summary>
-    Public Overridable Function ApplyToSapModel() As Integer
+    Public Overridable Function ApplyToSapModel() As Integer Implements iSuperObject.ApplyToSapModel
         Return 1
     End Function
 

@@ -133,8 +133,8 @@ Public Module ModEntityFactory
         Dim gCurSecMat As String = ""
         Dim gCurSecType As eFrameSectionTypes
         Dim FramePropNames(0) As String
-        ' The name list is read once, before any section is added. Names picked in the loop below
-        ' are checked only against sections that existed before this call.
+        ' The name list is read once, before any section is added; each section made in the loop
+        ' below is added to it.
         Call inSapModel.PropFrame.GetNameList(nFrmProps, FramePropNames, 0)
         Dim gDimStr As String = ""
         Dim mergeTol As Double = 0
@@ -278,6 +278,9 @@ Public Module ModEntityFactory
                         inSapModel.PropFrame.SetTube(fprop.Name, fprop.MatProp.Name, fprop.T3, fprop.T2, fprop.WallT, fprop.WallT)
 
                 End Select
+                ReDim Preserve FramePropNames(nFrmProps)
+                FramePropNames(nFrmProps) = fprop.Name
+                nFrmProps += 1
 NextFrameProp:
             End If
 
@@ -423,7 +426,6 @@ NextFrameProp:
                 YArray(i - 1) = gArea.Points(i).Y * inLfact
                 ZArray(i - 1) = gArea.Points(i).Z * inLfact
             Next
-            Dim nVertex As Integer = gArea.Points.Count - 1
             ' The area is always created from four corners, whatever the length of Points.
             Dim gRet As Integer = inSapModel.AreaObj.AddByCoord(4, XArray, YArray, ZArray, gName)
             ' The bridge flag is set only when the area was created and a bridge object name is
@@ -437,7 +439,7 @@ NextFrameProp:
                     End If
                 End If
             End If
-            If gRet = 0 AndAlso nVertex <> inSapModel.AreaObj.Count Then
+            If gRet = 0 Then
                 inSapModel.AreaObj.SetProperty(gName, gArea.AreaProp.Name)
                 bAddItem = True
                 ' The bottom spring is the only call that passes True in the flag position; all
