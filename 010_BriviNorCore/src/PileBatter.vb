@@ -229,6 +229,7 @@ Public Class PileBatter
 			Me.Spring = New FoundationSpring(-1, -1, -1, -1, 0, 0)
 			Me.FootingMaterialGUID = ""
 			Me.PileMaterialGUID = ""
+			MaterialsHandler.GetMaterialName(Me.PileMaterialGUID)
 			InitializeDefaultValues()
 		End If
 

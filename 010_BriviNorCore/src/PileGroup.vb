@@ -1,7 +1,6 @@
 Imports System.Drawing
 Imports System.ComponentModel
 
-Imports ZenleLixAPIv1
 Imports ZENLELIX.NAUtil.Gr3D
 Imports ZENLELIX.ZenvoTia
 Imports ZENLELIX.NAUtil.Gr2D
@@ -367,13 +366,56 @@ Public Class PileGroup : Inherits FoundationBase
 
   Public Overrides Sub AddToXMLStream(ByVal inStream As cXMLStream, ByVal inTag As String, ByVal inTab As String)
     inStream.WriteNodeStart(inTag, inTab)
+    With inStream
+      .WriteValueLine("Name", Name, inTab + inStream.Tab)
+      .WriteValueLine("FootingMaterialGUID", FootingMaterialGUID, inTab + inStream.Tab)
+      .WriteValueLine("Thickness", Thickness, inTab + inStream.Tab)
+      .WriteValueLine("OverhangX", OverhangX, inTab + inStream.Tab)
+      .WriteValueLine("OverhangY", OverhangY, inTab + inStream.Tab)
+      .WriteValueLine("MaximumMeshSize", MaximumMeshSize, inTab + inStream.Tab)
+      .WriteValueLine("PileMaterialGUID", PileMaterialGUID, inTab + inStream.Tab)
+      .WriteValueLine("PileDiameter", PileDiameter, inTab + inStream.Tab)
+      .WriteValueLine("PileLength", PileLength, inTab + inStream.Tab)
+      .WriteValueLine("NPilesX", CDbl(NPilesX), inTab + inStream.Tab)
+      .WriteValueLine("NPilesY", CDbl(NPilesY), inTab + inStream.Tab)
+      .WriteValueLine("PileSpacingX", PileSpacingX, inTab + inStream.Tab)
+      .WriteValueLine("PileSpacingY", PileSpacingY, inTab + inStream.Tab)
+      .WriteValueLine("SoilCover", SoilCover, inTab + inStream.Tab)
+      .WriteValueLine("AverageKs", AverageKs, inTab + inStream.Tab)
+      .WriteValueLine("NKZones", CDbl(NKZones), inTab + inStream.Tab)
+    End With
     inStream.WriteNodeEnd(inTag, inTab)
   End Sub
 
+  ''' <summary>
+  ''' Reads what AddToXMLStream writes; at the end tag the soil data and the cap's mesh lines are
+  ''' rebuilt from it.
+  ''' </summary>
   Public Overrides Sub ExtractFromXMLStream(ByVal inStream As cXMLStream, ByVal inEndTag As String)
     Do While Not inStream.EOF
       inStream.ReadNextLine()
-      If inStream.TagText = inEndTag Then Exit Do
+      Select Case inStream.TagText
+        Case "Name" : Name = inStream.ValString
+        Case "FootingMaterialGUID" : FootingMaterialGUID = inStream.ValString
+        Case "Thickness" : Thickness = inStream.ValDouble
+        Case "OverhangX" : OverhangX = inStream.ValDouble
+        Case "OverhangY" : OverhangY = inStream.ValDouble
+        Case "MaximumMeshSize" : MaximumMeshSize = inStream.ValDouble
+        Case "PileMaterialGUID" : PileMaterialGUID = inStream.ValString
+        Case "PileDiameter" : PileDiameter = inStream.ValDouble
+        Case "PileLength" : PileLength = inStream.ValDouble
+        Case "NPilesX" : NPilesX = inStream.ValInteger
+        Case "NPilesY" : NPilesY = inStream.ValInteger
+        Case "PileSpacingX" : PileSpacingX = inStream.ValDouble
+        Case "PileSpacingY" : PileSpacingY = inStream.ValDouble
+        Case "SoilCover" : SoilCover = inStream.ValDouble
+        Case "AverageKs" : AverageKs = inStream.ValDouble
+        Case "NKZones" : NKZones = inStream.ValInteger
+        Case inEndTag
+          UpdateSoilData()
+          UpdateLengths()
+          Exit Sub
+      End Select
     Loop
   End Sub
 
