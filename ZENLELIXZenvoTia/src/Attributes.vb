@@ -26,7 +26,10 @@ Partial Public MustInherit Class cDescriptionAttributeBase
     End Property
 End Class
 
-''' <summary>Property-grid category, translated in the context of MyType.</summary>
+''' <summary>
+''' Property-grid category, translated in the context of MyType; the "\NN" that orders the
+''' categories ("General\11") is not shown.
+''' </summary>
 <AttributeUsage(AttributeTargets.All)>
 Partial Public MustInherit Class cCategoryAttributeBase
     Inherits CategoryAttribute
@@ -42,7 +45,7 @@ Partial Public MustInherit Class cCategoryAttributeBase
     End Property
 
     Protected Overrides Function GetLocalizedString(ByVal value As String) As String
-        Return cI18N.GT(value, MyType.FullName)
+        Return cI18N.GT(Text.RegularExpressions.Regex.Replace(value, "\\\d+$", ""), MyType.FullName)
     End Function
 End Class
 
