@@ -3,7 +3,8 @@
 ' MaterialsHandler and cSapModel): materials, frame and shell sections, frame springs, releases and
 ' groups, shells with area springs, joint restraints and springs, group definitions. Frames and
 ' joints go into the host model (HostModel.Frames / Joints); everything else is kept per model in
-' FoundationData. Return values follow the API: 0 for success, nonzero for failure.
+' FoundationData. Return values follow the API: 0 for success, nonzero for failure (as for a
+' section or material that the model does not hold).
 
 Imports System.Runtime.CompilerServices
 
@@ -26,7 +27,7 @@ Public Class FoundationData
     Public Class Spring
         Public Item As String
         Public Stiffness As Double
-        Public LocalOneType As Integer      ' frames: 1 lateral, 2 axial; areas: the face (-1 bottom, 1 to 4 edges)
+        Public LocalOneType As Integer      ' frames: 1 along the frame's axis, 2 in its 2-3 plane; areas: the face (-1 bottom, 1 to 4 edges)
         Public Angle As Double
     End Class
 
@@ -45,6 +46,7 @@ Public Class FoundationData
     Public ReadOnly AreaSprings As New List(Of Spring)
     Public ReadOnly Restraints As New Dictionary(Of String, Boolean())(StringComparer.OrdinalIgnoreCase)
     Public ReadOnly JointSprings As New Dictionary(Of String, Double())(StringComparer.OrdinalIgnoreCase)
+    ''' <summary>Members by type and name ("Frame 4", "Area 4").</summary>
     Public ReadOnly Groups As New Dictionary(Of String, List(Of String))(StringComparer.OrdinalIgnoreCase)
     Public ReadOnly BridgeFlags As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
 
@@ -104,6 +106,10 @@ Partial Public Class Handlers
 
     ' ---- materials ----
 
+    Private Function MaterialExists(ByVal name As Object) As Boolean
+        Return Found.Materials.Exists(Function(m) String.Equals(m.Name, CStr(name), StringComparison.OrdinalIgnoreCase))
+    End Function
+
     ''' <summary>ByRef Name, MatType, Region, Standard, Grade, UserName: the name is UserName, else the grade.</summary>
     Public Function PropMaterial_AddMaterial(ByVal a As Object()) As Object
         Dim name As String = CStr(Arg(a, 5, ""))
@@ -139,6 +145,7 @@ Partial Public Class Handlers
     ' ---- frame sections ----
 
     Private Function SetSection(ByVal name As String, ByVal propType As Integer, ByVal mat As String, ByVal t3 As Double, ByVal t2 As Double, ByVal tw As Double) As Integer
+        If Not MaterialExists(mat) Then Return 1
         Found.Sections(name) = New FoundationData.Section With {.Name = name, .PropType = propType, .Material = mat, .T3 = t3, .T2 = t2, .Tw = tw}
         Return 0
     End Function
@@ -146,7 +153,8 @@ Partial Public Class Handlers
     Private Function GetSection(ByVal a As Object(), ByVal propType As Integer) As FoundationData.Section
         Dim s As FoundationData.Section = Nothing
         If Not Found.Sections.TryGetValue(CStr(a(0)), s) OrElse s.PropType <> propType Then Return Nothing
-        a(1) = s.Material
+        a(1) = ""
+        a(2) = s.Material
         Return s
     End Function
 
@@ -192,40 +200,41 @@ Partial Public Class Handlers
         Return SetSection(CStr(a(0)), 18, first.Material, first.T3, first.T2, first.Tw)
     End Function
 
-    ''' <summary>Name, ByRef MatProp, ByRef T3, ByRef T2, ByRef Color, ByRef Notes, ByRef GUID.</summary>
+    ''' <summary>Name, ByRef FileName, ByRef MatProp, ByRef T3, ByRef T2, ByRef Color, ByRef Notes, ByRef GUID.</summary>
     Public Function PropFrame_GetRectangle(ByVal a As Object()) As Object
         Dim s = GetSection(a, 8)
         If s Is Nothing Then Return 1
-        a(2) = s.T3 : a(3) = s.T2
+        a(3) = s.T3 : a(4) = s.T2
         Return 0
     End Function
 
-    ''' <summary>Name, ByRef MatProp, ByRef T3, ByRef Color, ByRef Notes, ByRef GUID.</summary>
+    ''' <summary>Name, ByRef FileName, ByRef MatProp, ByRef T3, ByRef Color, ByRef Notes, ByRef GUID.</summary>
     Public Function PropFrame_GetCircle(ByVal a As Object()) As Object
         Dim s = GetSection(a, 9)
         If s Is Nothing Then Return 1
-        a(2) = s.T3
+        a(3) = s.T3
         Return 0
     End Function
 
-    ''' <summary>Name, ByRef MatProp, ByRef T3, ByRef TW, ...</summary>
+    ''' <summary>Name, ByRef FileName, ByRef MatProp, ByRef T3, ByRef TW, ...</summary>
     Public Function PropFrame_GetPipe(ByVal a As Object()) As Object
         Dim s = GetSection(a, 7)
         If s Is Nothing Then Return 1
-        a(2) = s.T3 : a(3) = s.Tw
+        a(3) = s.T3 : a(4) = s.Tw
         Return 0
     End Function
 
-    ''' <summary>Name, ByRef MatProp, ByRef T3, ByRef T2, ByRef TF, ByRef TW, ...</summary>
+    ''' <summary>Name, ByRef FileName, ByRef MatProp, ByRef T3, ByRef T2, ByRef TF, ByRef TW, ...</summary>
     Public Function PropFrame_GetTube(ByVal a As Object()) As Object
         Dim s = GetSection(a, 6)
         If s Is Nothing Then Return 1
-        a(2) = s.T3 : a(3) = s.T2 : a(4) = s.Tw : a(5) = s.Tw
+        a(3) = s.T3 : a(4) = s.T2 : a(5) = s.Tw : a(6) = s.Tw
         Return 0
     End Function
 
     ''' <summary>Name, ShellType, MatProp, MatAng, Thickness, Bending.</summary>
     Public Function PropArea_SetShell(ByVal a As Object()) As Object
+        If Not MaterialExists(a(2)) Then Return 1
         Found.ShellSections(CStr(a(0))) = New Double() {CDbl(a(1)), CDbl(a(4)), CDbl(a(5))}
         Return 0
     End Function
@@ -269,7 +278,7 @@ Partial Public Class Handlers
 
     Public Function FrameObj_SetGroupAssign(ByVal a As Object()) As Object
         If Not FrameExists(a(0)) Then Return 1
-        Found.AddToGroup(CStr(a(1)), CStr(a(0)))
+        Found.AddToGroup(CStr(a(1)), "Frame " & CStr(a(0)))
         Return 0
     End Function
 
@@ -289,7 +298,9 @@ Partial Public Class Handlers
     Public Function AreaObj_AddByCoord(ByVal a As Object()) As Object
         Dim n As Integer = CInt(a(0))
         Dim x = DirectCast(a(1), Double()), y = DirectCast(a(2), Double()), z = DirectCast(a(3), Double())
+        Dim prop As String = CStr(Arg(a, 5, "Default"))
         If n < 3 OrElse x.Length < n OrElse y.Length < n OrElse z.Length < n Then Return 1
+        If prop <> "Default" AndAlso Not Found.ShellSections.ContainsKey(prop) Then Return 1
         Dim joints(n - 1) As String
         For i = 0 To n - 1
             joints(i) = Model.JointAt(x(i), y(i), z(i)).Name
@@ -297,7 +308,7 @@ Partial Public Class Handlers
         Dim name As String = CStr(Arg(a, 6, ""))
         If name = "" Then name = HostModel.NextName(Found.Areas.ConvertAll(Function(ar) ar.Name))
         If FindArea(name) IsNot Nothing Then Return 1
-        Found.Areas.Add(New FoundationData.Area With {.Name = name, .Joints = joints, .Prop = CStr(Arg(a, 5, "Default"))})
+        Found.Areas.Add(New FoundationData.Area With {.Name = name, .Joints = joints, .Prop = prop})
         a(4) = name
         Return 0
     End Function
@@ -323,7 +334,7 @@ Partial Public Class Handlers
 
     Public Function AreaObj_SetGroupAssign(ByVal a As Object()) As Object
         If FindArea(a(0)) Is Nothing Then Return 1
-        Found.AddToGroup(CStr(a(1)), CStr(a(0)))
+        Found.AddToGroup(CStr(a(1)), "Area " & CStr(a(0)))
         Return 0
     End Function
 

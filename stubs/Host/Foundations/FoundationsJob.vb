@@ -3,7 +3,8 @@
 ' loads the entity factory (013's cFactoryManagement.LoadGlobalFactory, which loads
 ' ExEnt_Foundations.dll from the program's folder), makes a foundation property through
 ' cEntityWrapper with its editor shown, saves the model's entities and reads them back, and places
-' a foundation object of that property in the model (ApplyToSapModel).
+' a foundation object of that property in the model (iSuperObject.ApplyToSapModel), and prints
+' each item written.
 
 Imports System.Windows.Forms
 Imports ExternalEntityManager
@@ -79,7 +80,7 @@ Public Module FoundationsJob
 
     ''' <summary>
     ''' Runs the path on the host's model: returns 0 when the foundation was placed, else the step
-    ''' that failed (1 factory, 2 property, 3 save/read, 4 object).
+    ''' that failed (1 factory, 2 property, 3 save/read, 4 object, 5 placing it in the model).
     ''' </summary>
     Public Function Run(ByVal app As HostApp, ByVal template As String, ByVal out As IO.TextWriter) As Integer
         Using driver As New FoundationEditorDriver(template)
@@ -107,13 +108,42 @@ Public Module FoundationsJob
         out.WriteLine("Property {0} saved and read back", reopened.Name)
 
         Dim obj As New cEntityWrapper(eEntityType.FoundationObject, TryCast(reopened.myEntity, iEntityProperty), False)
-        If Not obj.isActive Then Return 4
+        Dim placed = TryCast(obj.myEntity, iSuperObject)
+        If Not obj.isActive OrElse placed Is Nothing Then Return 4
         callback.Entities.Add(obj)
-        Dim placed As Object = obj.myEntity
-        placed.GetType().GetMethod("ApplyToSapModel").Invoke(placed, Nothing)
+        Try
+            placed.ApplyToSapModel()
+        Catch ex As Exception
+            out.WriteLine("ApplyToSapModel failed: {0}", ex.Message)
+            Return 5
+        End Try
 
         Dim found = FoundationData.Of(app.Model)
         out.WriteLine("Model: {0} joints, {1} frames, {2} frame springs, {3} shells, {4} area springs, {5} restraints", app.Model.Joints.Count, app.Model.Frames.Count, found.FrameSprings.Count, found.Areas.Count, found.AreaSprings.Count, found.Restraints.Count + found.JointSprings.Count)
+        For Each j In app.Model.Joints
+            out.WriteLine("Joint {0}: {1:G6}, {2:G6}, {3:G6}", j.Name, j.X, j.Y, j.Z)
+        Next
+        For Each f In app.Model.Frames
+            Dim sec As FoundationData.Section = Nothing
+            found.Sections.TryGetValue(If(f.Section, ""), sec)
+            out.WriteLine("Frame {0}: {1} - {2}, section {3}{4}", f.Name, f.PointI, f.PointJ, f.Section, If(sec Is Nothing, "", String.Format(" ({0}, {1:G6} x {2:G6})", sec.Material, sec.T3, sec.T2)))
+        Next
+        For Each sp In found.FrameSprings
+            out.WriteLine("Frame spring {0}: k {1:G6}, local 1 type {2}, angle {3:G6}", sp.Item, sp.Stiffness, sp.LocalOneType, sp.Angle)
+        Next
+        For Each ar In found.Areas
+            out.WriteLine("Shell {0}: {1}, section {2}", ar.Name, String.Join(" ", ar.Joints), ar.Prop)
+        Next
+        For Each sp In found.AreaSprings
+            out.WriteLine("Area spring {0}: k {1:G6}, face {2}", sp.Item, sp.Stiffness, sp.LocalOneType)
+        Next
+        Dim dofs = {"U1", "U2", "U3", "R1", "R2", "R3"}
+        For Each r In found.Restraints
+            out.WriteLine("Restraint {0}: {1}", r.Key, String.Join(" ", dofs.Where(Function(d, i) r.Value(i))))
+        Next
+        For Each k In found.JointSprings
+            out.WriteLine("Joint spring {0}: {1}", k.Key, String.Join(" ", k.Value.Select(Function(v, i) dofs(i) & " " & v.ToString("G6"))))
+        Next
         Return 0
     End Function
 
