@@ -68,8 +68,8 @@ Public Class FoundationTests
     <Fact>
     Public Sub HostPlacesAPilePierFoundationWithSpringsAndSupports()
         Dim app = Host
-        Dim log As New IO.StringWriter
-        Assert.Equal(0, FoundationsJob.Run(app, "Pile Pier", log))
+        Dim log As IO.StringWriter = Nothing
+        Assert.Equal(0, RunOnBlankModel("Pile Pier", log))
 
         Dim found = FoundationData.Of(app.Model)
         Dim template As New PilePier
@@ -94,6 +94,111 @@ Public Class FoundationTests
             Application.DoEvents()
             Assert.True(form.Visible)
             Assert.NotNull(form.BridgePierData)
+            form.Close()
+        End Using
+    End Sub
+
+    ''' <summary>The host's job run on a blank model (File > New, then OK in each dialog): its answer and log.</summary>
+    Private Shared Function RunOnBlankModel(ByVal template As String, Optional ByRef log As IO.StringWriter = Nothing) As Integer
+        SapModelOf(Host).File.NewBlank()
+        log = New IO.StringWriter
+        Return FoundationsJob.Run(Host, template, log)
+    End Function
+
+    <Fact>
+    Public Sub PileGroupOnItsDefaultsIsPlacedWithItsPileMaterial()
+        Assert.Equal(0, RunOnBlankModel("Pile Group"))
+        Dim piles = FoundationData.Of(Host.Model).Sections.Values.Where(Function(s) s.Name.StartsWith("FOUND_CIRC"))
+        Assert.NotEmpty(piles)
+        Assert.All(piles, Sub(s) Assert.Equal("4000Psi", s.Material))
+    End Sub
+
+    <Fact>
+    Public Sub EveryFootingShellHasItsSectionAndSprings()
+        Assert.Equal(0, RunOnBlankModel("Isolated Footing"))
+        Dim found = FoundationData.Of(Host.Model)
+        Assert.NotEmpty(found.Areas)
+        Assert.All(found.Areas, Sub(a)
+                                    Assert.True(found.ShellSections.ContainsKey(a.Prop), a.Name)
+                                    Assert.Contains(found.AreaSprings, Function(k) k.Item = a.Name)
+                                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EachTieFrameKeepsItsOwnSection()
+        Assert.Equal(0, RunOnBlankModel("Pile Group"))
+        Dim found = FoundationData.Of(Host.Model)
+        ' the X ties are as deep as the cap, the Y ties half as deep
+        Dim ties = Host.Model.Frames.Where(Function(f) f.Section.StartsWith("FOUND_RECT")).Select(Function(f) found.Sections(f.Section).T3).ToList
+        Assert.Equal(4, ties.Count)
+        Assert.Equal(ties(0), ties(1))
+        Assert.Equal(ties(0) / 2, ties(2))
+        Assert.Equal(ties(0) / 2, ties(3))
+    End Sub
+
+    <Fact>
+    Public Sub FoundationThatCannotBePlacedGivesTheJobsErrorCode()
+        Dim log As IO.StringWriter = Nothing
+        ' OK in the template list with no template picked
+        Assert.Equal(5, RunOnBlankModel("", log))
+        Assert.Contains("ApplyToSapModel failed", log.ToString)
+    End Sub
+
+    <Fact>
+    Public Sub HostPrintsEachItemWritten()
+        Dim log As IO.StringWriter = Nothing
+        Assert.Equal(0, RunOnBlankModel("Pile Pier", log))
+        Dim lines = log.ToString.Split({vbLf, vbCr}, StringSplitOptions.RemoveEmptyEntries)
+        Dim found = FoundationData.Of(Host.Model)
+        For Each j In Host.Model.Joints
+            Assert.Contains(String.Format("Joint {0}: {1:G6}, {2:G6}, {3:G6}", j.Name, j.X, j.Y, j.Z), lines)
+        Next
+        For Each f In Host.Model.Frames
+            Assert.Contains(lines, Function(l) l.StartsWith(String.Format("Frame {0}: {1} - {2}, section {3}", f.Name, f.PointI, f.PointJ, f.Section)))
+        Next
+        Assert.Equal(found.FrameSprings.Count, lines.Count(Function(l) l.StartsWith("Frame spring ")))
+        Assert.Equal(found.Restraints.Count + found.JointSprings.Count, lines.Count(Function(l) l.StartsWith("Restraint ") OrElse l.StartsWith("Joint spring ")))
+    End Sub
+
+    <Fact>
+    Public Sub GroupHoldsFramesAndShellsOfTheSameName()
+        Assert.Equal(0, RunOnBlankModel("Isolated Footing"))
+        Dim found = FoundationData.Of(Host.Model)
+        Dim frame = Host.Model.Frames.First(Function(f) found.Areas.Exists(Function(a) a.Name = f.Name)).Name
+        Assert.Contains(found.Groups.Values, Function(g) g.Contains("Frame " & frame) AndAlso g.Contains("Area " & frame))
+    End Sub
+
+    <Fact>
+    Public Sub PileGroupReadsBackWhatItWrites()
+        AppHandler.InitializeApplication()
+        Dim group As New PileGroup("PG1", "F-GUID", 2.0, 1.5, 1.25, 0.75, "P-GUID", 0.9, 21.0, 3, 4, 3.5, 2.5, New FoundationSpring(-1, -1, -1, -1, 0, 0), 1.0, 5000.0, 7, Nothing)
+        Dim mem As New IO.MemoryStream
+        Dim out As New cXMLStream(mem, OpenMode.Output)
+        group.AddToXMLStream(out, "PileGroup", "")
+        out.WriterFlush()
+        Dim back As New PileGroup
+        back.ExtractFromXMLStream(New cXMLStream(New IO.MemoryStream(mem.ToArray), OpenMode.Input), "/PileGroup")
+        Assert.Equal("PG1", back.Name)
+        For Each field In {"FootingMaterialGUID", "Thickness", "OverhangX", "OverhangY", "MaximumMeshSize", "PileMaterialGUID", "PileDiameter", "PileLength", "NPilesX", "NPilesY", "PileSpacingX", "PileSpacingY", "SoilCover", "AverageKs", "NKZones", "LengthLx", "LengthLy"}
+            Dim f = GetType(PileGroup).GetField(field)
+            Assert.Equal(f.GetValue(group), f.GetValue(back))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub EditorShowsCategoriesWithoutTheirSortSuffix()
+        AppHandler.InitializeApplication()
+        Using form As New TemplatePropertiesForm With {.BridgePierData = New PileBatter}
+            form.Show()
+            Application.DoEvents()
+            Dim grid = DirectCast(form.Controls.Find("pgMain", True).Single, PropertyGrid)
+            Dim root = grid.SelectedGridItem
+            While root.Parent IsNot Nothing
+                root = root.Parent
+            End While
+            Dim categories = root.GridItems.Cast(Of GridItem).Where(Function(g) g.GridItemType = GridItemType.Category).Select(Function(g) g.Label).ToList
+            Assert.Contains("Pile Group", categories)
+            Assert.DoesNotContain(categories, Function(c) c.Contains("\"))
             form.Close()
         End Using
     End Sub

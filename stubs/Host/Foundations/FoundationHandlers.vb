@@ -88,9 +88,12 @@ Partial Public Class Handlers
 
     ' ---- model root ----
 
+    ''' <summary>A blank model: no objects, sections or assignments; the materials stay.</summary>
     Public Function File_NewBlank(ByVal a As Object()) As Object
         Model.Joints.Clear()
         Model.Frames.Clear()
+        Found.Sections.Clear() : Found.ShellSections.Clear() : Found.FrameSprings.Clear() : Found.Releases.Clear() : Found.Areas.Clear()
+        Found.AreaSprings.Clear() : Found.Restraints.Clear() : Found.JointSprings.Clear() : Found.Groups.Clear() : Found.BridgeFlags.Clear()
         Return 0
     End Function
 
