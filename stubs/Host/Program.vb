@@ -12,7 +12,7 @@ Module Program
         If args.Length > 1 AndAlso args(1) = "CytaBex" Then Return CytaBexStart.Run(app)
         If args.Length > 1 AndAlso args(1) = "TableRowDetails" Then TableRowDetails.ShowTableRowDetails(app) : Return 0
         If args.Length > 1 AndAlso args(1) = "Templates" Then Return TemplatesStart.Run(app, If(args.Length > 2, args(2), "CableStayed"))
-        If args.Length > 1 AndAlso args(1) = "Foundations" Then Return FoundationsJob.Run(app, If(args.Length > 2, args(2), "Pile Pier"), Console.Out)
+        If args.Length > 1 AndAlso args(1) = "Foundations" Then Return FoundationsJob.Run(app, If(args.Length > 2, args(2), Nothing), Console.Out)
         If args.Length > 1 AndAlso args(1) = "Dialogs" Then Return SAP2000Dialogs.Run(app, If(args.Length > 2, args(2), "Assign"))
         Dim m = app.Model
         Console.WriteLine("Model {0}: {1} joints, {2} frames, {3} load patterns, {4} load cases ({5})", m.FileName, m.Joints.Count, m.Frames.Count, m.Patterns.Count, m.Cases.Count, m.Units)

@@ -43,7 +43,7 @@ Public Class FoundationEditorDriver
     Private ReadOnly m_Done As New HashSet(Of Form)
     Public ReadOnly Seen As New List(Of String)
 
-    ''' <summary>template: the text of the TemplatesSelectionForm item to pick, e.g. "Pile Pier".</summary>
+    ''' <summary>template: the text of the TemplatesSelectionForm item to pick, e.g. "Pile Pier"; Nothing leaves the dialogs to the user.</summary>
     Public Sub New(ByVal template As String)
         m_Template = template
         AddHandler m_Timer.Tick, AddressOf OnTick
@@ -55,6 +55,7 @@ Public Class FoundationEditorDriver
         Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible)
         If f Is Nothing Then Return
         If m_Done.Add(f) Then Seen.Add(f.GetType().Name)
+        If m_Template Is Nothing Then Return
         Dim list = TryCast(f.Controls.Find("lstTemplates", True).FirstOrDefault, ListView)
         If list IsNot Nothing Then
             For Each item As ListViewItem In list.Items
