@@ -1,6 +1,7 @@
 Namespace SAP2000UI
 ' The views that GetView creates, each in its plainest working form: a PlainViewBase window
-' (the view model's properties, OK and Cancel).
+' (the view model's values, choice lists, commands and properties, OK and Cancel), with the controls
+' that the view model looks up in the view.
 
 Public Class AssignAreaAutomaticAreaMeshView
     Inherits PlainViewBase
@@ -624,6 +625,16 @@ End Class
 
 Public Class SelectLabelsView
     Inherits PlainViewBase
+
+    ''' <summary>The start and end labels are chosen from the object names; the view model reads the names
+    ''' selected in the list box (the view's first) when it selects by list.</summary>
+    Public Sub New()
+        AddChoiceList("ObjectNameList", "SelectedStartLabel")
+        AddChoiceList("ObjectNameList", "SelectedEndLabel")
+        Dim objectList As New Windows.Controls.ListBox With {.SelectionMode = Windows.Controls.SelectionMode.Extended, .MaxHeight = 150}
+        objectList.SetBinding(Windows.Controls.ItemsControl.ItemsSourceProperty, New Windows.Data.Binding("ObjectNameList"))
+        AddControl("ObjectNameList", objectList)
+    End Sub
 End Class
 
 Public Class SolidPropertiesTabularView
@@ -640,10 +651,22 @@ End Class
 
 Public Class TendonLayoutDataPrecastBoxView
     Inherits PlainViewBase
+
+    ''' <summary>The view model draws the start and end sections on the canvases it looks up by name.</summary>
+    Public Sub New()
+        AddControl(Nothing, New Windows.Controls.Canvas With {.Name = "BackgroundCanvas1", .Width = 200, .Height = 150})
+        AddControl(Nothing, New Windows.Controls.Canvas With {.Name = "BackgroundCanvas2", .Width = 200, .Height = 150})
+    End Sub
 End Class
 
 Public Class TendonLayoutDataSuperTView
     Inherits PlainViewBase
+
+    ''' <summary>The view model draws the start and end sections on the canvases it looks up by name.</summary>
+    Public Sub New()
+        AddControl(Nothing, New Windows.Controls.Canvas With {.Name = "BackgroundCanvas1", .Width = 200, .Height = 150})
+        AddControl(Nothing, New Windows.Controls.Canvas With {.Name = "BackgroundCanvas2", .Width = 200, .Height = 150})
+    End Sub
 End Class
 
 Public Class VerticalLayoutQuickStartView

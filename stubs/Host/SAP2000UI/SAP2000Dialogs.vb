@@ -1,7 +1,8 @@
 ' Host stand-in (main program), part 017: the program's WPF dialogs (017_SAP2000UI). The program answers the
 ' dialogs' callbacks (CallBackDefinitions) from its model, takes the assignments they hand over, and starts a
-' dialog by creating its view model, which shows the view modally. WPF does not run under Mono: start this on
-' Windows (Host.exe model-file Dialogs GROUP).
+' dialog by creating its view model, which shows the view (modally, or non-modally where the given code does,
+' with the window loop running until the view closes). WPF does not run under Mono: start this on Windows
+' (Host.exe model-file Dialogs GROUP); elsewhere Run says so and returns 1.
 Imports CSIMDIForm.SAP2000Form
 Imports SAP2000UI
 Imports ZENLELIX.Core.UI
@@ -18,11 +19,14 @@ Public Module SAP2000Dialogs
     Private s_ViewAngles As Double() = {225.0, 35.0, 60.0}
 
     ''' <summary>
-    ''' Connects the dialogs to the program: the licence check (always refused), the model's load patterns and
-    ''' load cases, and the Assign/Edit/Display callbacks of the dialogs that Run starts.
+    ''' Connects the dialogs to the program: its model as the current one, in its units; the licence check
+    ''' (always refused), the model's load patterns and load cases, and the callbacks of the dialogs that Run starts.
     ''' </summary>
     Public Sub Connect(ByVal app As HostApp)
         Dim model As HostModel = app.Model
+        Dim current As New ZENLELIX.ZenvoTia.cObjectModel(True, TemplatesStart.CoreUnits(TemplatesStart.DatabaseUnits(app))) With {.Alive = True}
+        ZENLELIX.ZenvoTia.xApplication.ObjectModels.Clear()
+        ZENLELIX.ZenvoTia.xApplication.CurrentObjectModelIndex = ZENLELIX.ZenvoTia.xApplication.ObjectModels.Add(current)
         ZENLELIX.ZenvoTia.xProject.ProgramName = "SAP2000"
         CoreCallBackDefinitions.CheckMyLicense = AddressOf app.CheckMyLicense
         ZENLELIX.Core.UI.ViewModelBase.ModelIsUnlockedShared = True
@@ -57,13 +61,13 @@ Public Module SAP2000Dialogs
         SAPData.NumberSelectedPointObjects = model.Joints.Count
 
         CallBackDefinitions.AssignCableReverseConnectivity = Function(orientation) Record("AssignCableReverseConnectivity", orientation)
-        CallBackDefinitions.AssignLoadsCableGravity = Function(pattern, cSys, x, y, z, applyOption) Record("AssignLoadsCableGravity", patternNames(pattern - 1), cSys, x, y, z, applyOption)
+        CallBackDefinitions.AssignLoadsCableGravity = Function(pattern, cSys, x, y, z, applyOption) pattern >= 1 AndAlso pattern <= patternNames.Count AndAlso Record("AssignLoadsCableGravity", patternNames(pattern - 1), cSys, x, y, z, applyOption)
         CallBackDefinitions.EditPointMerge = Function(tolerance) Record("EditPointMerge", tolerance)
-        CallBackDefinitions.GetTendonObjectsExist = Function() False
-        CallBackDefinitions.GetTendonTensionCompressionLimitAssignsExist = Function() False
-        CallBackDefinitions.GetTendonMaterialTemperatureAssignsExist = Function() False
-        CallBackDefinitions.GetTendonVehRespCompAssignsExist = Function() False
-        CallBackDefinitions.DisplayMiscellaneousAssignsTendons = Function(assignmentType) Record("DisplayMiscellaneousAssignsTendons", assignmentType)
+        CallBackDefinitions.GetFrameObjectsExist = Function() model.Frames.Count > 0
+        ' The frames' assigns that the model holds: their labels and section properties.
+        CallBackDefinitions.DisplayMiscellaneousAssignsFrames = Function(assignmentType) Record("DisplayMiscellaneousAssignsFrames", assignmentType, String.Join(", ", model.Frames.Select(
+            Function(f) f.Name & " " & If(assignmentType = DisplayMiscAssignsFrameObjectsViewModel.eAssignmentType.SectionProperties, f.Section,
+                                          If(assignmentType = DisplayMiscAssignsFrameObjectsViewModel.eAssignmentType.Labels, "", "(none)")))))
         CallBackDefinitions.GetLayoutLines = Function(ByRef n As Integer, ByRef lines As S_BridgeLayout())
                                                  n = UBound(s_LayoutLines)
                                                  lines = CType(s_LayoutLines.Clone(), S_BridgeLayout())
@@ -79,6 +83,15 @@ Public Module SAP2000Dialogs
                                                            line.Initialize()
                                                            Return True
                                                        End Function
+        ' The model has no general reference lines to make layout lines of.
+        CallBackDefinitions.GenRefLineExistsForLayoutLine = Function() False
+        ' A layout line of its initial element alone: one point, at its reference point and initial station.
+        CallBackDefinitions.FillLayoutLineStationsPoints = Function(ByRef line As S_BridgeLayout)
+                                                               line.NumberBridgeLayoutPoints = 1
+                                                               ReDim line.BridgeLayoutPoint(1)
+                                                               line.BridgeLayoutPoint(1) = New S_BridgeLayoutPoint With {.x = line.gx, .y = line.gy, .z = line.gz, .station = line.HorizLayout(1).EndStation, .ShowThisPoint = True}
+                                                               Return True
+                                                           End Function
         CallBackDefinitions.GetPointObjects = Function(ByRef n As Integer, ByRef points As S_POINTOBJECTS())
                                                   n = model.Joints.Count
                                                   ReDim points(n)
@@ -189,25 +202,29 @@ Public Module SAP2000Dialogs
 
     ''' <summary>
     ''' Starts one dialog of a group (Assign, AssignLoads, Select, Display, Edit, LayoutLines, View, Tendons) as the program does, on
-    ''' an STA thread, and prints what it handed over; returns 0, or 1 for an unknown group.
+    ''' an STA thread, and prints what it handed over; returns 0, or 1 for an unknown group or off Windows.
     ''' </summary>
     Public Function Run(ByVal app As HostApp, ByVal group As String) As Integer
+        If Environment.OSVersion.Platform <> PlatformID.Win32NT Then
+            Console.WriteLine("The program's WPF dialogs (Dialogs {0}) run on Windows only", group)
+            Return 1
+        End If
         Connect(app)
         Dim start As Func(Of Object)
         Select Case group
             Case "Assign" : start = Function() New AssignCableReverseConnectivityViewModel(eViewAction.ShowModal)
             Case "AssignLoads" : start = Function() New AssignLoadsCableGravityViewModel(eViewAction.ShowModal)
-            Case "Select" : start = Function() New SelectLabelsViewModel(eViewAction.ShowModal)
-            Case "Display" : start = Function() New DisplayMiscAssignsTendonObjectsViewModel(eViewAction.ShowModal)
+            Case "Select" : start = Function() New SelectLabelsViewModel(eViewAction.ShowNonmodal)
+            Case "Display" : start = Function() New DisplayMiscAssignsFrameObjectsViewModel(eViewAction.Default)
             Case "Edit" : start = Function() New EditPointMergeViewModel(eViewAction.ShowModal)
             Case "LayoutLines" : start = Function() New LayoutLinesViewModel(eViewAction.ShowModal)
-            Case "View" : start = Function() New Set3DViewViewModel(eViewAction.ShowModal)
+            Case "View" : start = Function() New Set3DViewViewModel(eViewAction.Default)
             Case "Tendons" : start = AddressOf EditTendonLoad
             Case Else
                 Console.WriteLine("Unknown dialog group {0}", group)
                 Return 1
         End Select
-        Dim dialogThread As New Threading.Thread(Sub() start())
+        Dim dialogThread As New Threading.Thread(Sub() RunUntilClosed(start()))
         dialogThread.SetApartmentState(Threading.ApartmentState.STA)
         dialogThread.Start()
         dialogThread.Join()
@@ -216,5 +233,13 @@ Public Module SAP2000Dialogs
         Next
         Return 0
     End Function
+
+    ''' <summary>Runs the window loop while a non-modal view of the view model is open (a modal one has closed).</summary>
+    Private Sub RunUntilClosed(ByVal viewModel As ZENLELIX.Core.UI.ViewModelBase)
+        If viewModel.View Is Nothing OrElse Not viewModel.View.IsVisible Then Exit Sub
+        Dim frame As New System.Windows.Threading.DispatcherFrame
+        AddHandler viewModel.View.Closed, Sub() frame.Continue = False
+        System.Windows.Threading.Dispatcher.PushFrame(frame)
+    End Sub
 
 End Module
