@@ -1,3 +1,5 @@
+Imports System.Globalization
+Imports System.Windows.Controls
 Imports Xunit
 Imports ZENLELIX.Core.UI
 Imports ZENLELIX.ZenvoTia
@@ -6,7 +8,8 @@ Imports SAP2000UI
 
 ''' <summary>
 ''' One dialog of each group, driven through its view model without a window (eViewAction.NoAction):
-''' OK must hand the program, through the CallBackDefinitions delegate, the assignment made in it.
+''' OK must hand the program, through the CallBackDefinitions delegate, the assignment made in it. Those
+''' that the host connects (ConnectedHost) hand it to the host stand-in, which records it in Assignments.
 ''' </summary>
 Public Class DialogTests
 
@@ -88,7 +91,7 @@ Public Class DialogTests
     Public Sub EditPointMergeOKSendsTheTolerance()
         Dim sent As Double = -1
         SAPData.NumberSelectedPointObjects = 3
-        If xApplication.ObjectModels.Count = 0 Then xApplication.ObjectModels.Add(New cModel) : xApplication.CurrentObjectModelIndex = 0
+        ConnectedHost()
         CallBackDefinitions.EditPointMerge = Function(tolerance)
                                                  sent = tolerance
                                                  Return True
@@ -163,6 +166,80 @@ Public Class DialogTests
         vm.FrameLabels = True
         vm.OKCommand.Execute(Nothing)
         Assert.Equal(New Object() {True, False}, sent)
+    End Sub
+
+    ''' <summary>The program's start of the dialogs: its model is the current one, in its units.</summary>
+    Private Shared Function ConnectedHost() As Host.HostApp
+        Dim app = Host.HostApp.Start(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "example.model.txt"))
+        Host.SAP2000Dialogs.Connect(app)
+        Return app
+    End Function
+
+    <Fact>
+    Public Sub TypedLengthIsReadInTheHostModelsUnits()
+        ConnectedHost()
+        Dim converter As New TextBoxUnitConverter
+        converter.Convert(New Object() {0.001, CInt(cDisplayUnit.eType.DELTA_LENGTH)}, GetType(String), Nothing, CultureInfo.InvariantCulture)
+        Assert.Equal(0.02, CDbl(converter.ConvertBack("0.02", New Type() {GetType(Double), GetType(Integer)}, Nothing, CultureInfo.InvariantCulture)(0)), 9)
+    End Sub
+
+    <Fact>
+    Public Sub CableGravityOnAMistypedPatternIsNotAssigned()
+        ConnectedHost()
+        Dim before As Integer = Host.SAP2000Dialogs.Assignments.Count
+        Dim vm As New AssignLoadsCableGravityViewModel(eViewAction.NoAction)
+        vm.SelectedLoadPatternName = "DAED"
+        vm.MultiplierX = New ZENLELIX.Core.UI.ViewModelBase.cValueDouble(0, cDisplayUnit.eType.NONE)
+        vm.MultiplierY = New ZENLELIX.Core.UI.ViewModelBase.cValueDouble(0, cDisplayUnit.eType.NONE)
+        vm.MultiplierZ = New ZENLELIX.Core.UI.ViewModelBase.cValueDouble(-1, cDisplayUnit.eType.NONE)
+        vm.OKCommand.Execute(Nothing)
+        Assert.Equal(before, Host.SAP2000Dialogs.Assignments.Count)
+    End Sub
+
+    <Fact>
+    Public Sub LayoutLinesAddNewHandsTheNewLineToTheHost()
+        ConnectedHost()
+        Dim vm As New LayoutLinesViewModel(eViewAction.NoAction)
+        Assert.False(vm.GenRefLinesExist)
+        vm.AddNewCommand.Execute(Nothing)
+        vm.OKCommand.Execute(Nothing)
+        Assert.Equal("SetLayoutLines 1 BLL1", Host.SAP2000Dialogs.Assignments.Last())
+    End Sub
+
+    <Fact>
+    Public Sub DisplayFrameAssignsShowsTheModelsSections()
+        ConnectedHost()
+        Dim vm As New DisplayMiscAssignsFrameObjectsViewModel(eViewAction.NoAction)
+        vm.AssignmentType = DisplayMiscAssignsFrameObjectsViewModel.eAssignmentType.SectionProperties
+        vm.OKCommand.Execute(Nothing)
+        Assert.Equal("DisplayMiscellaneousAssignsFrames SectionProperties C1 COL, B1 BEAM, C2 COL", Host.SAP2000Dialogs.Assignments.Last())
+    End Sub
+
+    ''' <summary>The plain view's choice list of load patterns (the view is made, not shown, on an STA thread).</summary>
+    <Fact>
+    Public Sub TendonLoadPatternIsChosenInThePlainViewsChoiceList()
+        Dim failure As Exception = Nothing
+        Dim viewThread As New Threading.Thread(
+            Sub()
+                Try
+                    Dim load As New S_TendonLoad With {.Alive = True, .LoadPattern = 1}
+                    Dim vm As New FrameSectionTendonLoadViewModel(Nothing, load, eViewAction.NoAction)
+                    TextBoxBinding.CurrentObject = vm
+                    Dim view As New FrameSectionTendonLoadView
+                    TextBoxBinding.CurrentObject = Nothing
+                    view.DataContext = vm
+                    Dim choices As ComboBox = CType(CType(CType(view.Content, DockPanel).Children(2), StackPanel).Children(1), ComboBox)
+                    choices.SelectedItem = "LIVE"
+                    vm.OKCommand.Execute(Nothing)
+                    Assert.Equal(2, vm.OneTendonLoad.LoadPattern)
+                Catch ex As Exception
+                    failure = ex
+                End Try
+            End Sub)
+        viewThread.SetApartmentState(Threading.ApartmentState.STA)
+        viewThread.Start()
+        viewThread.Join()
+        Assert.Null(failure)
     End Sub
 
     <Fact>

@@ -44,7 +44,8 @@ Public Module SAP2000Dialogs
         CallBackDefinitions.GetCoordSystems = Function(ByRef n As Integer, ByRef systems As COORDSYSTEMARRAY())
                                                   n = 1
                                                   ReDim systems(1)
-                                                  systems(1) = New COORDSYSTEMARRAY With {.csname = "GLOBAL", .alive = True}
+                                                  systems(1) = New COORDSYSTEMARRAY With {.csname = "GLOBAL", .alive = True, .T = New Double(3, 3) {}}
+                                                  systems(1).T(1, 1) = 1 : systems(1).T(2, 2) = 1 : systems(1).T(3, 3) = 1
                                                   Return True
                                               End Function
         CallBackDefinitions.GetIndex = Function(arrayName, num, xName)
@@ -76,11 +77,12 @@ Public Module SAP2000Dialogs
         CallBackDefinitions.SetLayoutLines = Function(ByRef n As Integer, ByRef lines As S_BridgeLayout())
                                                  ReDim Preserve lines(n)
                                                  s_LayoutLines = CType(lines.Clone(), S_BridgeLayout())
-                                                 Return Record("SetLayoutLines", n)
+                                                 Return Record("SetLayoutLines", n, String.Join(" ", s_LayoutLines.Skip(1).Where(Function(l) l.alive).Select(Function(l) l.name)))
                                              End Function
         CallBackDefinitions.GetInitializedLayoutLine = Function(ByRef line As S_BridgeLayout)
                                                            line = New S_BridgeLayout
                                                            line.Initialize()
+                                                           line.csys = 1
                                                            Return True
                                                        End Function
         ' The model has no general reference lines to make layout lines of.
