@@ -67,8 +67,8 @@ Public Module SAP2000Dialogs
         CallBackDefinitions.GetFrameObjectsExist = Function() model.Frames.Count > 0
         ' The frames' assigns that the model holds: their labels and section properties.
         CallBackDefinitions.DisplayMiscellaneousAssignsFrames = Function(assignmentType) Record("DisplayMiscellaneousAssignsFrames", assignmentType, String.Join(", ", model.Frames.Select(
-            Function(f) f.Name & " " & If(assignmentType = DisplayMiscAssignsFrameObjectsViewModel.eAssignmentType.SectionProperties, f.Section,
-                                          If(assignmentType = DisplayMiscAssignsFrameObjectsViewModel.eAssignmentType.Labels, "", "(none)")))))
+            Function(f) f.Name & If(assignmentType = DisplayMiscAssignsFrameObjectsViewModel.eAssignmentType.SectionProperties, " " & f.Section,
+                                    If(assignmentType = DisplayMiscAssignsFrameObjectsViewModel.eAssignmentType.Labels, "", " (none)")))))
         CallBackDefinitions.GetLayoutLines = Function(ByRef n As Integer, ByRef lines As S_BridgeLayout())
                                                  n = UBound(s_LayoutLines)
                                                  lines = CType(s_LayoutLines.Clone(), S_BridgeLayout())
