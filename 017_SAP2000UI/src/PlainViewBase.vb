@@ -47,13 +47,14 @@ Public MustInherit Class PlainViewBase
         Dim properties As Reflection.PropertyInfo() = viewModel.GetType().GetProperties()
         _Shown.AddRange(From p In properties Where GetType(ZENLELIX.Core.UI.ViewModelBase.cValueBase).IsAssignableFrom(p.PropertyType) Select p.Name)
         ' A choice list for each selected name: SelectedXxxName is chosen from XxxNameList, or else from the
-        ' name list that it begins with (SelectedCSysForGravityName from CSysNameList); CurrentName from Name.
+        ' longest name list whose words it holds in order (SelectedCSysForGravityName from CSysNameList,
+        ' SelectedDisplCaseName from CaseNameList); CurrentName from Name.
         Dim nameLists As List(Of String) = (From p In properties Where p.PropertyType Is GetType(List(Of String)) Select p.Name).ToList()
         For Each oneProperty As Reflection.PropertyInfo In properties
             If oneProperty.PropertyType Is GetType(String) AndAlso oneProperty.CanWrite AndAlso (oneProperty.Name.StartsWith("Selected") OrElse oneProperty.Name = "CurrentName") Then
                 Dim key As String = If(oneProperty.Name = "CurrentName", "Name", oneProperty.Name.Substring(8))
                 Dim listName As String = nameLists.FirstOrDefault(Function(l) l = key & "List")
-                If listName Is Nothing Then listName = nameLists.Where(Function(l) l.Length > 8 AndAlso l.EndsWith("NameList") AndAlso key.StartsWith(l.Substring(0, l.Length - 8))).OrderByDescending(Function(l) l.Length).FirstOrDefault()
+                If listName Is Nothing Then listName = nameLists.Where(Function(l) l.Length > 8 AndAlso l.EndsWith("NameList") AndAlso WordsInOrder(l.Substring(0, l.Length - 8), key)).OrderByDescending(Function(l) l.Length).FirstOrDefault()
                 If listName IsNot Nothing Then AddChoiceList(listName, oneProperty.Name)
             End If
         Next
@@ -69,6 +70,17 @@ Public MustInherit Class PlainViewBase
             End If
         Next
     End Sub
+
+    ''' <summary>Whether the words of part (CSysName: C, Sys, Name) stand in whole in the same order.</summary>
+    Private Shared Function WordsInOrder(ByVal part As String, ByVal whole As String) As Boolean
+        Dim at As Integer = 0
+        For Each word As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(part, "[A-Z][a-z0-9]*")
+            at = whole.IndexOf(word.Value, at, StringComparison.Ordinal)
+            If at < 0 Then Return False
+            at += word.Length
+        Next
+        Return True
+    End Function
 
     ''' <summary>A control that the view model binds or looks up in its view, under a label.</summary>
     Protected Sub AddControl(ByVal label As String, ByVal control As FrameworkElement, ParamArray ByVal boundProperties As String())

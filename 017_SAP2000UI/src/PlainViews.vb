@@ -289,6 +289,13 @@ End Class
 
 Public Class AssignLoadsFrameWaveOverwritesView
     Inherits PlainViewBase
+
+    ''' <summary>The yes/no answers are chosen from the view model's yes/no list.</summary>
+    Public Sub New()
+        AddChoiceList("YesNoNameList", "SelectedIsLoadedByWaveName")
+        AddChoiceList("YesNoNameList", "SelectedIsFloodedName")
+        AddChoiceList("YesNoNameList", "SelectedIsLoadedByWindName")
+    End Sub
 End Class
 
 Public Class AssignLoadsFrameWindOverwritesView
