@@ -17,7 +17,7 @@ Partial Class fTableRowDetails
 
     ''' <summary>
     ''' inSelectedTableIndex must be a valid table index and inSelectedRowIndex a valid row in that
-    ''' table. Otherwise setting the combo SelectedIndex throws.
+    ''' table (or 0 for a table with no rows). Otherwise setting the combo SelectedIndex throws.
     ''' </summary>
     Public Sub New(ByVal inDataSet As DataSet, ByVal inDataViews As Dictionary(Of String, DataView), ByVal inSelectedTableIndex As Integer, ByVal inSelectedRowIndex As Integer)
         ' This call is required by the designer.
@@ -404,7 +404,7 @@ Partial Class fTableRowDetails
         ' index. The row handler reruns PopulateData, so after a button click the grid is filled
         ' twice with the same row.
         cbTableSelector.SelectedIndex = m_SelectedTableIndex
-        cbTableRowSelector.SelectedIndex = m_SelectedRowIndex
+        If cbTableRowSelector.Items.Count > 0 Then cbTableRowSelector.SelectedIndex = m_SelectedRowIndex
         Dim value As String = ""
         Dim units As String = ""
         Dim paramName As String = ""
@@ -455,7 +455,7 @@ Partial Class fTableRowDetails
         For rowIndex As Integer = 1 To table.Rows.Count
             cbTableRowSelector.Items.Add(rowIndex)
         Next
-        cbTableRowSelector.SelectedIndex = m_SelectedRowIndex
+        If cbTableRowSelector.Items.Count > 0 Then cbTableRowSelector.SelectedIndex = m_SelectedRowIndex
         lblNumRows.Text = table.Rows.Count.ToString
     End Sub
 

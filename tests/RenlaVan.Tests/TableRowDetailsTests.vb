@@ -67,6 +67,23 @@ Public Class TableRowDetailsTests
         End Using
     End Sub
 
+    ''' <summary>A table with no rows shows no row and the form stays open; the other table shows its first row again.</summary>
+    <Fact>
+    Public Sub AnEmptyTableShowsNoRow()
+        Dim ds = TwoTables()
+        ds.Tables("Frames").Rows.Clear()
+        Using form As New fTableRowDetails(ds, New Dictionary(Of String, DataView), 0, 1)
+            form.Show()
+            Find(Of ComboBox)(form, "cbTableSelector").SelectedIndex = 1
+            Application.DoEvents()
+            Assert.Empty(Shown(form))
+            Assert.Equal("0", Find(Of Label)(form, "lblNumRows").Text)
+            Assert.True(form.Visible)
+            Find(Of ComboBox)(form, "cbTableSelector").SelectedIndex = 0
+            Assert.Equal("Joint=J1  (Joint name)", Shown(form)(0))
+        End Using
+    End Sub
+
     ''' <summary>Export to Excel writes the shown row, one line a column, on its own sheet of a new workbook.</summary>
     <Fact>
     Public Sub ExportWritesTheRowToExcel()
