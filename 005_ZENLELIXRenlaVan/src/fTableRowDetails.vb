@@ -129,7 +129,7 @@ Partial Class fTableRowDetails
     End Sub
 
     Private Sub btnExportToExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExportToExcel.Click
-        ExportToExcel()
+        If cbTableRowSelector.Items.Count > 0 Then ExportToExcel()
     End Sub
 
     Private Sub btnDone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDone.Click

@@ -125,6 +125,19 @@ Namespace Excel
             Return c
         End Function
 
+        ''' <summary>
+        ''' The smallest range that holds every cell with a value, or Nothing when no cell has one. (Excel's own
+        ''' UsedRange also takes in cells that carry only a format.)
+        ''' </summary>
+        Public ReadOnly Property UsedRange As Range
+            Get
+                Dim keys = m_Cells.Where(Function(p) p.Value.Value IsNot Nothing).Select(Function(p) p.Key).ToList()
+                If keys.Count = 0 Then Return Nothing
+                Return New Range(Me, CInt(keys.Min() \ 20000L), CInt(keys.Min(Function(k) k Mod 20000L)),
+                                 CInt(keys.Max() \ 20000L), CInt(keys.Max(Function(k) k Mod 20000L)))
+            End Get
+        End Property
+
         Public Function ColumnWidthOf(column As Integer) As Double
             Dim w As Double = 8.43
             m_ColumnWidths.TryGetValue(column, w)

@@ -67,7 +67,10 @@ Public Class TableRowDetailsTests
         End Using
     End Sub
 
-    ''' <summary>A table with no rows shows no row and the form stays open; the other table shows its first row again.</summary>
+    ''' <summary>
+    ''' A table with no rows shows no row, exports nothing and the form stays open; the other table shows its first
+    ''' row again.
+    ''' </summary>
     <Fact>
     Public Sub AnEmptyTableShowsNoRow()
         Dim ds = TwoTables()
@@ -78,6 +81,9 @@ Public Class TableRowDetailsTests
             Application.DoEvents()
             Assert.Empty(Shown(form))
             Assert.Equal("0", Find(Of Label)(form, "lblNumRows").Text)
+            Dim before = Excel.Application.Instances.Count
+            Click(form, "btnExportToExcel")
+            Assert.Equal(before, Excel.Application.Instances.Count)
             Assert.True(form.Visible)
             Find(Of ComboBox)(form, "cbTableSelector").SelectedIndex = 0
             Assert.Equal("Joint=J1  (Joint name)", Shown(form)(0))
@@ -109,6 +115,32 @@ Public Class TableRowDetailsTests
             Assert.True(sheet.GetCell(2, 4).Bold)
             Assert.True(sheet.GetCell(3, 4).WrapText)
         End Using
+    End Sub
+
+    ''' <summary>The host opens the row details on its model; after Export to Excel and Done it prints the sheet's cells.</summary>
+    <Fact>
+    Public Sub TheHostPrintsTheExportedSheet()
+        Dim app = Host.HostApp.Start(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "example.model.txt"))
+        Dim printed As New IO.StringWriter, screen = Console.Out
+        Using user As New Timer With {.Interval = 100}
+            AddHandler user.Tick, Sub()
+                                      user.Stop()
+                                      Dim form = Application.OpenForms.OfType(Of fTableRowDetails)().Single()
+                                      Click(form, "btnNext")
+                                      Click(form, "btnExportToExcel")
+                                      Click(form, "btnDone")
+                                  End Sub
+            user.Start()
+            Console.SetOut(printed)
+            Try
+                Host.TableRowDetails.ShowTableRowDetails(app)
+            Finally
+                Console.SetOut(screen)
+            End Try
+        End Using
+        Assert.Equal({"Excel: workbook 1, sheet ""Row 2 Data""", "  TABLE: Joint Coordinates |  |  | ", "  Parameter | Value | Units | Description",
+                      "  Joint | 2 |  | Joint name", "  X | 0 | m | Global X coordinate", "  Y | 0 | m | Global Y coordinate", "  Z | 3 | m | Global Z coordinate"},
+                     printed.ToString().Split({Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries))
     End Sub
 
 End Class

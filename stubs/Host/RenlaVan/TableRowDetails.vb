@@ -1,6 +1,7 @@
 ' Host stand-in (main program), part 005: the table display's "row details" command. It lays the model's tables
 ' out as a DataSet (columns carry Description and Units, as the program's tables do) and opens
-' ZENLELIX.RenlaVan.fTableRowDetails on it at the chosen table and row.
+' ZENLELIX.RenlaVan.fTableRowDetails on it at the chosen table and row; once it closes, it prints what the dialog
+' exported to the Excel stand-in (stubs/Excel), which has no window.
 Public Module TableRowDetails
 
     ''' <summary>The model's tables: joint coordinates and frame connectivity.</summary>
@@ -41,9 +42,32 @@ Public Module TableRowDetails
     ''' </summary>
     Public Function ShowTableRowDetails(ByVal app As HostApp, Optional ByVal tableIndex As Integer = 0, Optional ByVal rowIndex As Integer = 0,
                                         Optional ByVal views As Dictionary(Of String, DataView) = Nothing) As Global.System.Windows.Forms.DialogResult
+        Dim excelBefore As Integer = Excel.Application.Instances.Count
         Using form As New ZENLELIX.RenlaVan.fTableRowDetails(ModelTables(app.Model), If(views, New Dictionary(Of String, DataView)), tableIndex, rowIndex)
-            Return form.ShowDialog()
+            ShowTableRowDetails = form.ShowDialog()
         End Using
+        PrintExcelSheets(Excel.Application.Instances.Skip(excelBefore))
     End Function
+
+    ''' <summary>
+    ''' Shows the user what the dialog exported: the Excel stand-in has no window, so each sheet of the Excel instances
+    ''' that the dialog made is printed, one line a row, its cells split by " | ".
+    ''' </summary>
+    Private Sub PrintExcelSheets(ByVal instances As IEnumerable(Of Excel.Application))
+        For Each xl In instances
+            For w As Integer = 1 To xl.Workbooks.Count
+                Dim sheets = xl.Workbooks(w).Worksheets
+                For s As Integer = 1 To sheets.Count
+                    Dim sheet = sheets(s), used = sheet.UsedRange
+                    Console.WriteLine("Excel: workbook {0}, sheet ""{1}""", w, sheet.Name)
+                    If used Is Nothing Then Continue For
+                    For r As Integer = used.Row To used.LastRow
+                        Dim row As Integer = r
+                        Console.WriteLine("  " & String.Join(" | ", Enumerable.Range(used.Column, used.LastColumn - used.Column + 1).Select(Function(c) sheet.GetCell(row, c).Value)))
+                    Next
+                Next
+            Next
+        Next
+    End Sub
 
 End Module
