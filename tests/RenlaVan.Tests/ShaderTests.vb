@@ -64,4 +64,14 @@ Public Class ShaderTests
         End Using
     End Sub
 
+    ''' <summary>The shader source that both shaders compile (resource Shader) holds each entry point that they compile from it.</summary>
+    <Fact>
+    Public Sub TheShaderSourceHoldsTheEntryPointsThatTheShadersCompile()
+        Dim resources As New Global.System.Resources.ResourceManager("ZENLELIX.ZenvoTia.Resources", GetType(ColorNormalShader).Assembly)
+        Dim source = Global.System.Text.Encoding.ASCII.GetString(CType(resources.GetObject("Shader"), Byte()))
+        For Each entryPoint In {"ColorVertexShader", "ColorPixelShader", "TextureVertexShader", "TexturePixelShader", "HSMain", "DSMain"}
+            Assert.Matches("\w+ " & entryPoint & "\(", source)
+        Next
+    End Sub
+
 End Class
