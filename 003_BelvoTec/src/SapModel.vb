@@ -49,6 +49,7 @@ Public Interface cSapModel
     <DispId(40)> ReadOnly Property PointElm() As cPointElm
     <DispId(41)> ReadOnly Property PointObj() As cPointObj
     <DispId(42)> ReadOnly Property PropArea() As cPropArea
+    <DispId(61)> ReadOnly Property PropCable() As cPropCable
     <DispId(43)> ReadOnly Property PropFrame() As cPropFrame
     <DispId(44)> ReadOnly Property PropMaterial() As cPropMaterial
     <DispId(45)> ReadOnly Property RespCombo() As cCombo
@@ -414,6 +415,14 @@ Friend Class wSapModel
         Get
             If m_PropArea Is Nothing Then m_PropArea = New wPropArea(SafeProp(Function(t As cSapModel) t.PropArea), OAPIVersionNumberGUI)
             Return m_PropArea
+        End Get
+    End Property
+
+    Private m_PropCable As wPropCable
+    Private ReadOnly Property PropCable() As cPropCable Implements cSapModel.PropCable
+        Get
+            If m_PropCable Is Nothing Then m_PropCable = New wPropCable(SafeProp(Function(t As cSapModel) t.PropCable), OAPIVersionNumberGUI)
+            Return m_PropCable
         End Get
     End Property
 

@@ -293,10 +293,9 @@ Public Class cPipeBentSharply : Inherits cTemplateComponent
 
         Dim xAngRad = -Math.Abs(m_Angle) / 57.29577951308232
         PipeElm = xMeshing.MeshPipeCutOnRightEnd(Radius, m_Length2, AngTemp, NumAng, NumL2, m_Thickness, False, 0.0, 360.0)
-        ' A cosine of -1 and a sine of 0 is a half turn. These two half turns face leg 2's cut end
+        ' A cosine of -1 and a sine of 0 is a half turn. This half turn faces leg 2's cut end
         ' back toward the origin before it is moved to +X.
         PipeElm.Rotate(eAxisDirections.YMinus, -1.0, 0.0)
-        PipeElm.Rotate(eAxisDirections.ZMinus, -1.0, 0.0)
         PipeElm.Move(m_Length2, 0.0, 0.0)
         ' Swings leg 2 about Z by the bend angle, with 57.2957... degrees per radian. The angle is
         ' taken as |angle| because the sign is applied by the flip below.

@@ -230,7 +230,7 @@ Public Class cTemplateModel
 		' every area shares one "Asec" property.
 		If AutoAddAreaSections = True Then
 			For [iS] As Integer = 0 To xScn.Areas.Count - 1
-				xScn.Areas([iS]).AreaProp = xScn.AddToAreaProps(xScn.Areas([iS]).Thickness, "A992Fy50")
+				xScn.Areas([iS]).AreaProp = xScn.AddToAreaProps(New cSAPAreaProp(xScn.Areas([iS]).Thickness, "A992Fy50"))
 			Next
 		Else
 

@@ -10,6 +10,7 @@ Public Interface cSapModel
     <System.Runtime.InteropServices.DispId(1)> ReadOnly Property Analyze() As cAnalyze
     <System.Runtime.InteropServices.DispId(2)> ReadOnly Property AreaObj() As cAreaObj
     <System.Runtime.InteropServices.DispId(3)> ReadOnly Property CableObj() As cCableObj
+    <System.Runtime.InteropServices.DispId(49)> ReadOnly Property ConstraintDef() As cConstraint
     <System.Runtime.InteropServices.DispId(4)> ReadOnly Property CoordSys() As cCoordSys
     <System.Runtime.InteropServices.DispId(5)> ReadOnly Property DesignAluminum() As cDesignAluminum
     <System.Runtime.InteropServices.DispId(6)> ReadOnly Property DesignColdFormed() As cDesignColdFormed
@@ -68,6 +69,7 @@ Friend Class wSapModel
     Private m_Analyze As wAnalyze
     Private m_AreaObj As wAreaObj
     Private m_CableObj As wCableObj
+    Private m_ConstraintDef As wConstraint
     Private m_CoordSys As wCoordSys
     Private m_DesignAluminum As wDesignAluminum
     Private m_DesignColdFormed As wDesignColdFormed
@@ -112,6 +114,7 @@ Friend Class wSapModel
         m_Analyze = New wAnalyze(Me.ObjInner.Analyze)
         m_AreaObj = New wAreaObj(Me.ObjInner.AreaObj)
         m_CableObj = New wCableObj(Me.ObjInner.CableObj)
+        m_ConstraintDef = New wConstraint(Me.ObjInner.ConstraintDef)
         m_CoordSys = New wCoordSys(Me.ObjInner.CoordSys)
         m_DesignAluminum = New wDesignAluminum(Me.ObjInner.DesignAluminum)
         m_DesignColdFormed = New wDesignColdFormed(Me.ObjInner.DesignColdFormed)
@@ -157,6 +160,7 @@ Friend Class wSapModel
         m_Analyze = New wAnalyze(channelName)
         m_AreaObj = New wAreaObj(channelName)
         m_CableObj = New wCableObj(channelName)
+        m_ConstraintDef = New wConstraint(channelName)
         m_CoordSys = New wCoordSys(channelName)
         m_DesignAluminum = New wDesignAluminum(channelName)
         m_DesignColdFormed = New wDesignColdFormed(channelName)
@@ -212,6 +216,12 @@ Friend Class wSapModel
     Private ReadOnly Property CableObj() As cCableObj Implements cSapModel.CableObj
         Get
             Return m_CableObj
+        End Get
+    End Property
+
+    Private ReadOnly Property ConstraintDef() As cConstraint Implements cSapModel.ConstraintDef
+        Get
+            Return m_ConstraintDef
         End Get
     End Property
 

@@ -34,31 +34,72 @@ Public Class PipingTemplateTests
         Return n
     End Function
 
-    <Fact>
-    Public Sub StraightPipeIsWrittenIntoTheProgram()
+    ''' <summary>The piping form as the program opens it on a new model (lb, in).</summary>
+    Private Shared Function Open(ByRef app As HostApp) As fPipingMain
         Dim file = IO.Path.GetTempFileName()
         IO.File.WriteAllText(file, "UNITS lb_in_F" & vbLf)
-        Dim app = HostApp.Start(file)
+        app = HostApp.Start(file)
         Dim f = TemplatesStart.PipingForm(app)
         f.Show()
         Application.DoEvents()
-        Ctl(Of ComboBox)(f, "cboCompCat").SelectedIndex = eComponentCategories.Pipes
-        Ctl(Of ComboBox)(f, "cboCompType").SelectedIndex = eComponentPipes.PipeStraight
+        Return f
+    End Function
+
+    ''' <summary>Adds a component of the category and type picked in the form's lists, confirming its editor; returns it.</summary>
+    Private Shared Function Add(ByVal f As fPipingMain, ByVal category As eComponentCategories, ByVal type As Integer) As cTemplateComponent
+        Ctl(Of ComboBox)(f, "cboCompCat").SelectedIndex = category
+        Ctl(Of ComboBox)(f, "cboCompType").SelectedIndex = type
         Using ConfirmDialog("Add New Component")
             Ctl(Of Button)(f, "btnDefineAdd").PerformClick()
         End Using
         Dim list = Ctl(Of ListBox)(f, "lstMain")
-        Assert.Equal(1, list.Items.Count)
-        Dim pipe = DirectCast(list.Items(0), cTemplateComponent)
-        Dim expected = Polygons(pipe)
+        Return DirectCast(list.Items(list.Items.Count - 1), cTemplateComponent)
+    End Function
 
+    Private Shared Sub PressOK(ByVal f As fPipingMain)
         Ctl(Of Button)(f, "btnOK").PerformClick()
         Application.DoEvents()
-
         Assert.Equal(DialogResult.OK, f.DialogResult)
+    End Sub
+
+    <Fact>
+    Public Sub StraightPipeIsWrittenOnItsCylinder()
+        Dim app As HostApp = Nothing
+        Dim f = Open(app)
+        Dim pipe = DirectCast(Add(f, eComponentCategories.Pipes, eComponentPipes.PipeStraight), cPipeStraight)
+        Dim expected = Polygons(pipe)
+        PressOK(f)
+
         Assert.True(expected > 0)
         Assert.Equal(expected, FoundationData.Of(app.Model).Areas.Count)
-        Assert.True(app.Model.Joints.Count >= expected)
+        For Each j In app.Model.Joints
+            Assert.Equal(pipe.Diameter / 2, Math.Sqrt(j.Y ^ 2 + j.Z ^ 2), 3)
+        Next
+        Assert.Equal(pipe.Length, app.Model.Joints.Max(Function(j) j.X) - app.Model.Joints.Min(Function(j) j.X), 3)
+    End Sub
+
+    ''' <summary>Whether a joint lies on the pipe of radius r along (dx, dy, 0) from the origin, between -cut and length along it.</summary>
+    Private Shared Function OnLeg(ByVal j As HostModel.Joint, ByVal dx As Double, ByVal dy As Double, ByVal r As Double, ByVal cut As Double, ByVal length As Double) As Boolean
+        Dim t = j.X * dx + j.Y * dy
+        Dim d = Math.Sqrt((j.X - t * dx) ^ 2 + (j.Y - t * dy) ^ 2 + j.Z ^ 2)
+        Return Math.Abs(d - r) < 0.001 AndAlso t >= -cut - 0.001 AndAlso t <= length + 0.001
+    End Function
+
+    <Fact>
+    Public Sub BentPipeIsWrittenOnItsTwoCylinders()
+        Dim app As HostApp = Nothing
+        Dim f = Open(app)
+        Dim bend = DirectCast(Add(f, eComponentCategories.Pipes, eComponentPipes.PipeBentSharply), cPipeBentSharply)
+        PressOK(f)
+
+        ' leg 1 along -X to the mitre at the origin, leg 2 from there turned by the bend angle
+        Dim a = bend.Angle * Math.PI / 180
+        Dim r = bend.Diameter / 2
+        Dim cut = r * Math.Tan(a / 2)
+        Assert.NotEmpty(app.Model.Joints)
+        For Each j In app.Model.Joints
+            Assert.True(OnLeg(j, -1, 0, r, cut, bend.Length1) OrElse OnLeg(j, Math.Cos(a), Math.Sin(a), r, cut, bend.Length2), String.Format("{0} {1} {2}", j.X, j.Y, j.Z))
+        Next
     End Sub
 End Class
 

@@ -133,6 +133,11 @@ Public Class cTemplateComponent
             m_ThickenedLength = value
         End Set
     End Property
+
+    ''' <summary>The component's name, as the component list shows it.</summary>
+    Public Overrides Function ToString() As String
+        Return Name
+    End Function
 #End Region
 
 #Region "Save/Read"

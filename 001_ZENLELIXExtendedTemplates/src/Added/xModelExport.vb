@@ -2,7 +2,7 @@ Imports SAP2000v20
 
 ''' <summary>
 ''' Writes a template's analysis model (cSapModel: materials, frame, shell and cable properties,
-''' groups, frames, cables, shells and restraints) into the running program through its API.
+''' groups, frames, cables, shells, restraints and constraints) into the running program through its API.
 ''' The two export handlers differ only in the API library they reach the program through; the
 ''' cable object and frame properties are the library's own, so they come in as functions.
 ''' </summary>
@@ -15,6 +15,8 @@ Friend Class cModelExport
     Public PropArea As cPropArea
     Public PropCable As cPropCable
     Public GroupDef As cGroup
+    ''' <summary>The constraint definitions (the piping handler's; the bridge template computes no constraints).</summary>
+    Public ConstraintDef As cConstraint
     ''' <summary>Frame property name, material name, property: sets the section; 0 on success.</summary>
     Public SetFrameSection As Func(Of String, String, cSAPFrameProp, Integer)
     ''' <summary>Adds a cable: end coordinates (XI YI ZI XJ YJ ZJ), property name, user name, ByRef the name given; 0 on success.</summary>
@@ -65,8 +67,7 @@ Friend Class cModelExport
                 Check(PropArea.SetShell(p.Name, p.ShellType, MaterialName(p.MatProp), p.MatAng, p.Thickness, p.Bending))
             Next
         End If
-        ' (The bridge program's API has no cable property object: its cables keep the property name.)
-        If inModel.CableProps IsNot Nothing AndAlso PropCable IsNot Nothing Then
+        If inModel.CableProps IsNot Nothing Then
             For Each p As cSAPCableProp In inModel.CableProps
                 ' T3 is the cable diameter; the program takes the cross-section area.
                 Check(PropCable.SetProp(p.Name, MaterialName(p.MatProp), Math.PI * p.T3 * p.T3 / 4.0))
@@ -133,6 +134,19 @@ Friend Class cModelExport
                 ' GetAsArray holds U1 U2 U3 R1 R2 R3 in its first six places.
                 Dim value() As Boolean = r.GetAsArray().Take(6).ToArray
                 Check(PointObj.SetRestraint(name, value))
+            Next
+        End If
+        ' Each constraint ties its points as one rigid body: defined first, then assigned to each point.
+        If inModel.Constraints IsNot Nothing AndAlso ConstraintDef IsNot Nothing Then
+            For i As Integer = 0 To inModel.Constraints.Count - 1
+                Dim cName As String = "Body" & (i + 1).ToString
+                Dim dof() As Boolean = {True, True, True, True, True, True}
+                Check(ConstraintDef.SetBody(cName, dof))
+                For Each pt In inModel.Constraints(i).Points
+                    Dim name As String = ""
+                    Check(PointObj.AddCartesian(pt.X, pt.Y, pt.Z, name))
+                    Check(PointObj.SetConstraint(name, cName))
+                Next
             Next
         End If
         Return Failures

@@ -7,8 +7,21 @@ Public Class xSap2000Handler
 
     ''' <summary>Exports to the program running as inProgramName in process inProcessID, in its database units inDBUnits (eUnits).</summary>
     Public Shared Function ExportToSAPModel(ByVal inModel As BriviNor.Core.cSapModel, ByVal inProgramName As String, ByVal inProcessID As Integer, ByVal inDBUnits As Integer, ByVal inNewModel As Boolean) As Integer
-        Dim oapi = TryCast(cModelExport.FindRegisteredProgram(GetType(SAP2000v20.cOAPI), inProgramName, inProcessID), SAP2000v20.cOAPI)
+        Dim oapi = GetObjectProcess(inProgramName, inProcessID)
+        If oapi Is Nothing Then oapi = TryCast(cModelExport.FindRegisteredProgram(GetType(SAP2000v20.cOAPI), inProgramName, inProcessID), SAP2000v20.cOAPI)
         Return Export(oapi, inModel, inDBUnits, inNewModel)
+    End Function
+
+    ''' <summary>
+    ''' The program's object in the running object table under "progID:pid", looked up as the bridge
+    ''' API's Helper.GetObjectProcess does; Nothing where there is none or the system has no such table.
+    ''' </summary>
+    Private Shared Function GetObjectProcess(ByVal inProgID As String, ByVal inProcessID As Integer) As SAP2000v20.cOAPI
+        Try
+            Return TryCast(BelvoTec.NativeMethods.GetObjectFromROT(inProgID & ":" & inProcessID.ToString), SAP2000v20.cOAPI)
+        Catch ex As Exception
+            Return Nothing
+        End Try
     End Function
 
     ''' <summary>Exports to the active program, in its present units.</summary>
@@ -27,7 +40,7 @@ Public Class xSap2000Handler
         If inNewModel Then sm.InitializeNewModel(CType(inDBUnits, SAP2000v20.eUnits))
         If inDBUnits > 0 Then sm.SetPresentUnits(CType(inDBUnits, SAP2000v20.eUnits))
         Dim exp As New cModelExport With {.SapModel = sm, .PointObj = sm.PointObj, .FrameObj = sm.FrameObj, .AreaObj = sm.AreaObj,
-            .PropMaterial = sm.PropMaterial, .PropArea = sm.PropArea, .PropCable = sm.PropCable, .GroupDef = sm.GroupDef}
+            .PropMaterial = sm.PropMaterial, .PropArea = sm.PropArea, .PropCable = sm.PropCable, .GroupDef = sm.GroupDef, .ConstraintDef = sm.ConstraintDef}
         Dim propFrame = sm.PropFrame
         Dim cableObj = sm.CableObj
         exp.SetFrameSection = Function(n, m, p) SetSection(propFrame, n, m, p)

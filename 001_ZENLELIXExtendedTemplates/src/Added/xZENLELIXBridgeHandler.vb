@@ -30,7 +30,7 @@ Public Class xZENLELIXBridgeHandler
         If inNewModel Then sm.InitializeNewModel(CType(inDBUnits, SAP2000v20.eUnits))
         If inDBUnits > 0 Then sm.SetPresentUnits(CType(inDBUnits, SAP2000v20.eUnits))
         Dim exp As New cModelExport With {.PointObj = sm.PointObj, .FrameObj = sm.FrameObj, .AreaObj = sm.AreaObj,
-            .PropMaterial = sm.PropMaterial, .PropArea = sm.PropArea, .GroupDef = sm.GroupDef}
+            .PropMaterial = sm.PropMaterial, .PropArea = sm.PropArea, .PropCable = sm.PropCable, .GroupDef = sm.GroupDef}
         Dim propFrame = sm.PropFrame
         Dim cableObj = sm.CableObj
         exp.SetFrameSection = Function(n, m, p) SetSection(propFrame, n, m, p)

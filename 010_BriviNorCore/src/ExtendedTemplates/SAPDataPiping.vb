@@ -48,6 +48,18 @@ Partial Public Class cSapModel
             .Add(New cSAPMaterial("Piper Footing", eStandardMatUsage.PierFooting, eMaterialTypes.Concrete, "United States", "Customary", "f'c 5000 psi"))
         End With
     End Sub
+
+    ''' <summary>
+    ''' The piping template's area property (007's cSapModel.AddToAreaProps(thickness, material name)): the
+    ''' stored one of inProp's thickness and material name, else inProp, added with its material.
+    ''' </summary>
+    Public Function AddToAreaProps(ByVal inProp As cSAPAreaProp) As cSAPAreaProp
+        Dim found = AreaProps.Find(Function(p) p.Thickness = inProp.Thickness AndAlso p.MatProp IsNot Nothing AndAlso p.MatProp.Name = inProp.MatProp.Name)
+        If found IsNot Nothing Then Return found
+        AreaProps.Add(inProp)
+        If Not Materails.Exists(Function(m) m.Name = inProp.MatProp.Name) Then Materails.Add(inProp.MatProp)
+        Return inProp
+    End Function
 End Class
 
 ''' <summary>The cable-stayed bridge template's mesh choice for its pylons.</summary>

@@ -195,7 +195,7 @@ Namespace Gr3D
         Model
         Triangle
         TriangleMesh
-        GMTriangle = Triangle : GMLine = Line : AreaEntity = Area : eTriangle = Triangle : ePolygon = Polyline
+        GMTriangle = Triangle : GMLine = Line : AreaEntity = Area : eTriangle = Triangle : ePolygon = Area
     End Enum
 
     Public Enum eMeshEnitityTypes
