@@ -69,6 +69,22 @@ Public Class BridgeTemplateTests
         Assert.Equal(2033.34, LengthX(app.Model), 2)
     End Sub
 
+    ''' <summary>Each cable goes out with a cable section that the program holds, of the template's material.</summary>
+    <Fact>
+    Public Sub CablesCarryADefinedCableSection()
+        Dim app = NewHost()
+        Dim expected = PressOK(Open(app))
+        Dim t = TemplateData.Of(app.Model)
+        Assert.Equal(expected.Cables.Count, t.Cables.Count)
+        For Each c In t.Cables
+            Assert.True(t.CableProps.ContainsKey(c.Prop), c.Prop)
+        Next
+        For Each p As cSAPCableProp In expected.CableProps
+            Assert.Equal(p.MatProp.Name, t.CableProps(p.Name).Key)
+            Assert.Equal(Math.PI * p.T3 ^ 2 / 4, t.CableProps(p.Name).Value, 6)
+        Next
+    End Sub
+
     <Fact>
     Public Sub ChangedSpansGiveTheLongerBridge()
         Dim app = NewHost()

@@ -101,6 +101,53 @@ Public Class PipingTemplateTests
             Assert.True(OnLeg(j, -1, 0, r, cut, bend.Length1) OrElse OnLeg(j, Math.Cos(a), Math.Sin(a), r, cut, bend.Length2), String.Format("{0} {1} {2}", j.X, j.Y, j.Z))
         Next
     End Sub
+
+    <Fact>
+    Public Sub TubeShellsAreWrittenInSteel()
+        Dim app As HostApp = Nothing
+        Dim f = Open(app)
+        Add(f, eComponentCategories.Tubes, eComponentTubes.TubeStraight)
+        PressOK(f)
+
+        Dim found = FoundationData.Of(app.Model)
+        Assert.NotEmpty(found.Areas)
+        Dim steel = found.Materials.Single(Function(m) m.Name = "A992Fy50")
+        Assert.Equal(CInt(SAP2000v20.eMatType.Steel), steel.MatType)
+        Assert.All(found.Areas, Sub(ar) Assert.True(found.ShellSections.ContainsKey(ar.Prop), ar.Prop))
+    End Sub
+
+    ''' <summary>Two straight pipes of the same size laid over each other meet at both ends: each end ring is one body.</summary>
+    <Fact>
+    Public Sub MeetingPipeEndsAreTiedByBodyConstraints()
+        Dim app As HostApp = Nothing
+        Dim f = Open(app)
+        Dim pipe = DirectCast(Add(f, eComponentCategories.Pipes, eComponentPipes.PipeStraight), cPipeStraight)
+        Add(f, eComponentCategories.Pipes, eComponentPipes.PipeStraight)
+        PressOK(f)
+
+        Dim t = TemplateData.Of(app.Model)
+        Assert.Equal(2, t.Bodies.Count)
+        Assert.All(t.Bodies.Values, Sub(dof) Assert.Equal({True, True, True, True, True, True}, dof))
+        Dim x0 = app.Model.Joints.Min(Function(j) j.X)
+        For Each j In app.Model.Joints
+            Dim atEnd = Math.Abs(j.X - x0) < 0.001 OrElse Math.Abs(j.X - x0 - pipe.Length) < 0.001
+            Assert.Equal(atEnd, t.JointConstraints.ContainsKey(j.Name))
+        Next
+        Assert.Equal(2, t.JointConstraints.Values.Select(Function(c) c.Single).Distinct.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ComponentListShowsTheComponentsNames()
+        Dim app As HostApp = Nothing
+        Dim f = Open(app)
+        Dim first = Add(f, eComponentCategories.Pipes, eComponentPipes.PipeStraight)
+        Dim second = Add(f, eComponentCategories.Pipes, eComponentPipes.PipeStraight)
+        Dim list = Ctl(Of ListBox)(f, "lstMain")
+        Assert.Equal(first.Name, list.GetItemText(list.Items(0)))
+        Assert.Equal(second.Name, list.GetItemText(list.Items(1)))
+        Assert.NotEqual(first.Name, second.Name)
+        f.Close()
+    End Sub
 End Class
 
 ' The test-model list (fModelList) as the program opens it.
