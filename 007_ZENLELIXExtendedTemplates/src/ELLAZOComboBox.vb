@@ -52,4 +52,15 @@ Public Class ELLAZOComboBox
 
     End Sub
 
+    ''' <summary>
+    '''    Set Edited flag when a pick in the list changes the text (Mono raises no TextChanged for it)
+    ''' </summary>
+    ''' <param name="e"></param>
+    Protected Overrides Sub OnSelectedIndexChanged(ByVal e As System.EventArgs)
+
+        MyBase.OnSelectedIndexChanged(e)
+        Me.Edited = m_PreviousValue <> Me.Text
+
+    End Sub
+
 End Class

@@ -85,6 +85,20 @@ Public Class BridgeTemplateTests
         Next
     End Sub
 
+    ''' <summary>Picking the Fan pattern puts the pylon anchors in the top 5% of the pylon height (Harp: the top 15% on the default diamond pylon).</summary>
+    <Fact>
+    Public Sub FanPatternAnchorsTheCablesNearThePylonTop()
+        Dim app = NewHost()
+        Dim f = Open(app)
+        Dim pattern = Ctl(Of ComboBox)(f, "cboCablePattern")
+        Raise(pattern, "OnEnter")
+        pattern.SelectedIndex = StayCablePatternTypes.Fan
+        Dim h = CDbl(Ctl(Of TextBox)(f, "txtPylonH").Text)
+        PressOK(f)
+        Dim tops = TemplateData.Of(app.Model).Cables.Select(Function(c) Math.Max(app.Model.FindJoint(c.PointI).Z, app.Model.FindJoint(c.PointJ).Z)).ToList
+        Assert.Equal(0.05 * h, tops.Max - tops.Min, 1)
+    End Sub
+
     <Fact>
     Public Sub ChangedSpansGiveTheLongerBridge()
         Dim app = NewHost()
