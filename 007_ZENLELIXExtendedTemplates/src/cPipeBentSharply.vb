@@ -302,10 +302,10 @@ Public Class cPipeBentSharply : Inherits cTemplateComponent
         PipeElm.Rotate(eAxisDirections.ZMinus, Math.Cos(xAngRad), Math.Sin(xAngRad))
         retVal.Add(PipeElm)
 
-        ' For a negative angle the whole mesh gets a half turn about Y, which gives the bend in
-        ' the other direction.
+        ' For a negative angle the whole mesh gets a half turn about X, which gives the bend in
+        ' the other direction (leg 1 stays on -X).
         If ReverseAct Then
-            retVal.Rotate(eAxisDirections.YMinus, -1.0, 0.0)
+            retVal.Rotate(eAxisDirections.X, -1.0, 0.0)
         End If
         ' The end planes are rebuilt on every mesh call, so repeated meshing does not add
         ' duplicates. Leg 1's plane is always added first and leg 2's second.

@@ -14,11 +14,21 @@ Public Class PipingTemplateTests
     End Function
 
     ''' <summary>Confirms the component editor (titled title) once it shows.</summary>
-    Private Shared Function ConfirmDialog(ByVal title As String) As Timer
+    Private Shared Function ConfirmDialog(ByVal title As String, Optional ByVal edits As Dictionary(Of String, Object) = Nothing) As Timer
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                For Each w As Form In Application.OpenForms.Cast(Of Form).ToList
-                                   If w.Text = title AndAlso w.AcceptButton IsNot Nothing Then w.AcceptButton.PerformClick()
+                                   If w.Text = title AndAlso w.AcceptButton IsNot Nothing Then
+                                       ' the values entered in the editor's property grid, committed as the grid commits an entry
+                                       Dim grid = w.Controls.OfType(Of PropertyGrid).Single
+                                       If edits IsNot Nothing Then
+                                           For Each e In edits
+                                               ComponentModel.TypeDescriptor.GetProperties(grid.SelectedObject)(e.Key).SetValue(grid.SelectedObject, e.Value)
+                                           Next
+                                           grid.Refresh()
+                                       End If
+                                       w.AcceptButton.PerformClick()
+                                   End If
                                Next
                            End Sub
         t.Start()
@@ -46,10 +56,10 @@ Public Class PipingTemplateTests
     End Function
 
     ''' <summary>Adds a component of the category and type picked in the form's lists, confirming its editor; returns it.</summary>
-    Private Shared Function Add(ByVal f As fPipingMain, ByVal category As eComponentCategories, ByVal type As Integer) As cTemplateComponent
+    Private Shared Function Add(ByVal f As fPipingMain, ByVal category As eComponentCategories, ByVal type As Integer, Optional ByVal edits As Dictionary(Of String, Object) = Nothing) As cTemplateComponent
         Ctl(Of ComboBox)(f, "cboCompCat").SelectedIndex = category
         Ctl(Of ComboBox)(f, "cboCompType").SelectedIndex = type
-        Using ConfirmDialog("Add New Component")
+        Using ConfirmDialog("Add New Component", edits)
             Ctl(Of Button)(f, "btnDefineAdd").PerformClick()
         End Using
         Dim list = Ctl(Of ListBox)(f, "lstMain")
@@ -85,17 +95,22 @@ Public Class PipingTemplateTests
         Return Math.Abs(d - r) < 0.001 AndAlso t >= -cut - 0.001 AndAlso t <= length + 0.001
     End Function
 
-    <Fact>
-    Public Sub BentPipeIsWrittenOnItsTwoCylinders()
+    ''' <summary>A sharp bend entered with the angle given (Nothing: the default, 45 degrees) comes out on its two legs.</summary>
+    <Theory>
+    <InlineData(Nothing)>
+    <InlineData(-45.0)>
+    Public Sub BentPipeIsWrittenOnItsTwoCylinders(ByVal angle As Object)
         Dim app As HostApp = Nothing
         Dim f = Open(app)
-        Dim bend = DirectCast(Add(f, eComponentCategories.Pipes, eComponentPipes.PipeBentSharply), cPipeBentSharply)
+        Dim edits = If(angle Is Nothing, Nothing, New Dictionary(Of String, Object) From {{"Angle", angle}})
+        Dim bend = DirectCast(Add(f, eComponentCategories.Pipes, eComponentPipes.PipeBentSharply, edits), cPipeBentSharply)
+        If angle IsNot Nothing Then Assert.Equal(angle, bend.Angle)
         PressOK(f)
 
         ' leg 1 along -X to the mitre at the origin, leg 2 from there turned by the bend angle
         Dim a = bend.Angle * Math.PI / 180
         Dim r = bend.Diameter / 2
-        Dim cut = r * Math.Tan(a / 2)
+        Dim cut = r * Math.Tan(Math.Abs(a) / 2)
         Assert.NotEmpty(app.Model.Joints)
         For Each j In app.Model.Joints
             Assert.True(OnLeg(j, -1, 0, r, cut, bend.Length1) OrElse OnLeg(j, Math.Cos(a), Math.Sin(a), r, cut, bend.Length2), String.Format("{0} {1} {2}", j.X, j.Y, j.Z))
