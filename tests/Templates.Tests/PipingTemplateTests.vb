@@ -163,6 +163,28 @@ Public Class PipingTemplateTests
         Assert.NotEqual(first.Name, second.Name)
         f.Close()
     End Sub
+
+    <Fact>
+    Public Sub ComponentEditorShowsItsButtons()
+        Dim app As HostApp = Nothing
+        Dim f = Open(app)
+        Dim shown As Boolean = False
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each w As Form In Application.OpenForms.Cast(Of Form).ToList
+                                   If w.Text = "Add New Component" Then
+                                       Dim ok = DirectCast(w.AcceptButton, Button)
+                                       shown = w.ClientRectangle.Contains(w.RectangleToClient(ok.RectangleToScreen(ok.ClientRectangle)))
+                                       ok.PerformClick()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Ctl(Of Button)(f, "btnDefineAdd").PerformClick()
+        t.Dispose()
+        Assert.True(shown)
+        f.Close()
+    End Sub
 End Class
 
 ' The test-model list (fModelList) as the program opens it.

@@ -16,7 +16,7 @@ Public Class fObjectEditor
         Me.FormBorderStyle = FormBorderStyle.SizableToolWindow
         Me.StartPosition = FormStartPosition.CenterParent
         Me.ShowInTaskbar = False
-        Dim buttons As New Panel With {.Dock = DockStyle.Bottom, .Height = 36}
+        Dim buttons As New Panel With {.Dock = DockStyle.Bottom, .Height = 36, .Width = Me.ClientSize.Width}
         btnOK.SetBounds(210, 6, 75, 24)
         btnCancel.SetBounds(295, 6, 75, 24)
         buttons.Controls.AddRange(New Control() {btnOK, btnCancel})

@@ -68,7 +68,7 @@ Public Module TemplatesStart
         End Select
         Dim result = f.ShowDialog()
         Dim m = app.Model
-        Console.WriteLine("Model {0}: {1} joints, {2} frames, {3} cables, {4} shells", m.FileName, m.Joints.Count, m.Frames.Count, TemplateData.Of(m).Cables.Count, FoundationData.Of(m).Areas.Count)
+        Console.WriteLine("Model {0}: {1} joints, {2} frames, {3} cables, {4} shells, {5} body constraints", m.FileName, m.Joints.Count, m.Frames.Count, TemplateData.Of(m).Cables.Count, FoundationData.Of(m).Areas.Count, TemplateData.Of(m).Bodies.Count)
         Return If(result = DialogResult.OK, 0, 1)
     End Function
 End Module
