@@ -69,6 +69,36 @@ Public Class BridgeTemplateTests
         Assert.Equal(2033.34, LengthX(app.Model), 2)
     End Sub
 
+    ''' <summary>Each cable goes out with a cable section that the program holds, of the template's material.</summary>
+    <Fact>
+    Public Sub CablesCarryADefinedCableSection()
+        Dim app = NewHost()
+        Dim expected = PressOK(Open(app))
+        Dim t = TemplateData.Of(app.Model)
+        Assert.Equal(expected.Cables.Count, t.Cables.Count)
+        For Each c In t.Cables
+            Assert.True(t.CableProps.ContainsKey(c.Prop), c.Prop)
+        Next
+        For Each p As cSAPCableProp In expected.CableProps
+            Assert.Equal(p.MatProp.Name, t.CableProps(p.Name).Key)
+            Assert.Equal(Math.PI * p.T3 ^ 2 / 4, t.CableProps(p.Name).Value, 6)
+        Next
+    End Sub
+
+    ''' <summary>Picking the Fan pattern puts the pylon anchors in the top 5% of the pylon height (Harp: the top 15% on the default diamond pylon).</summary>
+    <Fact>
+    Public Sub FanPatternAnchorsTheCablesNearThePylonTop()
+        Dim app = NewHost()
+        Dim f = Open(app)
+        Dim pattern = Ctl(Of ComboBox)(f, "cboCablePattern")
+        Raise(pattern, "OnEnter")
+        pattern.SelectedIndex = StayCablePatternTypes.Fan
+        Dim h = CDbl(Ctl(Of TextBox)(f, "txtPylonH").Text)
+        PressOK(f)
+        Dim tops = TemplateData.Of(app.Model).Cables.Select(Function(c) Math.Max(app.Model.FindJoint(c.PointI).Z, app.Model.FindJoint(c.PointJ).Z)).ToList
+        Assert.Equal(0.05 * h, tops.Max - tops.Min, 1)
+    End Sub
+
     <Fact>
     Public Sub ChangedSpansGiveTheLongerBridge()
         Dim app = NewHost()

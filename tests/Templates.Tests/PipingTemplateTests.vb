@@ -14,11 +14,21 @@ Public Class PipingTemplateTests
     End Function
 
     ''' <summary>Confirms the component editor (titled title) once it shows.</summary>
-    Private Shared Function ConfirmDialog(ByVal title As String) As Timer
+    Private Shared Function ConfirmDialog(ByVal title As String, Optional ByVal edits As Dictionary(Of String, Object) = Nothing) As Timer
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                For Each w As Form In Application.OpenForms.Cast(Of Form).ToList
-                                   If w.Text = title AndAlso w.AcceptButton IsNot Nothing Then w.AcceptButton.PerformClick()
+                                   If w.Text = title AndAlso w.AcceptButton IsNot Nothing Then
+                                       ' the values entered in the editor's property grid, committed as the grid commits an entry
+                                       Dim grid = w.Controls.OfType(Of PropertyGrid).Single
+                                       If edits IsNot Nothing Then
+                                           For Each e In edits
+                                               ComponentModel.TypeDescriptor.GetProperties(grid.SelectedObject)(e.Key).SetValue(grid.SelectedObject, e.Value)
+                                           Next
+                                           grid.Refresh()
+                                       End If
+                                       w.AcceptButton.PerformClick()
+                                   End If
                                Next
                            End Sub
         t.Start()
@@ -34,31 +44,146 @@ Public Class PipingTemplateTests
         Return n
     End Function
 
-    <Fact>
-    Public Sub StraightPipeIsWrittenIntoTheProgram()
+    ''' <summary>The piping form as the program opens it on a new model (lb, in).</summary>
+    Private Shared Function Open(ByRef app As HostApp) As fPipingMain
         Dim file = IO.Path.GetTempFileName()
         IO.File.WriteAllText(file, "UNITS lb_in_F" & vbLf)
-        Dim app = HostApp.Start(file)
+        app = HostApp.Start(file)
         Dim f = TemplatesStart.PipingForm(app)
         f.Show()
         Application.DoEvents()
-        Ctl(Of ComboBox)(f, "cboCompCat").SelectedIndex = eComponentCategories.Pipes
-        Ctl(Of ComboBox)(f, "cboCompType").SelectedIndex = eComponentPipes.PipeStraight
-        Using ConfirmDialog("Add New Component")
+        Return f
+    End Function
+
+    ''' <summary>Adds a component of the category and type picked in the form's lists, confirming its editor; returns it.</summary>
+    Private Shared Function Add(ByVal f As fPipingMain, ByVal category As eComponentCategories, ByVal type As Integer, Optional ByVal edits As Dictionary(Of String, Object) = Nothing) As cTemplateComponent
+        Ctl(Of ComboBox)(f, "cboCompCat").SelectedIndex = category
+        Ctl(Of ComboBox)(f, "cboCompType").SelectedIndex = type
+        Using ConfirmDialog("Add New Component", edits)
             Ctl(Of Button)(f, "btnDefineAdd").PerformClick()
         End Using
         Dim list = Ctl(Of ListBox)(f, "lstMain")
-        Assert.Equal(1, list.Items.Count)
-        Dim pipe = DirectCast(list.Items(0), cTemplateComponent)
-        Dim expected = Polygons(pipe)
+        Return DirectCast(list.Items(list.Items.Count - 1), cTemplateComponent)
+    End Function
 
+    Private Shared Sub PressOK(ByVal f As fPipingMain)
         Ctl(Of Button)(f, "btnOK").PerformClick()
         Application.DoEvents()
-
         Assert.Equal(DialogResult.OK, f.DialogResult)
+    End Sub
+
+    <Fact>
+    Public Sub StraightPipeIsWrittenOnItsCylinder()
+        Dim app As HostApp = Nothing
+        Dim f = Open(app)
+        Dim pipe = DirectCast(Add(f, eComponentCategories.Pipes, eComponentPipes.PipeStraight), cPipeStraight)
+        Dim expected = Polygons(pipe)
+        PressOK(f)
+
         Assert.True(expected > 0)
         Assert.Equal(expected, FoundationData.Of(app.Model).Areas.Count)
-        Assert.True(app.Model.Joints.Count >= expected)
+        For Each j In app.Model.Joints
+            Assert.Equal(pipe.Diameter / 2, Math.Sqrt(j.Y ^ 2 + j.Z ^ 2), 3)
+        Next
+        Assert.Equal(pipe.Length, app.Model.Joints.Max(Function(j) j.X) - app.Model.Joints.Min(Function(j) j.X), 3)
+    End Sub
+
+    ''' <summary>Whether a joint lies on the pipe of radius r along (dx, dy, 0) from the origin, between -cut and length along it.</summary>
+    Private Shared Function OnLeg(ByVal j As HostModel.Joint, ByVal dx As Double, ByVal dy As Double, ByVal r As Double, ByVal cut As Double, ByVal length As Double) As Boolean
+        Dim t = j.X * dx + j.Y * dy
+        Dim d = Math.Sqrt((j.X - t * dx) ^ 2 + (j.Y - t * dy) ^ 2 + j.Z ^ 2)
+        Return Math.Abs(d - r) < 0.001 AndAlso t >= -cut - 0.001 AndAlso t <= length + 0.001
+    End Function
+
+    ''' <summary>A sharp bend entered with the angle given (Nothing: the default, 45 degrees) comes out on its two legs.</summary>
+    <Theory>
+    <InlineData(Nothing)>
+    <InlineData(-45.0)>
+    Public Sub BentPipeIsWrittenOnItsTwoCylinders(ByVal angle As Object)
+        Dim app As HostApp = Nothing
+        Dim f = Open(app)
+        Dim edits = If(angle Is Nothing, Nothing, New Dictionary(Of String, Object) From {{"Angle", angle}})
+        Dim bend = DirectCast(Add(f, eComponentCategories.Pipes, eComponentPipes.PipeBentSharply, edits), cPipeBentSharply)
+        If angle IsNot Nothing Then Assert.Equal(angle, bend.Angle)
+        PressOK(f)
+
+        ' leg 1 along -X to the mitre at the origin, leg 2 from there turned by the bend angle
+        Dim a = bend.Angle * Math.PI / 180
+        Dim r = bend.Diameter / 2
+        Dim cut = r * Math.Tan(Math.Abs(a) / 2)
+        Assert.NotEmpty(app.Model.Joints)
+        For Each j In app.Model.Joints
+            Assert.True(OnLeg(j, -1, 0, r, cut, bend.Length1) OrElse OnLeg(j, Math.Cos(a), Math.Sin(a), r, cut, bend.Length2), String.Format("{0} {1} {2}", j.X, j.Y, j.Z))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub TubeShellsAreWrittenInSteel()
+        Dim app As HostApp = Nothing
+        Dim f = Open(app)
+        Add(f, eComponentCategories.Tubes, eComponentTubes.TubeStraight)
+        PressOK(f)
+
+        Dim found = FoundationData.Of(app.Model)
+        Assert.NotEmpty(found.Areas)
+        Dim steel = found.Materials.Single(Function(m) m.Name = "A992Fy50")
+        Assert.Equal(CInt(SAP2000v20.eMatType.Steel), steel.MatType)
+        Assert.All(found.Areas, Sub(ar) Assert.True(found.ShellSections.ContainsKey(ar.Prop), ar.Prop))
+    End Sub
+
+    ''' <summary>Two straight pipes of the same size laid over each other meet at both ends: each end ring is one body.</summary>
+    <Fact>
+    Public Sub MeetingPipeEndsAreTiedByBodyConstraints()
+        Dim app As HostApp = Nothing
+        Dim f = Open(app)
+        Dim pipe = DirectCast(Add(f, eComponentCategories.Pipes, eComponentPipes.PipeStraight), cPipeStraight)
+        Add(f, eComponentCategories.Pipes, eComponentPipes.PipeStraight)
+        PressOK(f)
+
+        Dim t = TemplateData.Of(app.Model)
+        Assert.Equal(2, t.Bodies.Count)
+        Assert.All(t.Bodies.Values, Sub(dof) Assert.Equal({True, True, True, True, True, True}, dof))
+        Dim x0 = app.Model.Joints.Min(Function(j) j.X)
+        For Each j In app.Model.Joints
+            Dim atEnd = Math.Abs(j.X - x0) < 0.001 OrElse Math.Abs(j.X - x0 - pipe.Length) < 0.001
+            Assert.Equal(atEnd, t.JointConstraints.ContainsKey(j.Name))
+        Next
+        Assert.Equal(2, t.JointConstraints.Values.Select(Function(c) c.Single).Distinct.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ComponentListShowsTheComponentsNames()
+        Dim app As HostApp = Nothing
+        Dim f = Open(app)
+        Dim first = Add(f, eComponentCategories.Pipes, eComponentPipes.PipeStraight)
+        Dim second = Add(f, eComponentCategories.Pipes, eComponentPipes.PipeStraight)
+        Dim list = Ctl(Of ListBox)(f, "lstMain")
+        Assert.Equal(first.Name, list.GetItemText(list.Items(0)))
+        Assert.Equal(second.Name, list.GetItemText(list.Items(1)))
+        Assert.NotEqual(first.Name, second.Name)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ComponentEditorShowsItsButtons()
+        Dim app As HostApp = Nothing
+        Dim f = Open(app)
+        Dim shown As Boolean = False
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each w As Form In Application.OpenForms.Cast(Of Form).ToList
+                                   If w.Text = "Add New Component" Then
+                                       Dim ok = DirectCast(w.AcceptButton, Button)
+                                       shown = w.ClientRectangle.Contains(w.RectangleToClient(ok.RectangleToScreen(ok.ClientRectangle)))
+                                       ok.PerformClick()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Ctl(Of Button)(f, "btnDefineAdd").PerformClick()
+        t.Dispose()
+        Assert.True(shown)
+        f.Close()
     End Sub
 End Class
 
