@@ -145,10 +145,10 @@ Friend Class wSapModel
         End Get
     End Property
 
-    Private m_CableObj As SAP2000v20.wCableObj
+    Private m_CableObj As wCableObj
     Private ReadOnly Property CableObj() As cCableObj Implements cSapModel.CableObj
         Get
-            If m_CableObj Is Nothing Then m_CableObj = New SAP2000v20.wCableObj(SafeProp(Function(t As cSapModel) t.CableObj))
+            If m_CableObj Is Nothing Then m_CableObj = New wCableObj(SafeProp(Function(t As cSapModel) t.CableObj), OAPIVersionNumberGUI)
             Return m_CableObj
         End Get
     End Property
@@ -217,10 +217,10 @@ Friend Class wSapModel
         End Get
     End Property
 
-    Private m_DesignSteel As SAP2000v20.wDesignSteel
+    Private m_DesignSteel As wDesignSteel
     Private ReadOnly Property DesignSteel() As cDesignSteel Implements cSapModel.DesignSteel
         Get
-            If m_DesignSteel Is Nothing Then m_DesignSteel = New SAP2000v20.wDesignSteel(SafeProp(Function(t As cSapModel) t.DesignSteel))
+            If m_DesignSteel Is Nothing Then m_DesignSteel = New wDesignSteel(SafeProp(Function(t As cSapModel) t.DesignSteel), OAPIVersionNumberGUI)
             Return m_DesignSteel
         End Get
     End Property
@@ -321,10 +321,10 @@ Friend Class wSapModel
         End Get
     End Property
 
-    Private m_LinkObj As SAP2000v20.wLinkObj
+    Private m_LinkObj As wLinkObj
     Private ReadOnly Property LinkObj() As cLinkObj Implements cSapModel.LinkObj
         Get
-            If m_LinkObj Is Nothing Then m_LinkObj = New SAP2000v20.wLinkObj(SafeProp(Function(t As cSapModel) t.LinkObj))
+            If m_LinkObj Is Nothing Then m_LinkObj = New wLinkObj(SafeProp(Function(t As cSapModel) t.LinkObj), OAPIVersionNumberGUI)
             Return m_LinkObj
         End Get
     End Property
@@ -361,10 +361,10 @@ Friend Class wSapModel
         End Get
     End Property
 
-    Private m_NamedDisplay As SAP2000v20.wNamedDisplay
+    Private m_NamedDisplay As wNamedDisplay
     Private ReadOnly Property NamedDisplay() As cNamedDisplay Implements cSapModel.NamedDisplay
         Get
-            If m_NamedDisplay Is Nothing Then m_NamedDisplay = New SAP2000v20.wNamedDisplay(SafeProp(Function(t As cSapModel) t.NamedDisplay))
+            If m_NamedDisplay Is Nothing Then m_NamedDisplay = New wNamedDisplay(SafeProp(Function(t As cSapModel) t.NamedDisplay), OAPIVersionNumberGUI)
             Return m_NamedDisplay
         End Get
     End Property
@@ -377,10 +377,10 @@ Friend Class wSapModel
         End Get
     End Property
 
-    Private m_Options As SAP2000v20.wOptions
+    Private m_Options As wOptions
     Private ReadOnly Property Options() As cOptions Implements cSapModel.Options
         Get
-            If m_Options Is Nothing Then m_Options = New SAP2000v20.wOptions(SafeProp(Function(t As cSapModel) t.Options))
+            If m_Options Is Nothing Then m_Options = New wOptions(SafeProp(Function(t As cSapModel) t.Options), OAPIVersionNumberGUI)
             Return m_Options
         End Get
     End Property

@@ -44,6 +44,8 @@ Public Interface cSapModel
     <DispId(12)> Function GetPresentUnits() As eUnits
     <DispId(13)> Function SetPresentUnits(ByVal Units As eUnits) As Integer
     <DispId(14)> Function GetModelFilename(Optional ByVal IncludePath As Boolean = True) As String
+    <DispId(15)> ReadOnly Property Results() As cAnalysisResults
+    <DispId(16)> ReadOnly Property BridgeDesign() As cBridgeDesign
 End Interface
 
 ''' <summary>
@@ -63,6 +65,8 @@ Friend Class wSapModel
     Private m_LoadCases As SAP2000v20.wLoadCases
     Private m_LoadPatterns As SAP2000v20.wLoadPatterns
     Private m_PointObj As SAP2000v20.wPointObj
+    Private m_Results As wAnalysisResults
+    Private m_BridgeDesign As wBridgeDesign
 
     Public Sub New(ByVal objInner As Object)
         MyBase.New(objInner)
@@ -75,6 +79,8 @@ Friend Class wSapModel
         m_LoadCases = New SAP2000v20.wLoadCases(Me.ObjInner.LoadCases)
         m_LoadPatterns = New SAP2000v20.wLoadPatterns(Me.ObjInner.LoadPatterns)
         m_PointObj = New SAP2000v20.wPointObj(Me.ObjInner.PointObj)
+        m_Results = New wAnalysisResults(Me.ObjInner.Results)
+        m_BridgeDesign = New wBridgeDesign(Me.ObjInner.BridgeDesign)
     End Sub
 
     Public Sub New(ByVal channelName As String)
@@ -88,6 +94,8 @@ Friend Class wSapModel
         m_LoadCases = New SAP2000v20.wLoadCases(channelName)
         m_LoadPatterns = New SAP2000v20.wLoadPatterns(channelName)
         m_PointObj = New SAP2000v20.wPointObj(channelName)
+        m_Results = New wAnalysisResults(channelName)
+        m_BridgeDesign = New wBridgeDesign(channelName)
     End Sub
 
     Private ReadOnly Property Analyze() As cAnalyze Implements cSapModel.Analyze
@@ -141,6 +149,18 @@ Friend Class wSapModel
     Private ReadOnly Property PointObj() As SAP2000v20.cPointObj Implements cSapModel.PointObj
         Get
             Return m_PointObj
+        End Get
+    End Property
+
+    Private ReadOnly Property Results() As cAnalysisResults Implements cSapModel.Results
+        Get
+            Return m_Results
+        End Get
+    End Property
+
+    Private ReadOnly Property BridgeDesign() As cBridgeDesign Implements cSapModel.BridgeDesign
+        Get
+            Return m_BridgeDesign
         End Get
     End Property
 

@@ -220,6 +220,10 @@ Public Interface cDesignSteel
 		<System.Runtime.InteropServices.DispId(62)> _
 		ReadOnly Property Norsok_N0042013() As cDStNorsok_N0042013
 
+		'''Returns the Steel Frame Design results for the Canadian S16-14 design code.
+		<System.Runtime.InteropServices.DispId(72)> _
+		ReadOnly Property Canadian_S16_14() As cDStCanadian_S16_14
+
 
 #End Region
 End Interface

@@ -39,6 +39,7 @@ Friend Class wDesignSteel
 	Private m_ASCE_10_97 As wDStASCE_10_97
 	Private m_Chinese_2002 As wDStChinese_2002
 	Private m_Norsok_N0042013 As wDStNorsok_N0042013
+	Private m_Canadian_S16_14 As wDStCanadian_S16_14
 	
 	
 	Private ReadOnly Property cDesignSteel_AISC360_05_IBC2006() As cDStAISC360_05_IBC2006 Implements cDesignSteel.AISC360_05_IBC2006
@@ -315,6 +316,12 @@ Friend Class wDesignSteel
 		End Get
 	End Property
 	
+	Private ReadOnly Property cDesignSteel_Canadian_S16_14() As cDStCanadian_S16_14 Implements cDesignSteel.Canadian_S16_14
+		Get
+			cDesignSteel_Canadian_S16_14 = m_Canadian_S16_14
+		End Get
+	End Property
+	
 	''' <summary>
 	''' Builds every code wrapper eagerly from the matching inner member. VB requires MyBase.New
 	''' first, so those members are read only after the base constructor has run.
@@ -343,6 +350,7 @@ Friend Class wDesignSteel
 		m_ASCE_10_97 = New wDStASCE_10_97(Me.ObjInner.ASCE_10_97)
 		m_Chinese_2002 = New wDStChinese_2002(Me.ObjInner.Chinese_2002)
 		m_Norsok_N0042013 = New wDStNorsok_N0042013(Me.ObjInner.Norsok_N0042013)
+		m_Canadian_S16_14 = New wDStCanadian_S16_14(Me.ObjInner.Canadian_S16_14)
 	End Sub
 	
 	''' <summary>
@@ -375,5 +383,6 @@ Friend Class wDesignSteel
 		m_ASCE_10_97 = New wDStASCE_10_97(channelName)
 		m_Chinese_2002 = New wDStChinese_2002(channelName)
 		m_Norsok_N0042013 = New wDStNorsok_N0042013(channelName)
+		m_Canadian_S16_14 = New wDStCanadian_S16_14(channelName)
 	End Sub
 End Class

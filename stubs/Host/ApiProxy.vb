@@ -55,7 +55,7 @@ Public Class ApiProxy
             Dim handlerName = m_Path & "_" & member
             Dim handler = GetType(Handlers).GetMethod(handlerName, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
             If handler Is Nothing Then
-                Throw New NotImplementedException("The host stand-in has no handler " & handlerName & " for " & GetProxiedType().Name & "." & member)
+                Throw New NotImplementedException("The host stand-in has no handler " & handlerName & " for " & method.DeclaringType.Name & "." & member)
             End If
             Dim ret = handler.Invoke(m_Handlers, New Object() {args})
             Return New ReturnMessage(ConvertTo(ret, method.ReturnType), args, args.Length, mc.LogicalCallContext, mc)

@@ -46,6 +46,16 @@ Public Class HostApp
         Return New BelvoTec.wOAPI(inner, DirectCast(inner, BelvoTec.cOAPI).GetOAPIVersionNumber())
     End Function
 
+    ''' <summary>
+    ''' A client's wrapped application object of the library whose cOAPI is asked for (SAP2000v20,
+    ''' BelvoTec or LorbeTor), as that library wraps a running program.
+    ''' </summary>
+    Public Function ClientApplication(ByVal oapiInterface As Type) As Object
+        If oapiInterface Is GetType(SAP2000v20.cOAPI) Then Return New SAP2000v20.wOAPI(ApplicationObject(oapiInterface))
+        If oapiInterface Is GetType(LorbeTor.cOAPI) Then Return New LorbeTor.wOAPI(ApplicationObject(oapiInterface))
+        Return ClientApplication()
+    End Function
+
     ''' <summary>The licence answer of the stand-in: always refused.</summary>
     Public Function CheckMyLicense() As Boolean
         Return False

@@ -40,6 +40,7 @@ Public Class HostModel
         Dim m As New HostModel
         m.FileName = System.IO.Path.GetFullPath(path)
         Dim lineNo As Integer = 0
+        Dim forceLine As New Dictionary(Of Double(), Integer)
         For Each raw In System.IO.File.ReadAllLines(path)
             lineNo += 1
             Dim line = raw
@@ -65,12 +66,24 @@ Public Class HostModel
                         If Not m.UnitForce.ContainsKey(f(1)) Then m.UnitForce(f(1)) = New Dictionary(Of String, SortedList(Of Double, Double()))(StringComparer.OrdinalIgnoreCase)
                         If Not m.UnitForce(f(1)).ContainsKey(f(2)) Then m.UnitForce(f(1))(f(2)) = New SortedList(Of Double, Double())
                         m.UnitForce(f(1))(f(2))(D(f(3))) = Values(f, 4)
+                        forceLine(m.UnitForce(f(1))(f(2))(D(f(3)))) = lineNo
                     Case Else
                         Throw New FormatException("unknown record " & f(0))
                 End Select
             Catch ex As Exception
                 Throw New FormatException(String.Format("{0} line {1}: {2}", path, lineNo, ex.Message), ex)
             End Try
+        Next
+        ' a case's frame forces are summed station by station: every pattern gives a frame's forces at the same stations
+        For Each p In m.UnitForce
+            For Each q In m.UnitForce
+                For Each fr In q.Value
+                    If Not p.Value.ContainsKey(fr.Key) Then Continue For
+                    For Each st In fr.Value
+                        If Not p.Value(fr.Key).ContainsKey(st.Key) Then Throw New FormatException(String.Format("{0} line {1}: frame {2} station {3} of pattern {4} is not a station of pattern {5}; give every pattern the same stations", path, forceLine(st.Value), fr.Key, st.Key, q.Key, p.Key))
+                    Next
+                Next
+            Next
         Next
         Return m
     End Function
