@@ -25,6 +25,7 @@ Public Interface cSapModel
     <DispId(16)> ReadOnly Property DesignConcreteShell() As cDesignConcreteShell
     <DispId(17)> ReadOnly Property DesignResults() As cDesignResults
     <DispId(18)> ReadOnly Property DesignSteel() As cDesignSteel
+    <DispId(65)> ReadOnly Property DesignCompositeColumn() As cDesignCompositeColumn
     <DispId(19)> ReadOnly Property EditArea() As cEditArea
     <DispId(20)> ReadOnly Property EditFrame() As cEditFrame
     <DispId(21)> ReadOnly Property EditGeneral() As cEditGeneral
@@ -51,6 +52,10 @@ Public Interface cSapModel
     <DispId(42)> ReadOnly Property PropArea() As cPropArea
     <DispId(43)> ReadOnly Property PropFrame() As cPropFrame
     <DispId(44)> ReadOnly Property PropMaterial() As cPropMaterial
+    <DispId(61)> ReadOnly Property PropLink() As cPropLink
+    <DispId(62)> ReadOnly Property PropRebar() As cPropRebar
+    <DispId(63)> ReadOnly Property PropSolid() As cPropSolid
+    <DispId(64)> ReadOnly Property PropTendon() As cPropTendon
     <DispId(45)> ReadOnly Property RespCombo() As cCombo
     <DispId(46)> ReadOnly Property Results() As cAnalysisResults
     <DispId(47)> ReadOnly Property Scheduler() As cScheduler
@@ -222,6 +227,14 @@ Friend Class wSapModel
         Get
             If m_DesignSteel Is Nothing Then m_DesignSteel = New wDesignSteel(SafeProp(Function(t As cSapModel) t.DesignSteel), OAPIVersionNumberGUI)
             Return m_DesignSteel
+        End Get
+    End Property
+
+    Private m_DesignCompositeColumn As wDesignCompositeColumn
+    Private ReadOnly Property DesignCompositeColumn() As cDesignCompositeColumn Implements cSapModel.DesignCompositeColumn
+        Get
+            If m_DesignCompositeColumn Is Nothing Then m_DesignCompositeColumn = New wDesignCompositeColumn(SafeProp(Function(t As cSapModel) t.DesignCompositeColumn), OAPIVersionNumberGUI)
+            Return m_DesignCompositeColumn
         End Get
     End Property
 
@@ -433,6 +446,38 @@ Friend Class wSapModel
         End Get
     End Property
 
+    Private m_PropLink As wPropLink
+    Private ReadOnly Property PropLink() As cPropLink Implements cSapModel.PropLink
+        Get
+            If m_PropLink Is Nothing Then m_PropLink = New wPropLink(SafeProp(Function(t As cSapModel) t.PropLink), OAPIVersionNumberGUI)
+            Return m_PropLink
+        End Get
+    End Property
+
+    Private m_PropRebar As wPropRebar
+    Private ReadOnly Property PropRebar() As cPropRebar Implements cSapModel.PropRebar
+        Get
+            If m_PropRebar Is Nothing Then m_PropRebar = New wPropRebar(SafeProp(Function(t As cSapModel) t.PropRebar), OAPIVersionNumberGUI)
+            Return m_PropRebar
+        End Get
+    End Property
+
+    Private m_PropSolid As wPropSolid
+    Private ReadOnly Property PropSolid() As cPropSolid Implements cSapModel.PropSolid
+        Get
+            If m_PropSolid Is Nothing Then m_PropSolid = New wPropSolid(SafeProp(Function(t As cSapModel) t.PropSolid), OAPIVersionNumberGUI)
+            Return m_PropSolid
+        End Get
+    End Property
+
+    Private m_PropTendon As wPropTendon
+    Private ReadOnly Property PropTendon() As cPropTendon Implements cSapModel.PropTendon
+        Get
+            If m_PropTendon Is Nothing Then m_PropTendon = New wPropTendon(SafeProp(Function(t As cSapModel) t.PropTendon), OAPIVersionNumberGUI)
+            Return m_PropTendon
+        End Get
+    End Property
+
     Private m_RespCombo As wCombo
     Private ReadOnly Property RespCombo() As cCombo Implements cSapModel.RespCombo
         Get
@@ -533,4 +578,69 @@ Friend Class wSapModel
         Return ObjInner.GetModelFilepath()
     End Function
 
+End Class
+
+''' <summary>
+''' Composite column design: hands out the part's composite column codes (written from their
+''' wrappers, since no file declares it).
+''' </summary>
+Public Interface cDesignCompositeColumn
+    <DispId(1)> ReadOnly Property AISC360_22() As cDCompColAISC360_22
+    <DispId(2)> ReadOnly Property CSAS16_19() As cDCompColCSAS16_19
+    <DispId(3)> ReadOnly Property CSAS16_24() As cDCompColCSAS16_24
+    <DispId(4)> ReadOnly Property Eurocode_4_2004() As cDCompColEurocode_4_2004
+    <DispId(5)> ReadOnly Property IS11384_2022() As cDCompColIS11384_2022
+End Interface
+
+''' <summary>
+''' Passes cDesignCompositeColumn on to the program's composite column design; each code wrapper is
+''' built on first read.
+''' </summary>
+Friend Class wDesignCompositeColumn
+    Inherits cWrapper(Of cDesignCompositeColumn)
+    Implements cDesignCompositeColumn
+
+    Public Sub New(ByVal objInner As Object, ByVal version As Double)
+        MyBase.New(objInner, version)
+    End Sub
+
+    Private m_AISC360_22 As wDCompColAISC360_22
+    Private ReadOnly Property AISC360_22() As cDCompColAISC360_22 Implements cDesignCompositeColumn.AISC360_22
+        Get
+            If m_AISC360_22 Is Nothing Then m_AISC360_22 = New wDCompColAISC360_22(SafeProp(Function(t As cDesignCompositeColumn) t.AISC360_22), OAPIVersionNumberGUI)
+            Return m_AISC360_22
+        End Get
+    End Property
+
+    Private m_CSAS16_19 As wDCompColCSAS16_19
+    Private ReadOnly Property CSAS16_19() As cDCompColCSAS16_19 Implements cDesignCompositeColumn.CSAS16_19
+        Get
+            If m_CSAS16_19 Is Nothing Then m_CSAS16_19 = New wDCompColCSAS16_19(SafeProp(Function(t As cDesignCompositeColumn) t.CSAS16_19), OAPIVersionNumberGUI)
+            Return m_CSAS16_19
+        End Get
+    End Property
+
+    Private m_CSAS16_24 As wDCompColCSAS16_24
+    Private ReadOnly Property CSAS16_24() As cDCompColCSAS16_24 Implements cDesignCompositeColumn.CSAS16_24
+        Get
+            If m_CSAS16_24 Is Nothing Then m_CSAS16_24 = New wDCompColCSAS16_24(SafeProp(Function(t As cDesignCompositeColumn) t.CSAS16_24), OAPIVersionNumberGUI)
+            Return m_CSAS16_24
+        End Get
+    End Property
+
+    Private m_Eurocode_4_2004 As wDCompColEurocode_4_2004
+    Private ReadOnly Property Eurocode_4_2004() As cDCompColEurocode_4_2004 Implements cDesignCompositeColumn.Eurocode_4_2004
+        Get
+            If m_Eurocode_4_2004 Is Nothing Then m_Eurocode_4_2004 = New wDCompColEurocode_4_2004(SafeProp(Function(t As cDesignCompositeColumn) t.Eurocode_4_2004), OAPIVersionNumberGUI)
+            Return m_Eurocode_4_2004
+        End Get
+    End Property
+
+    Private m_IS11384_2022 As wDCompColIS11384_2022
+    Private ReadOnly Property IS11384_2022() As cDCompColIS11384_2022 Implements cDesignCompositeColumn.IS11384_2022
+        Get
+            If m_IS11384_2022 Is Nothing Then m_IS11384_2022 = New wDCompColIS11384_2022(SafeProp(Function(t As cDesignCompositeColumn) t.IS11384_2022), OAPIVersionNumberGUI)
+            Return m_IS11384_2022
+        End Get
+    End Property
 End Class

@@ -88,6 +88,10 @@ Public Interface cDesignConcrete
 
     <DispId(59)> ReadOnly Property Indian_IRC_112_2020() As cDCoIndian_IRC_112_2020
 
+    <DispId(10)> ReadOnly Property Chinese_2002() As cDCoChinese_2002
+
+    <DispId(11)> ReadOnly Property Chinese_2010() As cDCoChinese_2010
+
 
 End Interface
 ''' <summary>
@@ -201,6 +205,8 @@ Public Interface cDesignSteel
     <DispId(64)> Function SetComboAutoGenerate(ByVal AutoGenerate As Boolean) As Integer
 
     <DispId(78)> ReadOnly Property EN1993_1_1_2022() As cDStEN1993_1_1_2022
+
+    <DispId(79)> ReadOnly Property SP16_13330_2017() As cDStSP16_13330_2017
 
 
 End Interface

@@ -51,6 +51,22 @@ Friend Class wDesignConcrete
     End Property
     Private m_Eurocode_2_2004 As wDCoEurocode_2_2004
 
+    Private ReadOnly Property Chinese_2002 As cDCoChinese_2002 Implements cDesignConcrete.Chinese_2002
+        Get
+            If m_Chinese_2002 Is Nothing Then m_Chinese_2002 = New wDCoChinese_2002(SafeProp(Function(t) t.Chinese_2002), OAPIVersionNumberGUI)
+            Return m_Chinese_2002
+        End Get
+    End Property
+    Private m_Chinese_2002 As wDCoChinese_2002
+
+    Private ReadOnly Property Chinese_2010 As cDCoChinese_2010 Implements cDesignConcrete.Chinese_2010
+        Get
+            If m_Chinese_2010 Is Nothing Then m_Chinese_2010 = New wDCoChinese_2010(SafeProp(Function(t) t.Chinese_2010), OAPIVersionNumberGUI)
+            Return m_Chinese_2010
+        End Get
+    End Property
+    Private m_Chinese_2010 As wDCoChinese_2010
+
     Private ReadOnly Property SP63_13330_2012 As cDCoSP63133302011 Implements cDesignConcrete.SP63_13330_2012
         Get
             If m_SP63_13330_2012 Is Nothing Then m_SP63_13330_2012 = New wDCoSP63133302011(SafeProp(Function(t) t.SP63_13330_2012), OAPIVersionNumberGUI)

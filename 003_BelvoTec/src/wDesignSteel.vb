@@ -209,6 +209,14 @@ Friend Class wDesignSteel
             Return m_EN1993_1_1_2022
         End Get
     End Property
+
+    Private m_SP16_13330_2017 As wDStSP16_13330_2017
+    Private ReadOnly Property SP16_13330_2017() As cDStSP16_13330_2017 Implements cDesignSteel.SP16_13330_2017
+        Get
+            If m_SP16_13330_2017 Is Nothing Then m_SP16_13330_2017 = New wDStSP16_13330_2017(SafeProp(Function(t As cDesignSteel) t.SP16_13330_2017), OAPIVersionNumberGUI)
+            Return m_SP16_13330_2017
+        End Get
+    End Property
 End Class
 
 ''' <summary>
