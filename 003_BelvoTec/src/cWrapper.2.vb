@@ -133,7 +133,7 @@ Friend Class wDesignResults
                 ' The child wrapper receives OAPIVersionNumberGUI, not the version argument
                 ' given to this class's constructor. Any version gating in wDesignForces
                 ' depends on that member.
-                m_DesignForces = New wDesignForces(SafeProp(Function(t As cDesignResults) t.DesignForces))
+                m_DesignForces = New wDesignForces(SafeProp(Function(t As cDesignResults) t.DesignForces), OAPIVersionNumberGUI)
             End If
             Return m_DesignForces
         End Get

@@ -46,6 +46,7 @@ Public Interface cSapModel
     <DispId(14)> Function GetModelFilename(Optional ByVal IncludePath As Boolean = True) As String
     <DispId(15)> ReadOnly Property Results() As cAnalysisResults
     <DispId(16)> ReadOnly Property BridgeDesign() As cBridgeDesign
+    <DispId(17)> ReadOnly Property DesignConcrete() As cDesignConcrete
 End Interface
 
 ''' <summary>
@@ -67,6 +68,7 @@ Friend Class wSapModel
     Private m_PointObj As SAP2000v20.wPointObj
     Private m_Results As wAnalysisResults
     Private m_BridgeDesign As wBridgeDesign
+    Private m_DesignConcrete As wDesignConcrete
 
     Public Sub New(ByVal objInner As Object)
         MyBase.New(objInner)
@@ -81,6 +83,7 @@ Friend Class wSapModel
         m_PointObj = New SAP2000v20.wPointObj(Me.ObjInner.PointObj)
         m_Results = New wAnalysisResults(Me.ObjInner.Results)
         m_BridgeDesign = New wBridgeDesign(Me.ObjInner.BridgeDesign)
+        m_DesignConcrete = New wDesignConcrete(Me.ObjInner.DesignConcrete)
     End Sub
 
     Public Sub New(ByVal channelName As String)
@@ -96,6 +99,7 @@ Friend Class wSapModel
         m_PointObj = New SAP2000v20.wPointObj(channelName)
         m_Results = New wAnalysisResults(channelName)
         m_BridgeDesign = New wBridgeDesign(channelName)
+        m_DesignConcrete = New wDesignConcrete(channelName)
     End Sub
 
     Private ReadOnly Property Analyze() As cAnalyze Implements cSapModel.Analyze
@@ -164,6 +168,12 @@ Friend Class wSapModel
         End Get
     End Property
 
+    Private ReadOnly Property DesignConcrete() As cDesignConcrete Implements cSapModel.DesignConcrete
+        Get
+            Return m_DesignConcrete
+        End Get
+    End Property
+
     Private Function InitializeNewModel(Optional ByVal Units As eUnits = eUnits.kip_in_F) As Integer Implements cSapModel.InitializeNewModel
         Return ObjInner.InitializeNewModel(Units)
     End Function
@@ -184,4 +194,89 @@ Friend Class wSapModel
         Return ObjInner.GetModelFilename(IncludePath)
     End Function
 
+End Class
+
+''' <summary>
+''' Concrete design: hands out the part's concrete design codes (written from their wrappers, since
+''' no file of this edition declares it; the property names are the bridge API's).
+''' </summary>
+Public Interface cDesignConcrete
+    <DispId(1)> ReadOnly Property AASHTO_Concrete_07() As cDCoAASHTO_07
+    <DispId(2)> ReadOnly Property AASHTO_Concrete_12() As cDCoAASHTO_12
+    <DispId(3)> ReadOnly Property AASHTO_Concrete_14() As cDCoAASHTO_14
+    <DispId(4)> ReadOnly Property ACI318_08_IBC2009() As cDCoACI318_08_IBC2009
+    <DispId(5)> ReadOnly Property ACI318_11() As cDCoACI318_11
+    <DispId(6)> ReadOnly Property Chinese_2002() As cDCoChinese_2002
+End Interface
+
+''' <summary>
+''' Passes cDesignConcrete on to the program's concrete design; the code wrappers are built once,
+''' in the constructors.
+''' </summary>
+Friend Class wDesignConcrete
+    Inherits cWrapper(Of cDesignConcrete)
+    Implements cDesignConcrete
+
+    Private m_AASHTO_Concrete_07 As wDCoAASHTO_07
+    Private m_AASHTO_Concrete_12 As wDCoAASHTO_12
+    Private m_AASHTO_Concrete_14 As wDCoAASHTO_14
+    Private m_ACI318_08_IBC2009 As wDCoACI318_08_IBC2009
+    Private m_ACI318_11 As wDCoACI318_11
+    Private m_Chinese_2002 As wDCoChinese_2002
+
+    Public Sub New(ByVal objInner As Object)
+        MyBase.New(objInner)
+        m_AASHTO_Concrete_07 = New wDCoAASHTO_07(ObjInner.AASHTO_Concrete_07)
+        m_AASHTO_Concrete_12 = New wDCoAASHTO_12(ObjInner.AASHTO_Concrete_12)
+        m_AASHTO_Concrete_14 = New wDCoAASHTO_14(ObjInner.AASHTO_Concrete_14)
+        m_ACI318_08_IBC2009 = New wDCoACI318_08_IBC2009(ObjInner.ACI318_08_IBC2009)
+        m_ACI318_11 = New wDCoACI318_11(ObjInner.ACI318_11)
+        m_Chinese_2002 = New wDCoChinese_2002(ObjInner.Chinese_2002)
+    End Sub
+
+    Public Sub New(ByVal channelName As String)
+        MyBase.New(channelName)
+        m_AASHTO_Concrete_07 = New wDCoAASHTO_07(channelName)
+        m_AASHTO_Concrete_12 = New wDCoAASHTO_12(channelName)
+        m_AASHTO_Concrete_14 = New wDCoAASHTO_14(channelName)
+        m_ACI318_08_IBC2009 = New wDCoACI318_08_IBC2009(channelName)
+        m_ACI318_11 = New wDCoACI318_11(channelName)
+        m_Chinese_2002 = New wDCoChinese_2002(channelName)
+    End Sub
+
+    Private ReadOnly Property AASHTO_Concrete_07() As cDCoAASHTO_07 Implements cDesignConcrete.AASHTO_Concrete_07
+        Get
+            Return m_AASHTO_Concrete_07
+        End Get
+    End Property
+
+    Private ReadOnly Property AASHTO_Concrete_12() As cDCoAASHTO_12 Implements cDesignConcrete.AASHTO_Concrete_12
+        Get
+            Return m_AASHTO_Concrete_12
+        End Get
+    End Property
+
+    Private ReadOnly Property AASHTO_Concrete_14() As cDCoAASHTO_14 Implements cDesignConcrete.AASHTO_Concrete_14
+        Get
+            Return m_AASHTO_Concrete_14
+        End Get
+    End Property
+
+    Private ReadOnly Property ACI318_08_IBC2009() As cDCoACI318_08_IBC2009 Implements cDesignConcrete.ACI318_08_IBC2009
+        Get
+            Return m_ACI318_08_IBC2009
+        End Get
+    End Property
+
+    Private ReadOnly Property ACI318_11() As cDCoACI318_11 Implements cDesignConcrete.ACI318_11
+        Get
+            Return m_ACI318_11
+        End Get
+    End Property
+
+    Private ReadOnly Property Chinese_2002() As cDCoChinese_2002 Implements cDesignConcrete.Chinese_2002
+        Get
+            Return m_Chinese_2002
+        End Get
+    End Property
 End Class

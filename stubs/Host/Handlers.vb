@@ -7,6 +7,8 @@ Partial Public Class Handlers
     Private ReadOnly m_App As HostApp
     Private ReadOnly m_SelectedCases As New List(Of String)
     Private m_OutputAll As Boolean = True
+    Private m_FunctionFolder As String = ""
+    Private m_SteelCode As String = ""
 
     Public Sub New(ByVal app As HostApp)
         m_App = app
@@ -80,6 +82,28 @@ Partial Public Class Handlers
 
     Public Function SapModel_GetModelFilepath(ByVal a As Object()) As Object
         Return IO.Path.GetDirectoryName(Model.FileName)
+    End Function
+
+    ' ---- options and steel design ----
+
+    Public Function Options_SetDefaultFunctionFolder(ByVal a As Object()) As Object
+        m_FunctionFolder = CStr(a(0))
+        Return 0
+    End Function
+
+    Public Function Options_GetDefaultFunctionFolder(ByVal a As Object()) As Object
+        a(0) = m_FunctionFolder
+        Return 0
+    End Function
+
+    Public Function DesignSteel_SetCode(ByVal a As Object()) As Object
+        m_SteelCode = CStr(a(0))
+        Return 0
+    End Function
+
+    Public Function DesignSteel_GetCode(ByVal a As Object()) As Object
+        a(0) = m_SteelCode
+        Return 0
     End Function
 
     ' ---- frames (cFrameObj) ----

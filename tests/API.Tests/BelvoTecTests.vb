@@ -25,4 +25,24 @@ Public Class BelvoTecTests
         Assert.Contains("WIND", names)
         Assert.Equal(n, names.Length)
     End Sub
+
+    <Fact>
+    Public Sub RootHandsOutItsOwnInterfaces()
+        Dim model = Host.HostApp.Start(SAP2000v20Tests.ModelFile()).ClientApplication().SapModel
+        Dim name As String = ""
+        Assert.Equal(0, model.CableObj.AddByCoord(0, 0, 3, 4, 0, 3, name))
+        Assert.NotEqual("", name)
+        Assert.Equal(0, model.LinkObj.Count())
+        Assert.Equal(0, model.Options.SetDefaultFunctionFolder("/tmp/functions"))
+        Dim folder As String = ""
+        Assert.Equal(0, model.Options.GetDefaultFunctionFolder(folder))
+        Assert.Equal("/tmp/functions", folder)
+        Assert.Equal(0, model.DesignSteel.SetCode("AISC 360-16"))
+        Dim code As String = ""
+        Assert.Equal(0, model.DesignSteel.GetCode(code))
+        Assert.Equal("AISC 360-16", code)
+        ' a member the host does not serve is named with the interface asked for
+        Dim ex = Assert.Throws(Of NotImplementedException)(Function() model.NamedDisplay.Count())
+        Assert.Contains("cNamedDisplay.Count", ex.Message)
+    End Sub
 End Class

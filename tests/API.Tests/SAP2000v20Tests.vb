@@ -35,4 +35,17 @@ Public Class SAP2000v20Tests
         Assert.Equal(1.35 * 0.0004 + 1.5 * 0.0002, u1(0), 12)
         Assert.Equal(1.35 * 0.0011 + 1.5 * 0.0006, r2(0), 12)
     End Sub
+
+    <Fact>
+    Public Sub FrameForcesAtOtherStationsPerPatternRefused()
+        Dim file = IO.Path.GetTempFileName()
+        IO.File.WriteAllLines(file, {"JOINT 1 0 0 0", "JOINT 2 6 0 0", "FRAME B1 1 2", "PATTERN DEAD Dead", "PATTERN SNOW Snow",
+            "FORCE DEAD B1 0 -4 0 0 0 0 0", "FORCE DEAD B1 6 -4 0 0 0 0 0", "FORCE SNOW B1 0 -1 0 0 0 0 0", "FORCE SNOW B1 3 -1 0 0 0 0 0", "FORCE SNOW B1 6 -1 0 0 0 0 0"})
+        Try
+            Dim ex = Assert.Throws(Of FormatException)(Function() Host.HostApp.Start(file))
+            Assert.Contains("line 9:", ex.Message)
+        Finally
+            IO.File.Delete(file)
+        End Try
+    End Sub
 End Class

@@ -1,0 +1,29 @@
+Imports System.Reflection
+Imports Xunit
+
+''' <summary>
+''' Every wrapper that the three API libraries hold is reached from a root by reading properties, as
+''' a client does (the callbacks wrap what a client hands in and stand apart).
+''' </summary>
+Public Class ReachTests
+    Private Shared Sub Walk(ByVal obj As Object, ByVal iface As Type, ByVal seen As HashSet(Of Type))
+        If obj Is Nothing OrElse Not seen.Add(obj.GetType()) Then Return
+        For Each p In iface.GetProperties()
+            If p.PropertyType.IsInterface AndAlso p.GetIndexParameters().Length = 0 Then Walk(p.GetValue(obj), p.PropertyType, seen)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub EveryWrapperReachedFromItsRoot()
+        Dim app = Host.HostApp.Start(SAP2000v20Tests.ModelFile())
+        Dim seen As New HashSet(Of Type)
+        For Each oapi In {GetType(SAP2000v20.cOAPI), GetType(BelvoTec.cOAPI), GetType(LorbeTor.cOAPI)}
+            Walk(app.ClientApplication(oapi), oapi, seen)
+        Next
+        Dim callbacks = {"wSchedulerCallBack", "wBridgeDesignCallBack", "wPropCable"}
+        For Each asm In {GetType(SAP2000v20.cOAPI).Assembly, GetType(BelvoTec.cOAPI).Assembly, GetType(LorbeTor.cOAPI).Assembly}
+            Dim missed = asm.GetTypes().Where(Function(t) t.IsClass AndAlso t.Name.StartsWith("w") AndAlso t.GetInterfaces().Length > 0 AndAlso Not seen.Contains(t) AndAlso Not callbacks.Contains(t.Name)).Select(Function(t) t.FullName).ToList()
+            Assert.Empty(missed)
+        Next
+    End Sub
+End Class
