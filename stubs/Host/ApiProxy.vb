@@ -3,7 +3,8 @@
 ' returns another API interface hands out a child proxy (one part of the model); every other call
 ' is dispatched BY NAME to a handler method of the Partial class Handlers:
 '     <path>_<member>(args As Object()) As Object
-' where <path> is "SapModel" for the model root, "OAPI" for the application object, the property
+' where <path> is "SapModel" for the model root, "OAPI" for the application object ("CallBack" for a
+' callback the program hands a client), the property
 ' name for a part of the model (e.g. "FrameObj"), and parent_child below that
 ' (e.g. "Results_Setup"). The handler reads the call's arguments from args, writes ByRef results
 ' back into args, and returns the function's value. A member without a handler throws
@@ -47,7 +48,7 @@ Public Class ApiProxy
             If args.Length = 0 AndAlso method.ReturnType.IsInterface Then
                 If Not m_Children.ContainsKey(member) Then
                     Dim childPath = If(m_Path = "SapModel" OrElse m_Path = "OAPI", member, m_Path & "_" & member)
-                    If m_Path = "OAPI" AndAlso member = "SapModel" Then childPath = "SapModel"
+                    If (m_Path = "OAPI" OrElse m_Path = "CallBack") AndAlso member = "SapModel" Then childPath = "SapModel"
                     m_Children(member) = New ApiProxy(m_Handlers, method.ReturnType, childPath).GetTransparentProxy()
                 End If
                 Return New ReturnMessage(m_Children(member), Nothing, 0, mc.LogicalCallContext, mc)

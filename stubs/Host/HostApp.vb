@@ -56,6 +56,19 @@ Public Class HostApp
         Return ClientApplication()
     End Function
 
+    ''' <summary>
+    ''' The program's callback (cSchedulerCallBack of SAP2000v20 or BelvoTec, cBridgeDesignCallBack of
+    ''' BelvoTec or LorbeTor) as the library wraps it for the client that it is handed to: its
+    ''' SapModel is the wrapped model.
+    ''' </summary>
+    Public Function ClientCallBack(ByVal callbackInterface As Type) As Object
+        Dim inner = New ApiProxy(m_Handlers, callbackInterface, "CallBack").GetTransparentProxy()
+        If callbackInterface Is GetType(SAP2000v20.cSchedulerCallBack) Then Return New SAP2000v20.wSchedulerCallBack(inner)
+        If callbackInterface Is GetType(BelvoTec.cSchedulerCallBack) Then Return New BelvoTec.wSchedulerCallBack(inner, CDbl(m_Handlers.OAPI_GetOAPIVersionNumber(Nothing)))
+        If callbackInterface Is GetType(BelvoTec.cBridgeDesignCallBack) Then Return New BelvoTec.wBridgeDesignCallBack(inner, CDbl(m_Handlers.OAPI_GetOAPIVersionNumber(Nothing)))
+        Return New LorbeTor.wBridgeDesignCallBack(inner)
+    End Function
+
     ''' <summary>The licence answer of the stand-in: always refused.</summary>
     Public Function CheckMyLicense() As Boolean
         Return False

@@ -1,9 +1,8 @@
-Imports System.Reflection
 Imports Xunit
 
 ''' <summary>
-''' Every wrapper that the three API libraries hold is reached from a root by reading properties, as
-''' a client does (the callbacks wrap what a client hands in and stand apart).
+''' Every wrapper that the three API libraries hold is reached by reading properties, as a client
+''' does, from a library's root or from a callback that the program hands a client.
 ''' </summary>
 Public Class ReachTests
     Private Shared Sub Walk(ByVal obj As Object, ByVal iface As Type, ByVal seen As HashSet(Of Type))
@@ -20,9 +19,12 @@ Public Class ReachTests
         For Each oapi In {GetType(SAP2000v20.cOAPI), GetType(BelvoTec.cOAPI), GetType(LorbeTor.cOAPI)}
             Walk(app.ClientApplication(oapi), oapi, seen)
         Next
-        Dim callbacks = {"wSchedulerCallBack", "wBridgeDesignCallBack", "wPropCable"}
+        For Each callback In {GetType(SAP2000v20.cSchedulerCallBack), GetType(BelvoTec.cSchedulerCallBack), GetType(BelvoTec.cBridgeDesignCallBack), GetType(LorbeTor.cBridgeDesignCallBack)}
+            Walk(app.ClientCallBack(callback), callback, seen)
+        Next
+        Dim apart = {"wPropCable"} ' handed out by 003's PropCable, which another change adds
         For Each asm In {GetType(SAP2000v20.cOAPI).Assembly, GetType(BelvoTec.cOAPI).Assembly, GetType(LorbeTor.cOAPI).Assembly}
-            Dim missed = asm.GetTypes().Where(Function(t) t.IsClass AndAlso t.Name.StartsWith("w") AndAlso t.GetInterfaces().Length > 0 AndAlso Not seen.Contains(t) AndAlso Not callbacks.Contains(t.Name)).Select(Function(t) t.FullName).ToList()
+            Dim missed = asm.GetTypes().Where(Function(t) t.IsClass AndAlso t.Name.StartsWith("w") AndAlso t.GetInterfaces().Length > 0 AndAlso Not seen.Contains(t) AndAlso Not apart.Contains(t.Name)).Select(Function(t) t.FullName).ToList()
             Assert.Empty(missed)
         Next
     End Sub
