@@ -46,6 +46,29 @@ Public Class HostApp
         Return New BelvoTec.wOAPI(inner, DirectCast(inner, BelvoTec.cOAPI).GetOAPIVersionNumber())
     End Function
 
+    ''' <summary>
+    ''' A client's wrapped application object of the library whose cOAPI is asked for (SAP2000v20,
+    ''' BelvoTec or LorbeTor), as that library wraps a running program.
+    ''' </summary>
+    Public Function ClientApplication(ByVal oapiInterface As Type) As Object
+        If oapiInterface Is GetType(SAP2000v20.cOAPI) Then Return New SAP2000v20.wOAPI(ApplicationObject(oapiInterface))
+        If oapiInterface Is GetType(LorbeTor.cOAPI) Then Return New LorbeTor.wOAPI(ApplicationObject(oapiInterface))
+        Return ClientApplication()
+    End Function
+
+    ''' <summary>
+    ''' The program's callback (cSchedulerCallBack of SAP2000v20 or BelvoTec, cBridgeDesignCallBack of
+    ''' BelvoTec or LorbeTor) as the library wraps it for the client that it is handed to: its
+    ''' SapModel is the wrapped model.
+    ''' </summary>
+    Public Function ClientCallBack(ByVal callbackInterface As Type) As Object
+        Dim inner = New ApiProxy(m_Handlers, callbackInterface, "CallBack").GetTransparentProxy()
+        If callbackInterface Is GetType(SAP2000v20.cSchedulerCallBack) Then Return New SAP2000v20.wSchedulerCallBack(inner)
+        If callbackInterface Is GetType(BelvoTec.cSchedulerCallBack) Then Return New BelvoTec.wSchedulerCallBack(inner, CDbl(m_Handlers.OAPI_GetOAPIVersionNumber(Nothing)))
+        If callbackInterface Is GetType(BelvoTec.cBridgeDesignCallBack) Then Return New BelvoTec.wBridgeDesignCallBack(inner, CDbl(m_Handlers.OAPI_GetOAPIVersionNumber(Nothing)))
+        Return New LorbeTor.wBridgeDesignCallBack(inner)
+    End Function
+
     ''' <summary>The licence answer of the stand-in: always refused.</summary>
     Public Function CheckMyLicense() As Boolean
         Return False
