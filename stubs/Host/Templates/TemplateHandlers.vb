@@ -34,7 +34,8 @@ Partial Public Class Handlers
 
     ''' <summary>XI YI ZI XJ YJ ZJ, ByRef Name, PropName, UserName, CSys.</summary>
     Public Function CableObj_AddByCoord(ByVal a As Object()) As Object
-        If Not Templates.CableProps.ContainsKey(CStr(Arg(a, 7, ""))) Then Return 1
+        Dim prop As String = CStr(Arg(a, 7, "Default"))
+        If prop <> "Default" AndAlso Not Templates.CableProps.ContainsKey(prop) Then Return 1
         Dim pi = Model.JointAt(CDbl(a(0)), CDbl(a(1)), CDbl(a(2)))
         Dim pj = Model.JointAt(CDbl(a(3)), CDbl(a(4)), CDbl(a(5)))
         Dim name As String = CStr(Arg(a, 8, ""))
