@@ -76,6 +76,7 @@ Friend Class LoadOptimizationDataForm
     ''' _currentLOD.
     ''' </summary>
     Private _loadingDataFile As Boolean = False
+    Private _updatingConstraintsRow As Boolean = False
 
     Private _ProgramName As String = "CytaBex"
     ''' <summary>
@@ -707,12 +708,17 @@ Friend Class LoadOptimizationDataForm
 
     Private Sub ConstraintsGridView_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles ConstraintsGridView.CellValueChanged
 
-        ' Dispatch uses the current cell, not e.ColumnIndex or e.RowIndex. Values set in code on
-        ' other cells therefore do not reach the row updates below. Code that fills cells must
-        ' call UpdateConstraintsGridViewRow_Type and UpdateConstraintsGridViewRow_Name itself, as
-        ' FillConstraintGrid does.
-        Dim columnIndex As Integer = ConstraintsGridView.CurrentCellAddress.X
-        Dim rowIndex As Integer = ConstraintsGridView.CurrentCellAddress.Y
+        ' The row updates below set other cells of the row, which raises this event again: those
+        ' changes are theirs to handle.
+        If _updatingConstraintsRow Then Exit Sub
+        If e.RowIndex = ConstraintsGridView.NewRowIndex Then
+            ' Under Mono the row being added reads as empty until its edit ends: act on it then.
+            BeginInvoke(New Action(Sub() If e.RowIndex <> ConstraintsGridView.NewRowIndex Then ConstraintsGridView_CellValueChanged(sender, e)))
+            Exit Sub
+        End If
+        _updatingConstraintsRow = True
+        Dim columnIndex As Integer = e.ColumnIndex
+        Dim rowIndex As Integer = e.RowIndex
 
         If columnIndex = eConstraintsGridViewColumns.TYPE Then
             ' Type combo box
@@ -729,6 +735,7 @@ Friend Class LoadOptimizationDataForm
             ' Check if problem type changed
             UpdateProblemType()
         End If
+        _updatingConstraintsRow = False
     End Sub
 
     ''' <summary>
