@@ -35,11 +35,21 @@ Public Class CytaBexTests
         End Try
     End Sub
 
-    ''' <summary>Closes the plug-in's message boxes (they would wait for a click).</summary>
+    ''' <summary>Closes the plug-in's message boxes (they would wait for a click); saves under the save dialog's own name.</summary>
     Private Sub CloseMessageBoxes(ByVal sender As Object, ByVal e As EventArgs) Handles m_Closer.Tick
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
             If f.GetType().Name.Contains("MessageBox") Then f.Close()
+            If f.Text = "Save As" Then f.AcceptButton.PerformClick()
         Next
+    End Sub
+
+    ''' <summary>Picks or types a value in a grid cell as a user does: enters the cell, edits it and leaves.</summary>
+    Private Shared Sub Enter(ByVal grid As DataGridView, ByVal column As Integer, ByVal row As Integer, ByVal value As String)
+        grid.CurrentCell = grid(column, row)
+        grid.BeginEdit(True)
+        If TypeOf grid.EditingControl Is ComboBox Then DirectCast(grid.EditingControl, ComboBox).SelectedItem = value Else grid.EditingControl.Text = value
+        grid.EndEdit()
+        Application.DoEvents()
     End Sub
 
     ''' <summary>Starts the plug-in on the host's model; returns its form.</summary>
@@ -166,6 +176,27 @@ Public Class CytaBexTests
         Assert.Contains("Linear solution found.", Log())
         Assert.True(File.Exists(Path.Combine(m_Dir, "portal_Lopt1.LoadOptReport")))
         Assert.True(File.Exists(Path.Combine(m_Dir, "portal_Lopt1.LoadOptData")))
+    End Sub
+
+    <Fact>
+    Public Sub GoalPickedInTheGridRunsToItsFactor()
+        ' SERVICE, LIVE alone variable; beam B1's largest moment must be 50: 30.2 - 12 + 15.1 LIVE = 50.
+        Dim form = StartPlugin()
+        Enter(form.LoadAssignmentsGridView, 7, 0, "Fixed")
+        Enter(form.LoadAssignmentsGridView, 7, 2, "Fixed")
+        Dim grid = form.ConstraintsGridView
+        Enter(grid, 0, 0, "Frame Force")
+        Assert.Equal({"Frame Force", "C1", "EndI", "P", "="}, {grid(0, 0).Value, grid(1, 0).Value, grid(2, 0).Value, grid(3, 0).Value, grid(4, 0).Value})
+        Enter(grid, 1, 0, "B1")
+        Enter(grid, 3, 0, "M3")
+        Enter(grid, 2, 0, "Max")
+        Enter(grid, 5, 0, "50")
+        Assert.Equal("Determinate", form.CurrProbField.Text)
+        form.RunButton.PerformClick()
+
+        Assert.Equal(50.0, MaxM3("SERVICE_Lopt1", "B1"), 6)
+        Assert.Equal(31.8 / 15.1, m_App.Model.FindCase("SERVICE_Lopt1").Patterns.Single(Function(p) p.Key = "LIVE").Value, 6)
+        Assert.Contains("Frame Force , B1 , Max , M3 , = 50", File.ReadAllText(Path.Combine(m_Dir, "portal_Lopt1.LoadOptLog")))
     End Sub
 
     <Fact>
