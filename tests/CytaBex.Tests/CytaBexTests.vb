@@ -196,7 +196,7 @@ Public Class CytaBexTests
 
         Assert.Equal(50.0, MaxM3("SERVICE_Lopt1", "B1"), 6)
         Assert.Equal(31.8 / 15.1, m_App.Model.FindCase("SERVICE_Lopt1").Patterns.Single(Function(p) p.Key = "LIVE").Value, 6)
-        Assert.Contains("Frame Force , B1 , Max , M3 , = 50", File.ReadAllText(Path.Combine(m_Dir, "portal_Lopt1.LoadOptLog")))
+        Assert.Contains("Frame Force , B1 , Max , M3 , = 50", Log())
     End Sub
 
     <Fact>
