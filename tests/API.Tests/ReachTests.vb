@@ -1,5 +1,8 @@
 Imports Xunit
 
+' One test at a time: Mono's test host was seen to abort when this walk ran beside the other tests.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Every wrapper that the three API libraries hold is reached by reading properties, as a client
 ''' does, from a library's root or from a callback that the program hands a client.

@@ -128,7 +128,7 @@ Public Class PipingTemplateTests
         Assert.NotEmpty(found.Areas)
         Dim steel = found.Materials.Single(Function(m) m.Name = "A992Fy50")
         Assert.Equal(CInt(SAP2000v20.eMatType.Steel), steel.MatType)
-        Assert.All(found.Areas, Sub(ar) Assert.True(found.ShellSections.ContainsKey(ar.Prop), ar.Prop))
+        Assert.All(found.Areas, Sub(ar) Assert.Equal("A992Fy50", found.ShellMaterials(ar.Prop)))
     End Sub
 
     ''' <summary>Two straight pipes of the same size laid over each other meet at both ends: each end ring is one body.</summary>

@@ -40,6 +40,7 @@ Public Class FoundationData
     Public ReadOnly Materials As New List(Of Material)
     Public ReadOnly Sections As New Dictionary(Of String, Section)(StringComparer.OrdinalIgnoreCase)
     Public ReadOnly ShellSections As New Dictionary(Of String, Double())(StringComparer.OrdinalIgnoreCase)
+    Public ReadOnly ShellMaterials As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
     Public ReadOnly FrameSprings As New List(Of Spring)
     Public ReadOnly Releases As New Dictionary(Of String, Boolean())(StringComparer.OrdinalIgnoreCase)
     Public ReadOnly Areas As New List(Of Area)
@@ -92,7 +93,7 @@ Partial Public Class Handlers
     Public Function File_NewBlank(ByVal a As Object()) As Object
         Model.Joints.Clear()
         Model.Frames.Clear()
-        Found.Sections.Clear() : Found.ShellSections.Clear() : Found.FrameSprings.Clear() : Found.Releases.Clear() : Found.Areas.Clear()
+        Found.Sections.Clear() : Found.ShellSections.Clear() : Found.ShellMaterials.Clear() : Found.FrameSprings.Clear() : Found.Releases.Clear() : Found.Areas.Clear()
         Found.AreaSprings.Clear() : Found.Restraints.Clear() : Found.JointSprings.Clear() : Found.Groups.Clear() : Found.BridgeFlags.Clear()
         Return 0
     End Function
@@ -239,6 +240,7 @@ Partial Public Class Handlers
     Public Function PropArea_SetShell(ByVal a As Object()) As Object
         If Not MaterialExists(a(2)) Then Return 1
         Found.ShellSections(CStr(a(0))) = New Double() {CDbl(a(1)), CDbl(a(4)), CDbl(a(5))}
+        Found.ShellMaterials(CStr(a(0))) = CStr(a(2))
         Return 0
     End Function
 

@@ -133,7 +133,7 @@ Public Module FoundationsJob
             out.WriteLine("Frame spring {0}: k {1:G6}, local 1 type {2}, angle {3:G6}", sp.Item, sp.Stiffness, sp.LocalOneType, sp.Angle)
         Next
         For Each ar In found.Areas
-            out.WriteLine("Shell {0}: {1}, section {2}", ar.Name, String.Join(" ", ar.Joints), ar.Prop)
+            out.WriteLine("Shell {0}: {1}, section {2} ({3})", ar.Name, String.Join(" ", ar.Joints), ar.Prop, If(found.ShellMaterials.ContainsKey(ar.Prop), found.ShellMaterials(ar.Prop), "default"))
         Next
         For Each sp In found.AreaSprings
             out.WriteLine("Area spring {0}: k {1:G6}, face {2}", sp.Item, sp.Stiffness, sp.LocalOneType)
