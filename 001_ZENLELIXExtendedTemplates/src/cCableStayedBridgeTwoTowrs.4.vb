@@ -182,11 +182,6 @@ Partial Public Class cCableStayedBridgeTwoTowrs
             'Flag that the foundations need to be updated
             FlagUpdateFoundations = True
         End If
-        '***** Set pointer to each other *****
-        Me.m_Deck.StartStays = Me.m_CableSetPier1
-        ' The deck stay references are set from the cable set fields as they are at this point in
-        ' the call, before the stay step below runs.
-        Me.m_Deck.EndStays = Me.m_CableSetPier2
 
         '***** Save corrent pylon values if they are not modified *****
         'Pylon 1
@@ -224,6 +219,10 @@ Partial Public Class cCableStayedBridgeTwoTowrs
             End If
             Call UpdateStays()
         End If
+        '***** Set pointer to each other *****
+        ' The deck is given the cable sets after the stay step, which may have replaced them.
+        Me.m_Deck.StartStays = Me.m_CableSetPier1
+        Me.m_Deck.EndStays = Me.m_CableSetPier2
 
         '***** Update the Pylon Foundation *****
         If Me.UpdateObjectFoundation Then

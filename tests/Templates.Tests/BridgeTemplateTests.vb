@@ -111,6 +111,26 @@ Public Class BridgeTemplateTests
         Assert.Equal(2700 + 33.34, LengthX(app.Model), 2)
     End Sub
 
+    ''' <summary>With edited spans and a pattern picked, the deck takes the new cable sets: its shells end at the new bridge end and hold each cable's deck anchor.</summary>
+    <Fact>
+    Public Sub DeckFollowsTheCablesOfEditedSpans()
+        Dim app = NewHost()
+        Dim f = Open(app)
+        Enter(f, "txtL1", "400")
+        Enter(f, "txtLc", "870")
+        Dim pattern = Ctl(Of ComboBox)(f, "cboCablePattern")
+        Raise(pattern, "OnEnter")
+        pattern.SelectedIndex = StayCablePatternTypes.Fan
+        PressOK(f)
+        Dim m = app.Model, fd = FoundationData.Of(m)
+        Dim deck = fd.Groups.Where(Function(g) g.Key.StartsWith("Deck ")).SelectMany(Function(g) g.Value).ToList
+        Dim shellJoints = fd.Areas.Where(Function(a) deck.Contains("Area " & a.Name)).SelectMany(Function(a) a.Joints).Select(Function(n) m.FindJoint(n)).ToList
+        Assert.Equal(400 + 870 + 500, shellJoints.Max(Function(j) j.X), 6)
+        For Each c In TemplateData.Of(m).Cables
+            Assert.Contains({m.FindJoint(c.PointI), m.FindJoint(c.PointJ)}.OrderBy(Function(j) j.Z).First, shellJoints)
+        Next
+    End Sub
+
     ''' <summary>Closes the program's message box (titled title) once it shows; returns the timer doing so.</summary>
     Private Shared Function CloseMessageBox(ByVal title As String) As Timer
         Dim t As New Timer With {.Interval = 100}

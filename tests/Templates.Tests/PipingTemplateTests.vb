@@ -199,4 +199,25 @@ Public Class ModelListTests
         Assert.Equal(CType(2, eTestModels), f.Model)
         f.Close()
     End Sub
+
+    ''' <summary>The host prints the pick as the list shows it ("Model 4" is the member Model6).</summary>
+    <Fact>
+    Public Sub HostPrintsThePickAsListed()
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each w As fModelList In Application.OpenForms.OfType(Of fModelList).ToList
+                                   DirectCast(w.Controls.Find("cboModels", True)(0), ComboBox).SelectedIndex = 4
+                                   DirectCast(w.Controls.Find("btnOK", True)(0), Button).PerformClick()
+                               Next
+                           End Sub
+        Dim out As New IO.StringWriter, was = Console.Out
+        Console.SetOut(out)
+        t.Start()
+        Try
+            Assert.Equal(0, TemplatesStart.Run(Nothing, "ModelList"))
+        Finally
+            t.Dispose() : Console.SetOut(was)
+        End Try
+        Assert.Equal("Test model: Model 4", out.ToString.Trim)
+    End Sub
 End Class

@@ -59,7 +59,7 @@ Public Module TemplatesStart
             Case "ModelList"
                 Dim list As New fModelList
                 Dim ok = list.ShowDialog() = DialogResult.OK
-                If ok Then Console.WriteLine("Test model: {0}", list.Model)
+                If ok Then Console.WriteLine("Test model: {0}", xApp.GetEnumDescription(list.Model))
                 Return If(ok, 0, 1)
             Case "Piping"
                 f = PipingForm(app)
