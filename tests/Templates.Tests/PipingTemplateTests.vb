@@ -131,24 +131,38 @@ Public Class PipingTemplateTests
         Assert.All(found.Areas, Sub(ar) Assert.Equal("A992Fy50", found.ShellMaterials(ar.Prop)))
     End Sub
 
-    ''' <summary>Two straight pipes of the same size laid over each other meet at both ends: each end ring is one body.</summary>
-    <Fact>
-    Public Sub MeetingPipeEndsAreTiedByBodyConstraints()
+    ''' <summary>
+    ''' Straight pipes of the same size laid over each other (the model moved by Locate's Dx) meet at both ends: each
+    ''' pair's end ring is one body, and each end joint holds every body of its ring.
+    ''' </summary>
+    <Theory>
+    <InlineData(2, 0.0)>
+    <InlineData(2, 10.0)>
+    <InlineData(3, 0.0)>
+    Public Sub MeetingPipeEndsAreTiedByBodyConstraints(ByVal pipes As Integer, ByVal dx As Double)
         Dim app As HostApp = Nothing
         Dim f = Open(app)
         Dim pipe = DirectCast(Add(f, eComponentCategories.Pipes, eComponentPipes.PipeStraight), cPipeStraight)
-        Add(f, eComponentCategories.Pipes, eComponentPipes.PipeStraight)
+        For i As Integer = 2 To pipes
+            Add(f, eComponentCategories.Pipes, eComponentPipes.PipeStraight)
+        Next
+        Using ConfirmDialog("Locate Component", New Dictionary(Of String, Object) From {{"Dx", dx}})
+            Ctl(Of Button)(f, "btnLocate").PerformClick()
+        End Using
         PressOK(f)
 
         Dim t = TemplateData.Of(app.Model)
-        Assert.Equal(2, t.Bodies.Count)
+        Dim pairs = pipes * (pipes - 1) \ 2
+        Assert.Equal(2 * pairs, t.Bodies.Count)
         Assert.All(t.Bodies.Values, Sub(dof) Assert.Equal({True, True, True, True, True, True}, dof))
         Dim x0 = app.Model.Joints.Min(Function(j) j.X)
+        Assert.Equal(dx, x0, 3)
         For Each j In app.Model.Joints
             Dim atEnd = Math.Abs(j.X - x0) < 0.001 OrElse Math.Abs(j.X - x0 - pipe.Length) < 0.001
-            Assert.Equal(atEnd, t.JointConstraints.ContainsKey(j.Name))
+            Assert.Equal(If(atEnd, pairs, 0), If(t.JointConstraints.ContainsKey(j.Name), t.JointConstraints(j.Name).Count, 0))
         Next
-        Assert.Equal(2, t.JointConstraints.Values.Select(Function(c) c.Single).Distinct.Count)
+        Assert.Equal(2 * pairs, t.JointConstraints.Values.SelectMany(Function(c) c).Distinct.Count)
+        Assert.Equal(2, t.JointConstraints.Values.Select(Function(c) String.Join(" ", c.OrderBy(Function(n) n))).Distinct.Count)
     End Sub
 
     <Fact>

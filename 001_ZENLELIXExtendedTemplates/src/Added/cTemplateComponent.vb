@@ -247,10 +247,12 @@ Public Class cTemplateComponent
 
     ''' <summary>
     ''' The end planes in global coordinates, each with the mesh points (polygon corners) that lie on
-    ''' it within a millionth of the component's size.
+    ''' it within a millionth of the component's size. Both are as placed, before the template model's
+    ''' transformation (which moves the cached mesh's entities), so the mesh is made again.
     ''' </summary>
     <System.ComponentModel.Browsable(False)> Public ReadOnly Property EndMeshes As List(Of cComponentEndPlane)
         Get
+            UpdateGeometricMesh()
             Dim mesh = GetGeometricMesh()
             Dim corners As New List(Of sPoint3D)
             For i As Integer = 1 To mesh.Count

@@ -136,7 +136,8 @@ Friend Class cModelExport
                 Check(PointObj.SetRestraint(name, value))
             Next
         End If
-        ' Each constraint ties its points as one rigid body: defined first, then assigned to each point.
+        ' Each constraint ties its points as one rigid body: defined first, then assigned to each point,
+        ' which keeps its other bodies (where three or more ends meet, a point is in several).
         If inModel.Constraints IsNot Nothing AndAlso ConstraintDef IsNot Nothing Then
             For i As Integer = 0 To inModel.Constraints.Count - 1
                 Dim cName As String = "Body" & (i + 1).ToString
@@ -145,7 +146,7 @@ Friend Class cModelExport
                 For Each pt In inModel.Constraints(i).Points
                     Dim name As String = ""
                     Check(PointObj.AddCartesian(pt.X, pt.Y, pt.Z, name))
-                    Check(PointObj.SetConstraint(name, cName))
+                    Check(PointObj.SetConstraint(name, cName, eItemType.Objects, False))
                 Next
             Next
         End If
