@@ -133,6 +133,7 @@ Public Module ModEntityFactory
         Dim gCurSecMat As String = ""
         Dim gCurSecType As eFrameSectionTypes
         Dim FramePropNames(0) As String
+        Dim GivenNames As New Dictionary(Of String, String) ' each section's given name -> the name it is written under
         ' The name list is read once, before any section is added; each section made in the loop
         ' below is added to it.
         Call inSapModel.PropFrame.GetNameList(nFrmProps, FramePropNames, 0)
@@ -141,16 +142,18 @@ Public Module ModEntityFactory
         SapModel.GetMergeTol(mergeTol)
         'Set Frame Props
         For Each fprop As cSAPFrameProp In inModel.FrameProps
-            ' Non-prismatic sections keep their given name and bypass the reuse check.
+            ' Non-prismatic sections keep their given name and bypass the reuse check; their
+            ' segments name the sections written above by the names they were written under.
             If fprop.NonPrismatic = True Then
                 inSapModel.PropFrame.SetNonPrismatic(fprop.Name, _
-                                                     fprop.ItemCount, fprop.StartSec, _
-                                                      fprop.EndSec, fprop.MyLength, _
+                                                     fprop.ItemCount, Array.ConvertAll(fprop.StartSec, Function(n) GivenNames(n)), _
+                                                      Array.ConvertAll(fprop.EndSec, Function(n) GivenNames(n)), fprop.MyLength, _
                                                        fprop.MyType, fprop.EI33, _
                                                         fprop.EI22)
             Else
 
                 Dim gExists As Boolean = False
+                Dim gGivenName As String = fprop.Name
                 Select Case fprop.SectionType
                     Case eFrameSectionTypes.Concrete_Rectangular
                         gCurSecName = "FOUND_RECT"
@@ -282,6 +285,7 @@ Public Module ModEntityFactory
                 FramePropNames(nFrmProps) = fprop.Name
                 nFrmProps += 1
 NextFrameProp:
+                GivenNames(gGivenName) = fprop.Name
             End If
 
         Next

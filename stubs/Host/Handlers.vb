@@ -108,8 +108,9 @@ Partial Public Class Handlers
 
     ' ---- frames (cFrameObj) ----
 
-    ''' <summary>XI YI ZI XJ YJ ZJ, ByRef Name, PropName, UserName, CSys.</summary>
+    ''' <summary>XI YI ZI XJ YJ ZJ, ByRef Name, PropName, UserName, CSys: like the program, refused on a section that the model does not hold.</summary>
     Public Function FrameObj_AddByCoord(ByVal a As Object()) As Object
+        If Not FrameSectionExists(a(7)) Then Return 1
         Dim pi = Model.JointAt(CDbl(a(0)), CDbl(a(1)), CDbl(a(2)))
         Dim pj = Model.JointAt(CDbl(a(3)), CDbl(a(4)), CDbl(a(5)))
         Return AddFrame(pi.Name, pj.Name, a, 6, CStr(a(7)), CStr(a(8)))
@@ -117,8 +118,13 @@ Partial Public Class Handlers
 
     ''' <summary>Point1, Point2, ByRef Name, PropName, UserName.</summary>
     Public Function FrameObj_AddByPoint(ByVal a As Object()) As Object
-        If Model.FindJoint(CStr(a(0))) Is Nothing OrElse Model.FindJoint(CStr(a(1))) Is Nothing Then Return 1
+        If Model.FindJoint(CStr(a(0))) Is Nothing OrElse Model.FindJoint(CStr(a(1))) Is Nothing OrElse Not FrameSectionExists(a(3)) Then Return 1
         Return AddFrame(CStr(a(0)), CStr(a(1)), a, 2, CStr(a(3)), CStr(a(4)))
+    End Function
+
+    ''' <summary>A section of the model file (HostModel.Sections, "Default" among them) or one added through PropFrame.</summary>
+    Private Function FrameSectionExists(ByVal prop As Object) As Boolean
+        Return Model.Sections.Contains(CStr(prop)) OrElse Found.Sections.ContainsKey(If(CStr(prop), ""))
     End Function
 
     Private Function AddFrame(ByVal pi As String, ByVal pj As String, ByVal a As Object(), ByVal nameIndex As Integer, ByVal prop As String, ByVal userName As String) As Integer

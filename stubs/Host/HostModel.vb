@@ -26,6 +26,8 @@ Public Class HostModel
     Public MergeTol As Double = 0.001
     Public ReadOnly Joints As New List(Of Joint)
     Public ReadOnly Frames As New List(Of Frame)
+    ''' <summary>The frame sections that the model file names ("Default" among them): a frame may be added on these.</summary>
+    Public ReadOnly Sections As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {"Default"}
     ''' <summary>Load pattern name to its type (Dead, Live, …).</summary>
     Public ReadOnly Patterns As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
     Public ReadOnly Cases As New List(Of LoadCase)
@@ -52,7 +54,7 @@ Public Class HostModel
                 Select Case f(0).ToUpperInvariant
                     Case "UNITS" : m.Units = f(1)
                     Case "JOINT" : m.AddJoint(f(1), D(f(2)), D(f(3)), D(f(4)))
-                    Case "FRAME" : m.Frames.Add(New Frame With {.Name = f(1), .PointI = f(2), .PointJ = f(3), .Section = If(f.Length > 4, f(4), "Default")})
+                    Case "FRAME" : m.Frames.Add(New Frame With {.Name = f(1), .PointI = f(2), .PointJ = f(3), .Section = If(f.Length > 4, f(4), "Default")}) : m.Sections.Add(m.Frames.Last.Section)
                     Case "PATTERN" : m.Patterns(f(1)) = f(2)
                     Case "CASE"
                         Dim c As New LoadCase With {.Name = f(1), .CaseType = f(2)}

@@ -14,7 +14,7 @@ Public Class BelvoTecTests
         Dim model As BelvoTec.cSapModel = oapi.SapModel
 
         Dim name As String = ""
-        Assert.Equal(0, model.FrameObj.AddByPoint("1", "3", name, "BRACE", "BR1"))
+        Assert.Equal(0, model.FrameObj.AddByPoint("1", "3", name, "BEAM", "BR1"))
         Dim p1 As String = "", p2 As String = ""
         Assert.Equal(0, model.FrameObj.GetPoints("BR1", p1, p2))
         Assert.Equal({"BR1", "1", "3"}, {name, p1, p2})

@@ -137,6 +137,18 @@ Public Class FoundationTests
     End Sub
 
     <Fact>
+    Public Sub PileShaftBaseFrameIsOnItsNonPrismaticSection()
+        Assert.Equal(0, RunOnBlankModel("Pile Shaft"))
+        Dim found = FoundationData.Of(Host.Model)
+        Assert.All(Host.Model.Frames, Sub(f) Assert.True(found.Sections.ContainsKey(f.Section), f.Name & " on " & f.Section))
+        ' the base frame (the last) runs from the pile diameter to the base diameter
+        Dim base = found.Sections(Host.Model.Frames.Last.Section)
+        Assert.Equal(18, base.PropType)
+        Dim shaft As New Shaft
+        Assert.Equal({shaft.PileDiameter, shaft.PileBaseDiameter}, {found.Sections(base.StartSec(0)).T3, found.Sections(base.EndSec(0)).T3})
+    End Sub
+
+    <Fact>
     Public Sub FoundationThatCannotBePlacedGivesTheJobsErrorCode()
         Dim log As IO.StringWriter = Nothing
         ' OK in the template list with no template picked

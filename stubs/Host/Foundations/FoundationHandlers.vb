@@ -22,6 +22,7 @@ Public Class FoundationData
         Public PropType As Integer          ' eFramePropType: Box 6, Pipe 7, Rectangular 8, Circle 9, Nonprismatic 18
         Public Material As String
         Public T3, T2, Tw As Double
+        Public StartSec, EndSec As String() ' non-prismatic: each segment's start and end sections
     End Class
 
     Public Class Spring
@@ -196,12 +197,15 @@ Partial Public Class Handlers
         Return SetSection(CStr(a(0)), 6, CStr(a(1)), CDbl(a(2)), CDbl(a(3)), CDbl(a(5)))
     End Function
 
-    ''' <summary>Name, NumberItems, StartSec(), EndSec(), MyLength(), MyType(), EI33(), EI22(): takes the first segment's start section.</summary>
+    ''' <summary>Name, NumberItems, StartSec(), EndSec(), MyLength(), MyType(), EI33(), EI22(): takes the first segment's start section, keeps the segments; refused where a segment's section is not held.</summary>
     Public Function PropFrame_SetNonPrismatic(ByVal a As Object()) As Object
-        Dim startSec = TryCast(a(2), String())
+        Dim startSec = TryCast(a(2), String()), endSec = TryCast(a(3), String())
         Dim first As FoundationData.Section = Nothing
-        If startSec Is Nothing OrElse startSec.Length = 0 OrElse Not Found.Sections.TryGetValue(startSec(0), first) Then Return 1
-        Return SetSection(CStr(a(0)), 18, first.Material, first.T3, first.T2, first.Tw)
+        If startSec Is Nothing OrElse endSec Is Nothing OrElse startSec.Length = 0 OrElse Not Found.Sections.TryGetValue(startSec(0), first) Then Return 1
+        If Not startSec.Concat(endSec).All(Function(n) Found.Sections.ContainsKey(If(n, ""))) Then Return 1
+        Dim ret = SetSection(CStr(a(0)), 18, first.Material, first.T3, first.T2, first.Tw)
+        If ret = 0 Then Found.Sections(CStr(a(0))).StartSec = startSec : Found.Sections(CStr(a(0))).EndSec = endSec
+        Return ret
     End Function
 
     ''' <summary>Name, ByRef FileName, ByRef MatProp, ByRef T3, ByRef T2, ByRef Color, ByRef Notes, ByRef GUID.</summary>

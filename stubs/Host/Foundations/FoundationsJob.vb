@@ -127,7 +127,8 @@ Public Module FoundationsJob
         For Each f In app.Model.Frames
             Dim sec As FoundationData.Section = Nothing
             found.Sections.TryGetValue(If(f.Section, ""), sec)
-            out.WriteLine("Frame {0}: {1} - {2}, section {3}{4}", f.Name, f.PointI, f.PointJ, f.Section, If(sec Is Nothing, "", String.Format(" ({0}, {1:G6} x {2:G6})", sec.Material, sec.T3, sec.T2)))
+            out.WriteLine("Frame {0}: {1} - {2}, section {3}{4}{5}", f.Name, f.PointI, f.PointJ, f.Section, If(sec Is Nothing, "", String.Format(" ({0}, {1:G6} x {2:G6})", sec.Material, sec.T3, sec.T2)),
+                          If(sec Is Nothing OrElse sec.StartSec Is Nothing, "", ", non-prismatic " & String.Join(", ", sec.StartSec.Zip(sec.EndSec, Function(s, e) String.Format("{0} ({1:G6}) to {2} ({3:G6})", s, found.Sections(s).T3, e, found.Sections(e).T3)))))
         Next
         For Each sp In found.FrameSprings
             out.WriteLine("Frame spring {0}: k {1:G6}, local 1 type {2}, angle {3:G6}", sp.Item, sp.Stiffness, sp.LocalOneType, sp.Angle)
