@@ -3,8 +3,9 @@ Imports ZENLELIX.Core.UI
 
 Namespace SAP2000UI
 ''' <summary>
-''' The horizontal layout data dialog of a bridge layout line: its horizontal layout segments, one
-''' row each. OK writes the rows back into the layout line that the caller passed in.
+''' The horizontal layout data dialog of a bridge layout line: its horizontal layout segments, one row each,
+''' shown in the view's grid. Closing the view (unless cancelled) writes the rows back into the layout line
+''' that the caller passed in.
 ''' </summary>
 Public Class HorizontalLayoutLineDataViewModel
     Inherits ViewModelBase
@@ -14,7 +15,7 @@ Public Class HorizontalLayoutLineDataViewModel
     ''' </summary>
     Public Class cHorizontalLayoutRow
         Public Property EndStation As Double
-        Public Property EndBearing As Double
+        Public Property EndBearing As String
     End Class
 
     Private _Layout As CSIMDIForm.SAP2000Form.S_BridgeLayout
@@ -31,7 +32,15 @@ Public Class HorizontalLayoutLineDataViewModel
             Next
         End If
         CreateView(ViewEnum.LayoutLineHorizontalData, If(parent Is Nothing, Nothing, parent.View))
-        If Not ViewCancelled Then layout = _Layout.Clone()
+        ' The view has no OK button: unless cancelled, its rows come back when it closes.
+        If Not ViewCancelled Then
+            ReDim Preserve _Layout.HorizLayout(_Rows.Count)
+            For i As Integer = 0 To _Rows.Count - 1
+                _Layout.HorizLayout(i + 1).EndStation = _Rows(i).EndStation
+                _Layout.HorizLayout(i + 1).EndBearing = _Rows(i).EndBearing
+            Next
+            layout = _Layout.Clone()
+        End If
     End Sub
 
     Public ReadOnly Property Segments As ObservableCollection(Of cHorizontalLayoutRow)
@@ -47,14 +56,7 @@ Public Class HorizontalLayoutLineDataViewModel
     End Property
 
     Protected Overrides Sub OK()
-        If _View Is Nothing OrElse ValidateView(_View) Then
-            ReDim Preserve _Layout.HorizLayout(_Rows.Count)
-            For i As Integer = 0 To _Rows.Count - 1
-                _Layout.HorizLayout(i + 1).EndStation = _Rows(i).EndStation
-                _Layout.HorizLayout(i + 1).EndBearing = _Rows(i).EndBearing
-            Next
-            MyBase.OK()
-        End If
+        If _View Is Nothing OrElse ValidateView(_View) Then MyBase.OK()
     End Sub
 
 End Class

@@ -267,7 +267,7 @@ Public Class LayoutLinesViewModel
 
     Protected Overrides Sub AddCopy()
         Dim oneLayoutLine As S_BridgeLayout
-        ' Requires a current selection, since an index of -1 is out of range here.
+        ' Add Copy, as Modify/Show, is enabled only while a line is current (see ViewModelBaseDefine).
         oneLayoutLine = _LayoutLines(_CurrentListIndex).Clone()
         ' The copy gets a fresh default name so it does not duplicate its source.
         oneLayoutLine.name = GetDefaultName()

@@ -53,7 +53,7 @@ Public MustInherit Class PlainViewBase
         For Each oneProperty As Reflection.PropertyInfo In properties
             If oneProperty.PropertyType Is GetType(String) AndAlso oneProperty.CanWrite AndAlso (oneProperty.Name.StartsWith("Selected") OrElse oneProperty.Name = "CurrentName") Then
                 Dim key As String = If(oneProperty.Name = "CurrentName", "Name", oneProperty.Name.Substring(8))
-                Dim listName As String = nameLists.FirstOrDefault(Function(l) l = key & "List")
+                Dim listName As String = nameLists.FirstOrDefault(Function(l) l = If(oneProperty.Name = "CurrentName", key, key & "List"))
                 If listName Is Nothing Then listName = nameLists.Where(Function(l) l.Length > 8 AndAlso l.EndsWith("NameList") AndAlso WordsInOrder(l.Substring(0, l.Length - 8), key)).OrderByDescending(Function(l) l.Length).FirstOrDefault()
                 If listName IsNot Nothing Then AddChoiceList(listName, oneProperty.Name)
             End If

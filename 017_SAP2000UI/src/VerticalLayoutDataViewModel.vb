@@ -3,8 +3,9 @@ Imports ZENLELIX.Core.UI
 
 Namespace SAP2000UI
 ''' <summary>
-''' The vertical layout data dialog of a bridge layout line: its vertical layout segments, one row
-''' each. OK writes the rows back into the layout line that the caller passed in.
+''' The vertical layout data dialog of a bridge layout line: its vertical layout segments, one row each,
+''' shown in the view's grid. Closing the view (unless cancelled) writes the rows back into the layout line
+''' that the caller passed in.
 ''' </summary>
 Public Class VerticalLayoutDataViewModel
     Inherits ViewModelBase
@@ -30,7 +31,14 @@ Public Class VerticalLayoutDataViewModel
             Next
         End If
         CreateView(ViewEnum.LayoutLineVerticalData, If(parent Is Nothing, Nothing, parent.View))
-        If Not ViewCancelled Then layout = _Layout.Clone()
+        ' The view has no OK button: unless cancelled, its rows come back when it closes.
+        If Not ViewCancelled Then
+            ReDim Preserve _Layout.VertLayout(_Rows.Count)
+            For i As Integer = 0 To _Rows.Count - 1
+                _Layout.VertLayout(i + 1).EndGrade = _Rows(i).EndGrade
+            Next
+            layout = _Layout.Clone()
+        End If
     End Sub
 
     Public ReadOnly Property Segments As ObservableCollection(Of cVerticalLayoutRow)
@@ -46,13 +54,7 @@ Public Class VerticalLayoutDataViewModel
     End Property
 
     Protected Overrides Sub OK()
-        If _View Is Nothing OrElse ValidateView(_View) Then
-            ReDim Preserve _Layout.VertLayout(_Rows.Count)
-            For i As Integer = 0 To _Rows.Count - 1
-                _Layout.VertLayout(i + 1).EndGrade = _Rows(i).EndGrade
-            Next
-            MyBase.OK()
-        End If
+        If _View Is Nothing OrElse ValidateView(_View) Then MyBase.OK()
     End Sub
 
 End Class

@@ -60,6 +60,8 @@ Public MustInherit Class ViewModelBaseDefine
             _CurrentListIndex = value
             OnPropertyChanged(cReflectionHelper.GetPropertyName(Of ViewModelBaseDefine, Integer)(Function(obj) obj.CurrentListIndex))
             OnPropertyChanged(cReflectionHelper.GetPropertyName(Of ViewModelBaseDefine, Boolean)(Function(obj) obj.ItemIsSelected))
+            OnPropertyChanged(cReflectionHelper.GetPropertyName(Of ViewModelBaseDefine, DelegateCommand)(Function(obj) obj.AddCopyCommand))
+            OnPropertyChanged(cReflectionHelper.GetPropertyName(Of ViewModelBaseDefine, DelegateCommand)(Function(obj) obj.ModifyShowCommand))
         End Set
     End Property
 
@@ -94,13 +96,13 @@ Public MustInherit Class ViewModelBaseDefine
 
     Public ReadOnly Property AddCopyCommand As DelegateCommand
         Get
-            Return New DelegateCommand(AddressOf AddCopy)
+            Return New SelectedItemCommandDelegate(Me, AddressOf AddCopy)
         End Get
     End Property
 
     Public ReadOnly Property ModifyShowCommand As DelegateCommand
         Get
-            Return New DelegateCommand(AddressOf ModifyShow)
+            Return New SelectedItemCommandDelegate(Me, AddressOf ModifyShow)
         End Get
     End Property
 
@@ -115,6 +117,24 @@ Public MustInherit Class ViewModelBaseDefine
             Return New DelegateCommand(AddressOf ShowTable)
         End Get
     End Property
+
+    ''' <summary>
+    ''' A command on the selected item (Add Copy, Modify/Show): enabled only while a listed name is current.
+    ''' </summary>
+    Public Class SelectedItemCommandDelegate
+        Inherits DelegateCommand
+
+        Private ReadOnly _Owner As ViewModelBaseDefine
+
+        Public Sub New(ByVal owner As ViewModelBaseDefine, ByVal action As System.Action)
+            MyBase.New(action)
+            _Owner = owner
+        End Sub
+
+        Public Overrides Function CanExecute(ByVal parameter As Object) As Boolean
+            Return _Owner.ItemIsSelected
+        End Function
+    End Class
 
 End Class
 End Namespace

@@ -283,7 +283,7 @@ Public Class SAP2000Form
 
     Public Structure S_BridgeHorizLayout
         Public EndStation As Double
-        Public EndBearing As Double
+        Public EndBearing As String
 
         Public Sub Initialize()
         End Sub

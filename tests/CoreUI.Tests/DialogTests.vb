@@ -9,7 +9,8 @@ Imports SAP2000UI
 ''' <summary>
 ''' One dialog of each group, driven through its view model without a window (eViewAction.NoAction):
 ''' OK must hand the program, through the CallBackDefinitions delegate, the assignment made in it. Those
-''' that the host connects (ConnectedHost) hand it to the host stand-in, which records it in Assignments.
+''' that the host connects (ConnectedHost) hand it to the host stand-in, which records it in Assignments; those
+''' that the host starts (RunHostDialogs) are shown, as the host shows them, and acted on in each view.
 ''' </summary>
 Public Class DialogTests
 
@@ -87,19 +88,16 @@ Public Class DialogTests
         Assert.Equal(3, sent)
     End Sub
 
+    ''' <summary>Edit > Merge Points as the host starts it (non-modal): the typed tolerance reaches the host.</summary>
     <Fact>
     Public Sub EditPointMergeOKSendsTheTolerance()
-        Dim sent As Double = -1
-        SAPData.NumberSelectedPointObjects = 3
-        ConnectedHost()
-        CallBackDefinitions.EditPointMerge = Function(tolerance)
-                                                 sent = tolerance
-                                                 Return True
-                                             End Function
-        Dim vm As New EditPointMergeViewModel(eViewAction.NoAction)
-        vm.MergeTolerance = New ZENLELIX.Core.UI.ViewModelBase.cValueDouble(0.02, cDisplayUnit.eType.Length)
-        vm.OKCommand.Execute(Nothing)
-        Assert.Equal(0.02, sent)
+        Dim sent As List(Of String) = RunHostDialogs("Edit", Sub(view)
+                                                                 TypeInto(view, "MergeTolerance", "0.02")
+                                                                 Click(view, "OK")
+                                                             End Sub)
+        Dim parts As String() = sent.Single().Split(" "c)
+        Assert.Equal("EditPointMerge", parts(0))
+        Assert.Equal(0.02, CDbl(parts(1)), 9)
     End Sub
 
     <Fact>
@@ -251,5 +249,161 @@ Public Class DialogTests
         Assert.Equal(2, vm.OneTendonLoad.LoadPattern)
         Assert.Equal("LIVE", vm.OneTendonLoad.LoadPatternName)
     End Sub
+
+    <Fact>
+    Public Sub LayoutLinesLineIsPickedFromItsList()
+        Dim picked As String = Nothing
+        RunHostDialogs("LayoutLines", Sub(view)
+                                          If TypeOf view.DataContext Is LayoutLineDataViewModel Then
+                                              Click(view, "OK")
+                                          Else
+                                              Click(view, "AddNew")
+                                              Click(view, "AddNew")
+                                              Find(Of ComboBox)(view, Function(c) True).SelectedIndex = 0
+                                              picked = CType(view.DataContext, LayoutLinesViewModel).CurrentName
+                                              Click(view, "Cancel")
+                                          End If
+                                      End Sub)
+        Assert.Equal("BLL1", picked)
+    End Sub
+
+    ''' <summary>The host has no general reference lines (the dialog refuses), and keeps the preferences it is handed.</summary>
+    <Fact>
+    Public Sub LayoutLinesGenRefLineAndPreferencesReachTheHost()
+        Dim sent As List(Of String) = RunHostDialogs("LayoutLines", Sub(view)
+                                                                        If TypeOf view.DataContext Is LayoutPreferencesViewModel Then
+                                                                            TypeInto(view, "NorthAngle", "30")
+                                                                            TypeInto(view, "MaxSubtendedAngle", "5")
+                                                                            Click(view, "OK")
+                                                                        Else
+                                                                            Click(view, "AddNewFromGenRefLine")
+                                                                            Click(view, "SetPreferences")
+                                                                            Click(view, "OK")
+                                                                        End If
+                                                                    End Sub)
+        Assert.Equal({"SetBridgeMiscParameters 30 5", "SetLayoutLines 0 "}, sent)
+    End Sub
+
+    <Fact>
+    Public Sub LayoutLinesCopyAndModifyWaitForACurrentLine()
+        Dim enabledWithoutLine As Boolean() = Nothing
+        Dim sent As List(Of String) = RunHostDialogs("LayoutLines", Sub(view)
+                                                                        If TypeOf view.DataContext Is LayoutLineDataViewModel Then
+                                                                            Click(view, "OK")
+                                                                        Else
+                                                                            enabledWithoutLine = {Click(view, "AddCopy"), Click(view, "ModifyShow")}
+                                                                            Click(view, "AddNew")
+                                                                            Click(view, "AddCopy")
+                                                                            Click(view, "ModifyShow")
+                                                                            Click(view, "OK")
+                                                                        End If
+                                                                    End Sub)
+        Assert.Equal({False, False}, enabledWithoutLine)
+        Assert.Equal("SetLayoutLines 2 BLL1 BLL2", sent.Single())
+    End Sub
+
+    ''' <summary>The horizontal and vertical layout data dialogs show the line's segments and hand them back on closing.</summary>
+    <Fact>
+    Public Sub LayoutLineSegmentsShowAndComeBack()
+        Dim line As S_BridgeLayout = Nothing
+        RunHostDialogs("LayoutLines", Sub(view)
+                                          Dim grid As DataGrid = TryCast(view.FindName("dgSegments"), DataGrid)
+                                          If TypeOf view.DataContext Is HorizontalLayoutLineDataViewModel Then
+                                              CType(grid.Items(0), HorizontalLayoutLineDataViewModel.cHorizontalLayoutRow).EndStation = 250
+                                              view.Close()
+                                          ElseIf TypeOf view.DataContext Is VerticalLayoutDataViewModel Then
+                                              CType(grid.Items(0), VerticalLayoutDataViewModel.cVerticalLayoutRow).EndGrade = 0.05
+                                              view.Close()
+                                          ElseIf TypeOf view.DataContext Is LayoutLineDataViewModel Then
+                                              Click(view, "HorizontalLayout")
+                                              Click(view, "VerticalLayout")
+                                              line = CType(view.DataContext, LayoutLineDataViewModel).OneLayoutLine
+                                              Click(view, "Cancel")
+                                          Else
+                                              Click(view, "AddNew")
+                                              Click(view, "Cancel")
+                                          End If
+                                      End Sub)
+        Assert.Equal(250.0, line.HorizLayout(1).EndStation)
+        Assert.Equal(0.05, line.VertLayout(1).EndGrade)
+    End Sub
+
+    <Fact>
+    Public Sub LayoutLineBearingTypedAsTextIsKept()
+        Dim bearing As String = Nothing
+        RunHostDialogs("LayoutLines", Sub(view)
+                                          If TypeOf view.DataContext Is LayoutLineDataViewModel Then
+                                              TypeInto(view, "InitialBearing", "N45E")
+                                              Click(view, "OK")
+                                          Else
+                                              Click(view, "AddNew")
+                                              bearing = CType(view.DataContext, LayoutLinesViewModel).LayoutLines.Single().HorizLayout(1).EndBearing
+                                              Click(view, "Cancel")
+                                          End If
+                                      End Sub)
+        Assert.Equal("N45E", bearing)
+    End Sub
+
+    ''' <summary>What a test does in each view of the dialogs that the host starts, once the view is shown.</summary>
+    Private Shared s_InView As Action(Of ZENLELIX.Core.UI.ViewBase)
+    Private Shared s_Failure As Exception
+
+    Shared Sub New()
+        Windows.EventManager.RegisterClassHandler(GetType(ZENLELIX.Core.UI.ViewBase), Windows.FrameworkElement.LoadedEvent, New Windows.RoutedEventHandler(
+            Sub(sender, e) CType(sender, ZENLELIX.Core.UI.ViewBase).Dispatcher.BeginInvoke(Windows.Threading.DispatcherPriority.Background, New Action(Sub() InView(CType(sender, ZENLELIX.Core.UI.ViewBase))))))
+    End Sub
+
+    ''' <summary>
+    ''' Starts a dialog group as the host does (Host.exe model Dialogs GROUP), acting in each of its views once it is
+    ''' shown (a failure closes the view and fails the test); returns what the dialogs handed to the host.
+    ''' </summary>
+    Private Shared Function RunHostDialogs(ByVal group As String, ByVal inView As Action(Of ZENLELIX.Core.UI.ViewBase)) As List(Of String)
+        Dim before As Integer = Host.SAP2000Dialogs.Assignments.Count
+        s_InView = inView
+        s_Failure = Nothing
+        Dim result As Integer = Host.SAP2000Dialogs.Run(Host.HostApp.Start(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "example.model.txt")), group)
+        s_InView = Nothing
+        Assert.Null(s_Failure)
+        Assert.Equal(0, result)
+        Return Host.SAP2000Dialogs.Assignments.Skip(before).ToList()
+    End Function
+
+    Private Shared Sub InView(ByVal view As ZENLELIX.Core.UI.ViewBase)
+        If s_InView Is Nothing Then Exit Sub
+        Try
+            s_InView(view)
+        Catch ex As Exception
+            If s_Failure Is Nothing Then s_Failure = ex
+            If view.IsVisible Then view.Close()
+        End Try
+    End Sub
+
+    ''' <summary>Clicks the view's button of that text if it is enabled; returns whether it was.</summary>
+    Private Shared Function Click(ByVal view As ZENLELIX.Core.UI.ViewBase, ByVal text As String) As Boolean
+        Dim button As Button = Find(Of Button)(view, Function(b) Equals(b.Content, text))
+        Dim enabled As Boolean = button.IsEnabled
+        If enabled Then button.Command.Execute(button.CommandParameter)
+        Return enabled
+    End Function
+
+    ''' <summary>Types the text into the view's box of that value and leaves the box, as a user does.</summary>
+    Private Shared Sub TypeInto(ByVal view As ZENLELIX.Core.UI.ViewBase, ByVal valueName As String, ByVal text As String)
+        Dim box As TextBox = Find(Of TextBox)(view, Function(b) TextBoxBinding.GetTextBoxBindingProperty(b) = valueName)
+        box.Text = text
+        Windows.Data.BindingOperations.GetBindingExpressionBase(box, TextBox.TextProperty).UpdateSource()
+    End Sub
+
+    ''' <summary>The first element of the logical tree under root of type T that matches.</summary>
+    Private Shared Function Find(Of T As Windows.DependencyObject)(ByVal root As Object, ByVal match As Func(Of T, Boolean)) As T
+        Dim typed As T = TryCast(root, T)
+        If typed IsNot Nothing AndAlso match(typed) Then Return typed
+        If TypeOf root Is Windows.DependencyObject Then
+            For Each child As Object In Windows.LogicalTreeHelper.GetChildren(CType(root, Windows.DependencyObject))
+                Dim found As T = Find(child, match)
+                If found IsNot Nothing Then Return found
+            Next
+        End If
+        Return Nothing
+    End Function
 
 End Class

@@ -15,6 +15,9 @@ Public Module SAP2000Dialogs
     ''' <summary>The layout lines of the bridge model (none until the Layout Lines dialog defines some).</summary>
     Private s_LayoutLines As S_BridgeLayout() = {Nothing}
 
+    ''' <summary>The bridge layout preferences (north direction, curve discretization) that Set Preferences hands over.</summary>
+    Private s_BridgeMiscParameters As S_BridgeMiscParameters
+
     ''' <summary>The 3D view of the program's window: plan, elevation and aperture angles (the default 3-d view).</summary>
     Private s_ViewAngles As Double() = {225.0, 35.0, 60.0}
 
@@ -69,6 +72,9 @@ Public Module SAP2000Dialogs
         CallBackDefinitions.DisplayMiscellaneousAssignsFrames = Function(assignmentType) Record("DisplayMiscellaneousAssignsFrames", assignmentType, String.Join(", ", model.Frames.Select(
             Function(f) f.Name & If(assignmentType = DisplayMiscAssignsFrameObjectsViewModel.eAssignmentType.SectionProperties, " " & f.Section,
                                     If(assignmentType = DisplayMiscAssignsFrameObjectsViewModel.eAssignmentType.Labels, "", " (none)")))))
+        ' The model's own layout lines and preferences: none until the Layout Lines dialog sets them.
+        s_LayoutLines = {Nothing}
+        s_BridgeMiscParameters = Nothing
         CallBackDefinitions.GetLayoutLines = Function(ByRef n As Integer, ByRef lines As S_BridgeLayout())
                                                  n = UBound(s_LayoutLines)
                                                  lines = CType(s_LayoutLines.Clone(), S_BridgeLayout())
@@ -87,6 +93,7 @@ Public Module SAP2000Dialogs
                                                        End Function
         ' The model has no general reference lines to make layout lines of.
         CallBackDefinitions.GenRefLineExistsForLayoutLine = Function() False
+        CallBackDefinitions.ShowLayoutLineFromGenRefLineForm = Function(ByRef line As S_BridgeLayout) False
         ' A layout line of its initial element alone: one point, at its reference point and initial station.
         CallBackDefinitions.FillLayoutLineStationsPoints = Function(ByRef line As S_BridgeLayout)
                                                                line.NumberBridgeLayoutPoints = 1
@@ -115,7 +122,14 @@ Public Module SAP2000Dialogs
         CallBackDefinitions.GetSolidObjects = Function(ByRef n As Integer, ByRef solids As S_SOLIDOBJECTS()) NoObjects(n, solids)
         CallBackDefinitions.GetNLLinkObjects = Function(ByRef n As Integer, ByRef links As S_NLLINKOBJECTS()) NoObjects(n, links)
         CallBackDefinitions.SelectByLabels = Function(selectType, objectType, singleLabel, startLabel, endLabel, increment, labels, isDeselect) Record("SelectByLabels", selectType, objectType, singleLabel, startLabel, endLabel, increment, String.Join(",", labels), isDeselect)
-        CallBackDefinitions.GetBridgeMiscParameters = Function(ByRef p As S_BridgeMiscParameters) True
+        CallBackDefinitions.GetBridgeMiscParameters = Function(ByRef p As S_BridgeMiscParameters)
+                                                          p = s_BridgeMiscParameters
+                                                          Return True
+                                                      End Function
+        CallBackDefinitions.SetBridgeMiscParameters = Function(ByRef p As S_BridgeMiscParameters)
+                                                          s_BridgeMiscParameters = p
+                                                          Return Record("SetBridgeMiscParameters", p.NorthDirAngle, p.BridgeCurveMaxSubtendedAngle)
+                                                      End Function
         CallBackDefinitions.OKToDeleteLayoutLine = Function(n As Integer, ByRef msg As String) True
         CallBackDefinitions.GetCurrentWindow3DViewSettings = Function(ByRef plan As Double, ByRef elevation As Double, ByRef aperture As Double)
                                                                  plan = s_ViewAngles(0) : elevation = s_ViewAngles(1) : aperture = s_ViewAngles(2)
@@ -218,7 +232,7 @@ Public Module SAP2000Dialogs
             Case "AssignLoads" : start = Function() New AssignLoadsCableGravityViewModel(eViewAction.ShowModal)
             Case "Select" : start = Function() New SelectLabelsViewModel(eViewAction.ShowNonmodal)
             Case "Display" : start = Function() New DisplayMiscAssignsFrameObjectsViewModel(eViewAction.Default)
-            Case "Edit" : start = Function() New EditPointMergeViewModel(eViewAction.ShowModal)
+            Case "Edit" : start = Function() New EditPointMergeViewModel(eViewAction.Default)
             Case "LayoutLines" : start = Function() New LayoutLinesViewModel(eViewAction.ShowModal)
             Case "View" : start = Function() New Set3DViewViewModel(eViewAction.Default)
             Case "Tendons" : start = AddressOf EditTendonLoad
