@@ -40,7 +40,7 @@ Public Class cUnRegister
                 Return UnregisterLocalServer(fileName)
             End If
             Dim folder As String = If(Environment.Is64BitProcess = otherBitness, "NativeAPI\x86\", "NativeAPI\x64\")
-            Dim execPath As String = folder & If(Environment.Is64BitProcess = otherBitness, "dscom32.exe", "dscom.exe")
+            Dim execPath As String = Path.Combine(AppContext.BaseDirectory, folder & If(Environment.Is64BitProcess = otherBitness, "dscom32.exe", "dscom.exe"))
             Dim inFilePath As String = Path.Combine(AppContext.BaseDirectory, folder & fileName)
             If Not File.Exists(inFilePath) Then
                 Console.WriteLine("File not found!")
@@ -65,7 +65,7 @@ Public Class cUnRegister
                     Using key As RegistryKey = clsids.OpenSubKey(clsid & "\LocalServer32")
                         If key IsNot Nothing Then server = CStr(key.GetValue(""))
                     End Using
-                    If server Is Nothing OrElse Not String.Equals(Path.GetFileName(server.Replace("\", "/")), fileName, StringComparison.OrdinalIgnoreCase) Then Continue For
+                    If server Is Nothing OrElse Not String.Equals(Path.GetFileName(server.Trim(""""c).Replace("\", "/")), fileName, StringComparison.OrdinalIgnoreCase) Then Continue For
                     Using key As RegistryKey = clsids.OpenSubKey(clsid & "\ProgId")
                         If key IsNot Nothing Then progId = CStr(key.GetValue(""))
                     End Using

@@ -88,8 +88,8 @@ internal class cRegister
             localServerKeyName.Append("\\LocalServer32");
             string localServerKeyString = localServerKeyName.ToString();
             // The default value of LocalServer32 is the exact path COM launches. A path containing
-            // spaces is stored unquoted.
-            Registry.SetValue(localServerKeyString, "", fullPathToExe);
+            // spaces is stored quoted.
+            Registry.SetValue(localServerKeyString, "", "\"" + fullPathToExe + "\"");
 
             // HKLM\Software\Classes\CLSID\{B6B21850-FB75-41DE-85EC-BC9DBEC69BD3}\LocalServer32\<version>
             Registry.SetValue(localServerKeyString + "\\" + exeVersion, "", fullPathToExe);
@@ -150,10 +150,11 @@ internal class cRegister
         }
 
         // The input and output paths are made absolute here so the external tools get full paths.
-        // execPath stays relative, so the dscom tool is resolved against the process environment
-        // rather than the application folder.
+        // execPath is made absolute too, so the dscom tool is resolved against the application
+        // folder rather than the process environment.
         inFilePath = Path.Combine(AppContext.BaseDirectory, inFilePath).ToString();
         outFilePath = Path.Combine(AppContext.BaseDirectory, outFilePath).ToString();
+        execPath = Path.Combine(AppContext.BaseDirectory, execPath).ToString();
         try
         {
             string arguments = " --silent";

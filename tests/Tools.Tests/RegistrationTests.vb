@@ -16,7 +16,7 @@ Public Class RegistrationTests
     Private ReadOnly folder As String
 
     Public Sub New()
-        folder = Path.Combine(Path.GetTempPath(), "regtools" & Guid.NewGuid().ToString("N"))
+        folder = Path.Combine(Path.GetTempPath(), "reg tools " & Guid.NewGuid().ToString("N"))
         Dim bin As String = AppContext.BaseDirectory
         For Each bits As String In {"x86", "x64"}
             Dim sub_ As String = Path.Combine(folder, "NativeAPI", bits)
@@ -33,9 +33,9 @@ Public Class RegistrationTests
         Registry.LocalMachine.DeleteSubKeyTree("Software\Classes\CLSID\" & ClsidApi, False)
     End Sub
 
-    Private Function Run(tool As String) As String
-        Dim info As New ProcessStartInfo("mono", tool) With {
-            .WorkingDirectory = folder, .UseShellExecute = False, .RedirectStandardOutput = True}
+    Private Function Run(tool As String, Optional workingDirectory As String = Nothing) As String
+        Dim info As New ProcessStartInfo("mono", """" & Path.Combine(folder, tool) & """") With {
+            .WorkingDirectory = If(workingDirectory, folder), .UseShellExecute = False, .RedirectStandardOutput = True}
         info.EnvironmentVariables("MONO_IOMAP") = "all"
         Using proc As Process = Process.Start(info)
             Dim output As String = proc.StandardOutput.ReadToEnd()
@@ -76,7 +76,7 @@ Public Class RegistrationTests
         Assert.Contains("*** SAP2000 API Registration Tool ***", output)
         Dim exePath As String = Path.Combine(folder, "SAP2000.exe")
         Assert.Equal(ClsidApi, Value(ProgIdApi & "\CLSID"))
-        Assert.Equal(exePath, Value("CLSID\" & ClsidApi & "\LocalServer32"))
+        Assert.Equal("""" & exePath & """", Value("CLSID\" & ClsidApi & "\LocalServer32"))
         Assert.Equal(ProgIdApi, Value("CLSID\" & ClsidApi & "\ProgId"))
         Assert.True(File.Exists(Path.Combine(folder, "NativeAPI", "x64", "ZenleLixAPIv1.tlb")))
 
@@ -98,6 +98,16 @@ Public Class RegistrationTests
 
         ' Nothing left to remove: the entry that isn't there is reported.
         Assert.Contains(" Unregistering ZenleLixBridge.exe... Not registered!", Run("UnRegisterZenleLixBridge.exe"))
+    End Sub
+
+    <Fact>
+    Public Sub RegisterStartedFromAnotherFolderFindsItsTools()
+        ' Elsewhere holds only the system's regsvr32.exe, which Mono finds in the working directory.
+        Dim elsewhere As String = Directory.CreateDirectory(Path.Combine(folder, "elsewhere")).FullName
+        File.Copy(Path.Combine(folder, "regsvr32.exe"), Path.Combine(elsewhere, "regsvr32.exe"))
+        Dim output As String = Run("RegisterTool.exe", elsewhere)
+        Assert.DoesNotContain("Cannot find", output)
+        Assert.True(File.Exists(Path.Combine(folder, "NativeAPI", "x86", "ZenleLixAPIv1.tlb")))
     End Sub
 
     <Fact>
