@@ -177,28 +177,28 @@ Public Class cStayCablePatternSet
 
   <Browsable(False)> Public Property DefSet As cStayCablePattern
     Get
-      Return CType(m_DefSet, cStayCablePattern)
+      Return m_DefSet
     End Get
     Set(ByVal value As cStayCablePattern)
-      m_DefSet = CType(value, cStayCablePattern)
+      m_DefSet = value
     End Set
   End Property
 
   <Browsable(False)> Public Property BackSpanSet As cStayCablePattern
     Get
-      Return CType(m_BackSpanSet, cStayCablePattern)
+      Return m_BackSpanSet
     End Get
     Set(ByVal value As cStayCablePattern)
-      m_BackSpanSet = CType(value, cStayCablePattern)
+      m_BackSpanSet = value
     End Set
   End Property
 
   <Browsable(False)> Public Property MainSpanSet As cStayCablePattern
     Get
-      Return CType(m_MainSpanSet, cStayCablePattern)
+      Return m_MainSpanSet
     End Get
     Set(ByVal value As cStayCablePattern)
-      m_MainSpanSet = CType(value, cStayCablePattern)
+      m_MainSpanSet = value
     End Set
   End Property
 
@@ -439,10 +439,10 @@ cDisplayName("Default Cable Pattern"), _
 cDescription("Used to define and initialize cable pattern for both sides of the pylon.")> _
     Public Property DefSet As cStayCablePattern
       Get
-        Return CType(Me.Parent.DefSet, cStayCablePattern)
+        Return Me.Parent.DefSet
       End Get
       Set(value As cStayCablePattern)
-        Me.Parent.DefSet = CType(value, cStayCablePattern)
+        Me.Parent.DefSet = value
       End Set
     End Property
 
@@ -456,10 +456,10 @@ cDisplayName("Back Span Cables Pattern"), _
 cDescription("Used to edit the cable pattern on back span side.")> _
     Public Property BackSpanSet As cStayCablePattern
       Get
-        Return CType(Me.Parent.BackSpanSet, cStayCablePattern)
+        Return Me.Parent.BackSpanSet
       End Get
       Set(value As cStayCablePattern)
-        Me.Parent.BackSpanSet = CType(value, cStayCablePattern)
+        Me.Parent.BackSpanSet = value
       End Set
     End Property
 
@@ -473,10 +473,10 @@ cDisplayName("Main Span Cables Pattern"), _
 cDescription("Used to edit the cable pattern on main span side.")> _
     Public Property MainSpanSet As cStayCablePattern
       Get
-        Return CType(Me.Parent.MainSpanSet, cStayCablePattern)
+        Return Me.Parent.MainSpanSet
       End Get
       Set(value As cStayCablePattern)
-        Me.Parent.MainSpanSet = CType(value, cStayCablePattern)
+        Me.Parent.MainSpanSet = value
       End Set
     End Property
 
