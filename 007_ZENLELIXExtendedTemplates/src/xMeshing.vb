@@ -1010,7 +1010,7 @@ Public Class xMeshing
                                           ByVal inTh As Double, Optional ByRef inT1 As Double = 0, Optional ByRef inT2 As Double = 360, Optional ByRef inOffset As Double = 0) As cGMEntities
         Dim baseCirc(), pt2(), pt1() As sPoint3D
         Dim divp, pipeBound, i, j As Integer
-        Dim foo, ang1, ang2, offset, loffset, deltaOffset As Double
+        Dim angEnd, ang1, ang2, offset, loffset, deltaOffset As Double
         Dim finalMesh As New cGMEntities
 
 
@@ -1033,10 +1033,10 @@ Public Class xMeshing
         For i = 1 To inArcDiv
 
             ang1 = inT1Arc + (i - 1) * ang2
-            foo = ang1 + ang2
+            angEnd = ang1 + ang2
 
             ang1 = ang1 / (conPI180)
-            foo = foo / (conPI180)
+            angEnd = angEnd / (conPI180)
 
             pt1 = CType(baseCirc.Clone, sPoint3D())
             pt2 = CType(baseCirc.Clone, sPoint3D())
@@ -1045,7 +1045,7 @@ Public Class xMeshing
                 pt1(j).Rotate(eAxisDirections.eZaxis, Math.Cos(-ang1), Math.Sin(-ang1))
             Next
             For j = 1 To pt2.Count - 1
-                pt2(j).Rotate(eAxisDirections.eZaxis, Math.Cos(-foo), Math.Sin(-foo))
+                pt2(j).Rotate(eAxisDirections.eZaxis, Math.Cos(-angEnd), Math.Sin(-angEnd))
             Next
 
             offset = (i - 1) * deltaOffset
@@ -1429,7 +1429,7 @@ Public Class xMeshing
 
         Dim z, r, rI, lenEnd, cutLen As Double
         Dim divt As Integer
-        Dim wkj, tmpz As Integer
+        Dim divL, tmpz As Integer
         Dim tmpm, tmpj As cGMEntities
 
 
@@ -1452,13 +1452,13 @@ Public Class xMeshing
         'from the bigger pipe
 
         divt = inNMeshRad
-        wkj = CType(CalculateDivLForMeshSize(z, inMaxMeshLong, 2, 1), Integer)
-        tmpj = MeshCircularPipe(r, z, divt, wkj, inTh1, 0, 360, False)
+        divL = CType(CalculateDivLForMeshSize(z, inMaxMeshLong, 2, 1), Integer)
+        tmpj = MeshCircularPipe(r, z, divt, divL, inTh1, 0, 360, False)
         tmpm.Add(tmpj)
 
         'Create the junction at the begining of the small pipe
-        wkj = CType(CalculateDivLForMeshSize(inLJoint, inMaxMeshLong, 2, 1), Integer)
-        tmpj = MeshPipeToPipeJunction(r, rI, inLJoint, divt, wkj, inTh1)
+        divL = CType(CalculateDivLForMeshSize(inLJoint, inMaxMeshLong, 2, 1), Integer)
+        tmpj = MeshPipeToPipeJunction(r, rI, inLJoint, divt, divL, inTh1)
         tmpj.Move(z, 0, 0)
         tmpm.Add(tmpj)
 
@@ -1479,11 +1479,11 @@ Public Class xMeshing
 
         If lenEnd > 0 Then
 
-            wkj = CType(CalculateDivLForMeshSize(lenEnd, inMaxMeshLong, 4, 1), Integer)
+            divL = CType(CalculateDivLForMeshSize(lenEnd, inMaxMeshLong, 4, 1), Integer)
 
             tmpz = inNMeshRad
 
-            tmpj = MeshCircularPipeGraded(rI, lenEnd, divt, tmpz, wkj, True, inTh1)
+            tmpj = MeshCircularPipeGraded(rI, lenEnd, divt, tmpz, divL, True, inTh1)
             tmpj.Move(z + inLJoint, 0, 0)
             tmpm.Add(tmpj)
         End If
@@ -1493,9 +1493,9 @@ Public Class xMeshing
             cutLen -= lenEnd
             If cutLen > 0 Then
 
-                wkj = CType(CalculateDivLForMeshSize(cutLen, inMaxMeshLong, 2, 1), Integer)
+                divL = CType(CalculateDivLForMeshSize(cutLen, inMaxMeshLong, 2, 1), Integer)
                 ' tmpz is set only in the graded branch, which always runs when this branch does.
-                tmpj = MeshCircularPipe(rI, cutLen, tmpz, wkj, inTh1)
+                tmpj = MeshCircularPipe(rI, cutLen, tmpz, divL, inTh1)
 
                 tmpj.Move(z + inLJoint + lenEnd, 0, 0)
                 tmpm.Add(tmpj)
