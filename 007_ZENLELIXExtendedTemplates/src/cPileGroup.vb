@@ -112,11 +112,11 @@ Imports ZENLELIX.ZenvoTia
     Protected Overrides Sub InitializeMeFrom(ByVal inValue As cModelBase)
         ' Base fields are copied first, then the pile fields or the defaults below.
         MyBase.InitializeMeFrom(inValue)
-        Dim callMe As Boolean = True
+        Dim bSetDefaults As Boolean = True
         If inValue IsNot Nothing Then
             Dim v As cPileGroup = TryCast(inValue, cPileGroup)
             If v IsNot Nothing Then
-                callMe = False
+                bSetDefaults = False
                 m_PileDia = v.m_PileDia
                 m_PileLength = v.m_PileLength
                 m_NPilesX = v.m_NPilesX
@@ -131,7 +131,7 @@ Imports ZENLELIX.ZenvoTia
 
         ' Reached when copying from Nothing or from an object that is not a cPileGroup. The
         ' pile group then gets these defaults.
-        If callMe Then
+        If bSetDefaults Then
             Me.m_Material = "Concrete"
             Me.m_FootingType = FootingTypes.Individual
             Me.m_TotalLength = 10.0
