@@ -291,10 +291,10 @@ Public Class cConnectionPipeCirclePlate
         ' as along the pipe.
         iNRadL = xMeshing.GetLinearMeshNumber(m_PlateRadius - m_PipeDia * 0.5, m_MeshSizeLong, 1, 100000)
 
-        ' extF = 1/Sin(DegAng); 57.29577951308232 is degrees per radian. The long semi-axis of the
+        ' extF = 1/Sin(DegAng); conPI180 is degrees per radian. The long semi-axis of the
         ' hole is ro × extF. Example: DegAng 60 gives extF of about 1.155, so D = 12 gives ro = 6
         ' and rOut of about 6.93. At 90 degrees extF is exactly 1.
-        extF = 1.0# / Math.Cos((90.0# - DegAng) / 57.29577951308232)
+        extF = 1.0# / Math.Cos((90.0# - DegAng) / xMeshing.conPI180)
         ro = m_PipeDia / 2.0#
         rOut = ro * extF
         ' rMin is at least 1.1 × rOut. With rOut about 6.93 that is about 7.62, or the plate
@@ -324,7 +324,7 @@ Public Class cConnectionPipeCirclePlate
 
         ' Angle for the rotation about y: 180 - DegAng, converted to radians.
         rad = 180.0# - DegAng
-        rad = rad / 57.29577951308232
+        rad = rad / xMeshing.conPI180
         mm = xMeshing.MeshPipeCutOnRightEnd(ro, m_PipeLen, 90.0# - DegAng, iNRad, iNLen, m_PipeThickness, False, 0.0#, 360.0#)
         ' Order matters: the shift comes before both rotations, which turn about the origin. The
         ' first rotation is 90 degrees about x (cos 0, sin 1).

@@ -279,7 +279,7 @@ Public Class cConnectionPipeRectPlate
     ' The hole patch is stretched along X because an oblique pipe cuts the plate in an ellipse
     ' whose long axis is D / sin(angle), and 1 / cos(90 - RefAngle) equals 1 / sin(RefAngle). At
     ' 60 degrees FScale is about 1.155, so with PipeR 6 the patch is 13.2 by about 15.24.
-    Dim FScale As Double = 1 / Math.Cos((90 - RefAngle) / 57.29577951308232)
+    Dim FScale As Double = 1 / Math.Cos((90 - RefAngle) / xMeshing.conPI180)
     Dim Dim_A As Double = 2.2 * PipeR
     Dim Dim_B As Double = Dim_A * FScale
 
@@ -314,9 +314,9 @@ Public Class cConnectionPipeRectPlate
     DivS = xMeshing.GetLinearMeshNumber(m_PipeLen, m_MeshSizeLong, 1, 100000)
 
     ' PipeLen1 holds an angle in radians here, not a length. It is 180 - RefAngle now and RefAngle
-    ' later. 57.29577951308232 is degrees per radian.
+    ' later. conPI180 is degrees per radian.
     Dim PipeLen1 As Double = 180 - RefAngle
-    PipeLen1 = PipeLen1 / 57.29577951308232
+    PipeLen1 = PipeLen1 / xMeshing.conPI180
     ' The first pipe segment carries the cut end and is as long as the cut's long axis, D *
     ' FScale. If the pipe is not longer than that, the segment is 80% of the pipe. With D 12 at 90
     ' degrees and length 24, both segments are 12 long.
@@ -350,7 +350,7 @@ Public Class cConnectionPipeRectPlate
     SubMesh.Rotate(Gr3D.eAxisDirections.Y_Axis, -1, 0)
     SubMesh.Rotate(Gr3D.eAxisDirections.Y_Axis, Math.Cos(PipeLen1), Math.Sin(PipeLen1))
 
-    PipeLen1 = RefAngle / 57.29577951308232
+    PipeLen1 = RefAngle / xMeshing.conPI180
     ' The straight segment is moved to the far end of the cut segment, along the pipe axis at
     ' RefAngle to the plate. At 90 degrees with a first segment 12 long, the move is (0, 0, 12).
     Dim Dim_D As Double = (m_PipeLen - Dim_B) * Math.Cos(PipeLen1)

@@ -291,7 +291,7 @@ Public Class cPipeBentSharply : Inherits cTemplateComponent
         PipeElm.Move(-m_Length1, 0.0, 0.0)
         retVal.Add(PipeElm)
 
-        Dim xAngRad = -Math.Abs(m_Angle) / 57.29577951308232
+        Dim xAngRad = -Math.Abs(m_Angle) / xMeshing.conPI180
         PipeElm = xMeshing.MeshPipeCutOnRightEnd(Radius, m_Length2, AngTemp, NumAng, NumL2, m_Thickness, False, 0.0, 360.0)
         ' A cosine of -1 and a sine of 0 is a half turn. This half turn faces leg 2's cut end
         ' back toward the origin before it is moved to +X.
@@ -322,7 +322,7 @@ Public Class cPipeBentSharply : Inherits cTemplateComponent
         mEndPl.Center = New sPoint3D(m_Length2, 0.0, 0.0)
         mEndPl.Plane = New sPlane(New sPoint3D(m_Length2, 0.0, 0.0), New sPoint3D(m_Length2, m_Length2, 0.0), New sPoint3D(m_Length2, 0.0, m_Length2))
         ' The end plane of leg 2 is rotated by the signed angle and gets no separate mirror step.
-        xAngRad = -m_Angle / 57.29577951308232
+        xAngRad = -m_Angle / xMeshing.conPI180
         mEndPl.Center.Rotate(eAxisDirections.ZMinus, Math.Cos(xAngRad), Math.Sin(xAngRad))
         mEndPl.Plane.Rotate(eAxisDirections.ZMinus, Math.Cos(xAngRad), Math.Sin(xAngRad))
         m_EndPlanes.Add(mEndPl)

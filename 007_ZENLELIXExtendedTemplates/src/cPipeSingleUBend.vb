@@ -215,9 +215,9 @@ Public Class cPipeSingleUBend
         ' The same numPipe is used for both legs and the bend, so all three pieces have the same
         ' number of divisions around the circumference.
         numPipe = GetAngularMeshNumber(m_Diameter, m_NumMeshRadial)
-        ' 57.29577951308232 is 180/π, so this turns the 180 degree bend angle into radians (π
+        ' conPI180 is 180/π, so this turns the 180 degree bend angle into radians (π
         ' here). The sine and cosine below are taken of this value.
-        radLong = angle / 57.29577951308232
+        radLong = angle / xMeshing.conPI180
         'Pipe Leg1
         moveX = -m_Length1
         moveY = -m_Radius
