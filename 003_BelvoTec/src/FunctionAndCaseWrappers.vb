@@ -655,8 +655,7 @@ Friend Class wCaseModalEigen
         ' True, the method returns -99 at once and InitialCase keeps the value the caller
         ' passed in. Every member of this class except SetCase uses this gate with the same
         ' five arguments, so a change to the gate has to be made in all of them together.
-        Dim OKToUse = CheckVersionMethod(0, 0, 0, 1.023, 1.023)
-        If Not OKToUse Then
+        If Not CheckVersionMethod(0, 0, 0, 1.023, 1.023) Then
             Return ObjInner.GetInitialCase(Name, InitialCase)
         End If
         ' This line is reached only when the gate returned True, and the inner object is not
@@ -668,8 +667,7 @@ Friend Class wCaseModalEigen
     Private Function GetLoads(ByVal Name As String, ByRef NumberLoads As Integer, ByRef LoadType() As String, ByRef LoadName() As String, ByRef TargetPar() As Double, ByRef StaticCorrect() As Boolean) As Integer Implements cCaseModalEigen.GetLoads
         ' When the gate gives -99, NumberLoads and all four arrays come back exactly as the
         ' caller passed them. Check the return value before reading any of them.
-        Dim OKToUse = CheckVersionMethod(0, 0, 0, 1.023, 1.023)
-        If Not OKToUse Then
+        If Not CheckVersionMethod(0, 0, 0, 1.023, 1.023) Then
             Return ObjInner.GetLoads(Name, NumberLoads, LoadType, LoadName, TargetPar, StaticCorrect)
         End If
         Return -99
@@ -678,8 +676,7 @@ Friend Class wCaseModalEigen
     Private Function GetNumberModes(ByVal Name As String, ByRef MaxModes As Integer, ByRef MinModes As Integer) As Integer Implements cCaseModalEigen.GetNumberModes
         ' This uses the same gate as the other members. On -99, MaxModes and MinModes keep
         ' their incoming values.
-        Dim OKToUse = CheckVersionMethod(0, 0, 0, 1.023, 1.023)
-        If Not OKToUse Then
+        If Not CheckVersionMethod(0, 0, 0, 1.023, 1.023) Then
             Return ObjInner.GetNumberModes(Name, MaxModes, MinModes)
         End If
         Return -99
@@ -687,8 +684,7 @@ Friend Class wCaseModalEigen
 
     Private Function GetParameters(ByVal Name As String, ByRef EigenShiftFreq As Double, ByRef EigenCutOff As Double, ByRef EigenTol As Double, ByRef AllowAutoFreqShift As Integer) As Integer Implements cCaseModalEigen.GetParameters
         ' This uses the same gate. On -99 none of the four ByRef values is written.
-        Dim OKToUse = CheckVersionMethod(0, 0, 0, 1.023, 1.023)
-        If Not OKToUse Then
+        If Not CheckVersionMethod(0, 0, 0, 1.023, 1.023) Then
             Return ObjInner.GetParameters(Name, EigenShiftFreq, EigenCutOff, EigenTol, AllowAutoFreqShift)
         End If
         Return -99
@@ -705,8 +701,7 @@ Friend Class wCaseModalEigen
     Private Function SetInitialCase(ByVal Name As String, ByVal InitialCase As String) As Integer Implements cCaseModalEigen.SetInitialCase
         ' This uses the same gate. On -99 the initial case of the named case is not sent to
         ' the program.
-        Dim OKToUse = CheckVersionMethod(0, 0, 0, 1.023, 1.023)
-        If Not OKToUse Then
+        If Not CheckVersionMethod(0, 0, 0, 1.023, 1.023) Then
             Return ObjInner.SetInitialCase(Name, InitialCase)
         End If
         Return -99
@@ -715,8 +710,7 @@ Friend Class wCaseModalEigen
     Private Function SetLoads(ByVal Name As String, ByVal NumberLoads As Integer, ByRef LoadType() As String, ByRef LoadName() As String, ByRef TargetPar() As Double, ByRef StaticCorrect() As Boolean) As Integer Implements cCaseModalEigen.SetLoads
         ' This uses the same gate. On -99 the arrays are not forwarded, and NumberLoads is
         ' never compared with their lengths here.
-        Dim OKToUse = CheckVersionMethod(0, 0, 0, 1.023, 1.023)
-        If Not OKToUse Then
+        If Not CheckVersionMethod(0, 0, 0, 1.023, 1.023) Then
             Return ObjInner.SetLoads(Name, NumberLoads, LoadType, LoadName, TargetPar, StaticCorrect)
         End If
         Return -99
@@ -724,8 +718,7 @@ Friend Class wCaseModalEigen
 
     Private Function SetNumberModes(ByVal Name As String, ByVal MaxModes As Integer, ByVal MinModes As Integer) As Integer Implements cCaseModalEigen.SetNumberModes
         ' This uses the same gate. On -99 the mode counts are not sent.
-        Dim OKToUse = CheckVersionMethod(0, 0, 0, 1.023, 1.023)
-        If Not OKToUse Then
+        If Not CheckVersionMethod(0, 0, 0, 1.023, 1.023) Then
             Return ObjInner.SetNumberModes(Name, MaxModes, MinModes)
         End If
         Return -99
@@ -733,8 +726,7 @@ Friend Class wCaseModalEigen
 
     Private Function SetParameters(ByVal Name As String, ByVal EigenShiftFreq As Double, ByVal EigenCutOff As Double, ByVal EigenTol As Double, ByVal AllowAutoFreqShift As Integer) As Integer Implements cCaseModalEigen.SetParameters
         ' This uses the same gate. On -99 none of the four parameters reaches the program.
-        Dim OKToUse = CheckVersionMethod(0, 0, 0, 1.023, 1.023)
-        If Not OKToUse Then
+        If Not CheckVersionMethod(0, 0, 0, 1.023, 1.023) Then
             Return ObjInner.SetParameters(Name, EigenShiftFreq, EigenCutOff, EigenTol, AllowAutoFreqShift)
         End If
         Return -99
@@ -761,8 +753,7 @@ Friend Class wCaseModalRitz
         ' The gate here has the same arguments and logic as in wCaseModalEigen. It covers
         ' every member of this class except SetCase, and a True result returns -99 without
         ' calling the program.
-        Dim OKToUse = CheckVersionMethod(0, 0, 0, 1.023, 1.023)
-        If Not OKToUse Then
+        If Not CheckVersionMethod(0, 0, 0, 1.023, 1.023) Then
             Return ObjInner.GetInitialCase(Name, InitialCase)
         End If
         Return -99
@@ -771,8 +762,7 @@ Friend Class wCaseModalRitz
     Private Function GetLoads(ByVal Name As String, ByRef NumberLoads As Integer, ByRef LoadType() As String, ByRef LoadName() As String, ByRef RitzMaxCyc() As Integer, ByRef TargetPar() As Double) As Integer Implements cCaseModalRitz.GetLoads
         ' On -99, NumberLoads, LoadType, LoadName, RitzMaxCyc and TargetPar are left as the
         ' caller passed them.
-        Dim OKToUse = CheckVersionMethod(0, 0, 0, 1.023, 1.023)
-        If Not OKToUse Then
+        If Not CheckVersionMethod(0, 0, 0, 1.023, 1.023) Then
             Return ObjInner.GetLoads(Name, NumberLoads, LoadType, LoadName, RitzMaxCyc, TargetPar)
         End If
         Return -99
@@ -780,8 +770,7 @@ Friend Class wCaseModalRitz
 
     Private Function GetNumberModes(ByVal Name As String, ByRef MaxModes As Integer, ByRef MinModes As Integer) As Integer Implements cCaseModalRitz.GetNumberModes
         ' This uses the same gate. On -99, MaxModes and MinModes keep their incoming values.
-        Dim OKToUse = CheckVersionMethod(0, 0, 0, 1.023, 1.023)
-        If Not OKToUse Then
+        If Not CheckVersionMethod(0, 0, 0, 1.023, 1.023) Then
             Return ObjInner.GetNumberModes(Name, MaxModes, MinModes)
         End If
         Return -99
@@ -797,8 +786,7 @@ Friend Class wCaseModalRitz
 
     Private Function SetInitialCase(ByVal Name As String, ByVal InitialCase As String) As Integer Implements cCaseModalRitz.SetInitialCase
         ' This uses the same gate. On -99 the initial case is not sent.
-        Dim OKToUse = CheckVersionMethod(0, 0, 0, 1.023, 1.023)
-        If Not OKToUse Then
+        If Not CheckVersionMethod(0, 0, 0, 1.023, 1.023) Then
             Return ObjInner.SetInitialCase(Name, InitialCase)
         End If
         Return -99
@@ -806,8 +794,7 @@ Friend Class wCaseModalRitz
 
     Private Function SetLoads(ByVal Name As String, ByVal NumberLoads As Integer, ByRef LoadType() As String, ByRef LoadName() As String, ByRef RitzMaxCyc() As Integer, ByRef TargetPar() As Double) As Integer Implements cCaseModalRitz.SetLoads
         ' This uses the same gate. On -99 no load data is forwarded.
-        Dim OKToUse = CheckVersionMethod(0, 0, 0, 1.023, 1.023)
-        If Not OKToUse Then
+        If Not CheckVersionMethod(0, 0, 0, 1.023, 1.023) Then
             Return ObjInner.SetLoads(Name, NumberLoads, LoadType, LoadName, RitzMaxCyc, TargetPar)
         End If
         Return -99
@@ -815,8 +802,7 @@ Friend Class wCaseModalRitz
 
     Private Function SetNumberModes(ByVal Name As String, ByVal MaxModes As Integer, ByVal MinModes As Integer) As Integer Implements cCaseModalRitz.SetNumberModes
         ' This uses the same gate. On -99 the mode counts are not sent.
-        Dim OKToUse = CheckVersionMethod(0, 0, 0, 1.023, 1.023)
-        If Not OKToUse Then
+        If Not CheckVersionMethod(0, 0, 0, 1.023, 1.023) Then
             Return ObjInner.SetNumberModes(Name, MaxModes, MinModes)
         End If
         Return -99
