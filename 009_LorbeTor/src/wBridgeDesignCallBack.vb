@@ -39,11 +39,11 @@ Friend Class wBridgeDesignCallBack
    Private Function GetSteelBridgeByteArray(ByVal Name As String, ByVal KType As Integer, ByRef Flag As Integer, ByRef Version As Integer, ByRef Stream() As Byte) As Integer Implements cBridgeDesignCallBack.GetSteelBridgeByteArray
       GetSteelBridgeByteArray = ObjInner.GetSteelBridgeByteArray(Name, KType, Flag, Version, Stream)
    End Function
-   Private ReadOnly Property sBridgeDesignCallBack_SapModel As cSapModel Implements cBridgeDesignCallBack.SapModel
+   Private ReadOnly Property SapModel As cSapModel Implements cBridgeDesignCallBack.SapModel
       Get
          ' Under Option Strict On, this assignment compiles only because wSapModel widens to
          ' cSapModel.
-         sBridgeDesignCallBack_SapModel = m_SapModel
+         SapModel = m_SapModel
       End Get
    End Property
    ''' <summary>
