@@ -131,9 +131,6 @@ Public Class Helper
     End Function
 
     Private Function IsCOM() As Boolean
-        Dim prg As Integer = Nothing
-        Dim tmp As System.Type = prg.GetType()
-        Dim assy As Assembly = Assembly.GetAssembly(tmp)
         ' GetEntryAssembly is Nothing when the process was started by unmanaged code, and that
         ' case is treated as COM.
         Dim exe As Assembly = Assembly.GetEntryAssembly

@@ -112,9 +112,6 @@ Imports System.Runtime.InteropServices
        End Function
 
        Private Function IsCOM() As Boolean
-           Dim i As Integer = Nothing
-           Dim t As Type = i.GetType
-           Dim asm As Reflection.Assembly = Reflection.Assembly.GetAssembly(t)
            Dim exe = Reflection.Assembly.GetEntryAssembly
            ' Reflection.Assembly.GetEntryAssembly returns Nothing when the process was started
            ' from unmanaged code.
