@@ -37,7 +37,7 @@ internal class cRegister
         }
         Console.WriteLine();
         Console.WriteLine(" Registering {0}: ", exeName);
-        string exePath = Path.Combine(AppContext.BaseDirectory, exeName).ToString();
+        string exePath = Path.Combine(AppContext.BaseDirectory, exeName);
         Console.Write("  at {0} ", exePath);
         // Without the main executable no LocalServer32 path can be written, so the registry step
         // is skipped entirely.
@@ -152,9 +152,9 @@ internal class cRegister
         // The input and output paths are made absolute here so the external tools get full paths.
         // execPath is made absolute too, so the dscom tool is resolved against the application
         // folder rather than the process environment.
-        inFilePath = Path.Combine(AppContext.BaseDirectory, inFilePath).ToString();
-        outFilePath = Path.Combine(AppContext.BaseDirectory, outFilePath).ToString();
-        execPath = Path.Combine(AppContext.BaseDirectory, execPath).ToString();
+        inFilePath = Path.Combine(AppContext.BaseDirectory, inFilePath);
+        outFilePath = Path.Combine(AppContext.BaseDirectory, outFilePath);
+        execPath = Path.Combine(AppContext.BaseDirectory, execPath);
         try
         {
             string arguments = " --silent";
