@@ -18,24 +18,24 @@ Module UnregisterModule
         'to guarantee success in the unregistration of the API.
 
         'STEP 1. Remove COM entires in the registry.
-        Dim myList As New List(Of String)
-        Dim myListV1 As New List(Of String) From {"SAP2000.exe", "ZenleLixAPIv1.dll", "SAP2000v1.dll"}
+        Dim comProgIds As New List(Of String)
+        Dim netFiles As New List(Of String) From {"SAP2000.exe", "ZenleLixAPIv1.dll", "SAP2000v1.dll"}
         ' Unlike the first list, this one holds only the libraries, so the executable gets no
         ' second-bitness pass.
-        Dim myListV2 As New List(Of String) From {"ZenleLixAPIv1.dll", "SAP2000v1.dll"}
+        Dim netLibraries As New List(Of String) From {"ZenleLixAPIv1.dll", "SAP2000v1.dll"}
 
         Console.WriteLine()
         Console.WriteLine("*** SAP2000 API Unregistration Tool ***")
         Console.WriteLine()
         'unregister COM objects
-        For Each data As String In myList
+        For Each data As String In comProgIds
             Console.Write(" Unregistering {0}... ", data)
             If cUnRegister.UnregisterCOM(data) Then
                 Console.WriteLine("Done!")
             End If
         Next
         'unregister CLR objects for v1 
-        For Each data As String In myListV1
+        For Each data As String In netFiles
             Console.Write(" Unregistering {0}... ", data)
             If cUnRegister.UnregisterNET(data, False) Then
                 Console.WriteLine("Done!")
@@ -51,7 +51,7 @@ Module UnregisterModule
             Else
                 strBit = "32"
             End If
-            For Each data As String In myListV2
+            For Each data As String In netLibraries
                 Console.Write(" Unregistering {0} ({1}bit)... ", data, strBit)
                 If cUnRegister.UnregisterNET(data, True) Then
                     Console.WriteLine("Done!")
