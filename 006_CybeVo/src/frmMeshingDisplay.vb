@@ -1,5 +1,5 @@
 ''' <summary>
-''' Debug window of the mesher: draws what Module1 last stored, either the nodes, elements and
+''' Debug window of the mesher: draws what modMeshingDisplayData last stored, either the nodes, elements and
 ''' boundary loops (SetEntitiesForDisplay) or the points, entities and subregions
 ''' (SetSubregionsForDisplay), scaled to fit the window.
 ''' </summary>

@@ -2,7 +2,7 @@
 ''' Copies of mesh data kept for the display form. They change only while MeshingDisplayFormShowing
 ''' is True; otherwise the previous copies stay.
 ''' </summary>
-Module Module1
+Module modMeshingDisplayData
     Public GlobalNodes() As Type_Node, GlobalElements() As Type_Element, NumberGlobalNodes As Integer, NumberGlobalElements As Integer
     Public NumberGlobalboundloops As Integer, Globalboundloops() As Type_BoundLoop
     Public DisplaySubregionInInformationForm As Boolean, NumberGlobalSubRegions As Integer, NumberGlobalPoints As Integer, NumberGlobalEntities As Integer
