@@ -72,7 +72,7 @@ Partial Module modStrRalladorUtil
             ' TotalPoints = 0, both values stay 0 and the result is 1.
             maxw = Math.Max(((Math.Abs(maxq - 90)) / 90), ((Math.Abs(90 - minq)) / 90))
 
-            Return CDbl(maxw)
+            Return maxw
         End Function
 
         ''' <summary>
@@ -114,7 +114,7 @@ Partial Module modStrRalladorUtil
                 Next
                 ' A zero-length edge gives Infinity, or NaN when every edge is zero, because this
                 ' is Double division and raises no exception.
-                MaxSValue = CDbl(Maxs / Mins)
+                MaxSValue = Maxs / Mins
             End If
 
             Return MaxSValue
