@@ -100,9 +100,9 @@ Partial Module modMesh
         ' the upper bound becomes 40; a shortfall of 15 would give 50.
         If (size + Num) > MaxNum Then
             i = (size + Num - MaxNum)
-            NewNum = i \ 10
-            If i Mod 10 > 0 Then NewNum = NewNum + 1
-            i = MaxNum + NewNum * 10
+            NewNum = i \ DELTAMEMORY
+            If i Mod DELTAMEMORY > 0 Then NewNum = NewNum + 1
+            i = MaxNum + NewNum * DELTAMEMORY
             ' Arrayname selects one of the three arrays below. MaxNum is passed ByRef, so the
             ' caller's maximum is updated to the new upper bound.
             Select Case Arrayname
@@ -119,10 +119,10 @@ Partial Module modMesh
         End If
 
         Exit Sub
-' Any error calls CleanHouse(1) and resumes at the next statement, so the routine always returns
+' Any error calls CleanHouse(CleanForMemory) and resumes at the next statement, so the routine always returns
 ' to its caller.
 ErrHandler:
-        CleanHouse(1)
+        CleanHouse(CleanForMemory)
         Resume Next
     End Sub
     Friend Sub CheckMMemoryClear(ByRef Arrayname As String, ByRef size As Integer, ByRef MaxNum As Integer)
@@ -133,11 +133,11 @@ ErrHandler:
         '  doesn't destroy values from a previous array element
 
         '  determine amount to change dimensions
-        NewNum = size \ 10
+        NewNum = size \ DELTAMEMORY
         ' size is rounded up to a multiple of 10 for the upper bound: size 23 gives 30, and size 0
         ' gives 0. ReDim without Preserve discards every existing element.
-        If size Mod 10 > 0 Then NewNum = NewNum + 1
-        i = NewNum * 10
+        If size Mod DELTAMEMORY > 0 Then NewNum = NewNum + 1
+        i = NewNum * DELTAMEMORY
         Select Case Arrayname
             Case "MPoint"
                 ReDim MPoint(i)
@@ -151,7 +151,7 @@ ErrHandler:
         MaxNum = i
         Exit Sub
 ErrHandler:
-        CleanHouse(1)
+        CleanHouse(CleanForMemory)
         Resume Next
 
     End Sub
