@@ -7,8 +7,7 @@ Private Const PRINT_CALLED_FROM_PROCEDURE = True
 
         If num_elements > num_elements_allocated Then
             If Not reallocate_elements(elements, num_elements_allocated) Then
-                Dim quickbasic_lib_Param1 As String = " In add_elem(): cannot reallocate elements - not enough RAM.\n"
-                messegef(quickbasic_lib_Param1)
+                messegef(" In add_elem(): cannot reallocate elements - not enough RAM.\n")
                 add_element = False
                 Exit Function
             End If
@@ -24,8 +23,7 @@ Private Const PRINT_CALLED_FROM_PROCEDURE = True
         ' True only for multiples of 1000, because \ truncates: 2000 \ 1000 * 1000 = 2000, but
         ' 2500 gives 2000. Progress is reported every 1000 elements.
         If num_elements \ 1000 * 1000 = num_elements Then
-            Dim quickbasic_lib_Param1 As String = " Meshing ...  Current number of elements:  " & CStr(num_elements)
-            messegef(quickbasic_lib_Param1)
+            messegef(" Meshing ...  Current number of elements:  " & CStr(num_elements))
         End If
 
 

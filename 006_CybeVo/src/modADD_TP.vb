@@ -39,7 +39,6 @@ Public Const MAX_ADJ_ENT As Short = 30
     Public Sub add_TP_points(ByRef Dist_T_Min As Double, ByRef num_points As Integer, ByRef points() As Type_Point, ByRef points1() As Type_Point1, ByRef num_entities As Integer, ByRef entities() As Type_Entity, ByRef entities1() As Type_Entity1, ByRef num_subregions As Integer, ByRef subregions() As Type_Subregion, ByRef subregions1() As Type_Subregion1, ByRef con_lin_auto As Type_Step, ByRef i_new_point As Integer, ByRef i_new_segment As Integer, ByRef i_new_boundent As Integer, ByRef at_least_one_point_processed As Boolean)
         Dim ik As Integer
         Dim i_ent_s As Integer
-        Dim quickbasic_lib_Param1 As String
 
         ' ptbp and ibuffer are module-level and kept between calls. Preserve keeps their old
         ' content, but identify_T_points resets the flags of points 1 to num_points.
@@ -211,8 +210,7 @@ Public Const MAX_ADJ_ENT As Short = 30
                                             Else
                                                 ' This exits with the new point, the new entity and
                                                 ' any subregion changes already made left in place.
-                                                quickbasic_lib_Param1 = "Error(1) in add_TP.c\n"
-                                                messegef(quickbasic_lib_Param1)
+                                                messegef("Error(1) in add_TP.c\n")
                                                 flag_good_ok = False
                                                 Exit Sub
                                             End If
@@ -230,8 +228,7 @@ Public Const MAX_ADJ_ENT As Short = 30
                                                 iseed = iseed + 1
                                                 subregions1(jj).i_ccw_order(iseed) = ibuffer(je)
                                             Else
-                                                quickbasic_lib_Param1 = "Error(2) in add_TP.c\n"
-                                                messegef(quickbasic_lib_Param1)
+                                                messegef("Error(2) in add_TP.c\n")
                                                 flag_good_ok = False
                                                 Exit Sub
                                             End If
