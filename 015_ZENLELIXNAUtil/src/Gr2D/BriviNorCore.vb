@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 ' Members of NAUtil that only 010 BriviNorCore uses: the sketches of the foundation templates
 ' (rectangles, circles, texts, images and dimension lines in a graphic model) and the GDI viewer
 ' that shows them in the template editor's picture boxes. (cBaseObject.Selected and its copy constructor,
-' which 010 uses too, are in ExtendedTemplates.vb.)
+' which 010 uses too, are in Common/ExtendedTemplates.vb.)
 
 Namespace Gr2D
 

@@ -23,23 +23,6 @@ Namespace Gr3D
 
 End Namespace
 
-Namespace Common
-    Partial Public Class cBaseObject
-        ''' <summary>True while the object is picked in a view.</summary>
-        Public Selected As Boolean
-
-        ''' <summary>A copy of value's base data (ID name, name, caption, alive flag).</summary>
-        Public Sub New(ByVal value As cBaseObject)
-            MyBase.New()
-            If value Is Nothing Then Exit Sub
-            IDName = value.IDName
-            Name = value.Name
-            Caption = value.Caption
-            Alive = value.Alive
-        End Sub
-    End Class
-End Namespace
-
 Namespace Gr3D
     Partial Public Class cGMLine
         ''' <summary>A line with both ends at the origin, to be set through Pt1 and Pt2.</summary>
