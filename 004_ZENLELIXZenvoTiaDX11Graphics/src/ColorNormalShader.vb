@@ -156,9 +156,7 @@ Public Class ColorNormalShader
         Graphics = inGraphics
 
         'initialize the vertex and pixel shader
-        Dim Temp As Boolean
-        Temp = InitializeShader(device, inGraphics.D3D.DeviceContext, windowHandler, "color.vs", "color.ps")
-        If (Temp = False) Then
+        If (InitializeShader(device, inGraphics.D3D.DeviceContext, windowHandler, "color.vs", "color.ps") = False) Then
             Return False
         End If
 
@@ -173,9 +171,7 @@ Public Class ColorNormalShader
 
     Public Function Render(ByVal deviceContext As DeviceContext, ByVal indexCount As Integer, ByVal worldMatrix As Matrix, ByVal viewMatrix As Matrix, ByVal projectionMatrix As Matrix, ByVal camera As Vector4, ByVal eye As Vector4, ByVal isSelected As Boolean, FrontFaceBackFaceColorSame As Boolean) As Boolean
 
-        Dim Temp As Boolean
-        Temp = SetShaderParameters(deviceContext, worldMatrix, viewMatrix, projectionMatrix, camera, eye, isSelected, FrontFaceBackFaceColorSame)
-        If (Temp = False) Then
+        If (SetShaderParameters(deviceContext, worldMatrix, viewMatrix, projectionMatrix, camera, eye, isSelected, FrontFaceBackFaceColorSame) = False) Then
             Return False
         End If
 
@@ -388,11 +384,11 @@ Public Class ColorNormalShader
         Dim campos As Vector3 = Graphics.Camera.GetPosition
         Dim focpos As Vector3 = Graphics.Camera.GetFocus
 
-        Dim Diameter As Double = Math.Sqrt(Math.Pow(CDbl(campos.X - focpos.X), 2) + Math.Pow(CDbl(campos.Y - focpos.Y), 2) + Math.Pow(CDbl(campos.Z - focpos.Z), 2))
+        Dim Diameter As Double = Math.Sqrt(Math.Pow(campos.X - focpos.X, 2) + Math.Pow(campos.Y - focpos.Y, 2) + Math.Pow(campos.Z - focpos.Z, 2))
 
-        Dim xDiff As Double = CDbl(campos.X - focpos.X)
-        Dim yDiff As Double = CDbl(campos.Y - focpos.Y)
-        Dim zDiff As Double = CDbl(campos.Z - focpos.Z)
+        Dim xDiff As Double = campos.X - focpos.X
+        Dim yDiff As Double = campos.Y - focpos.Y
+        Dim zDiff As Double = campos.Z - focpos.Z
 
         Dim HorizantalDiameter As Double = Math.Sqrt(Math.Pow(xDiff, 2) + Math.Pow(yDiff, 2))
         Dim RadAngle As Double = 0
@@ -447,11 +443,11 @@ Public Class ColorNormalShader
         Dim campos As Vector3 = Graphics.Camera.GetPosition
         Dim focpos As Vector3 = Graphics.Camera.GetFocus
 
-        Dim Diameter As Double = Math.Sqrt(Math.Pow(CDbl(campos.X - focpos.X), 2) + Math.Pow(CDbl(campos.Y - focpos.Y), 2) + Math.Pow(CDbl(campos.Z - focpos.Z), 2))
+        Dim Diameter As Double = Math.Sqrt(Math.Pow(campos.X - focpos.X, 2) + Math.Pow(campos.Y - focpos.Y, 2) + Math.Pow(campos.Z - focpos.Z, 2))
 
-        Dim xDiff As Double = CDbl(campos.X - focpos.X)
-        Dim yDiff As Double = CDbl(campos.Y - focpos.Y)
-        Dim zDiff As Double = CDbl(campos.Z - focpos.Z)
+        Dim xDiff As Double = campos.X - focpos.X
+        Dim yDiff As Double = campos.Y - focpos.Y
+        Dim zDiff As Double = campos.Z - focpos.Z
 
         Dim HorizantalDiameter As Double = Math.Sqrt(Math.Pow(xDiff, 2) + Math.Pow(yDiff, 2))
         Dim RadAngle As Double = 0
