@@ -435,29 +435,29 @@ Friend Class LoadOptimizationDataForm
             ConstraintsGridView.Rows.Add(row)
 
             ' Set the values of the cells
-            ConstraintsGridView(0, iRows).Value = _currentLOD.ConstraintDefinitions(iRows - 1).Type
+            ConstraintsGridView(eConstraintsGridViewColumns.TYPE, iRows).Value = _currentLOD.ConstraintDefinitions(iRows - 1).Type
             UpdateConstraintsGridViewRow_Type(iRows)
 
-            ConstraintsGridView(1, iRows).Value = _currentLOD.ConstraintDefinitions(iRows - 1).Name
+            ConstraintsGridView(eConstraintsGridViewColumns.NAME, iRows).Value = _currentLOD.ConstraintDefinitions(iRows - 1).Name
             UpdateConstraintsGridViewRow_Name(iRows)
 
             ' Handle location conversion
-            If CStr(ConstraintsGridView(0, iRows).Value) = "Bridge Force" Then
+            If CStr(ConstraintsGridView(eConstraintsGridViewColumns.TYPE, iRows).Value) = "Bridge Force" Then
                 ' Bridge Force locations are stored as the supercut's position in the list, held
                 ' as text: "2" selects the third supercut. The list exists only after
                 ' UpdateConstraintsGridViewRow_Name has run for this row's name, so Type and Name
                 ' must be set first. An index past the end of the list throws out of this method.
-                Dim locationValue As String = DirectCast(ConstraintsGridView(2, iRows), DataGridViewComboBoxCell).Items(_currentLOD.ConstraintDefinitions(iRows - 1).Location)
-                ConstraintsGridView(2, iRows).Value = locationValue
+                Dim locationValue As String = DirectCast(ConstraintsGridView(eConstraintsGridViewColumns.LOCATION, iRows), DataGridViewComboBoxCell).Items(_currentLOD.ConstraintDefinitions(iRows - 1).Location)
+                ConstraintsGridView(eConstraintsGridViewColumns.LOCATION, iRows).Value = locationValue
             Else
-                ConstraintsGridView(2, iRows).Value = _currentLOD.ConstraintDefinitions(iRows - 1).Location
+                ConstraintsGridView(eConstraintsGridViewColumns.LOCATION, iRows).Value = _currentLOD.ConstraintDefinitions(iRows - 1).Location
             End If
-            ConstraintsGridView(3, iRows).Value = _currentLOD.ConstraintDefinitions(iRows - 1).Component
-            ConstraintsGridView(4, iRows).Value = _currentLOD.ConstraintDefinitions(iRows - 1).Sense
-            ConstraintsGridView(5, iRows).Value = _currentLOD.ConstraintDefinitions(iRows - 1).TargetValue
-            ConstraintsGridView(6, iRows).Value = _currentLOD.ConstraintDefinitions(iRows - 1).Stage
-            ConstraintsGridView(7, iRows).Value = _currentLOD.ConstraintDefinitions(iRows - 1).Benefit
-            ConstraintsGridView(8, iRows).Value = _currentLOD.ConstraintDefinitions(iRows - 1).AbsoluteTolerance
+            ConstraintsGridView(eConstraintsGridViewColumns.COMPONENT, iRows).Value = _currentLOD.ConstraintDefinitions(iRows - 1).Component
+            ConstraintsGridView(eConstraintsGridViewColumns.SENSE, iRows).Value = _currentLOD.ConstraintDefinitions(iRows - 1).Sense
+            ConstraintsGridView(eConstraintsGridViewColumns.TARGET_VALUE, iRows).Value = _currentLOD.ConstraintDefinitions(iRows - 1).TargetValue
+            ConstraintsGridView(eConstraintsGridViewColumns.STAGE, iRows).Value = _currentLOD.ConstraintDefinitions(iRows - 1).Stage
+            ConstraintsGridView(eConstraintsGridViewColumns.BENEFIT, iRows).Value = _currentLOD.ConstraintDefinitions(iRows - 1).Benefit
+            ConstraintsGridView(eConstraintsGridViewColumns.ABSOLUTE_TOLERANCE, iRows).Value = _currentLOD.ConstraintDefinitions(iRows - 1).AbsoluteTolerance
         Next
 
         Try
@@ -744,7 +744,7 @@ Friend Class LoadOptimizationDataForm
     ''' </summary>
     Private Sub UpdateConstraintsGridViewRow_Type(selectedRowIndex As Integer)
         ' Update the combo boxes in that row
-        Dim typeString As String = ConstraintsGridView(0, selectedRowIndex).Value
+        Dim typeString As String = ConstraintsGridView(eConstraintsGridViewColumns.TYPE, selectedRowIndex).Value
         Dim namesArray As String() = {}
         Dim sapCodeIndex As Integer
         Select Case typeString
@@ -765,7 +765,7 @@ Friend Class LoadOptimizationDataForm
         End Select
 
         ' Update Name list
-        Dim cellName As DataGridViewComboBoxCell = ConstraintsGridView(1, selectedRowIndex)
+        Dim cellName As DataGridViewComboBoxCell = ConstraintsGridView(eConstraintsGridViewColumns.NAME, selectedRowIndex)
         cellName.Items.Clear()
         cellName.Items.AddRange(namesArray)
 
@@ -773,16 +773,16 @@ Friend Class LoadOptimizationDataForm
         If namesArray.Length > 0 Then
             ' A Nothing name, or one left over from a previous type, is replaced by the first name
             ' in the new list. With an empty list the old value stays, outside the cell's items.
-            If ConstraintsGridView(1, selectedRowIndex).Value Is Nothing Then
-                ConstraintsGridView(1, selectedRowIndex).Value = namesArray(0)
+            If ConstraintsGridView(eConstraintsGridViewColumns.NAME, selectedRowIndex).Value Is Nothing Then
+                ConstraintsGridView(eConstraintsGridViewColumns.NAME, selectedRowIndex).Value = namesArray(0)
             End If
-            If Not namesArray.Contains(CStr(ConstraintsGridView(1, selectedRowIndex).Value)) Then
-                ConstraintsGridView(1, selectedRowIndex).Value = namesArray(0)
+            If Not namesArray.Contains(CStr(ConstraintsGridView(eConstraintsGridViewColumns.NAME, selectedRowIndex).Value)) Then
+                ConstraintsGridView(eConstraintsGridViewColumns.NAME, selectedRowIndex).Value = namesArray(0)
             End If
         End If
 
         ' Make sure Location is editable
-        ConstraintsGridView(2, selectedRowIndex).ReadOnly = False
+        ConstraintsGridView(eConstraintsGridViewColumns.LOCATION, selectedRowIndex).ReadOnly = False
 
         ' Update Location and Component lists (also handle cell updating if bridge force)
         Dim locationArray As String() = {}
@@ -802,19 +802,19 @@ Friend Class LoadOptimizationDataForm
 
         ' Update the location cell
         If typeString <> "Bridge Force" Then
-            Dim cellLocation As DataGridViewComboBoxCell = ConstraintsGridView(2, selectedRowIndex)
+            Dim cellLocation As DataGridViewComboBoxCell = ConstraintsGridView(eConstraintsGridViewColumns.LOCATION, selectedRowIndex)
             cellLocation.Items.Clear()
             cellLocation.Items.AddRange(locationArray)
 
             If locationArray.Length > 0 Then
-                ConstraintsGridView(2, selectedRowIndex).Value = locationArray(0)
+                ConstraintsGridView(eConstraintsGridViewColumns.LOCATION, selectedRowIndex).Value = locationArray(0)
             Else
-                ConstraintsGridView(2, selectedRowIndex).ReadOnly = True
+                ConstraintsGridView(eConstraintsGridViewColumns.LOCATION, selectedRowIndex).ReadOnly = True
             End If
         End If
 
         ' Make sure Component is editable
-        ConstraintsGridView(3, selectedRowIndex).ReadOnly = False
+        ConstraintsGridView(eConstraintsGridViewColumns.COMPONENT, selectedRowIndex).ReadOnly = False
 
         ' Update Component list
         Dim componentArray As String() = {}
@@ -831,31 +831,31 @@ Friend Class LoadOptimizationDataForm
                 componentArray = {}
         End Select
 
-        Dim cellComponent As DataGridViewComboBoxCell = ConstraintsGridView(3, selectedRowIndex)
+        Dim cellComponent As DataGridViewComboBoxCell = ConstraintsGridView(eConstraintsGridViewColumns.COMPONENT, selectedRowIndex)
         cellComponent.Items.Clear()
         cellComponent.Items.AddRange(componentArray)
 
         If componentArray.Length > 0 Then
-            ConstraintsGridView(3, selectedRowIndex).Value = componentArray(0)
+            ConstraintsGridView(eConstraintsGridViewColumns.COMPONENT, selectedRowIndex).Value = componentArray(0)
         Else
-            ConstraintsGridView(3, selectedRowIndex).ReadOnly = True
+            ConstraintsGridView(eConstraintsGridViewColumns.COMPONENT, selectedRowIndex).ReadOnly = True
         End If
 
         ' Set values when Type is changed and prevent crash
-        If ConstraintsGridView(4, selectedRowIndex).Value Is Nothing Then
-            ConstraintsGridView(4, selectedRowIndex).Value = "="
+        If ConstraintsGridView(eConstraintsGridViewColumns.SENSE, selectedRowIndex).Value Is Nothing Then
+            ConstraintsGridView(eConstraintsGridViewColumns.SENSE, selectedRowIndex).Value = "="
         End If
-        If ConstraintsGridView(5, selectedRowIndex).Value Is Nothing Then
-            ConstraintsGridView(5, selectedRowIndex).Value = "0"
+        If ConstraintsGridView(eConstraintsGridViewColumns.TARGET_VALUE, selectedRowIndex).Value Is Nothing Then
+            ConstraintsGridView(eConstraintsGridViewColumns.TARGET_VALUE, selectedRowIndex).Value = "0"
         End If
-        If ConstraintsGridView(6, selectedRowIndex).Value Is Nothing Then
-            ConstraintsGridView(6, selectedRowIndex).Value = "1"
+        If ConstraintsGridView(eConstraintsGridViewColumns.STAGE, selectedRowIndex).Value Is Nothing Then
+            ConstraintsGridView(eConstraintsGridViewColumns.STAGE, selectedRowIndex).Value = "1"
         End If
-        If ConstraintsGridView(7, selectedRowIndex).Value Is Nothing Then
-            ConstraintsGridView(7, selectedRowIndex).Value = "1"
+        If ConstraintsGridView(eConstraintsGridViewColumns.BENEFIT, selectedRowIndex).Value Is Nothing Then
+            ConstraintsGridView(eConstraintsGridViewColumns.BENEFIT, selectedRowIndex).Value = "1"
         End If
-        If ConstraintsGridView(8, selectedRowIndex).Value Is Nothing Then
-            ConstraintsGridView(8, selectedRowIndex).Value = "0.000001"
+        If ConstraintsGridView(eConstraintsGridViewColumns.ABSOLUTE_TOLERANCE, selectedRowIndex).Value Is Nothing Then
+            ConstraintsGridView(eConstraintsGridViewColumns.ABSOLUTE_TOLERANCE, selectedRowIndex).Value = "0.000001"
         End If
 
         ' Check if problem type changed
@@ -868,9 +868,9 @@ Friend Class LoadOptimizationDataForm
     ''' </summary>
     Private Sub UpdateConstraintsGridViewRow_Name(selectedRowIndex As Integer)
         ' If in a bridge force check if it has supercuts. If it does fill the location cell with the available supercuts
-        If CStr(ConstraintsGridView(0, selectedRowIndex).Value) = "Bridge Force" Then
+        If CStr(ConstraintsGridView(eConstraintsGridViewColumns.TYPE, selectedRowIndex).Value) = "Bridge Force" Then
             ' Get the bridge model name
-            Dim bridgeObjName As String = CStr(ConstraintsGridView(1, selectedRowIndex).Value)
+            Dim bridgeObjName As String = CStr(ConstraintsGridView(eConstraintsGridViewColumns.NAME, selectedRowIndex).Value)
 
             ' Get the number of supercuts
             Dim superCutCount As Integer
@@ -893,15 +893,15 @@ Friend Class LoadOptimizationDataForm
 
                 ' Put locations into the cell
                 Dim supNamesArray As String() = supNames.ToArray(GetType(String))
-                ConstraintsGridView(2, selectedRowIndex).ReadOnly = False
-                Dim cellLocation As DataGridViewComboBoxCell = ConstraintsGridView(2, selectedRowIndex)
+                ConstraintsGridView(eConstraintsGridViewColumns.LOCATION, selectedRowIndex).ReadOnly = False
+                Dim cellLocation As DataGridViewComboBoxCell = ConstraintsGridView(eConstraintsGridViewColumns.LOCATION, selectedRowIndex)
                 cellLocation.Items.Clear()
                 cellLocation.Items.AddRange(supNamesArray)
 
                 If supNamesArray.Length > 0 Then
-                    ConstraintsGridView(2, selectedRowIndex).Value = supNamesArray(0)
+                    ConstraintsGridView(eConstraintsGridViewColumns.LOCATION, selectedRowIndex).Value = supNamesArray(0)
                 Else
-                    ConstraintsGridView(2, selectedRowIndex).ReadOnly = True
+                    ConstraintsGridView(eConstraintsGridViewColumns.LOCATION, selectedRowIndex).ReadOnly = True
                 End If
             End If
         End If
@@ -941,13 +941,13 @@ Friend Class LoadOptimizationDataForm
         If _fixedLoadAssignsHidden Then
             ' Show the fixed load assignments
             For iRows As Integer = 0 To LoadAssignmentsGridView.RowCount - 1
-                If CStr(LoadAssignmentsGridView.Rows(iRows).Cells(7).Value) = "Fixed" Then  ' Variable Column = 7
+                If CStr(LoadAssignmentsGridView.Rows(iRows).Cells(eLoadAssignmentsGridViewColumns.VARIABLE).Value) = "Fixed" Then  ' Variable Column = 7
                     ' Fixed rows are shown, then the unsupported staged rows among them are hidden
                     ' again, as at fill time.
                     LoadAssignmentsGridView.Rows(iRows).Visible = True
 
                     ' Handle operation types that are no longer supported
-                    If _currentLOD.BaseLoadCaseType = "Staged Construction" And Not CInt(LoadAssignmentsGridView.Rows(iRows).Cells(1).Value) = 3 And Not CInt(LoadAssignmentsGridView.Rows(iRows).Cells(1).Value) = 4 Then    ' Operation Type Column = 1
+                    If _currentLOD.BaseLoadCaseType = "Staged Construction" And Not CInt(LoadAssignmentsGridView.Rows(iRows).Cells(eLoadAssignmentsGridViewColumns.OPERATION_TYPE).Value) = 3 And Not CInt(LoadAssignmentsGridView.Rows(iRows).Cells(eLoadAssignmentsGridViewColumns.OPERATION_TYPE).Value) = 4 Then    ' Operation Type Column = 1
                         LoadAssignmentsGridView.Rows(iRows).ReadOnly = True
                         LoadAssignmentsGridView.Rows(iRows).Visible = False
                     End If
@@ -960,11 +960,11 @@ Friend Class LoadOptimizationDataForm
         Else
             ' Hide the fixed load assignments
             For iRows As Integer = 0 To LoadAssignmentsGridView.RowCount - 1
-                If CStr(LoadAssignmentsGridView.Rows(iRows).Cells(7).Value) = "Fixed" Then  ' Variable Column = 7
+                If CStr(LoadAssignmentsGridView.Rows(iRows).Cells(eLoadAssignmentsGridViewColumns.VARIABLE).Value) = "Fixed" Then  ' Variable Column = 7
                     LoadAssignmentsGridView.Rows(iRows).Visible = False
 
                     ' Handle operation types that are no longer supported
-                    If _currentLOD.BaseLoadCaseType = "Staged Construction" And Not CInt(LoadAssignmentsGridView.Rows(iRows).Cells(1).Value) = 3 And Not CInt(LoadAssignmentsGridView.Rows(iRows).Cells(1).Value) = 4 Then   ' Operation Type Column = 1
+                    If _currentLOD.BaseLoadCaseType = "Staged Construction" And Not CInt(LoadAssignmentsGridView.Rows(iRows).Cells(eLoadAssignmentsGridViewColumns.OPERATION_TYPE).Value) = 3 And Not CInt(LoadAssignmentsGridView.Rows(iRows).Cells(eLoadAssignmentsGridViewColumns.OPERATION_TYPE).Value) = 4 Then   ' Operation Type Column = 1
                         LoadAssignmentsGridView.Rows(iRows).ReadOnly = True
                         LoadAssignmentsGridView.Rows(iRows).Visible = False
                     End If
@@ -1094,7 +1094,7 @@ Friend Class LoadOptimizationDataForm
         For iRows As Integer = 0 To LoadAssignmentsGridView.RowCount - 1
             ' Column 7 is eLoadAssignmentsGridViewColumns.VARIABLE. The text must be exactly
             ' "Variable", as in the column's DataSource.
-            If CStr(LoadAssignmentsGridView.Rows(iRows).Cells(7).Value) = "Variable" Then  ' Variable Column = 7
+            If CStr(LoadAssignmentsGridView.Rows(iRows).Cells(eLoadAssignmentsGridViewColumns.VARIABLE).Value) = "Variable" Then  ' Variable Column = 7
                 _numVariables += 1
             End If
         Next
@@ -1103,9 +1103,9 @@ Friend Class LoadOptimizationDataForm
         For iRows As Integer = 0 To ConstraintsGridView.RowCount - 1
             ' Rows need both Type and Name, so the uncommitted new row and half-filled rows are
             ' ignored. Any sense other than "=" counts as a limit, including an empty one.
-            If CStr(ConstraintsGridView.Rows(iRows).Cells(0).Value) <> "" And _
-                    CStr(ConstraintsGridView.Rows(iRows).Cells(1).Value) <> "" Then
-                If CStr(ConstraintsGridView.Rows(iRows).Cells(4).Value) = "=" Then    ' Sense Column = 4
+            If CStr(ConstraintsGridView.Rows(iRows).Cells(eConstraintsGridViewColumns.TYPE).Value) <> "" And _
+                    CStr(ConstraintsGridView.Rows(iRows).Cells(eConstraintsGridViewColumns.NAME).Value) <> "" Then
+                If CStr(ConstraintsGridView.Rows(iRows).Cells(eConstraintsGridViewColumns.SENSE).Value) = "=" Then    ' Sense Column = 4
                     _numGoals += 1
                 Else
                     _numLimits += 1
@@ -1438,17 +1438,17 @@ Friend Class LoadOptimizationDataForm
         For iRows As Integer = 0 To LoadAssignmentsGridView.RowCount - 1
             Dim newLoadAssign As New LoadAssignment()
 
-            newLoadAssign.Stage = CInt(LoadAssignmentsGridView.Rows(iRows).Cells(0).Value)
-            newLoadAssign.OperationType = CInt(LoadAssignmentsGridView.Rows(iRows).Cells(1).Value)
-            newLoadAssign.ObjectType = CStr(LoadAssignmentsGridView.Rows(iRows).Cells(2).Value)
-            newLoadAssign.ObjectName = CStr(LoadAssignmentsGridView.Rows(iRows).Cells(3).Value)
-            newLoadAssign.LoadType = CStr(LoadAssignmentsGridView.Rows(iRows).Cells(4).Value)
-            newLoadAssign.LoadName = CStr(LoadAssignmentsGridView.Rows(iRows).Cells(5).Value)
-            newLoadAssign.ScaleFactor = CDbl(LoadAssignmentsGridView.Rows(iRows).Cells(6).Value)
-            newLoadAssign.Variable = CStr(LoadAssignmentsGridView.Rows(iRows).Cells(7).Value)
-            newLoadAssign.Sign = CStr(LoadAssignmentsGridView.Rows(iRows).Cells(8).Value)
-            newLoadAssign.Cost = CDbl(LoadAssignmentsGridView.Rows(iRows).Cells(9).Value)
-            newLoadAssign.PerturbationFactor = CDbl(LoadAssignmentsGridView.Rows(iRows).Cells(10).Value)
+            newLoadAssign.Stage = CInt(LoadAssignmentsGridView.Rows(iRows).Cells(eLoadAssignmentsGridViewColumns.STAGE).Value)
+            newLoadAssign.OperationType = CInt(LoadAssignmentsGridView.Rows(iRows).Cells(eLoadAssignmentsGridViewColumns.OPERATION_TYPE).Value)
+            newLoadAssign.ObjectType = CStr(LoadAssignmentsGridView.Rows(iRows).Cells(eLoadAssignmentsGridViewColumns.OBJECT_TYPE).Value)
+            newLoadAssign.ObjectName = CStr(LoadAssignmentsGridView.Rows(iRows).Cells(eLoadAssignmentsGridViewColumns.OBJECT_NAME).Value)
+            newLoadAssign.LoadType = CStr(LoadAssignmentsGridView.Rows(iRows).Cells(eLoadAssignmentsGridViewColumns.LOAD_TYPE).Value)
+            newLoadAssign.LoadName = CStr(LoadAssignmentsGridView.Rows(iRows).Cells(eLoadAssignmentsGridViewColumns.LOAD_NAME).Value)
+            newLoadAssign.ScaleFactor = CDbl(LoadAssignmentsGridView.Rows(iRows).Cells(eLoadAssignmentsGridViewColumns.SCALE_FACTOR).Value)
+            newLoadAssign.Variable = CStr(LoadAssignmentsGridView.Rows(iRows).Cells(eLoadAssignmentsGridViewColumns.VARIABLE).Value)
+            newLoadAssign.Sign = CStr(LoadAssignmentsGridView.Rows(iRows).Cells(eLoadAssignmentsGridViewColumns.SIGN).Value)
+            newLoadAssign.Cost = CDbl(LoadAssignmentsGridView.Rows(iRows).Cells(eLoadAssignmentsGridViewColumns.COST).Value)
+            newLoadAssign.PerturbationFactor = CDbl(LoadAssignmentsGridView.Rows(iRows).Cells(eLoadAssignmentsGridViewColumns.PERTURBATION_FACTOR).Value)
 
             _currentLOD.LoadAssignments.Add(newLoadAssign)
         Next
@@ -1464,13 +1464,13 @@ Friend Class LoadOptimizationDataForm
         ' skipped.
         For iRows As Integer = 0 To ConstraintsGridView.RowCount - 1
             ' Skip incomplete rows
-            If CStr(ConstraintsGridView.Rows(iRows).Cells(0).Value) <> "" And CStr(ConstraintsGridView.Rows(iRows).Cells(1).Value) <> "" Then
+            If CStr(ConstraintsGridView.Rows(iRows).Cells(eConstraintsGridViewColumns.TYPE).Value) <> "" And CStr(ConstraintsGridView.Rows(iRows).Cells(eConstraintsGridViewColumns.NAME).Value) <> "" Then
                 ' The Type text must be one of the names offered in
                 ' InitializeConstraintsDataGridView.
                 Dim newConstraint As ConstraintDefinitionBase
 
                 ' Set constraint according the type
-                Select Case CStr(ConstraintsGridView.Rows(iRows).Cells(0).Value)
+                Select Case CStr(ConstraintsGridView.Rows(iRows).Cells(eConstraintsGridViewColumns.TYPE).Value)
                     Case "Joint Displacement"
                         newConstraint = New ConstraintDefTypeJointDisplacement
                     Case "Joint Reaction"
@@ -1492,18 +1492,18 @@ Friend Class LoadOptimizationDataForm
                 End Select
 
                 ' Fill the common fields
-                newConstraint.Name = ConstraintsGridView.Rows(iRows).Cells(1).Value
+                newConstraint.Name = ConstraintsGridView.Rows(iRows).Cells(eConstraintsGridViewColumns.NAME).Value
                 ' Location is blank for the types whose grid row has no location list.
-                If CStr(ConstraintsGridView.Rows(iRows).Cells(2).Value) = "" Or newConstraint.Type = "Joint Displacement" Or newConstraint.Type = "Joint Reaction" Or newConstraint.Type = "Link Deformation" Or newConstraint.Type = "Generalized Displacement" Then
+                If CStr(ConstraintsGridView.Rows(iRows).Cells(eConstraintsGridViewColumns.LOCATION).Value) = "" Or newConstraint.Type = "Joint Displacement" Or newConstraint.Type = "Joint Reaction" Or newConstraint.Type = "Link Deformation" Or newConstraint.Type = "Generalized Displacement" Then
                     newConstraint.Location = ""
                 Else
-                    newConstraint.Location = ConstraintsGridView.Rows(iRows).Cells(2).Value
+                    newConstraint.Location = ConstraintsGridView.Rows(iRows).Cells(eConstraintsGridViewColumns.LOCATION).Value
                 End If
 
                 If newConstraint.Type = "Bridge Force" Then
                     ' Convert the location data to a supercut index
                     Dim locationString As String = newConstraint.Location
-                    Dim cellLocation As DataGridViewComboBoxCell = ConstraintsGridView(2, iRows)
+                    Dim cellLocation As DataGridViewComboBoxCell = ConstraintsGridView(eConstraintsGridViewColumns.LOCATION, iRows)
                     Dim index As Integer
                     ' A location no longer in the list leaves index at 0, so the first supercut is
                     ' saved. Example: with items "5.000 Before" and "12.500 After", choosing the
@@ -1513,17 +1513,17 @@ Friend Class LoadOptimizationDataForm
                 End If
 
                 ' Generalized Displacement has no components, so its component is always blank.
-                If CStr(ConstraintsGridView.Rows(iRows).Cells(3).Value) = "" Or newConstraint.Type = "Generalized Displacement" Then
+                If CStr(ConstraintsGridView.Rows(iRows).Cells(eConstraintsGridViewColumns.COMPONENT).Value) = "" Or newConstraint.Type = "Generalized Displacement" Then
                     newConstraint.Component = ""
                 Else
-                    newConstraint.Component = ConstraintsGridView.Rows(iRows).Cells(3).Value
+                    newConstraint.Component = ConstraintsGridView.Rows(iRows).Cells(eConstraintsGridViewColumns.COMPONENT).Value
                 End If
 
-                newConstraint.Sense = ConstraintsGridView.Rows(iRows).Cells(4).Value
-                newConstraint.TargetValue = CDbl(ConstraintsGridView.Rows(iRows).Cells(5).Value)
-                newConstraint.Stage = CInt(ConstraintsGridView.Rows(iRows).Cells(6).Value)
-                newConstraint.Benefit = CDbl(ConstraintsGridView.Rows(iRows).Cells(7).Value)
-                newConstraint.AbsoluteTolerance = CDbl(ConstraintsGridView.Rows(iRows).Cells(8).Value)
+                newConstraint.Sense = ConstraintsGridView.Rows(iRows).Cells(eConstraintsGridViewColumns.SENSE).Value
+                newConstraint.TargetValue = CDbl(ConstraintsGridView.Rows(iRows).Cells(eConstraintsGridViewColumns.TARGET_VALUE).Value)
+                newConstraint.Stage = CInt(ConstraintsGridView.Rows(iRows).Cells(eConstraintsGridViewColumns.STAGE).Value)
+                newConstraint.Benefit = CDbl(ConstraintsGridView.Rows(iRows).Cells(eConstraintsGridViewColumns.BENEFIT).Value)
+                newConstraint.AbsoluteTolerance = CDbl(ConstraintsGridView.Rows(iRows).Cells(eConstraintsGridViewColumns.ABSOLUTE_TOLERANCE).Value)
 
                 ' Add to list
                 _currentLOD.ConstraintDefinitions.Add(newConstraint)
