@@ -54,7 +54,7 @@ Public Class FoundationData
 
     ''' <summary>A new model holds the program's default concrete material, as the program's new models do.</summary>
     Public Sub New()
-        Materials.Add(New Material With {.Name = "4000Psi", .MatType = 2, .Grade = "f'c 4000 psi", .GUID = Guid.NewGuid().ToString()})
+        Materials.Add(New Material With {.Name = "4000Psi", .MatType = SAP2000v20.eMatType.Concrete, .Grade = "f'c 4000 psi", .GUID = Guid.NewGuid().ToString()})
     End Sub
 
     Private Shared ReadOnly s_Data As New ConditionalWeakTable(Of HostModel, FoundationData)
@@ -179,22 +179,22 @@ Partial Public Class Handlers
 
     ''' <summary>Name, MatProp, T3, T2.</summary>
     Public Function PropFrame_SetRectangle(ByVal a As Object()) As Object
-        Return SetSection(CStr(a(0)), 8, CStr(a(1)), CDbl(a(2)), CDbl(a(3)), 0)
+        Return SetSection(CStr(a(0)), SAP2000v20.eFramePropType.Rectangular, CStr(a(1)), CDbl(a(2)), CDbl(a(3)), 0)
     End Function
 
     ''' <summary>Name, MatProp, T3.</summary>
     Public Function PropFrame_SetCircle(ByVal a As Object()) As Object
-        Return SetSection(CStr(a(0)), 9, CStr(a(1)), CDbl(a(2)), 0, 0)
+        Return SetSection(CStr(a(0)), SAP2000v20.eFramePropType.Circle, CStr(a(1)), CDbl(a(2)), 0, 0)
     End Function
 
     ''' <summary>Name, MatProp, T3, TW.</summary>
     Public Function PropFrame_SetPipe(ByVal a As Object()) As Object
-        Return SetSection(CStr(a(0)), 7, CStr(a(1)), CDbl(a(2)), 0, CDbl(a(3)))
+        Return SetSection(CStr(a(0)), SAP2000v20.eFramePropType.Pipe, CStr(a(1)), CDbl(a(2)), 0, CDbl(a(3)))
     End Function
 
     ''' <summary>Name, MatProp, T3, T2, TF, TW.</summary>
     Public Function PropFrame_SetTube(ByVal a As Object()) As Object
-        Return SetSection(CStr(a(0)), 6, CStr(a(1)), CDbl(a(2)), CDbl(a(3)), CDbl(a(5)))
+        Return SetSection(CStr(a(0)), SAP2000v20.eFramePropType.Box, CStr(a(1)), CDbl(a(2)), CDbl(a(3)), CDbl(a(5)))
     End Function
 
     ''' <summary>Name, NumberItems, StartSec(), EndSec(), MyLength(), MyType(), EI33(), EI22(): takes the first segment's start section, keeps the segments; refused where a segment's section is not held.</summary>
@@ -210,7 +210,7 @@ Partial Public Class Handlers
 
     ''' <summary>Name, ByRef FileName, ByRef MatProp, ByRef T3, ByRef T2, ByRef Color, ByRef Notes, ByRef GUID.</summary>
     Public Function PropFrame_GetRectangle(ByVal a As Object()) As Object
-        Dim s = GetSection(a, 8)
+        Dim s = GetSection(a, SAP2000v20.eFramePropType.Rectangular)
         If s Is Nothing Then Return 1
         a(3) = s.T3 : a(4) = s.T2
         Return 0
@@ -218,7 +218,7 @@ Partial Public Class Handlers
 
     ''' <summary>Name, ByRef FileName, ByRef MatProp, ByRef T3, ByRef Color, ByRef Notes, ByRef GUID.</summary>
     Public Function PropFrame_GetCircle(ByVal a As Object()) As Object
-        Dim s = GetSection(a, 9)
+        Dim s = GetSection(a, SAP2000v20.eFramePropType.Circle)
         If s Is Nothing Then Return 1
         a(3) = s.T3
         Return 0
@@ -226,7 +226,7 @@ Partial Public Class Handlers
 
     ''' <summary>Name, ByRef FileName, ByRef MatProp, ByRef T3, ByRef TW, ...</summary>
     Public Function PropFrame_GetPipe(ByVal a As Object()) As Object
-        Dim s = GetSection(a, 7)
+        Dim s = GetSection(a, SAP2000v20.eFramePropType.Pipe)
         If s Is Nothing Then Return 1
         a(3) = s.T3 : a(4) = s.Tw
         Return 0
@@ -234,7 +234,7 @@ Partial Public Class Handlers
 
     ''' <summary>Name, ByRef FileName, ByRef MatProp, ByRef T3, ByRef T2, ByRef TF, ByRef TW, ...</summary>
     Public Function PropFrame_GetTube(ByVal a As Object()) As Object
-        Dim s = GetSection(a, 6)
+        Dim s = GetSection(a, SAP2000v20.eFramePropType.Box)
         If s Is Nothing Then Return 1
         a(3) = s.T3 : a(4) = s.T2 : a(5) = s.Tw : a(6) = s.Tw
         Return 0
