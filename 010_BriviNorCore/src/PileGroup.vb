@@ -376,13 +376,13 @@ Public Class PileGroup : Inherits FoundationBase
       .WriteValueLine("PileMaterialGUID", PileMaterialGUID, inTab + inStream.Tab)
       .WriteValueLine("PileDiameter", PileDiameter, inTab + inStream.Tab)
       .WriteValueLine("PileLength", PileLength, inTab + inStream.Tab)
-      .WriteValueLine("NPilesX", CDbl(NPilesX), inTab + inStream.Tab)
-      .WriteValueLine("NPilesY", CDbl(NPilesY), inTab + inStream.Tab)
+      .WriteValueLine("NPilesX", NPilesX, inTab + inStream.Tab)
+      .WriteValueLine("NPilesY", NPilesY, inTab + inStream.Tab)
       .WriteValueLine("PileSpacingX", PileSpacingX, inTab + inStream.Tab)
       .WriteValueLine("PileSpacingY", PileSpacingY, inTab + inStream.Tab)
       .WriteValueLine("SoilCover", SoilCover, inTab + inStream.Tab)
       .WriteValueLine("AverageKs", AverageKs, inTab + inStream.Tab)
-      .WriteValueLine("NKZones", CDbl(NKZones), inTab + inStream.Tab)
+      .WriteValueLine("NKZones", NKZones, inTab + inStream.Tab)
     End With
     inStream.WriteNodeEnd(inTag, inTab)
   End Sub
