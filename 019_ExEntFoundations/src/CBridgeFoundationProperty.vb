@@ -133,10 +133,11 @@ Public Class CBridgeFoundationProperty
             Return MyBase.UpdateReferencedItems()
         End If
 
-        ' Types 1 to 4 use a footing material and types 3 to 6 use a pile material. So type 3 or 4
-        ' can add two items, and any other type adds none.
-        If TemplateProperty.TemplateType = 1 Or TemplateProperty.TemplateType = 2 _
-            Or TemplateProperty.TemplateType = 3 Or TemplateProperty.TemplateType = 4 Then
+        ' Isolated and combined footings, pile caps and batter piles use a footing material; pile
+        ' caps, batter piles, pile piers and shafts a pile material. So a pile cap or batter pile
+        ' can add two items, and the default template none.
+        If TemplateProperty.TemplateType = Templates.IsolatedFooting Or TemplateProperty.TemplateType = Templates.CombinedFooting _
+            Or TemplateProperty.TemplateType = Templates.PileCap Or TemplateProperty.TemplateType = Templates.PileBatter Then
             ' A Nothing or empty GUID adds no reference.
             If TemplateProperty.FootingMaterialGUID IsNot Nothing Then
                 If TemplateProperty.FootingMaterialGUID <> "" Then
@@ -153,8 +154,8 @@ Public Class CBridgeFoundationProperty
             End If
         End If
 
-        If TemplateProperty.TemplateType = 3 Or TemplateProperty.TemplateType = 4 _
-            Or TemplateProperty.TemplateType = 5 Or TemplateProperty.TemplateType = 6 Then
+        If TemplateProperty.TemplateType = Templates.PileCap Or TemplateProperty.TemplateType = Templates.PileBatter _
+            Or TemplateProperty.TemplateType = Templates.PilePier Or TemplateProperty.TemplateType = Templates.Shaft Then
             If TemplateProperty.PileMaterialGUID IsNot Nothing Then
                 If TemplateProperty.PileMaterialGUID <> "" Then
                     newItem = New CReferencedItem
