@@ -17,13 +17,13 @@ Partial Public Class cSapArea
 End Class
 
 Partial Public Class cSAPAreaProp
-    ''' <summary>A thick-shell property named by its thickness ("T0.25") of the steel material inMatProp.</summary>
+    ''' <summary>A thin-shell property named by its thickness ("T0.25") of the steel material inMatProp.</summary>
     Public Sub New(ByVal inThickness As Double, ByVal inMatProp As String)
         Me.New(inThickness)
         Me.Name = "T" & Math.Round(inThickness, 3).ToString
         Me.Thickness = inThickness
         Me.Bending = inThickness
-        Me.ShellType = 1 ' Shell thick
+        Me.ShellType = eShellTypes.ShellThin
         Me.MatProp = New cSAPMaterial(inMatProp, eStandardMatUsage.DeckGirder, eMaterialTypes.Steel, "United States", "ASTM A992", "Grade 50")
         Me.MatAng = 0
     End Sub

@@ -27,7 +27,7 @@ Public Class cSAPAreaProp
 		Thickness = inThickness
 		' Bending thickness is set equal to the membrane thickness.
 		Bending = inThickness
-		ShellType = 1
+		ShellType = eShellTypes.ShellThin
 		MatAng = 0
 
 	End Sub
