@@ -713,7 +713,7 @@ Public Class IsolatedFooting
                                 PropertyValue As Object,
                                 ConvertUnits As Boolean,
                                 ShowFormatted As Boolean,
-                           Optional MyUnitsType As cDisplayUnit.eType = 0) As Object
+                           Optional MyUnitsType As cDisplayUnit.eType = cDisplayUnit.eType.NoUnit) As Object
             ' The name comparison ignores case. Only the material property is converted, and all
             ' other values pass through unchanged.
             If StrComp(NameOf(cTabProperties.FootingMat), PropertyName, CompareMethod.Text) = 0 Then
@@ -726,7 +726,7 @@ Public Class IsolatedFooting
         Public Overrides Function ConvertFrom(PropertyName As String,
                                 Value As Object,
                                 ConvertUnits As Boolean,
-                            Optional MyUnitsType As cDisplayUnit.eType = 0,
+                            Optional MyUnitsType As cDisplayUnit.eType = cDisplayUnit.eType.NoUnit,
                             Optional MyEnumType As Type = Nothing) As Object
             If StrComp(NameOf(cTabProperties.FootingMat), PropertyName, CompareMethod.Text) = 0 Then
                 Return MaterialsHandler.ConvertFrom(Value)
@@ -738,7 +738,7 @@ Public Class IsolatedFooting
         ''' <summary>
         ''' For any property but the material, DescriptionList is left as passed in.
         ''' </summary>
-        Public Overrides Sub GetDescriptionList(PropertyName As String, ByRef DescriptionList() As String, Optional ByRef SortType As cComboBoxEditor.eSortType = 0)
+        Public Overrides Sub GetDescriptionList(PropertyName As String, ByRef DescriptionList() As String, Optional ByRef SortType As cComboBoxEditor.eSortType = cComboBoxEditor.eSortType.None)
             If StrComp(NameOf(cTabProperties.FootingMat), PropertyName, CompareMethod.Text) = 0 Then
                 MaterialsHandler.GetDescriptionList(DescriptionList)
             End If
