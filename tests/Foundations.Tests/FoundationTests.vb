@@ -143,7 +143,7 @@ Public Class FoundationTests
         Assert.All(Host.Model.Frames, Sub(f) Assert.True(found.Sections.ContainsKey(f.Section), f.Name & " on " & f.Section))
         ' the base frame (the last) runs from the pile diameter to the base diameter
         Dim base = found.Sections(Host.Model.Frames.Last.Section)
-        Assert.Equal(18, base.PropType)
+        Assert.Equal(SAP2000v20.eFramePropType.Variable, CType(base.PropType, SAP2000v20.eFramePropType))
         Dim shaft As New Shaft
         Assert.Equal({shaft.PileDiameter, shaft.PileBaseDiameter}, {found.Sections(base.StartSec(0)).T3, found.Sections(base.EndSec(0)).T3})
     End Sub

@@ -19,7 +19,7 @@ Public Class FoundationData
 
     Public Class Section
         Public Name As String
-        Public PropType As Integer          ' eFramePropType: Box 6, Pipe 7, Rectangular 8, Circle 9, Nonprismatic 18
+        Public PropType As Integer          ' eFramePropType: Box 6, Pipe 7, Rectangular 8, Circle 9, Variable (non-prismatic) 14
         Public Material As String
         Public T3, T2, Tw As Double
         Public StartSec, EndSec As String() ' non-prismatic: each segment's start and end sections
@@ -203,7 +203,7 @@ Partial Public Class Handlers
         Dim first As FoundationData.Section = Nothing
         If startSec Is Nothing OrElse endSec Is Nothing OrElse startSec.Length = 0 OrElse Not Found.Sections.TryGetValue(startSec(0), first) Then Return 1
         If Not startSec.Concat(endSec).All(Function(n) Found.Sections.ContainsKey(If(n, ""))) Then Return 1
-        Dim ret = SetSection(CStr(a(0)), 18, first.Material, first.T3, first.T2, first.Tw)
+        Dim ret = SetSection(CStr(a(0)), SAP2000v20.eFramePropType.Variable, first.Material, first.T3, first.T2, first.Tw)
         If ret = 0 Then Found.Sections(CStr(a(0))).StartSec = startSec : Found.Sections(CStr(a(0))).EndSec = endSec
         Return ret
     End Function
