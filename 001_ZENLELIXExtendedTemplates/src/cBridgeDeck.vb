@@ -200,7 +200,7 @@ Public Class cBridgeDeck
                 Me.Parent.Depth = inValue
             End Set
         End Property
-        Private Function ShouldSerializeHeight() As Boolean
+        Private Function ShouldSerializeDepth() As Boolean
             Return False
         End Function
 
@@ -450,18 +450,18 @@ Public Class cBridgeDeck
                 m_Depth = tmp.m_Depth
                 m_LeftCabOffset = tmp.m_LeftCabOffset
                 m_RightCabOffset = tmp.m_RightCabOffset
-                ' Dims is an array and Pier a list, so the copy shares them with the source, and
-                ' changing an element in one shows in the other. CLPath, StartStays and EndStays
-                ' are assigned as they stand.
-                m_Dims = tmp.m_Dims
+                ' Dims, the CLPath points and the Pier list are copied, so the copy does not share
+                ' them with the source. StartStays and EndStays are assigned as they stand.
+                m_Dims = If(tmp.m_Dims Is Nothing, Nothing, CType(tmp.m_Dims.Clone, Double()))
                 m_CLPath = tmp.m_CLPath
+                If m_CLPath.Points IsNot Nothing Then m_CLPath.Points = CType(m_CLPath.Points.Clone, sPoint3D())
                 m_StartStays = tmp.m_StartStays
                 m_EndStays = tmp.m_EndStays
                 m_Material = tmp.m_Material
                 m_DeckType = tmp.m_DeckType
                 m_Elevation = tmp.m_Elevation
                 m_MeshL = tmp.m_MeshL
-                Pier = tmp.Pier
+                Pier = If(tmp.Pier Is Nothing, Nothing, New System.Collections.Generic.List(Of cBridgePier)(tmp.Pier))
             End If
         End If
 
@@ -516,8 +516,8 @@ Public Class cBridgeDeck
     ''' </summary>
     ''' <returns>The cloned object.</returns>
     Public Overrides Function Clone() As cModelBase
-        ' The copy goes through InitializeMeFrom, so the clone shares Dims and Pier with this
-        ' deck.
+        ' The copy goes through InitializeMeFrom, so the clone gets its own Dims, path points
+        ' and Pier list.
         Return New cBridgeDeck(Me)
     End Function
 
@@ -713,6 +713,7 @@ Public Class cBridgeDeck
 
         Dim cntPts As Integer
         cntPts = m_CLPath.Count
+        If cntPts < 1 Then Return tmpVEs
         Dim Ln As Double
         ' The deck is extruded along the straight chord from the first to the last centreline
         ' point, so points in between do not shape the mesh. Points are indexed from 1, which
