@@ -136,9 +136,9 @@ Public Class cBridgePier
                 Me.TransomDepth = MyData.TransomDepth
                 Me.TransomWidth = MyData.TransomWidth
                 Me.TransomLength = MyData.TransomLength
-                ' Footing and Pile are assigned from the source, not rebuilt.
-                Me.Footing = MyData.Footing
-                Me.Pile = MyData.Pile
+                ' Footing and Pile are cloned from the source, so the copy owns its own objects.
+                Me.Footing = If(MyData.Footing Is Nothing, Nothing, DirectCast(MyData.Footing.Clone(), cFoundation))
+                Me.Pile = If(MyData.Pile Is Nothing, Nothing, DirectCast(MyData.Pile.Clone(), cPileGroup))
             End If
         End If
         If (DefaultInit) Then
