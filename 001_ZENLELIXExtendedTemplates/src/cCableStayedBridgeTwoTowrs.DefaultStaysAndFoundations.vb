@@ -715,12 +715,14 @@ Partial Public Class cCableStayedBridgeTwoTowrs
                     newNode = New cFooting("FootingR" & (i + 1).ToString, DeckW, SpanW, PierW,
                                            PierCline.Pt1.X,
                                            PierCline.Pt1.Y, PierCline.Pt2.Z)
+                    CType(newNode, cFooting).FootingType = m_PierFootingType
                     m_PierFtngsEnd.Add(newNode)
                     aPier.Footing = CType(newNode, cFooting)
                 Case Else '//fixed
                     newNode = New cFootingFixed("FixedR" & (i + 1).ToString, DeckW, SpanW, PierW,
                                                   PierCline.Pt1.X,
                                                   PierCline.Pt1.Y, PierCline.Pt2.Z)
+                    CType(newNode, cFooting).FootingType = m_PierFootingType
                     m_PierFtngsEnd.Add(newNode)
                     aPier.Footing = newNode
             End Select
