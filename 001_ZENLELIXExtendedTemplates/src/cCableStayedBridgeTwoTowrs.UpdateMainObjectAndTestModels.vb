@@ -1020,7 +1020,7 @@ Partial Public Class cCableStayedBridgeTwoTowrs
 
                 Me.m_SpanL1 = 15000 * Fi
                 Me.m_SpanLC = 31008 * Fi
-                Me.m_SpanL2 = 51000 * Fi
+                Me.m_SpanL2 = 15000 * Fi
                 'Deck end to toop of pier
                 Me.m_StartH1 = 2004 * Fi
                 Me.m_MidHc = 3000 * Fi
@@ -1036,7 +1036,7 @@ Partial Public Class cCableStayedBridgeTwoTowrs
                 Me.m_PileDepth = 9000 * Fi
 
                 'Define the height
-                Me.m_PylonHeight = 2004 * Fi
+                Me.m_PylonHeight = 7874 * Fi
             Case Common.eLengthUnitType.m, Common.eLengthUnitType.cm, Common.eLengthUnitType.mm 'm, cm, mm
                 'set the conversion factor done in the preview form
                 If Common.xApp.WorkUnits.DBLengthUnit = Common.eLengthUnitType.m Then
