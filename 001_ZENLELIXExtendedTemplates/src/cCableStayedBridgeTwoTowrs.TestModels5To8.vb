@@ -608,12 +608,11 @@ Partial Public Class cCableStayedBridgeTwoTowrs
                 pylona1.XSWidthTopUpper = 408 * L
                 pylona1.XSDepthBotUpper = 600 * L
                 pylona1.XSWidthBotUpper = 600 * L
-                ' XSDepthBot is assigned here and again below. The later assignment is the one
-                ' that remains.
+                ' The leg depth is the same at the bottom and at the top.
                 pylona1.XSDepthBot = 600 * L
                 pylona1.XSWidthBot = 600 * L
                 pylona1.XSWidthTop = 600 * L
-                pylona1.XSDepthBot = 600 * L
+                pylona1.XSDepthTop = 600 * L
                 ' LowerHeight equals the pylon height set in InitModel7 (22008 in, 550 m). Change
                 ' the two together.
                 pylona1.LowerHeight = 22008 * L
@@ -630,7 +629,7 @@ Partial Public Class cCableStayedBridgeTwoTowrs
                 pylona2.XSDepthBot = 600 * L
                 pylona2.XSWidthBot = 600 * L
                 pylona2.XSWidthTop = 600 * L
-                pylona2.XSDepthBot = 600 * L
+                pylona2.XSDepthTop = 600 * L
                 pylona2.LowerHeight = 22008 * L
                 pylona2.WidthBot = 8004 * L
 
@@ -723,7 +722,7 @@ Partial Public Class cCableStayedBridgeTwoTowrs
                 pylona1.XSDepthBot = 15 * L
                 pylona1.XSWidthBot = 15 * L
                 pylona1.XSWidthTop = 15 * L
-                pylona1.XSDepthBot = 15 * L
+                pylona1.XSDepthTop = 15 * L
                 ' LowerHeight equals the 550 m pylon height from InitModel7.
                 pylona1.LowerHeight = 550 * L
                 pylona1.WidthBot = 200 * L
@@ -739,7 +738,7 @@ Partial Public Class cCableStayedBridgeTwoTowrs
                 pylona2.XSDepthBot = 15 * L
                 pylona2.XSWidthBot = 15 * L
                 pylona2.XSWidthTop = 15 * L
-                pylona2.XSDepthBot = 15 * L
+                pylona2.XSDepthTop = 15 * L
                 pylona2.LowerHeight = 550 * L
                 pylona2.WidthBot = 200 * L
 
