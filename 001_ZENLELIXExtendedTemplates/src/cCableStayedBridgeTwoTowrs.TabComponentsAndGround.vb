@@ -473,15 +473,15 @@ Public Class cGround
                 m_LengthLx = 19700 * locMultiplier
                 m_LengthLy = 19700 * locMultiplier
                 m_Thickness = 40 * locMultiplier
-            ' The metric multipliers are Millimeter 1, Centimeter 100 and Meter 1000. For example,
-            ' a side length is 500 in millimetres, 50000 in centimetres and 500000 in metres.
+            ' The metric multipliers are Meter 1, Centimeter 100 and Millimeter 1000. For example,
+            ' a side length is 500 in metres, 50000 in centimetres and 500000 in millimetres.
             Case eLengthUnitType.Meter, eLengthUnitType.Centimeter, eLengthUnitType.Millimeter
                 If xApp.WorkUnits.DBLengthUnit = eLengthUnitType.Millimeter Then
-                    locMultiplier = 1.0
+                    locMultiplier = 1000.0
                 ElseIf xApp.WorkUnits.DBLengthUnit = eLengthUnitType.Centimeter Then
                     locMultiplier = 100.0
                 Else
-                    locMultiplier = 1000.0
+                    locMultiplier = 1.0
                 End If
                 m_LengthLx = 500 * locMultiplier
                 m_LengthLy = 500 * locMultiplier
