@@ -161,7 +161,9 @@ Partial Public Class cCableStayedBridgeTwoTowrs
                 m_PylonFtngs2 = iObject.m_PylonFtngs2.Clone
                 m_PiersEnd = iObject.m_PiersEnd.Clone
                 m_PierFtngsEnd = iObject.m_PierFtngsEnd.Clone
-                m_Ground = iObject.m_Ground
+                m_Ground = DirectCast(iObject.m_Ground.Clone, cGround)
+                m_Deck.StartStays = Me.m_CableSetPier1
+                m_Deck.EndStays = Me.m_CableSetPier2
 
                 ' The object list is rebuilt from the newly cloned parts so that it holds the
                 ' copies, not the source's parts, in the same order that InitializeDefaultTemplate

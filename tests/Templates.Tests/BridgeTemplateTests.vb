@@ -172,4 +172,23 @@ Public Class BridgeTemplateTests
         Next
         f.Close()
     End Sub
+
+    ''' <summary>Component details edits a clone of the bridge: edits to the clone (Cancel) leave the bridge as it was, and the clone's deck follows the clone's cable sets.</summary>
+    <Fact>
+    Public Sub EditingACloneLeavesTheBridgeAsItWas()
+        Open(NewHost()).Close()
+        Dim bridge As New cCableStayedBridgeTwoTowrs
+        bridge.InitializeDefaultTemplate()
+        Dim copy = DirectCast(bridge.Clone, cCableStayedBridgeTwoTowrs)
+        Dim x = bridge.Deck.CLPath.Points(1).X
+        copy.Deck.CLPath.Points(1).X = x + 5
+        Assert.Equal(x, bridge.Deck.CLPath.Points(1).X)
+        Assert.Same(copy.CableSetPier1, copy.Deck.StartStays)
+    End Sub
+
+    ''' <summary>A deck made without a centreline meshes to nothing instead of failing.</summary>
+    <Fact>
+    Public Sub DeckWithoutCentrelineMeshesToNothing()
+        Assert.Equal(0, New cBridgeDeck().GetGeometicMesh(New ZENLELIX.CSINABase32.cDisplaySettingsPiping).Count)
+    End Sub
 End Class
