@@ -381,8 +381,8 @@ Public Class cGirderSlabDeck : Inherits cBridgeDeck
     End Function
 
     ''' <summary>
-    ''' Places inNBeams transverse beams evenly from inX1 to inX2. Both ends are included, so
-    ''' neighbouring ranges that share an end X both put a beam there.
+    ''' Places inNBeams transverse beams evenly from inX1 to inX2. A beam is put at inX1 only
+    ''' when inAddAtStart is set, and at inX2 only when inAddAtEnd is set.
     ''' </summary>
     Private Function GetGeomMeshForTransBeams(ByVal inX1 As Double, ByVal inX2 As Double, ByVal inNBeams As Integer, ByVal inAddAtStart As Boolean, ByVal inAddAtEnd As Boolean, ByVal inDS As cDisplaySettings) As cGMEntities
         ''Creates the geometeric mesh for the transverse beams
@@ -406,7 +406,7 @@ Public Class cGirderSlabDeck : Inherits cBridgeDeck
             ElseIf i = inNBeams And inAddAtEnd Then
                 lAdd = True
             Else
-                lAdd = True
+                lAdd = (i <> 1 AndAlso i <> inNBeams)
             End If
             If lAdd Then
                 Dim lX As Double = inX1 + (i - 1) * lS
