@@ -80,9 +80,9 @@ Public Class cPierCircularSolid
         Select Case ZENLELIX.NAUtil.Common.xApp.WorkUnits.DBLengthUnit
             Case eLengthUnitType.eFt, eLengthUnitType.eInch
                 If ZENLELIX.NAUtil.Common.xApp.WorkUnits.DBLengthUnit = eLengthUnitType.eInch Then
-                    convFactor = 1 / 12.0#
-                Else
                     convFactor = 1.0
+                Else
+                    convFactor = 1 / 12.0#
                 End If
                 m_XSDiaBot = 84.0# * convFactor
                 m_XSDiaTop = 84.0# * convFactor
@@ -191,7 +191,7 @@ Public Class cPierCircularSolid
     ''' added.
     ''' </summary>
     Public Overrides Sub UpdateBounds(ByRef inB As sBounds3D)
-        Dim line1 As New sLine3D(New sPoint3D(0, 0, 0), New sPoint3D(0, 0, m_TotalHeight))
+        Dim line1 As New sLine3D(New sPoint3D(0, 0, -m_TotalHeight), New sPoint3D(0, 0, 0))
         line1.Transform(sMatrix.RotationZ(xApp.DegToRad(m_AngZ)))
         line1.Move(m_X0, m_Y0, m_Z0)
         line1.Pt1.UpdateBounds(inB)
