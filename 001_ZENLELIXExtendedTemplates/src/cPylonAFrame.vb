@@ -556,7 +556,7 @@ Public Class cPylonAFrame
 
     ''' <summary>
     ''' Builds the analysis frame directly in global coordinates. The legs lie in the plane x =
-    ''' X0 and span y = ±W1/2. m_AngZ is not applied here.
+    ''' X0 and span y = Y0 ± W1/2. m_AngZ is not applied here.
     ''' </summary>
     Public Overrides Function GetFrameObjects(ByVal inOpts As sSAPMeshOptions, ByVal inMod As cSapModel) As cSAPFrames
         Dim RetFrames As New cSAPFrames
@@ -583,10 +583,10 @@ Public Class cPylonAFrame
         ' 5=top of beam, left
         ' 6=top of beam, right
         Dim points(6) As sPoint3D
-        points(1) = New sPoint3D(m_X0, -m_WidthBot / 2.0R, m_Z0)
-        points(2) = New sPoint3D(m_X0, m_WidthBot / 2.0R, m_Z0)
-        points(3) = New sPoint3D(m_X0, 0.0R, m_Z0 + height1)
-        points(4) = New sPoint3D(m_X0, 0.0R, m_Z0 + m_HeightHA + m_HeightHB)
+        points(1) = New sPoint3D(m_X0, m_Y0 - m_WidthBot / 2.0R, m_Z0)
+        points(2) = New sPoint3D(m_X0, m_Y0 + m_WidthBot / 2.0R, m_Z0)
+        points(3) = New sPoint3D(m_X0, m_Y0, m_Z0 + height1)
+        points(4) = New sPoint3D(m_X0, m_Y0, m_Z0 + m_HeightHA + m_HeightHB)
 
         ' The beam ends sit on the sloped lower legs. Their half-spacing is interpolated from
         ' W1/2 at the foundation to 0 at H1: halfWidth = (H1 - H2) * W1 / (2 * H1). With H1 =
@@ -594,8 +594,8 @@ Public Class cPylonAFrame
         ' it is 0, so points 5 and 6 coincide with point 3.
         Dim beamLowZ As Double = height1 - Me.m_BeamBotHeight
         Dim halfWidth As Double = (beamLowZ) * m_WidthBot * 0.5R / height1
-        points(5) = New sPoint3D(m_X0, -halfWidth, m_Z0 + m_BeamBotHeight)
-        points(6) = New sPoint3D(m_X0, halfWidth, m_Z0 + m_BeamBotHeight)
+        points(5) = New sPoint3D(m_X0, m_Y0 - halfWidth, m_Z0 + m_BeamBotHeight)
+        points(6) = New sPoint3D(m_X0, m_Y0 + halfWidth, m_Z0 + m_BeamBotHeight)
 
         Dim sFrame As cSAPFrame
 
@@ -719,9 +719,9 @@ Public Class cPylonAFrame
     ''' and the center of the top of the upper legs (z=totalHeight)
     ''' </summary>
     Public Function GetMidCline() As sLine3D
-        ' The line length always equals H1.
+        ' The line length always equals HA + HB - H1.
         Dim totalHeight As Double = m_HeightHB + m_HeightHA
-        Dim MinH As Double = totalHeight - m_HeightH1
+        Dim MinH As Double = m_HeightH1
 
         Dim ret As New sLine3D(0.0R, 0.0R, MinH, 0.0R, 0.0R, totalHeight)
         ret.Transform(sMatrix.RotationZ(xApp.DegToRad(m_AngZ)))
