@@ -822,6 +822,7 @@ Public Class cPylonDiamondFrame
             .EndXs = GetSAPLineSection("Upper Pylon", m_XSDepthTop2, m_XSWidthTop2)
 
             .FrameProp = inMod.GetFrameProperty(eStandardMatUsage.Pylon, .StartXs, .EndXs)
+            .AddGroup(vGrpName)
         End With
         mEnts.Add(vFrm)
 
@@ -835,6 +836,7 @@ Public Class cPylonDiamondFrame
             .StartXs = New cFrameSection("Cross Beam", eStandardMatUsage.Pylon, m_BeamBotDepth, m_BeamBotWidth)
             .EndXs = .StartXs
             .FrameProp = inMod.GetFrameProperty(eStandardMatUsage.Pylon, .StartXs, .EndXs)
+            .AddGroup(vGrpName)
         End With
         mEnts.Add(vFrm)
 
