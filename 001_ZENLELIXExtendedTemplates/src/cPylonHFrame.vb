@@ -119,9 +119,9 @@ Public Class cPylonHFrame
     Select Case xApp.WorkUnits.DBLengthUnit
       Case eLengthUnitType.USFeet, eLengthUnitType.USInch
         If xApp.WorkUnits.DBLengthUnit = eLengthUnitType.USInch Then
-          l_ConvF = (1.0 / 12.0)
-        Else
           l_ConvF = 1.0
+        Else
+          l_ConvF = (1.0 / 12.0)
         End If
 
         m_WidthBot = 804.0 * l_ConvF
@@ -416,7 +416,7 @@ Public Class cPylonHFrame
     l_LMesh = l_xsB1.GetLocalMesh(inDS.MeshPrefs)
     ' The beam is built along local Z, and this quarter turn lays it along X between the legs.
     l_LMesh.Transform(sMatrix.RotationY(-Math.PI / 2.0))
-    l_LMesh.Move(-m_WidthBot / 2.0 + (l_dxPerDz * m_HeightH1), 0, m_HeightH1 - (m_BeamBotWidth / 2.0))
+    l_LMesh.Move(-m_WidthBot / 2.0 + (l_dxPerDz * m_HeightH1), 0, m_HeightH1)
     l_LMesh.AssignColor(xApp.DisplaySettings.GetColorForObjectTag(Me, BridgeObjectDisplayTags.Beam))
     l_Ents.Add(l_LMesh)
 
