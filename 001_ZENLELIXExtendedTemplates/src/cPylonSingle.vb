@@ -312,7 +312,7 @@ Public Class cPylonSingle
         ' Only these two opposite points are added to the bounds. They get the same
         ' rotate-then-move as the mesh, so the box follows the pylon's placement.
         Dim lLine As New Gr3D.sLine3D(New Gr3D.sPoint3D(-m_XSWidthBot / 2.0, 0, 0), _
-                                        New Gr3D.sPoint3D(m_XSWidthBot / 2.0, 0, m_HeightHA))
+                                        New Gr3D.sPoint3D(m_XSWidthBot / 2.0, 0, m_HeightHB + m_HeightHA))
         lLine.Transform(Gr3D.sMatrix.RotationZ(xApp.DegToRad(m_AngZ)))
         lLine.Move(m_X0, m_Y0, m_Z0)
         lLine.Pt1.UpdateBounds(inB)
