@@ -546,8 +546,8 @@ Public Class cSingleCellBoxDeck
             If Thicknesses.Count > 0 Then
                 shellT(0) = Val(Thicknesses(0))
                 shellT(1) = Val(Thicknesses(1))
-                shellT(2) = Val(Thicknesses(0))
-                shellT(3) = Val(Thicknesses(1))
+                shellT(2) = Val(Thicknesses(1))
+                shellT(3) = Val(Thicknesses(0))
             End If
         End If
         Return shellT
