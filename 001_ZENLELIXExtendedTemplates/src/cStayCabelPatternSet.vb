@@ -80,8 +80,8 @@ Public Class cStayCablePatternSet
 
   ''' <summary>
   ''' A Nothing input, or one that is not a cStayCablePatternSet, falls back to the defaults
-  ''' below. A matching input has every field copied as it stands, so the pattern objects are
-  ''' assigned, not cloned.
+  ''' below. A matching input has every field copied, and the pattern objects are cloned so the
+  ''' copy does not share them with the input.
   ''' </summary>
   Protected Overrides Sub InitializeMeFrom(ByVal inValue As cModelBase)
     MyBase.InitializeMeFrom(inValue)
@@ -96,9 +96,9 @@ Public Class cStayCablePatternSet
         m_PatternType = ipSet.m_PatternType
         m_Material = ipSet.m_Material
         m_DefDiameter = ipSet.m_DefDiameter
-        m_DefSet = ipSet.m_DefSet
-        m_BackSpanSet = ipSet.m_BackSpanSet
-        m_MainSpanSet = ipSet.m_MainSpanSet
+        m_DefSet = If(ipSet.m_DefSet Is Nothing, Nothing, CType(ipSet.m_DefSet.Clone, cStayCablePattern))
+        m_BackSpanSet = If(ipSet.m_BackSpanSet Is Nothing, Nothing, CType(ipSet.m_BackSpanSet.Clone, cStayCablePattern))
+        m_MainSpanSet = If(ipSet.m_MainSpanSet Is Nothing, Nothing, CType(ipSet.m_MainSpanSet.Clone, cStayCablePattern))
       End If
     End If
 
