@@ -108,12 +108,12 @@ Public Class fCableStayedMain2Towers
     ''' <param name="SAP2000PresentUnit"></param>
     Private Function GetForceUnit(ByVal SAP2000PresentUnit As Integer) As cUnits.eForce
         Dim pForceUnit As cUnits.eForce
-        ' Code 2 has no case of its own, so it gets Pounds through Case Else. Example: code 6
+        ' Codes 1 and 2 give Pounds, codes 3 and 4 give Kips. Example: code 6
         ' gives kilonewtons, metres and Celsius across the three functions.
         Select Case SAP2000PresentUnit
-            Case 1, 3
+            Case 1, 2
                 pForceUnit = cUnits.eForce.Pounds
-            Case 4
+            Case 3, 4
                 pForceUnit = cUnits.eForce.Kips
             Case 5, 6, 13
                 pForceUnit = cUnits.eForce.Kilonewtons
@@ -189,6 +189,7 @@ Public Class fCableStayedMain2Towers
         'Add cable pattern selection to form.
         fParamDefn.CableLayout = CType(cboCablePattern.SelectedIndex, StayCablePatternTypes)
         fParamDefn.ShowDialog()
+        fParamDefn.Dispose()
     End Sub
 
     Private Sub cmdModel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdModel.Click
@@ -200,6 +201,7 @@ Public Class fCableStayedMain2Towers
         fModelView.SAPModel = Me.m_SAPModel
         'Show ModelView form as a dialog.
         fModelView.ShowDialog()
+        fModelView.Dispose()
         ' The flags are cleared afterwards so the same edits are not applied a second time.
         Me.ResetInput()
     End Sub
@@ -343,7 +345,7 @@ Public Class fCableStayedMain2Towers
             m_Bridge.UpdateObjectDeckType = cboDeckType.Edited Or txtLc.Edited Or txtL1.Edited Or txtL2.Edited
             m_Bridge.UpdateObjectPier = cboPierType.Edited Or cboPierFootingType.Edited _
                 Or txtNPiersL.Edited Or txtNPiersR.Edited Or txtLc.Edited _
-                Or txtL1.Edited Or txtL2.Edited Or txtH1.Enabled Or txtH2.Enabled
+                Or txtL1.Edited Or txtL2.Edited Or txtH1.Edited Or txtH2.Edited
 
             m_Bridge.UpdateObjectPierStart = txtNPiersL.Edited
             m_Bridge.UpdateObjectPierEnd = txtNPiersR.Edited
@@ -351,10 +353,10 @@ Public Class fCableStayedMain2Towers
                 Or txtLc.Edited Or txtL1.Edited Or txtL2.Edited _
                 Or txtHc.Edited Or txtDeckH.Edited
             m_Bridge.UpdateObjectCablePatternType = cboCablePattern.Edited Or txtLc.Edited _
-                Or txtL1.Edited Or txtL2.Edited Or txtPylonH.Enabled
+                Or txtL1.Edited Or txtL2.Edited Or txtPylonH.Edited
 
             m_Bridge.UpdateObjectCablePattern = cboCablePattern.Edited Or cboEndCable.Edited Or cboMainCable.Edited _
-                Or txtLc.Edited Or txtL1.Edited Or txtL2.Edited Or txtPylonH.Enabled Or txtHc.Edited
+                Or txtLc.Edited Or txtL1.Edited Or txtL2.Edited Or txtPylonH.Edited Or txtHc.Edited
 
             m_Bridge.UpdateObjectFoundation = txtFoundDepth.Edited Or cboPylonFootingType.Edited _
                 Or txtLc.Edited Or txtL1.Edited Or txtL2.Edited Or txtDeckW.Edited
