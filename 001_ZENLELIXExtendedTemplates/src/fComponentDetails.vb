@@ -62,11 +62,11 @@ Public Class fComponentDetails
         If inIndex > inList.GetUpperBound(0) Then Return Nothing
         If inNode.Name = inList(inIndex) Then Return inNode
         Dim rBN() As TreeNode = inNode.Nodes.Find(inList(inIndex), False)
-        If Not (rBN Is Nothing) Then
+        If rBN.Length > 0 Then
             Dim rN As TreeNode = rBN(0)
             If inIndex >= inList.GetUpperBound(0) Then Return rN
             rN = FindNodeInNodes(rN, inList, inIndex + 1)
-            If inIndex + 1 = inList.GetUpperBound(0) Then Return rN
+            Return rN
         End If
         Return (Nothing)
     End Function
