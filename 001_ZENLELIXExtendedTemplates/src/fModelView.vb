@@ -57,7 +57,8 @@ Public Class fModelView
     End Sub
 
     Private Sub fMain_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-
+        If sys IsNot Nothing Then sys.Shutdown()
+        sys = Nothing
     End Sub
 
     '-----------------------------------------------------------------------------------------------------
@@ -227,6 +228,7 @@ Public Class fModelView
         ' recomputed from the model.
         If sys Is Nothing OrElse inRenewDx = True Then
             ' Instantiate ZenleLixTS4System & 
+            If sys IsNot Nothing Then sys.Shutdown()
             sys = New ZENLELIX.ZenvoTia.DX11.System.System
             'Initialize DX11 System
             If (InitializeSystem(sys)) Then
