@@ -346,7 +346,7 @@ Public Interface cBridgeCrossDiaphragm
     <System.Runtime.InteropServices.DispId(5)> _
     Function GetCrossDiaphragmType( _
         ByVal Name As String, _
-        ByVal DType As Integer _
+        ByRef DType As Integer _
         ) As Integer
     ''' <summary>
     ''' If DType is omitted, 0 is passed.

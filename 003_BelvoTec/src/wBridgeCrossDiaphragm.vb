@@ -39,7 +39,7 @@ Implements cBridgeCrossDiaphragm
         Return ObjInner.Delete(Name)
     End Function
 
-    Private Function GetCrossDiaphragmType(ByVal Name As String, ByVal DType As Integer) As Integer Implements cBridgeCrossDiaphragm.GetCrossDiaphragmType
+    Private Function GetCrossDiaphragmType(ByVal Name As String, ByRef DType As Integer) As Integer Implements cBridgeCrossDiaphragm.GetCrossDiaphragmType
         Return ObjInner.GetCrossDiaphragmType(Name, DType)
     End Function
 

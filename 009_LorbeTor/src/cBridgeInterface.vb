@@ -322,7 +322,7 @@ Public Interface cBridgeCrossDiaphragm
     <System.Runtime.InteropServices.DispId(2)> ReadOnly Property Beam() As LorbeTor.cBCD_Beam
     <System.Runtime.InteropServices.DispId(3)> ReadOnly Property Brace() As LorbeTor.cBCD_Brace
     <System.Runtime.InteropServices.DispId(4)> Function Delete(ByVal Name As String) As Integer
-    <System.Runtime.InteropServices.DispId(5)> Function GetCrossDiaphragmType(ByVal Name As String, ByVal DType As Integer) As Integer
+    <System.Runtime.InteropServices.DispId(5)> Function GetCrossDiaphragmType(ByVal Name As String, ByRef DType As Integer) As Integer
     <System.Runtime.InteropServices.DispId(6)> Function GetNameList(ByRef NumberNames As Integer, ByRef MyName() As String, Optional ByVal DType As Integer = 0) As Integer
     <System.Runtime.InteropServices.DispId(7)> ReadOnly Property Solid() As LorbeTor.cBCD_Solid
 End Interface

@@ -27,7 +27,7 @@ Friend Class wBridgeCrossDiaphragm
     Function Delete(ByVal Name As String) As Integer Implements LorbeTor.cBridgeCrossDiaphragm.Delete
         Delete = ObjInner.Delete(Name)
     End Function
-    Function GetCrossDiaphragmType(ByVal Name As String, ByVal DType As Integer) As Integer Implements LorbeTor.cBridgeCrossDiaphragm.GetCrossDiaphragmType
+    Function GetCrossDiaphragmType(ByVal Name As String, ByRef DType As Integer) As Integer Implements LorbeTor.cBridgeCrossDiaphragm.GetCrossDiaphragmType
         GetCrossDiaphragmType = ObjInner.GetCrossDiaphragmType(Name, DType)
     End Function
     Function GetNameList(ByRef NumberNames As Integer, ByRef MyName() As String, Optional DType As Integer = 0) As Integer Implements LorbeTor.cBridgeCrossDiaphragm.GetNameList
