@@ -151,9 +151,8 @@ Public Class Helper
     Private Function ShellOutV2(ByVal fullPath As String) As Integer
         Dim guidPid As String = Guid.NewGuid().ToString()
         Dim guidSync As String = Guid.NewGuid().ToString()
-        ' This named event is shared with the started process through its arguments. The WaitOne
-        ' call below has no timeout, so this method returns only after that process sets the
-        ' event.
+        ' This named event is shared with the started process through its arguments. The wait
+        ' below returns once that process sets the event or has exited.
         Dim hSync As New EventWaitHandle(False, EventResetMode.AutoReset, guidSync)
         Dim proc As New Process()
         Dim appName = System.Reflection.Assembly.GetExecutingAssembly.GetName.Name
@@ -177,9 +176,14 @@ Public Class Helper
         proc.Start()
 
         ' Wait for process to start by listening on the named wait handle object
-        hSync.WaitOne()
+        While Not hSync.WaitOne(100)
+            If proc.HasExited Then Exit While
+        End While
 
-        Return proc.Id
+        Dim pid As Integer = proc.Id
+        proc.Dispose()
+        hSync.Dispose()
+        Return pid
     End Function
 
     Private Function ShellOutV1(ByVal fullPath As String) As Integer
@@ -352,10 +356,10 @@ Public Class Helper
                                                         End If
                                                         If (Not codebase Is Nothing) Then
                                                             ' A value that is neither an absolute path nor a
-                                                            ' file URI throws here, and the outer Catch then
-                                                            ' ends the whole scan, keeping only the entries
-                                                            ' collected so far.
-                                                            Dim codebaseUrl As Uri = New Uri(CStr(codebase))
+                                                            ' URI is skipped, and the scan goes on with the
+                                                            ' next version.
+                                                            Dim codebaseUrl As Uri = Nothing
+                                                            If Not Uri.TryCreate(CStr(codebase), UriKind.Absolute, codebaseUrl) Then Continue For
                                                             Dim localFilePath As String = codebaseUrl.LocalPath
                                                             If (File.Exists(localFilePath)) Then
                                                                 ' This is version number in CodeBase value

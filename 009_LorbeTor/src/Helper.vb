@@ -97,11 +97,14 @@ Public Class Helper
             ' this assembly's name, then /A.
             .Arguments = """" + guidString + """ """ + ID + """ """ + name + """" + " /A"
         End With
-        ' WaitOne below has no timeout, so this method returns only once the started process sets
-        ' the event.
+        ' The wait below returns once the started process sets the event or has exited.
         apiProcess.Start()
         'Just wait until the waithandle has been signaled.
-        finished.WaitOne()
+        While Not finished.WaitOne(100)
+            If apiProcess.HasExited Then Exit While
+        End While
+        apiProcess.Dispose()
+        finished.Dispose()
 
         Return guidString
     End Function
@@ -190,10 +193,10 @@ Public Class Helper
                                                         'If it is not in the registry, then there was a failed install or it is not registered in the registry.
 
                                                         If Not p Is Nothing Then
-                                                            ' A CodeBase that is not a valid URI throws here.
-                                                            ' The outer Catch then ends the whole scan, keeping
-                                                            ' the paths already collected.
-                                                            Dim myUri As New Uri(CStr(p))
+                                                            ' A CodeBase that is not a valid URI is skipped, and
+                                                            ' the scan goes on with the next version.
+                                                            Dim myUri As Uri = Nothing
+                                                            If Not Uri.TryCreate(CStr(p), UriKind.Absolute, myUri) Then Continue For
                                                             Dim OAPI_PATH As String = myUri.LocalPath
                                                             If File.Exists(OAPI_PATH) Then
                                                                 If oapiPaths.ContainsKey(importance) Then

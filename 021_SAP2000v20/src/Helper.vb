@@ -88,8 +88,12 @@ Imports System.Runtime.InteropServices
            End With
            p.Start()
 
-           ' wait for event
-           evt.WaitOne()
+           ' wait for event, or for the program to exit without setting it
+           While Not evt.WaitOne(100)
+               If p.HasExited Then Exit While
+           End While
+           p.Dispose()
+           evt.Dispose()
            Return mutexId
        End Function
 
@@ -156,10 +160,10 @@ Imports System.Runtime.InteropServices
                                                        Using regKeyVersion
                                                            Dim codeBase = regKeyVersion.GetValue("CodeBase")
                                                            If codeBase IsNot Nothing Then
-                                                               ' A CodeBase that is not a valid URI throws here.
-                                                               ' The outer Catch then ends the scan but keeps the
-                                                               ' versions already gathered.
-                                                               Dim codeBaseUri = New Uri(CStr(codeBase))
+                                                               ' A CodeBase that is not a valid URI is skipped, and
+                                                               ' the scan goes on with the next version.
+                                                               Dim codeBaseUri As Uri = Nothing
+                                                               If Not Uri.TryCreate(CStr(codeBase), UriKind.Absolute, codeBaseUri) Then Continue For
                                                                Dim path As String = codeBaseUri.LocalPath
                                                                If System.IO.File.Exists(path) Then
                                                                    If dicVerPath.ContainsKey(ver) Then
