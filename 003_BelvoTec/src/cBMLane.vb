@@ -28,8 +28,8 @@ Public Interface cBMLane
         As Integer
 
     ''' <summary>
-    ''' Station data comes back as arrays read with NumberLaneStations. Color and Notes are ByVal
-    ''' here, so VB does not write them back to the caller.
+    ''' Station data comes back as arrays read with NumberLaneStations. Color and Notes are ByRef
+    ''' here, so VB writes them back to the caller.
     ''' </summary>
     <DispId(5)> _
     Function GetLaneFromLayoutLine(ByVal Name As String, _
@@ -49,8 +49,8 @@ Public Interface cBMLane
         ByRef UseDiscFactorLane As Boolean, _
         ByRef DiscFactorSpan As Double, _
         ByRef DiscFactorLane As Double, _
-        ByVal Color As Integer, _
-        ByVal Notes As String) _
+        ByRef Color As Integer, _
+        ByRef Notes As String) _
     As Integer
 
     ''' <summary>
