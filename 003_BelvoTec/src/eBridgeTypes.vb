@@ -49,7 +49,7 @@ Public Enum eBridgeResponseDesignRating
 	<System.Runtime.InteropServices.DispId(28)> S11_Longitudinal_Slab_Bot_Right = 27
 	<System.Runtime.InteropServices.DispId(29)> S11_Longitudinal_Slab_Bot_Envelope = 28
 	<System.Runtime.InteropServices.DispId(30)> S11_Longitudinal_Beam_Bot_Left = 29
-	<System.Runtime.InteropServices.DispId(31)> S11_Longitudinal_Beam_Bot_Center = 39
+	<System.Runtime.InteropServices.DispId(31)> S11_Longitudinal_Beam_Bot_Center = 30
 	<System.Runtime.InteropServices.DispId(32)> S11_Longitudinal_Beam_Bot_Right = 31
 	<System.Runtime.InteropServices.DispId(33)> S11_Longitudinal_Beam_Bot_Envelope = 32
 	''' <summary>
