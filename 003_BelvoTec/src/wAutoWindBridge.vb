@@ -70,7 +70,10 @@ Friend Class wAutoWindBridge
   End Function
 
   Function SetAASHTO2020(Name As String, LimitState As Integer, Superstructure As Boolean, Substructure As Boolean, Vertical As Boolean, GroundElevation As Double, SuperZProgCalc As Boolean, SuperstructureZ As Double, SubZProgCalc As Boolean, SubstructureZ As Double, WindSpeed As Double, ExposureCategory As Integer, G As Double, CdSuper As Double, CdSub As Double) As Integer Implements cAutoWindBridge.SetAASHTO2020
-    Return ObjInner.SetAASHTO2020(Name, LimitState, Superstructure, Substructure, Vertical, GroundElevation, SuperZProgCalc, SuperstructureZ, SubZProgCalc, SubstructureZ, WindSpeed, ExposureCategory, G, CdSuper, CdSub)
+    If Not CheckVersionMethod(2.0, 0, 2.0, 0, 0) Then
+      Return ObjInner.SetAASHTO2020(Name, LimitState, Superstructure, Substructure, Vertical, GroundElevation, SuperZProgCalc, SuperstructureZ, SubZProgCalc, SubstructureZ, WindSpeed, ExposureCategory, G, CdSuper, CdSub)
+    End If
+    Return -99
   End Function
 
   Function SetAASHTO2018(Name As String, LimitState As Integer, Superstructure As Boolean, Substructure As Boolean, Vertical As Boolean, GroundElevation As Double, SuperZProgCalc As Boolean, SuperstructureZ As Double, SubZProgCalc As Boolean, SubstructureZ As Double, WindSpeed As Double, ExposureCategory As Integer, G As Double, CdSuper As Double, CdSub As Double) As Integer Implements cAutoWindBridge.SetAASHTO2018
