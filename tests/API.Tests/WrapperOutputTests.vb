@@ -43,4 +43,14 @@ Public Class WrapperOutputTests
         Assert.Equal({2, 2}, {type003, type009})
     End Sub
 
+    <Fact>
+    Public Sub ColumnServiceStressAnglesComeBackInTheirOwnVariables()
+        Dim values As New Dictionary(Of String, Object) From {{"NAAngle_uncracked", 30.0}, {"NAAngle_cracked", 45.0}}
+        Dim callBack As BelvoTec.cBridgeDesignCallBack = New BelvoTec.wBridgeDesignCallBack(ProgramObject.Answering(Of BelvoTec.cBridgeDesignCallBack)(values), 26.0)
+        Dim uncracked, cracked, d As Double, n As Integer, a(), b(), c(), e(), dbl() As Double, ints() As Integer, strs() As String
+        Assert.Equal(0, callBack.GetSDColumnServiceStress_IRC112("R1", "COL", 0, 0, -100, 0, 20, 10, 2.5, uncracked, cracked, d, d, d, d, d,
+                                                                 n, a, d, b, c, e, d, d, d, d, d, d, d, ints, dbl, strs))
+        Assert.Equal({30.0, 45.0}, {uncracked, cracked})
+    End Sub
+
 End Class
