@@ -535,6 +535,11 @@ Public Class ColorNormalShader
             Texture = Nothing
         End If
 
+        If (TextureNP IsNot Nothing) Then
+            TextureNP.Dispose()
+            TextureNP = Nothing
+        End If
+
 
     End Sub
 
@@ -675,7 +680,9 @@ Public Class ColorNormalShader
         Return CreateTextureFromBitmap(Device, context, filename)
     End Function
     Private Function LoadTextureFromFile(Device As Device, context As DeviceContext, bitmap As Drawing.Bitmap) As ShaderResourceView
-        Return CreateTextureFromBitmap(Device, context, bitmap)
+        Using bitmap
+            Return CreateTextureFromBitmap(Device, context, bitmap)
+        End Using
     End Function
     Private Shared Function CreateTextureFromDDS(Device As Device, context As DeviceContext, data As Byte(), ByRef isCubeMap As Boolean) As ShaderResourceView
 
@@ -764,8 +771,12 @@ Public Class ColorNormalShader
         m_HullShader?.Dispose()
         m_Layout?.Dispose()
         m_ConstantMatrixBuffer?.Dispose()
+        m_SampleState?.Dispose()
         If (Not Texture Is Nothing) Then
             Texture.Dispose()
+        End If
+        If (Not TextureNP Is Nothing) Then
+            TextureNP.Dispose()
         End If
 
 
