@@ -586,6 +586,8 @@ Public Class TextureXShader
 
                 Dim filename1 As Bitmap = My.Resources.brick_4_diff_4k
                 Dim filename1NP As Bitmap = My.Resources.brick_4_nor_dx_4k
+                filename1.Dispose()
+                filename1NP.Dispose()
                 Me.Texture(0) = LoadTextureFromFile(device, context, My.Resources.brick_4_diff_4k)
                 Me.TextureNP(0) = LoadTextureFromFile(device, context, My.Resources.brick_4_nor_dx_4k)
                 Me.Texture(1) = LoadTextureFromFile(device, context, My.Resources.Stone_Texture_diff)
@@ -670,7 +672,9 @@ Public Class TextureXShader
     End Function
 
     Private Function LoadTextureFromFile(device As SharpDX.Direct3D11.Device, context As DeviceContext, sourceBitmap As Bitmap) As ShaderResourceView
-        Return CreateTextureFromBitmap(device, context, sourceBitmap)
+        Using sourceBitmap
+            Return CreateTextureFromBitmap(device, context, sourceBitmap)
+        End Using
     End Function
 
     Private Shared Function CreateTextureFromDDS(device As SharpDX.Direct3D11.Device, context As DeviceContext, data() As Byte, ByRef isCubeMap As Boolean) As ShaderResourceView
@@ -771,20 +775,15 @@ Public Class TextureXShader
     ''' Dispose
     ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
-        Me.m_VertexShader.Dispose()
-        Me.m_PixelShader.Dispose()
-        Me.m_DomainShader.Dispose()
-        Me.m_HullShader.Dispose()
-        Me.m_Layout.Dispose()
-        Me.m_ConstantMatrixBuffer.Dispose()
+        ShuddownShader()
 
         For i = 0 To Max_Textures - 1
-            If Me.Texture(i) IsNot Nothing Then
+            If Me.Texture IsNot Nothing AndAlso Me.Texture(i) IsNot Nothing Then
                 Me.Texture(i).Dispose()
                 Me.Texture(i) = Nothing
             End If
 
-            If Me.TextureNP(i) IsNot Nothing Then
+            If Me.TextureNP IsNot Nothing AndAlso Me.TextureNP(i) IsNot Nothing Then
                 Me.TextureNP(i).Dispose()
                 Me.TextureNP(i) = Nothing
             End If

@@ -64,6 +64,17 @@ Public Class ShaderTests
         End Using
     End Sub
 
+    ''' <summary>After a failed Initialize and a Shuddown, the textured shader's Dispose releases what is left and throws nothing.</summary>
+    <Fact>
+    Public Sub TextureXShaderDisposesAfterAFailedInitialize()
+        Using window As New Control, closer As New MessageBoxCloser
+            Dim shader As New TextureXShader With {.UseTexture = True}
+            Assert.False(shader.Initialize(Nothing, window.Handle, NewGraphics(window)))
+            shader.Shuddown()
+            shader.Dispose()
+        End Using
+    End Sub
+
     ''' <summary>The shader source that both shaders compile (resource Shader) holds each entry point that they compile from it.</summary>
     <Fact>
     Public Sub TheShaderSourceHoldsTheEntryPointsThatTheShadersCompile()
