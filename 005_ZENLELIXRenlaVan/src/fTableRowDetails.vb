@@ -72,7 +72,7 @@ Partial Class fTableRowDetails
             ' Reset before repopulating, because PopulateTableRowSelectorComboBox sets
             ' SelectedIndex to this value. An index from a longer table would be out of range for
             ' the new one.
-            m_SelectedRowIndex = 0 'select first row of table
+            m_SelectedRowIndex = If(m_DataSet.Tables(m_SelectedTableIndex).Rows.Count > 0, 0, -1) 'select first row of table, or none if empty
             PopulateTableRowSelectorComboBox() 'this will also update the n rows label
             PopulateData()
         End If
@@ -205,8 +205,14 @@ Partial Class fTableRowDetails
 
         'export table here
         Try
-            ExportTable(dt)
+            If Not ExportTable(dt) Then
+                MessageBox.Show("Export to Excel failed.")
+                Return False
+            End If
+            Return True
         Catch ex As System.Exception
+            MessageBox.Show("Export to Excel failed: " & ex.Message)
+            Return False
         End Try
 
     End Function
@@ -386,7 +392,7 @@ Partial Class fTableRowDetails
     End Sub
 
     Private Sub DoControlsTranslation()
-        Me.Name = cI18N.GT("Table Row Details", "fTableRowDetails")
+        Me.Text = cI18N.GT("Table Row Details", "fTableRowDetails")
 
         gbTableSelector.Text = cI18N.GT("Table Selector", "fTableRowDetails")
         gbTableRowSelector.Text = cI18N.GT("Table Row Selector", "fTableRowDetails")
@@ -413,7 +419,7 @@ Partial Class fTableRowDetails
 
         ' When the row index is beyond the table, for example on an empty table, the grid is
         ' simply left empty.
-        If table.Rows.Count - 1 >= m_SelectedRowIndex Then
+        If m_SelectedRowIndex >= 0 AndAlso table.Rows.Count - 1 >= m_SelectedRowIndex Then
             For j As Integer = 0 To table.Columns.Count - 1
                 If table.Columns(j).ExtendedProperties.ContainsKey("Description") Then
                     paramName = table.Columns(j).ExtendedProperties("Description").ToString
