@@ -779,14 +779,15 @@ cleanup:
                             ' element found to contain it.
                             aPoint.Tag = "must_not_be_moved"
                             AdjustMeshForInnerPoint(Pts1, Quad, j, aPoint)
+                            TotQuad = UBound(Quad)
                             Exit For
                         End If
                     End If
                 Next
             End If
         Next
-        ' TotQuad is brought up to the grown array length only here, after every column point has
-        ' been handled.
+        ' TotQuad is brought up to the grown array length after each insertion and once more here,
+        ' after every column point has been handled.
         TotQuad = UBound(Quad)
         Return True
     End Function
@@ -1089,9 +1090,9 @@ cleanup:
         Next
 CorrectTriangle:
 
-        ' A point lying exactly on an edge line also gives a distance of 0. It ends here and is
-        ' treated as no edge found.
-        If MinDistance = 0 Then Return False
+        ' No qualifying edge leaves CuttedEdgeI at 0. That ends here and is treated as no edge
+        ' found.
+        If CuttedEdgeI = 0 Then Return False
         modQB.MeshingDisplayFormShowing = False
         Dim Quads2(2) As udtSpArea
         Quads2(1) = Quads(QuadIndex).Clone()
@@ -1110,8 +1111,9 @@ CorrectTriangle:
             Return True
         End If
         ' The cut edge is n0 to n1 here and m0 to m1 in the neighbour, by the same edge numbering.
-        ' Each 4-node element becomes three triangles sharing the new node, six in all.
-        If Quads(QuadIndex).TotalPoints = 4 AndAlso Quads(CuttedQuadIndex).TotalPoints = 4 Then
+        ' Each 4-node element becomes three triangles sharing the new node, six in all. A 3-node
+        ' neighbour gives two, and its unused slot is left dead.
+        If Quads(QuadIndex).TotalPoints = 4 AndAlso (Quads(CuttedQuadIndex).TotalPoints = 4 OrElse Quads(CuttedQuadIndex).TotalPoints = 3) Then
             Dim n0 As Integer = CuttedEdgeI
             Dim n1 As Integer = n0 + 1
             If n1 > Quads(QuadIndex).TotalPoints Then n1 = 1
@@ -1167,7 +1169,7 @@ CorrectTriangle:
             Quads(TotQuads - 2).Points(1) = Quads(CuttedQuadIndex).Points(m0).Clone
             Quads(TotQuads - 2).Points(2) = aPoint.Clone
             Quads(TotQuads - 2).Points(3) = Quads(CuttedQuadIndex).Points(m3).Clone
-            Quads(TotQuads - 2).alive = True
+            Quads(TotQuads - 2).alive = (Quads(CuttedQuadIndex).TotalPoints = 4)
             Quads(TotQuads - 2).MatTag = Quads(CuttedQuadIndex).MatTag
             Quads(TotQuads - 2).GeometryArea = Quads(TotQuads - 2).CalculateAreaXY(True)
 

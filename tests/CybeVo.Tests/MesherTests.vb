@@ -197,4 +197,29 @@ Public Class MesherTests
         Next
     End Sub
 
+    ' Column points inserted into the finished mesh of a slab without beams: two in one element,
+    ' and one on an edge between two elements.
+    <Theory>
+    <InlineData(3.3, 2.45, 3.6, 2.7)>
+    <InlineData(6.5, 4.0, 2.0, 5.5)>
+    Public Sub ColumnPointsInsideElementsBecomeNodesOfSoundElements(x1 As Double, y1 As Double, x2 As Double, y2 As Double)
+        Dim cx() As Double = {0, x1, x2}, cy() As Double = {0, y1, y2}
+        Dim pts() As Class1.aPoint = Nothing, areas() As Class1.aQuad = Nothing
+        Assert.True(NewMesher(1.0).GetMeshLines(4, SlabX, SlabY, 2, cx, cy, 4, SlabPt1, SlabPt2, 4, pts, areas))
+        Dim total As Double = 0
+        Dim used As New HashSet(Of Integer)
+        For i = 1 To UBound(areas)
+            Assert.True(areas(i).GeometryArea > 0.000001, "area " & i & " is degenerate")
+            total += areas(i).GeometryArea
+            For k = 1 To areas(i).NumberPoints
+                used.Add(areas(i).Points(k).n)
+            Next
+        Next
+        Assert.Equal(96.0, total, 6)
+        For c = 1 To 2
+            Dim px = cx(c), py = cy(c)
+            Assert.Contains(used, Function(n) Math.Abs(pts(n).x - px) + Math.Abs(pts(n).y - py) < 0.000001)
+        Next
+    End Sub
+
 End Class
