@@ -115,7 +115,7 @@ Public Const MAX_ADJ_ENT As Short = 30
                     points1(num_points).original_number = entities1(ie).original_number
                     StrCpy(points1(num_points).original_name, entities1(ie).original_name)
 
-                    If (Left(New String(entities(ie).name), 2) = "$") Or (Left(New String(entities(ie).name), 2) = "~") Then
+                    If (Mid(New String(entities(ie).name), 2, 1) = "$") Or (Mid(New String(entities(ie).name), 2, 1) = "~") Then
                         i_new_segment = i_new_segment + 1
                     Else
                         i_new_boundent = i_new_boundent + 1
@@ -151,7 +151,7 @@ Public Const MAX_ADJ_ENT As Short = 30
 
                     ' This is the same test used when the counter was raised above, so the name
                     ' uses the counter just incremented.
-                    If Left(New String(entities(ie).name), 2) = "$" Or Left(New String(entities(ie).name), 2) = "~" Then
+                    If Mid(New String(entities(ie).name), 2, 1) = "$" Or Mid(New String(entities(ie).name), 2, 1) = "~" Then
                         entities(num_entities).name = ("L$" & AddZerosInString(i_new_segment, 6)).ToCharArray
                     Else
                         entities(num_entities).name = ("L#" & AddZerosInString(i_new_boundent, 6)).ToCharArray
