@@ -12,7 +12,7 @@ Module modANG_COEFF
         Dim aux_ang_retn As Double
 
         For ist = 1 To num_subregions
-            angle_min = 2 * Math.PI
+            If ist = 1 Then angle_min = 2 * Math.PI
             For i = 1 To subregions(ist).num_ent_in_reg
                 ile = subregions1(ist).i_ccw_order(i)
                 ' A negative entry is traversed backwards, so its start and end are swapped.
