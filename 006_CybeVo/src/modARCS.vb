@@ -246,6 +246,7 @@ Module modARCS
                                     For index = 1 To icircseg
                                         num_e = newi0 + index
                                         subregions(nrgb).seq(nsegi1).num_ent_in_seq = subregions(nrgb).seq(nsegi1).num_ent_in_seq + 1
+                                        subregions(nrgb).seq(nsegi1).CheckMemory()
                                         StrCpy(subregions(nrgb).seq(nsegi1).ent_s_name(subregions(nrgb).seq(nsegi1).num_ent_in_seq), entities(num_e).name)
                                     Next index
                                 ElseIf (cad_or_standard = Type_Input_Format.CAD) And (Left(subregions(nrgb).seq(nsegi1).name, 1) = "E") Then
