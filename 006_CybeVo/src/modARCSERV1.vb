@@ -181,6 +181,7 @@ Module modARCSERV1
                 entities(mesh_ent).Circle_Definition = Enum_Circle_Definition.center_point
                 xo = Det_ABA / Det_ABC
                 yo = Det_CBA / Det_ABC
+                entities(mesh_ent).radius = Hypot(ya - yo, xa - xo)
                 For ip_center = 1 To num_points
                     center_ratio = Hypot(yo - points(ip_center).y, xo - points(ip_center).x) / entities(mesh_ent).radius
                     If center_ratio < (1.0# * sqrt(MACHEPS)) Then Exit For
@@ -376,7 +377,9 @@ steper:
             If step_s1 > step_size Then GoTo 1717
 1818:       GoTo jumper1
         End If
-        num_segments = entities(i).num_segments
+        If (num_segments < 1) Then num_segments = 1
+        ' arcs() walks an arc two steps at a time, so an arc needs an even count to reach its end.
+        If entities(i).Entity_Type <> Enum_Entity_Type.LINE_ENTITY AndAlso (num_segments Mod 2) <> 0 Then num_segments += 1
         dist_min = hyp * RELATIVE_DIST_MIN
         step_max = ent_len / num_segments
         step_s1 = ent_len / num_segments

@@ -42,8 +42,8 @@ Public Class MesherTests
             Start.Add(List.Count) : List.AddRange(lines) : Last.Add(List.Count - 1)
         End Sub
 
-        Public Function Mesh(mesher As Class1, ByRef retC() As Integer) As Boolean
-            Dim cl As Integer = 0, ds As Integer = 0, sc As Integer = 0, fr As Integer = 0, mb As Integer = 0, dl As Integer = 1
+        Public Function Mesh(mesher As Class1, ByRef retC() As Integer, Optional dl As Integer = 1) As Boolean
+            Dim cl As Integer = 0, ds As Integer = 0, sc As Integer = 0, fr As Integer = 0, mb As Integer = 0
             Dim nP As Integer = X.Count - 1, nT As Integer = 0, nL As Integer = Pt1.Count - 1, nS As Integer = SNo.Count - 1
             Dim pNo(nP) As Integer
             For i = 1 To nP : pNo(i) = i : Next
@@ -96,8 +96,11 @@ Public Class MesherTests
         Assert.Equal(60.0, total, 6)
     End Sub
 
-    <Fact>
-    Public Sub SlabWithHoleAndArcEdgeLeavesTheHoleEmpty()
+    ' DivideLine 0 (lines not forced into an even count) must keep the arc as well.
+    <Theory>
+    <InlineData(1)>
+    <InlineData(0)>
+    Public Sub SlabWithHoleAndArcEdgeLeavesTheHoleEmpty(divideLine As Integer)
         Dim s As New SlabInput
         Dim p1 = s.Point(0, 0), p2 = s.Point(10, 0), p3 = s.Point(10, 6), p4 = s.Point(0, 6), top = s.Point(5, 8)
         Dim outline = {s.Line(p1, p2, 1.0), s.Line(p2, p3, 1.0), s.Line(p3, p4, 1.0, arcThrough:=top), s.Line(p4, p1, 1.0)}
@@ -106,7 +109,7 @@ Public Class MesherTests
         s.Row(1, 1, s.LoopOf(1.0, h1, h2, h3, h4))
         Dim m = NewMesher(1.0)
         Dim retC() As Integer = Nothing
-        Assert.True(s.Mesh(m, retC), "return code " & retC(1))
+        Assert.True(s.Mesh(m, retC, divideLine), "return code " & retC(1))
         Dim total As Double = 0, highest As Double = 0
         For e = 1 To m.NumberElements
             total += ElementArea(m, e)
