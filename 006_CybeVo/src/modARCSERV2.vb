@@ -70,7 +70,7 @@ Module modARCSERV2
                 ' When the end angle passes 2 pi, T angles up to b_minp1 - 2 pi also count.
                 ' Example: a start of 5.5 rad with a span of 1.0 gives 6.5, allowing T angles up
                 ' to about 0.217.
-                If (b_minp1 > 6.283185307179586) And (sita_t_angle <= b_minp1 - 6.283185307179586) Then TinACCW_interval = True
+                If (b_minp1 > 6.283185307179586) And ((sita_t_angle >= sita_arc_temp) Or (sita_t_angle <= b_minp1 - 6.283185307179586)) Then TinACCW_interval = True
                 If TinACCW_interval = True Then
                     Temp = points(endpoint).y - points(begin_pt).y
                     xtemp = points(endpoint).x - points(begin_pt).x
@@ -113,7 +113,7 @@ Module modARCSERV2
                     StrCpy(entities(j).start_point, points(begin_pt).name)
                     entities(j).ip_end = num_points
                     StrCpy(entities(j).end_point, points(num_points).name)
-                    ent_len = arc_length * radius
+                    ent_len = d_angle(points(inter_center_pt).x, points(inter_center_pt).y, points(begin_pt).x, points(begin_pt).y, xtemp, yytemp) * radius
                     entities(j).ent_len = ent_len
                     entities(j).radius = radius
                     Call assign_steps(j, entities, Xmin, Xmax, Ymin, Ymax)
@@ -136,6 +136,7 @@ Module modARCSERV2
                     entities(num_entities).Entity_Type = Enum_Entity_Type.CCWA_ENTITY
                     entities(num_entities).ratio = -1.0#
                     entities(num_entities).radius = radius
+                    entities(num_entities).ent_len = arc_length * radius - ent_len
                     ' Adds the new entity wherever entity j's name appears in the subregion lists.
                     If modify_subregions_arcserv2(j, cad_or_standard, num_entities, entities, num_subregions, subregions) = False Then
                         messegef("Unsuccessful return from  modify_subregions_arcserv2() to\n preprocess_T_points_close_to_arcs().\n")
