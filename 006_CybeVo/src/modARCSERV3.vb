@@ -29,6 +29,8 @@ break:
                         push_nodes_along_radii = False
                         Exit Function
                     End If
+                Else
+                    Continue For
                 End If
                 ' Ratio of radius to node distance: radius 2 at distance 2.5 gives 0.8. A node
                 ' exactly on the center gives an infinite ratio and is not moved.
