@@ -1,5 +1,5 @@
 Module modBLOOP
-    Private ck As String
+    Private ck As String = "Boundary loop of a subregion could not be built."
     Public Function b_loop(ByRef num_points As Integer, ByRef points() As Type_Point, ByRef points1() As Type_Point1, ByRef num_entities As Integer, ByRef entities() As Type_Entity, ByRef entities1() As Type_Entity1, ByRef num_subregions As Integer, ByRef subregions() As Type_Subregion, ByRef subregions1() As Type_Subregion1, ByRef ns2 As Integer, ByRef subregions2() As Type_Subregion2, ByRef num_nodes As Integer, ByRef nodes() As Type_Node, ByRef num_elements As Integer, ByRef elements() As Type_Element) As Boolean
         ' used to generate bounded loops of entities enclosing a subregion
         ' such loops are used to avoid intersections from subregion boundaries
