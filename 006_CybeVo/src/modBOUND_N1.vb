@@ -236,8 +236,8 @@ Module modBOUND_N1
             ' Graded entities keep their own end steps. Uniform entities take the spacing chosen
             ' at each shared end point.
             If entities(i_entity).ratio <> 0 AndAlso entities(i_entity).ratio <> 1 AndAlso entities(i_entity).ratio <> -1 Then
-                condensed_steps_in_start_pt1_Array(i_entity) = condensed_steps_in_start_pt(i_entity)
-                condensed_steps_in_end_pt1_Array(i_entity) = condensed_steps_in_end_pt(i_entity)
+                condensed_steps_in_start_pt1_Array(i_entity) = entities(i_entity).step_size
+                condensed_steps_in_end_pt1_Array(i_entity) = entities(i_entity).step_size * entities(i_entity).ratio
             Else
                 i_point = entities1(i_entity).i_start_point
                 condensed_steps_in_start_pt1_Array(i_entity) = condensed_steps_at_pt1_Array(i_point)
@@ -406,6 +406,12 @@ Module modBOUND_N1
                         i_node2 = i_node - 1         'the node right before the middle node
                         'add the middle node
                         num_nodes = num_nodes + 1
+                        If num_nodes > num_nodes_allocated Then
+                            If Not reallocate_nodes(nodes, num_nodes_allocated) Then
+                                bound_n1 = False
+                                GoTo clean_up
+                            End If
+                        End If
                         nodes(num_nodes).x = mid_pt_X
                         nodes(num_nodes).y = mid_pt_Y
                         nodes(num_nodes).belongs_to = Enum_Node_Belongs_To.BELONGS_TO_ENTITY
@@ -598,6 +604,12 @@ Module modBOUND_N1
                         i_node2 = i_node - 1         'the node right before the middle node
                         'add the middle node
                         num_nodes = num_nodes + 1
+                        If num_nodes > num_nodes_allocated Then
+                            If Not reallocate_nodes(nodes, num_nodes_allocated) Then
+                                bound_n1 = False
+                                GoTo clean_up
+                            End If
+                        End If
                         ' The middle node is placed at middle_angle on the same radius as the
                         ' generated nodes.
                         nodes(num_nodes).x = center_X + radius1_Array(i_entity) * Math.Cos(middle_angle)
