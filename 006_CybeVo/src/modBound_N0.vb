@@ -23,8 +23,8 @@ Public Function bound_n0(ByRef even_only As Boolean, ByRef num_points As Integer
     ' modified from COMBAT BOUND_N function
 
     Static node_dist(601) As Double
-    ' Static storage keeps values between calls. These arrays hold indices 0 to 601, which limits
-    ' graded lines to 601 segments.
+    ' Static storage keeps values between calls. These arrays start with indices 0 to 601 and are
+    ' enlarged when a graded line needs more segments.
     Static seg_len(601) As Double
     Static i_node As Integer
     Static n_seg As Integer
@@ -52,7 +52,7 @@ Public Function bound_n0(ByRef even_only As Boolean, ByRef num_points As Integer
     i_node = 0
 
     If even_only = True Then
-        min_seg = min_seg
+        min_seg = 2
     Else
         min_seg = 1
     End If
@@ -284,6 +284,11 @@ Public Function bound_n0(ByRef even_only As Boolean, ByRef num_points As Integer
                                 Next j
 
 
+                                If UBound(node_dist) < n_seg Then
+                                    ReDim node_dist(n_seg)
+                                    ReDim seg_len(n_seg)
+                                End If
+
                                 seg_len(1) = length / c_sum
 
                                 ' loacation of first node
@@ -374,6 +379,11 @@ Public Function bound_n0(ByRef even_only As Boolean, ByRef num_points As Integer
                             For j = 1 To n_seg - 2
                                 c_sum = c_sum * c_rat + 1.0#
                             Next j
+
+                            If UBound(node_dist) < n_seg Then
+                                ReDim node_dist(n_seg)
+                                ReDim seg_len(n_seg)
+                            End If
 
                             seg_len(1) = length / c_sum
 
@@ -559,7 +569,7 @@ Public Function bound_n0(ByRef even_only As Boolean, ByRef num_points As Integer
 
                         End If
 
-                        For j = 1 To n_seg
+                        For j = 1 To n_seg - 1
 
                             ' reallocate nodes if necessary
                             i_node = i_node + 1
