@@ -198,10 +198,11 @@ Module modCADCLEAN
                 'Search from the i_e_s + 1 line upwards for
                 'the second start and end points
                 For ip_ent = i_e_s + 1 To num_entities
-                    ' Matches the same pair of end points in either direction. The later entity
+                    ' Matches the same pair of end points, in either direction when neither entity
+                    ' has a center. The later entity
                     ' becomes an alias: blank start point, and an end point holding the name of
                     ' the entity it repeats, which the redirection step below relies on.
-                    If (Not strcmp(start_point, entities(ip_ent).start_point) And Not strcmp(end_point, entities(ip_ent).end_point)) Or (Not strcmp(start_point, entities(ip_ent).end_point) And Not strcmp(end_point, entities(ip_ent).start_point)) Then
+                    If (Not strcmp(start_point, entities(ip_ent).start_point) And Not strcmp(end_point, entities(ip_ent).end_point)) Or (Not strcmp(start_point, entities(ip_ent).end_point) And Not strcmp(end_point, entities(ip_ent).start_point) And strLen(Trim(entities(ip_ent).cd_point)) = 0 And strLen(Trim(entities(i_e_s).cd_point)) = 0) Then
                         StrCpy(entities(ip_ent).start_point, "")
                         StrCpy(entities(ip_ent).end_point, entities(i_e_s).name)
                     End If
@@ -255,6 +256,8 @@ Module modCADCLEAN
                         Next
                     Next
                 Next
+                'The alias itself is dropped from the entity list
+                StrCpy(entities(i_e_s).name, "")
             End If
         Next
         'Remove duplicated entities from regions, sequences
