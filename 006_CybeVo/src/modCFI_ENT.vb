@@ -24,11 +24,12 @@ Module modCFI_ENT
         '  =========================================================================================
         For i = 1 To num_entities
             If entities(i).Step_Definition = Enum_Step_Definition.SEGMENTS_DEFINED Then
-                ok = False
+                Continue For
             Else
                 ' The threshold is absolute, 10 times the square root of the double machine
                 ' epsilon (about 1.49E-7), and does not scale with the model size.
                 If entities(i).step_size < 10.0 * sqrt(2.22044604925031E-16) Then
+                    msg = "Entity " & CStr(i) & " is too small: its step size is " & CStr(entities(i).step_size)
                     messegef(msg)
                     ok = False
                 End If
