@@ -27,7 +27,7 @@ Module modCHECKINP
                 ' Two entities with the same start and end names in the same direction fail the
                 ' check.
                 If Not strcmp(entities(i_name).start_point, entities(j_name).start_point) And Not strcmp(entities(i_name).end_point, entities(j_name).end_point) Then
-                    Dim s1 As String = " Input data error in the ENTITIES section:\n"
+                    Dim s1 As String = " Input data error in the ENTITIES section:" & vbCrLf
                     messegef(s1)
                     Dim msgp1 As String = " Entities " & entities(i_name).name & " and " & entities(j_name).name & " have coinciding pair of points:" & vbCrLf & entities(i_name).start_point & "and " & entities(i_name).end_point
                     messegef(msgp1)
@@ -38,7 +38,7 @@ Module modCHECKINP
                 End If
                 ' The same pair of names in reverse order also fails.
                 If Not strcmp(entities(i_name).start_point, entities(j_name).end_point) And Not strcmp(entities(i_name).end_point, entities(j_name).start_point) Then
-                    Dim s1 As String = " Input data error in the ENTITIES section:\n"
+                    Dim s1 As String = " Input data error in the ENTITIES section:" & vbCrLf
                     messegef(s1)
                     Dim msgp2 As String = " Entities " & entities(i_name).name & " and " & entities(j_name).name & " have coinciding pair of points:" & vbCrLf & entities(i_name).start_point & "and " & entities(i_name).end_point
                     messegef(msgp2)
