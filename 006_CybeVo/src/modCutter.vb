@@ -1931,7 +1931,7 @@ NextJJ:
         Dim yi As Double = py(i)
         Dim xj As Double = px(j)
         Dim yj As Double = py(j)
-        Dim DistLimit As Double
+        Dim DistLimit As Double = Math.Sqrt(Math.Pow(xi - xj, 2) + Math.Pow(yi - yj, 2))
 
         For k1 As Integer = StartColumnIndex + 1 To NumberColumnPoints
             k = ColumnPts(k1)
@@ -2657,7 +2657,7 @@ next1:
             If total = NodeTriangle(NodeIndex).Total Then GoTo 240
             ' we are here means that there is no common triangle found.
             ' it may be because the NodeTriangle is not well established
-            Exit Do
+            Return False
         Loop
 240: 'order Exiting
         ' Here we have successfully reordered the triangle continuous order
@@ -2820,7 +2820,7 @@ nextK:
                         If J <> I AndAlso p2 = kk Then ' this is triangle
                             Xll = Px(p1)
                             Yll = Py(p1)
-                            If PointIsWithinLimits(Xii, Yii, Xkk, Ykk, Xll, Yll) = True AndAlso
+                            If PointIsWithinLimits(Xll, Yll, LineXMin, LineXmax, LineYMin, LineYmax) = True AndAlso
                                PointCloseToLine(Xii, Yii, Xkk, Ykk, Xll, Yll, Limit) = True Then
                                 Return False
                             End If
@@ -2843,7 +2843,7 @@ nextK:
                         If J <> I AndAlso p2 = kk Then ' this is triangle
                             Xll = Px(p1)
                             Yll = Py(p1)
-                            If PointIsWithinLimits(Xjj, Yjj, Xkk, Ykk, Xll, Yll) = True AndAlso
+                            If PointIsWithinLimits(Xll, Yll, LineXMin, LineXmax, LineYMin, LineYmax) = True AndAlso
                                PointCloseToLine(Xjj, Yjj, Xkk, Ykk, Xll, Yll, Limit) = True Then
                                 Return False
                             End If
@@ -2866,7 +2866,7 @@ nextK:
                         If J <> I AndAlso p2 = jj Then ' this is triangle
                             Xll = Px(p1)
                             Yll = Py(p1)
-                            If PointIsWithinLimits(Xii, Yii, Xjj, Yjj, Xll, Yll) = True AndAlso
+                            If PointIsWithinLimits(Xll, Yll, LineXMin, LineXmax, LineYMin, LineYmax) = True AndAlso
                                PointCloseToLine(Xii, Yii, Xjj, Yjj, Xll, Yll, Limit) = True Then
                                 Return False
                             End If
@@ -2948,7 +2948,7 @@ nextK:
         '==================================================================
         ' Need to see the intermediate points not a column point
         For K As Integer = 1 To series(1).Total
-            If IsColumnPoint(series(1).Value(K), NumberColumnPoints, ColumnPts) = True Then
+            If IsColumnPoint(Answer(I).Points(series(1).Value(K)).n, NumberColumnPoints, ColumnPts) = True Then
                 Return False
             End If
         Next K
@@ -3410,7 +3410,7 @@ Skip:
                 Next
             End If
         Next
-        Return True
+        Return Triangleused(I1)
     End Function
     ''' <summary>
     ''' For each live area with exactly three corners, tries each line between two consecutive
@@ -3762,7 +3762,7 @@ NumberTriangle As Integer, Triangle(,) As Integer, ByRef Triangleused() As Boole
             Dim pt5 As Integer = Triangle(2, I)
             Dim pt6 As Integer = Triangle(3, I)
             Dim ang() As Double
-            ang = Answer(J).InnerAngles(False)
+            ang = Answer(J).InnerAngles(True)
             For K = 1 To Answer(J).TotalPoints
                 Dim L As Integer = K + 1
                 If L > Answer(J).TotalPoints Then L = 1
