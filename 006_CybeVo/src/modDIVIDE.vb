@@ -231,6 +231,7 @@ Module modDIVIDE
             If angle0 <= 0.5 * Math.PI And angle1 <= 0.5 * Math.PI Then
                 b_ = Math.Sin(angle1)
                 If b_ * Hypot(nodes(j).x - nodes(i1).x, nodes(j).y - nodes(i1).y) < max_leng * leng_MAX Or angle0 < max_angle And angle1 < max_angle Then visible = False : GoTo ONE 'exit
+            Else
                 leng_TEMP1 = Hypot(nodes(i1).x - nodes(j).x, nodes(i1).y - nodes(j).y)
                 leng_TEMP2 = Hypot(nodes(i2).x - nodes(j).x, nodes(i2).y - nodes(j).y)
                 ' ar_nod(2) and ar_nod(index_i-1) are exempt, because one of their two distances
