@@ -75,7 +75,7 @@ Module modDIVLINE
 
                     'first increase step
                     leng_ = ((STEP_INCREASE * lb - lb)) / (le_step_sparse / 2.0)
-                    Do Until t >= leng
+                    Do Until t >= t1 + le_step_sparse / 2.0
                         le_ = t
                         t = t + (leng_) * (t - t1) + lb
                         mm = mm + 1
