@@ -239,7 +239,7 @@ Module modDIV_AREA
                                     ' is still short, twice the needed count is added on top.
                                     i_new_nodes_bounds_max = CInt(i_new_nodes_bounds_max + i_new_nodes_bounds_max / 3)
                                     If (i_new_nodes_bounds_max < i_new_nodes_bounds) Then i_new_nodes_bounds_max = i_new_nodes_bounds_max + 2 * i_new_nodes_bounds
-                                    ReDim loop_bounds(i_new_nodes_bounds_max + 2)
+                                    ReDim Preserve loop_bounds(i_new_nodes_bounds_max + 2)
                                 End If
 
                                 ' Push onto the pending-loop stack. Loop k occupies
@@ -271,7 +271,7 @@ Module modDIV_AREA
                                     If (i_new_nodes_max < i_new_nodes) Then
                                         i_new_nodes_max = i_new_nodes_max + 2 * i_new_nodes
                                     End If
-                                    ReDim new_nodes_loop_col(i_new_nodes_max + 1)
+                                    ReDim Preserve new_nodes_loop_col(i_new_nodes_max + 1)
                                 End If
 
                                 If (i_loop < i_bound) Then
