@@ -283,7 +283,7 @@ Module modDIV_LOOP
         Else
             ip = jp + 1
             ' Example with nmax = 7 and adiv = 20: the windows are 1-7, 8-14 and 15-20.
-            If (ip + nmax) < (adiv) Then
+            If (ip + nmax) <= (adiv) Then
                 jp = ip + (nmax - 1)
             Else
                 jp = adiv
@@ -383,7 +383,7 @@ Module modDIV_LOOP
                 If (newnum + i) > num_nodes_allocated Then
                     If Not reallocate_nodes(nodes, num_nodes_allocated) Then
                         tem = " Not enough memory (detected in div_loop())\n  in reallocate_nodes().\n"
-                        messegef(tem) : kk = False : ret_code = Return_Code.QG_OUT_OF_MEMORY
+                        messegef(tem) : kk = False : ret_code = Return_Code.QG_OUT_OF_MEMORY : GoTo 100
                     End If
                 End If
                 nodes(newnum + i).x = gin(i) * Math.Cos(an_1) + nodes(mm).x
