@@ -24,9 +24,8 @@ Module modD_ANGLE
             ' of Acos.
             If (z > 1) Then
                 z = 1
-                If (z < -1) Then
-                    z = -1
-                End If
+            ElseIf (z < -1) Then
+                z = -1
             End If
             ' a is the sine (cross product over lengths), so a negative value means the angle is
             ' past pi.
