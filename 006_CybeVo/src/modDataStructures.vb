@@ -305,10 +305,10 @@ Module modDataStructures
             If ent_name IsNot Nothing Then cln.ent_name = DirectCast(ent_name.Clone, String()) Else ReDim cln.ent_name(0)
             cln.ref = ref
             cln.nseq = nseq
-            ' The clone's seq always has upper bound MAX_ENTITIES_PER_SEQUENCE, whatever the
+            ' The clone's seq always has upper bound MAX_SEQUENCES_PER_SUBREGION, whatever the
             ' source size is. Entries 0 through nseq are copied, so nseq must fit in both arrays
             ' or Clone throws.
-            ReDim cln.seq(MAX_ENTITIES_PER_SEQUENCE)
+            ReDim cln.seq(MAX_SEQUENCES_PER_SUBREGION)
             If seq IsNot Nothing Then
                 For i = 0 To cln.nseq
                     cln.seq(i) = seq(i).Clone
