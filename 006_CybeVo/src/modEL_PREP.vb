@@ -33,9 +33,10 @@ Module modRESTORE
         ' The node count is read once before the loop, so the walk covers the nodes present on
         ' entry.
         node_count = num_nodes
+        rst = True
 
         For sy = 1 To node_count
-            If (nodes(sy).belongs_to = Enum_Node_Belongs_To.BELONGS_TO_ENTITY And Left(New String(nodes(sy).name), 1) = "L" And Left(New String(nodes(sy).name), 2) = "#" And (Left(New String(nodes(sy).name), 3) = "a" Or Left(New String(nodes(sy).name), 3) = "e" Or Left(New String(nodes(sy).name), 3) = "s")) Then
+            If (nodes(sy).belongs_to = Enum_Node_Belongs_To.BELONGS_TO_ENTITY And Left(New String(nodes(sy).name), 1) = "L" And Mid(New String(nodes(sy).name), 2, 1) = "#" And (Mid(New String(nodes(sy).name), 3, 1) = "a" Or Mid(New String(nodes(sy).name), 3, 1) = "e" Or Mid(New String(nodes(sy).name), 3, 1) = "s")) Then
                 upper1 = num_entities
                 For sz = 1 To upper1
                     ' A False result from strcmp is taken as a name match, here and in every
@@ -46,7 +47,7 @@ Module modRESTORE
                     End If
                 Next sz
 
-            ElseIf (nodes(sy).belongs_to = Enum_Node_Belongs_To.BELONGS_TO_POINT And Left(New String(nodes(sy).name), 1) = "P" And (Left(New String(nodes(sy).name), 2) = "#" And Left(New String(nodes(sy).name), 3) = "a")) Then
+            ElseIf (nodes(sy).belongs_to = Enum_Node_Belongs_To.BELONGS_TO_POINT And Left(New String(nodes(sy).name), 1) = "P" And (Mid(New String(nodes(sy).name), 2, 1) = "#" And Mid(New String(nodes(sy).name), 3, 1) = "a")) Then
                 upper2 = num_entities
                 For sz = 1 To upper2
                     ' A point node is matched by being the start or end point of an entity. It
@@ -70,10 +71,9 @@ Module modRESTORE
                         err_msg = "Internal error in restore.c:\n"
                         messegef(err_msg)
                         rst = False
-                    End If
-                    ' An iTP of 0 means the point has no target point, so the node keeps its
-                    ' current name.
-                    If (points(sz).iTP <> 0 And Left(New String(points(points(sz).iTP).name), 2) <> "~" And Left(New String(points(points(sz).iTP).name), 2) <> "$" And Left(New String(points(points(sz).iTP).name), 2) <> "@") Then
+                        ' An iTP of 0 means the point has no target point, so the node keeps its
+                        ' current name.
+                    ElseIf (points(sz).iTP <> 0 And Left(New String(points(points(sz).iTP).name), 2) <> "~" And Left(New String(points(points(sz).iTP).name), 2) <> "$" And Left(New String(points(points(sz).iTP).name), 2) <> "@") Then
 
                         StrCpy(nodes(sy).name, points(points(sz).iTP).name)
 
@@ -224,7 +224,6 @@ Module modRESTORE
         msg3 = " ... complete.\n"
         messegef(msg3)
 
-        rst = True
         restore_names = rst
 
     End Function
