@@ -89,6 +89,7 @@ Friend Module modFMIN
 
         If Math.Abs(p) >= Math.Abs(0.5 * q * r) Then GoTo 70
         If p <= q * (a - x) Then GoTo 70
+        If p >= q * (b - x) Then GoTo 70
 
         'C parabolic interpolation step
         d = p / q
