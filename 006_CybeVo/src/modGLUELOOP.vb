@@ -263,6 +263,8 @@ Module modGLUELOOP
             ' nodes that are corners of that same element.
             If ar_num_elem(i) = 1 Then
                 n1 = boundloops(iLoop).loop_nodes(i)
+                n2 = 0
+                n3 = 0
 
                 For i1 = 1 To 4
                     If i <> i1 Then
@@ -362,6 +364,7 @@ Module modGLUELOOP
 
                     '
                     DisplayInformationByForm(num_nodes, num_elements, num_boundloops, nodes, elements, "Small Angle", boundloops, False, False, False, False, False)
+                    Exit For
 
                 End If
 
@@ -1203,6 +1206,7 @@ Module modGLUELOOP
                                         If elements(i1).node3 = ar_ind Then elements(i1).node3 = aw(j1)
                                         If elements(i1).node4 = ar_ind Then elements(i1).node4 = aw(j1)
                                     Next i1
+                                    j3 = ar_ind
                                 End If
                                 'Remove node =j3
 
@@ -1217,6 +1221,7 @@ Module modGLUELOOP
                                     End If
                                 Next i1
                                 num_nodes = new_num_nodes
+                                na(j3) = na(na(j3))
                                 '
 
                                 For i1 = 1 To num_elements
@@ -1287,6 +1292,7 @@ Module modGLUELOOP
                                         If elements(i1).node3 = ar_ind Then elements(i1).node3 = aw(j1)
                                         If elements(i1).node4 = ar_ind Then elements(i1).node4 = aw(j1)
                                     Next i1
+                                    j3 = ar_ind
                                 End If
 
                                 'remove j3 node
@@ -1300,6 +1306,7 @@ Module modGLUELOOP
                                     End If
                                 Next i1
                                 num_nodes = new_num_nodes
+                                na(j3) = na(na(j3))
                                 '
                                 For i1 = 1 To num_elements
                                     elements(i1).node1 = na(elements(i1).node1)
