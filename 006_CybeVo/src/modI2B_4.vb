@@ -138,6 +138,7 @@ Module modI2B_4
 
             If (too_close_point_1(too_close_tol_multi1, points(ip_final), position3, points(ieEnd), too_close_point_tol) = True) Then
                 processing_3_1a = False
+                Exit Function
             End If
 
         Next lstart
