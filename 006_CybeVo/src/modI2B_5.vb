@@ -221,7 +221,7 @@ Module modI2B_5
         '*  It is assumed that .ratio of all entities in current boundary are
         '*  equal either to 1. or to -1. */
         If add_mode = 2 Then
-            If Left(entities(ibent_final).name, 1) = "L" And Left(entities(ibent_final).name, 2) = "#" And (Left(entities(ibent_final).name, 3) = "a" Or Left(entities(ibent_final).name, 3) = "e") Then
+            If Mid(entities(ibent_final).name, 1, 1) = "L" And Mid(entities(ibent_final).name, 2, 1) = "#" And (Mid(entities(ibent_final).name, 3, 1) = "a" Or Mid(entities(ibent_final).name, 3, 1) = "e") Then
                 '/* Note that although in the present case this procedure changes the
                 '*  previous boundary entity to an internal one, the present added
                 '*  internal entity will be classified as a boundary one at the end
@@ -387,7 +387,7 @@ Module modI2B_5
             ModORI_SAVE.StrCpy(entities(ibent_final).end_point, points(new_point).name)
 
             ' create_new_entity
-            If Left(entities(ibent_final).name, 2) = "$" Then
+            If Mid(entities(ibent_final).name, 2, 1) = "$" Then
                 i_new_segment += 1
                 entities(new_bound_ent).name = CType("L$" & ModARCS.AddZerosInString(i_new_segment, 6), Char())
             Else
@@ -408,6 +408,8 @@ Module modI2B_5
             entities(new_bound_ent).step_size = bent_step
             If entities(ibent_final).ratio > 0.0 Then
                 entities(new_bound_ent).ratio = 1.0
+            Else
+                entities(new_bound_ent).ratio = -1.0
             End If
         End If
 
