@@ -101,7 +101,7 @@ Module modI2B_NEW
                         msg = " Error in filling_pa_array() upon return to i_to_b(). Stop.\n"
                         Call messegef(msg)
                         ok = False
-                        GoTo 3000
+                        GoTo 3001
                     End If
                     If UBound(intpoint_array) > 0 Then ReDim intpoint_array(0)
                     ' One IntpointArray per pa entry. Index 0 and the extra entry npa + 1 are
@@ -119,7 +119,7 @@ Module modI2B_NEW
                             msg = " Error in find_most_remote_point_on_boundary().Stop.\n"
                             Call messegef(msg)
                             ok = False
-                            GoTo 3000
+                            GoTo 3001
                         End If
                         ' The returned distance is stretched by 10% before the trial segments are
                         ' built with it.
@@ -127,7 +127,7 @@ Module modI2B_NEW
                         Call build_trial_segments_1(con_lin_auto, ir, jseq, jpa, rmin, nseq, points, entities, entities1, subregions, subregions1, pa, intpoint_array(jpa).intpoint)
                         If processing_2_1(small_angle_limit_cos, ir, jpa, pa, points, entities, entities1, subregions1, intpoint_array(jpa).intpoint) = False Then
                             ok = False
-                            GoTo 3000
+                            GoTo 3001
                         End If
                         Call processing_1_1(small_angle_limit_cos, ir, jpa, pa, intpoint_array(jpa).intpoint, points, entities1, subregions1)
                         Call processing_4_1(fast_or_rigorous, first_or_second_call__i_to_b, ir, jpa, intpoint_array(jpa).intpoint, pa, points, entities, entities1, subregions, subregions1, too_close_point_tol1)
@@ -180,7 +180,7 @@ Module modI2B_NEW
                     Else
                         ICC16__BOUNDARY_POINTS_TOO_CLOSE = False
 
-                        If introduce_new_data_1(fast_or_rigorous, first_or_second_call__i_to_b, small_angle_limit_cos, rmin0, con_lin_auto, fine_or_dense_or_sparse, coef, ir, jseq, pa, jpa_buf, ip_buf, xi_buf, yi_buf, entin, max_iteration, too_close_point_tol1, i_new_point_last_saved, num_points, points, points1, i_new_segment_last_saved, i_new_boundent_last_saved, num_entities, entities, entities1, num_subregions, subregions, subregions1, ICC16__BOUNDARY_POINTS_TOO_CLOSE) = False Then
+                        If introduce_new_data_1(fast_or_rigorous, first_or_second_call__i_to_b, small_angle_limit_cos, rmin0, con_lin_auto, fine_or_dense_or_sparse, coef, ir, jseq, pa, jpa_buf, ip_buf, xi_buf, yi_buf, entin, Max_Iterations, too_close_point_tol1, i_new_point_last_saved, num_points, points, points1, i_new_segment_last_saved, i_new_boundent_last_saved, num_entities, entities, entities1, num_subregions, subregions, subregions1, ICC16__BOUNDARY_POINTS_TOO_CLOSE) = False Then
                             msg = "Unsuccessful return from introduce_new_data_1()\n in i_to_b(). Stop.\n"
                             Call messegef(msg)
                             ok = False
@@ -190,7 +190,7 @@ Module modI2B_NEW
                         ' and the next nearest one is tried, up to local_max_replace_iter times.
                         If ICC16__BOUNDARY_POINTS_TOO_CLOSE = True Then
                             skip_iteration = skip_iteration + 1
-                            If skip_iteration > local_max_replace_iter Then GoTo 3001
+                            If skip_iteration > local_max_replace_iter Then GoTo 30
                             intpoint_array(jpa_buf).intpoint(i).dist_min = 1.0E+40
                             GoTo 20
                         End If
