@@ -139,9 +139,11 @@ End Structure
                     y_p = nodes(n_p).y
                     x1 = nodes(inter).x
                     y1 = nodes(inter).y
-                    ' Angle at inode between its two neighbouring corners of this element.
+                    ' Angle at inode between its two neighbouring corners of this element. A
+                    ' triangle repeats node1 as node4, so at node1 n_p is inode itself and the
+                    ' angle comes out as 0: that corner is left alone.
                     angle = d_angle(x, y, x_p, y_p, x_m, y_m)
-                    If angle > ANGLE_SMALL * RADIAN And angle < ANGLE_LARGE * RADIAN Then
+                    If angle > 0 And angle < ANGLE_LARGE * RADIAN Then
                         x_min_angle = Atan2((y1 - y), (x1 - x))
                         dL = Hypot((y1 - y), (x1 - x))
                         If angle <= ANGLE_SMALL * RADIAN Then
