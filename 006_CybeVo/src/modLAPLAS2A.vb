@@ -256,7 +256,7 @@ Module modLAPLAS2A
                                     'torsion balance definitions inherently contain possibilities for "bad motions"
                                     'degenerated elements and for creating elements from points which have too small a TOLERANCE.
                                     'If possible keep their number small at the expense of possibly using a finer mesh.
-                                    If (p_c1 > large_angle_lowest_limit_fn) Then
+                                    If (p_c1 > large_angle_lowest_limit_fn * Math.PI / 180.0) Then
                                         message = "Warning: over 200 iterations in laplas2().\n"
                                         Call modQB.messegef(message)
                                         message = " Distorted elements are possible:  consider step size(s) refinement on nearby entities.\n"
