@@ -547,7 +547,7 @@ L3:
                         
                         all_ok = False
                         
-                        ok = True
+                        ok = False
                         
                     End If
                     
