@@ -281,8 +281,8 @@ Module modLAST_SD
                 side_angle = Atan2(nodes(nright).y - nodes(nleft).y, nodes(nright).x - nodes(nleft).x)
                 
                 ' The loop makes at most two passes. The first places the side nodes at 1/7. If a
-                ' checked angle exceeds the limit, right_offset becomes 1/12, the nodes are placed
-                ' once more, and the loop exits without checking again.
+                ' checked angle exceeds the limit, the offset on that side becomes 1/12, the nodes
+                ' are placed once more, and the loop exits without checking again.
                 Do
                     
                     nodes(nnew_right).x = xm + right_offset * Math.Cos(side_angle) * side_length
@@ -323,7 +323,7 @@ Module modLAST_SD
                             
                             adjusted = True
                             
-                            right_offset = 1.0 / 12.0
+                            left_offset = 1.0 / 12.0
                             
                         Else
                             
@@ -365,7 +365,7 @@ Module modLAST_SD
         
         a(7) = d_angle(nodes(nnew_bot).x, nodes(nnew_bot).y, nodes(nnew_left).x, nodes(nnew_left).y, nodes(nvertex).x, nodes(nvertex).y)
         
-        a(8) = d_angle(nodes(nnew_left).x, nodes(nnew_left).y, nodes(nleft).x, nodes(nleft).y, nodes(nvertex).x, nodes(nvertex).y)
+        a(8) = d_angle(nodes(nnew_left).x, nodes(nnew_left).y, nodes(nleft).x, nodes(nleft).y, nodes(nnew_bot).x, nodes(nnew_bot).y)
         
         a(9) = d_angle(nodes(nnew_left).x, nodes(nnew_left).y, nodes(nnew_bot).x, nodes(nnew_bot).y, nodes(nnew_top).x, nodes(nnew_top).y)
         
