@@ -997,7 +997,7 @@ Err_Proc:
 
         ' When the name test passes, the loop is cut along n1–n4 into (n1,n2,n3,n4) and
         ' (n1,n4,n5,n6), with no new nodes.
-        If Left(n3_name, 1) = "R" Or (Left(n3_name, 1) = "L" And Left(n3_name, 2) = "$") Then
+        If Left(n3_name, 1) = "R" Or (Left(n3_name, 1) = "L" And Mid(n3_name, 2, 1) = "$") Then
 
             '3 - right, (6,3,4) - left curves:
             If Not add_element(num_elements, num_elements_allocated, elements, ar_nod(n1), ar_nod(n2), ar_nod(n3), ar_nod(n4), subregion_name, ireg, "div41") Then
@@ -1088,7 +1088,7 @@ Err_Proc:
 
         ' When the name test passes, the loop is cut along n1–n4 into (n1,n2,n3,n4) and
         ' (n1,n4,n5,n6), with no new nodes.
-        If Left(n3_name, 1) = "R" Or (Left(n3_name, 1) = "L" And Left(n3_name, 2) = "$") Then
+        If Left(n3_name, 1) = "R" Or (Left(n3_name, 1) = "L" And Mid(n3_name, 2, 1) = "$") Then
             '3 - right, (6,3,4) - left curves:
 
             If Not add_element(num_elements, num_elements_allocated, elements, ar_nod(n1), ar_nod(n2), ar_nod(n3), ar_nod(n4), subregion_name, ireg, "div41_b") Then
