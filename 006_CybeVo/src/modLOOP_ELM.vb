@@ -308,7 +308,7 @@ Module modLOOP_ELM
                 ar_nod(i) = subregions2(ireg).bound_nodes(i)
             Next i
             If NoSequenceOverlappingIn_ar_nod(i_bound_nodes, ar_nod) Then
-                If FindSymetricalLoopsAndAddElements(i_bound_nodes, ar_nod, ireg, subregions(subregions2(ireg).ireg).name, num_nodes, num_nodes_allocated, nodes, num_elements, num_elements_allocated, elements, ret_code) Then
+                If FindSymetricalLoopsAndAddElements(i_bound_nodes, ar_nod, subregions2(ireg).ireg, subregions(subregions2(ireg).ireg).name, num_nodes, num_nodes_allocated, nodes, num_elements, num_elements_allocated, elements, ret_code) Then
                     ' A node count of 0 marks the loop as meshed, and loop_elm skips it.
                     subregions2(ireg).i_bound_nodes = 0
                     ReDim subregions2(ireg).bound_nodes(i_bound_nodes)
@@ -497,12 +497,15 @@ Module modLOOP_ELM
                     Next
                     If found = False Then
                         Direction = -1
+                        found = True
+                        locali = i
+                        localj = j
                         For l = 1 To Tot
                             locali += 1
                             localj -= 1
                             If locali > Tot Then locali = 1
                             If localj < 1 Then localj = Tot
-                            If Math.Abs(anglesI1(locali) - anglesI1(localj)) > MaxAngleDif Then
+                            If Math.Abs(anglesI1(locali) - anglesJ1(localj)) > MaxAngleDif Then
                                 found = False
                                 Exit For
                             End If
@@ -572,7 +575,7 @@ Module modLOOP_ELM
                         OriNbn = nbn
                         If Not RemoveConsecutiveAngleQuad(num_nodes, num_nodes_allocated, nodes, _
                            num_elements, num_elements_allocated, elements, nbn, ar_nod, _
-                           subregions(subregions2(Ireg).ireg).name, Ireg, ret_code) Then
+                           subregions(subregions2(Ireg).ireg).name, subregions2(Ireg).ireg, ret_code) Then
                             Exit Do
                         End If
                         CounterOfReRunRemoveSharpEdge += 1
@@ -598,7 +601,7 @@ Module modLOOP_ELM
                         OriNbn = nbn
                         If Not RemoveRectanglePieces(num_nodes, num_nodes_allocated, nodes, _
                            num_elements, num_elements_allocated, elements, nbn, ar_nod, _
-                           subregions(subregions2(Ireg).ireg).name, Ireg, ret_code) Then
+                           subregions(subregions2(Ireg).ireg).name, subregions2(Ireg).ireg, ret_code) Then
                             Exit Do
                         End If
                         CounterOfReRunRemoveSharpEdge += 1
@@ -722,7 +725,7 @@ Module modLOOP_ELM
 
                     For iSecondLine = 1 To NBN
                         Dim iIntThisNode As Integer
-                        iIntThisNode = i + 1
+                        iIntThisNode = iSecondLine + 1
                         If iSecondLine = NBN Then iIntThisNode = 1
 
                         xa2 = nodes(ar_nod(iSecondLine)).x
@@ -824,7 +827,7 @@ Module modLOOP_ELM
         Next
 
         If i_bound_nodes > 4 Then
-            If TriangularMeshLoop(num_nodes, num_nodes_allocated, nodes, num_elements, num_elements_allocated, elements, i_bound_nodes, ar_nod, subregions(subregions2(ireg).ireg).name, ireg, ret_code, MaxMeshSize) Then
+            If TriangularMeshLoop(num_nodes, num_nodes_allocated, nodes, num_elements, num_elements_allocated, elements, i_bound_nodes, ar_nod, subregions(subregions2(ireg).ireg).name, subregions2(ireg).ireg, ret_code, MaxMeshSize) Then
                 Dim tArr(UBound(subregions2(ireg).bound_nodes)) As Integer
                 Dim tcounter As Integer = 0
                 For l As Integer = 1 To i_bound_nodes
@@ -1584,6 +1587,7 @@ Module modLOOP_ELM
                     maxNumberOfNodesForGenerationOfLoop = 6
 
                 ElseIf nbn = 0 OrElse nbn = 1 OrElse nbn = 2 Then
+                    RegionMeshed = True
                     GoTo jump_out_of_loop
 
                 Else
@@ -1902,6 +1906,11 @@ Module modLOOP_ELM
                                         subregions2(ireg).i_loop_nodes = subregions2(ireg).i_loop_nodes + 1
                                         subregions2(ireg).loop_nodes(subregions2(ireg).i_loop_nodes) = n_prev
                                         num_nodes = num_nodes + 1
+                                        If num_nodes > num_nodes_allocated AndAlso Not reallocate_nodes(nodes, num_nodes_allocated) Then
+                                            MeshingSucceeded = False
+                                            ret_code = Return_Code.QG_OUT_OF_MEMORY
+                                            GoTo clean_up
+                                        End If
                                         nodes(num_nodes).belongs_to = Enum_Node_Belongs_To.BELONGS_TO_SUBREGION
                                         StrCpy(nodes(num_nodes).name, subregions(subregions2(ireg).ireg).name)
                                         subregions2(ireg).i_loop_nodes = subregions2(ireg).i_loop_nodes + 1
@@ -1941,6 +1950,11 @@ Module modLOOP_ELM
                                         l_2 = Hypot(nodes(n_nx2).y - nodes(n_next).y, nodes(n_nx2).x - nodes(n_next).x)
                                         l_mean = (l_1 + l_2) / 2
                                         num_nodes = num_nodes + 1
+                                        If num_nodes > num_nodes_allocated AndAlso Not reallocate_nodes(nodes, num_nodes_allocated) Then
+                                            MeshingSucceeded = False
+                                            ret_code = Return_Code.QG_OUT_OF_MEMORY
+                                            GoTo clean_up
+                                        End If
                                         nodes(num_nodes).belongs_to = Enum_Node_Belongs_To.BELONGS_TO_SUBREGION
                                         StrCpy(nodes(num_nodes).name, subregions(subregions2(ireg).ireg).name)
                                         nodes(num_nodes).x = nodes(num_nodes - 1).x + coef * l_mean * Math.Cos(teta)
@@ -1949,6 +1963,11 @@ Module modLOOP_ELM
                                         subregions2(ireg).i_loop_nodes = subregions2(ireg).i_loop_nodes + 1
                                         subregions2(ireg).loop_nodes(subregions2(ireg).i_loop_nodes) = num_nodes
                                         num_nodes = num_nodes + 1
+                                        If num_nodes > num_nodes_allocated AndAlso Not reallocate_nodes(nodes, num_nodes_allocated) Then
+                                            MeshingSucceeded = False
+                                            ret_code = Return_Code.QG_OUT_OF_MEMORY
+                                            GoTo clean_up
+                                        End If
                                         nodes(num_nodes).belongs_to = Enum_Node_Belongs_To.BELONGS_TO_SUBREGION
                                         StrCpy(nodes(num_nodes).name, subregions(subregions2(ireg).ireg).name)
                                         nodes(num_nodes).x = nodes(n_next).x + coef * l_mean * Math.Cos(teta)
