@@ -518,7 +518,7 @@ Partial Module modMesh
                                             tmp = 1
                                         End If
                                     End If
-                                    If ans(Ik1).Points(Ik4).n <> ans(Ik2).Points(tmp).n Then
+                                    If ans(Ik1).Points(tmp).n <> ans(Ik2).Points(Ik4).n Then
                                         duplicate = False
                                         Exit For
                                     End If
@@ -528,14 +528,14 @@ Partial Module modMesh
                                     duplicate = True
                                     For Ik4 As Integer = ans(Ik1).TotalPoints To 1 Step -1
                                         If Ik4 = ans(Ik1).TotalPoints Then
-                                            tmp = ipt
+                                            tmp = ipt Mod ans(Ik1).TotalPoints + 1
                                         Else
                                             tmp = tmp + 1
                                             If tmp > ans(Ik2).TotalPoints Then
                                                 tmp = 1
                                             End If
                                         End If
-                                        If ans(Ik1).Points(Ik4).n <> ans(Ik2).Points(tmp).n Then
+                                        If ans(Ik1).Points(tmp).n <> ans(Ik2).Points(Ik4).n Then
                                             duplicate = False
                                             Exit For
                                         End If
