@@ -116,6 +116,7 @@ Partial Module modMesh
                         Select Case Areas(da).TotalPoints
                             Case 3
                                 'triangulars
+                                toProceed = False
                                 Angle(1) = d_angle(Pts(deg(1)).X, Pts(deg(1)).Y, Pts(deg(2)).X, Pts(deg(2)).Y, Pts(deg(3)).X, Pts(deg(3)).Y)
                                 Angle(2) = d_angle(Pts(deg(2)).X, Pts(deg(2)).Y, Pts(deg(3)).X, Pts(deg(3)).Y, Pts(deg(1)).X, Pts(deg(1)).Y)
                                 Angle(3) = d_angle(Pts(deg(3)).X, Pts(deg(3)).Y, Pts(deg(1)).X, Pts(deg(1)).Y, Pts(deg(2)).X, Pts(deg(2)).Y)
@@ -129,16 +130,16 @@ Partial Module modMesh
                                     'first case two colliniar points the angle is pi
                                     offsetAngle = Angle(1) / 2.0
                                     'find the common angle tangent
-                                    tangentAngle = 0
+                                    tangentAngle = Atan2(Pts(deg(2)).Y - Pts(deg(1)).Y, Pts(deg(2)).X - Pts(deg(1)).X)
                                     ' I2 is the distance from the sliver corner to the midpoint of
                                     ' its opposite side. With the corner at (0,0) and the others
                                     ' at (10,1) and (10,-1), I2 is 10 and the step is 11.1 long.
                                     i1 = Pts(deg(1)).Y - 0.5 * (Pts(deg(2)).Y + Pts(deg(3)).Y)
                                     I34 = Pts(deg(1)).X - 0.5 * (Pts(deg(2)).X + Pts(deg(3)).X)
                                     I2 = Hypot(i1, I34)
-                                    ' With tangentAngle 0, the step direction is half the corner
-                                    ' angle measured from the x axis. It does not depend on where
-                                    ' the opposite side lies.
+                                    ' The step direction is half the corner angle measured from
+                                    ' the edge to the next corner, as in the quadrilateral
+                                    ' branches.
                                     Pts(deg(1)).X = Pts(deg(1)).X + I2 * alpha * Cos(offsetAngle + tangentAngle)
                                     Pts(deg(1)).Y = Pts(deg(1)).Y + I2 * alpha * Sin(offsetAngle + tangentAngle)
                                     ' Jumping to nextPoint skips the remaining areas, the freeze
@@ -153,7 +154,7 @@ Partial Module modMesh
                                     'first case two colliniar points the angle is pi
                                     offsetAngle = Angle(2) / 2.0
                                     'find the common angle tangent
-                                    tangentAngle = 0
+                                    tangentAngle = Atan2(Pts(deg(3)).Y - Pts(deg(2)).Y, Pts(deg(3)).X - Pts(deg(2)).X)
                                     I2 = Pts(deg(2)).Y - 0.5 * (Pts(deg(3)).Y + Pts(deg(1)).Y)
                                     i1 = Pts(deg(2)).X - 0.5 * (Pts(deg(3)).X + Pts(deg(1)).X)
                                     I34 = Hypot(I2, i1)
@@ -167,7 +168,7 @@ Partial Module modMesh
                                     'first case two colliniar points the angle is pi
                                     offsetAngle = Angle(3) / 2.0
                                     'find the common angle tangent
-                                    tangentAngle = 0
+                                    tangentAngle = Atan2(Pts(deg(1)).Y - Pts(deg(3)).Y, Pts(deg(1)).X - Pts(deg(3)).X)
                                     i1 = Pts(deg(3)).Y - 0.5 * (Pts(deg(2)).Y + Pts(deg(1)).Y)
                                     I34 = Pts(deg(3)).X - 0.5 * (Pts(deg(2)).X + Pts(deg(1)).X)
                                     I2 = Hypot(i1, I34)
@@ -266,9 +267,9 @@ Partial Module modMesh
                         GoTo nextPoint
 l22:
                     Next
-                    ' toProceed is still True here only when every quadrilateral touching this
-                    ' node has all corners within tang of a right angle, or when only triangles
-                    ' touch it. Overwriting Tag takes the node out of "FREE", so it is skipped in
+                    ' toProceed is still True here only when every area touching this node is a
+                    ' quadrilateral with all corners within tang of a right angle. Overwriting
+                    ' Tag takes the node out of "FREE", so it is skipped in
                     ' the second pass of part 1 and in all of part 2.
                     If toProceed Then
                         Pts(J).Tag = "must_not_be_moved"
@@ -411,9 +412,9 @@ nextPoint:
                                 ndddd = naaa
 
                             End If
-                            ' Only corners 2 and 3 of each area (nbbb and ncccC) are tested here,
-                            ' a looser condition than the all-corner test of part 1.
-                            If nbbb < (min_interior_ang * Math.PI) / 180.0F Or nbbb > (max_interior_ang * Math.PI) / 180.0F Or ncccC < (min_interior_ang * Math.PI) / 180.0F Or ncccC > (max_interior_ang * Math.PI) / 180.0F Then toProceed = False
+                            ' Every corner of each area (naaa to ndddd) is tested here, as in
+                            ' the all-corner test of part 1.
+                            If naaa < (min_interior_ang * Math.PI) / 180.0F Or naaa > (max_interior_ang * Math.PI) / 180.0F Or nbbb < (min_interior_ang * Math.PI) / 180.0F Or nbbb > (max_interior_ang * Math.PI) / 180.0F Or ncccC < (min_interior_ang * Math.PI) / 180.0F Or ncccC > (max_interior_ang * Math.PI) / 180.0F Or ndddd < (min_interior_ang * Math.PI) / 180.0F Or ndddd > (max_interior_ang * Math.PI) / 180.0F Then toProceed = False
                         Next K
                         If toProceed Then Exit For
                         Pts(J).X = pCenterX + DistAve * loopcutter * 0.1 * Cos(AngAve)
