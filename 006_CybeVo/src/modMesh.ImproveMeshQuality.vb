@@ -47,7 +47,6 @@ Partial Module modMesh
         For i As Integer = 1 To TotAreas
             For iii As Integer = 1 To Areas(i).TotalPoints
                 Nodes(Areas(i).Points(iii).n).num_elms += 1
-                Nodes(Areas(i).Points(iii).n).ielms(Nodes(Areas(i).Points(iii).n).num_elms) = i
                 If Nodes(Areas(i).Points(iii).n).num_elms > MAX_ELMS_TO_NODE Then
                     If Not xGlobal.Silent Then
                         PgmMsgBox(" Increase MAX_ELMS_TO_NODE from %i in laplas1().\n", 1, "")
@@ -55,6 +54,7 @@ Partial Module modMesh
                     laplas1 = False
                     Exit Function
                 End If
+                Nodes(Areas(i).Points(iii).n).ielms(Nodes(Areas(i).Points(iii).n).num_elms) = i
             Next iii
         Next i
 
@@ -111,7 +111,7 @@ Partial Module modMesh
                         Dim y0 As Double
                         Dim x As Double
                         Dim y As Double
-                        If ((startAngle > (ANGLE_MIN * PI / 180)) And (startAngle < (ANGLE_MAX * PI / 180))) Then
+                        If (startAngle < (ANGLE_MAX * PI / 180)) Then
                             rotateAngle = Atan2(yI - yC, xI - xC)
                             length = Hypot((yI - yC), (xI - xC))
                             If startAngle <= (ANGLE_MIN * PI / 180) Then
