@@ -257,6 +257,8 @@ Partial Module modMesh
                                     .Points(2) = ptsq(4).Clone
                                     .Points(3) = ptsq(5).Clone
                                     .MatTag = ss
+                                    .Tag = Mesh(m).Tag
+                                    .factor = Mesh(m).factor
                                 End With
                                 MeshingDisplayFormShowing = False
                                 DisplayMeshForMergedAreas5OrModeNodes(m, Mesh, DisplayAreas1)
@@ -541,7 +543,7 @@ NextI1:
             FillEdge(InLinesRecord, InLinesRecordPointer, TotalPtsInLine, i, i2)
 
             If TotalPtsInLine > 1 Then
-                For k = 1 To TotalPtsInLine
+                For k = 1 To TotalPtsInLine - 1
                     AddLinetoLineArrays(NumberLines, InLines, Points, InLinesRecordPointer(k),
                                   InLinesRecordPointer(k + 1), SameLineCheck)
                 Next k
