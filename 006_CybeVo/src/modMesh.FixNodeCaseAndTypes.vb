@@ -204,11 +204,11 @@ Partial Friend Module modMesh
                         flg = True
                         Exit For
                     End If
-
-                    If flg Then
-                        Exit For
-                    End If
                 Next k
+
+                If flg Then
+                    Exit For
+                End If
             Next i
         Next j
 
@@ -249,7 +249,7 @@ Partial Friend Module modMesh
             ' Show this area
             MeshingDisplayFormShowing = False
             DisplayMeshForMergedAreas5OrModeNodes(i1, Mesh, Area1)
-            MeshingDisplayFormShowing = False
+            MeshingDisplayFormShowing = True
         End If
 
         HandleOneFixNodeCase = AreaOK
