@@ -65,6 +65,7 @@ OK_IF:
                                                     If k_ent_in_seq > MAX_ENTITIES_PER_SEQUENCE Then
                                                         messegef(" Increase MAX_ENTITIES_PER_SEQUENCE in 'qb_drv.h' ,\n then run QB.EXE again.\n")
                                                         merge_sequences = False
+                                                        Exit Function
                                                     End If
                                                     StrCpy(subregions(i_snum).seq(i_seq).ent_s_name(k_ent_in_seq), subregions(i_snum).seq(k_seq_b).ent_s_name(k_ent))
                                                 Next k_ent
