@@ -148,6 +148,7 @@ Start_while:
                 Return Type_In_Or_Out.b
             End If
 
+            rez_end = rez
             If a2 - 1 <> a1 Then
                 Select Case case_where
                     Case 1
@@ -191,7 +192,7 @@ Start_while:
     Sub make_first(ByRef j_point As Integer, ByRef np As Integer, ByRef polygon As Integer())
         Dim i, k, j As Integer
         Dim p_help() As Integer
-        If j_point <> 1 Then ReDim p_help(np + 1)
+        ReDim p_help(np + 1)
         For i = 1 To np
             p_help(i) = polygon(i)
         Next i
