@@ -889,7 +889,7 @@ Break:
     End Function
 
     ''' <summary>
-    ''' Compares the x components of the unit directions n1-n2 and n3-n4 within 1e-12. Either length
+    ''' Compares the x and y components of the unit directions n1-n2 and n3-n4 within 1e-12. Either length
     ''' being zero gives False.
     ''' </summary>
     Friend Function CheckSameSlope(ByVal n1 As Integer, ByVal n2 As Integer, ByVal n3 As Integer, ByVal n4 As Integer, ByVal px() As Double, ByVal PY() As Double) As Boolean
@@ -918,7 +918,7 @@ Break:
         Dis1 = Sqrt((x4 - x3) ^ 2 + (y4 - y3) ^ 2)
 
         If Dis > 0 And Dis1 > 0 Then
-            If Abs((X2 - X1) / Dis - (x4 - x3) / Dis1) < 0.000000000001 Then
+            If Abs((X2 - X1) / Dis - (x4 - x3) / Dis1) < 0.000000000001 And Abs((y2 - Y1) / Dis - (y4 - y3) / Dis1) < 0.000000000001 Then
                 CheckSameSlope = True
             Else
                 CheckSameSlope = False
