@@ -1016,7 +1016,7 @@ Module modQB
                             messegef(messegefStr)
 
                             For i = 1 To num_nodes
-                                If (Left(CStr(nodes(i).name), 2) = "~") Then
+                                If (Left(CStr(nodes(i).name), 1) = "~") Then
                                     MessegeF1(StringToDisplay)
                                 End If
                             Next
@@ -1724,7 +1724,7 @@ end_:
                 Next
                 If IncludeStress Then
                     a = IntersectionPoint(1).X
-                    b = IntersectionPoint(1).X
+                    b = IntersectionPoint(2).X
                     u = IntersectionPoint(1).Stress
                     s = IntersectionPoint(2).Stress
                     If a - b <> 0 Then
@@ -2209,7 +2209,9 @@ NextSide:
 
         Dist = DistanceBetweenLineAndPoint(XI, YI, xj, yj, x, y)
         If Dist = 0 Then
-            Return False
+            XK = x
+            yk = y
+            Return (xj <> XI Or yj <> YI)
         End If
         Dim ControlPointLength As Double = Math.Sqrt((xj - XI) ^ 2 + (yj - YI) ^ 2)
         Dim PerpendicularDot1 As Double
