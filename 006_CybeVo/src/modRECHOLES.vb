@@ -276,7 +276,7 @@ next_m2:
                         messegef(string1) : GoTo return_false
                     End If
                     '-------------------------------------------------------
-                    subregions(num_subregions).name = "R^" & AddZerosInString(base - assuming_number, 6)
+                    subregions(num_subregions).name = "R^" & AddZerosInString(num_subregions, 6)
                     '-------------------------------------------------------
                     StrCpy(subregions(num_subregions).name_before_cad_processing, subregions(base).name)
                     '-------------------------------------------------------
@@ -503,6 +503,7 @@ end_of_this_boundary:
                                     subregions(base).seq(subregions(base).nseq).num_ent_in_seq = 1
                                     subregions(base).seq(subregions(base).nseq).CheckMemory()
                                     subregions(base).seq(subregions(base).nseq).name = "S^" & AddZerosInString(total_sea, 5)
+                                    total_sea = total_sea + 1
                                     StrCpy(subregions(base).seq(subregions(base).nseq).ent_s_name(1), subregions(ips).seq(l).ent_s_name(j))
                                 End If
                                 StrCpy(subregions(ips).seq(l).ent_s_name(j), "")
@@ -518,6 +519,7 @@ end_of_this_boundary:
                         End If
                     Next j
                     numb_pts_this_subregion = s
+                    subregions(ips).seq(l).num_ent_in_seq = s
 next_l:
                 Loop While l < max_connected_size
             Next ips
@@ -607,6 +609,7 @@ skip_circ_with_Lmin_pnts:
                 subregions(base).CheckMemorySeq()
                 '--------------------------------------------------------
                 StrCpy(subregions(base).seq(subregions(base).nseq).name, "S^p" & AddZerosInString(total_sea + 1, 5))
+                total_sea = total_sea + 1
                 l = subregions(base).seq(subregions(base).nseq).num_ent_in_seq
                 l = 0
                 ' Joined entities are packed at the front of sequence i. The rest go, in order,
@@ -621,6 +624,7 @@ skip_circ_with_Lmin_pnts:
                     End If
                 Next j
                 subregions(base).seq(subregions(base).nseq).num_ent_in_seq = l
+                subregions(base).seq(i).num_ent_in_seq = k
 skip_circ_with_virt_ent:
                 ReDim signed_ent(0)
 next_circuit:
