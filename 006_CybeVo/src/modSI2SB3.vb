@@ -31,6 +31,7 @@ Module modSI2SB3
                         s1 = "Increase MAX_ENTITIES_PER_BOUNDARY in qb_drv.h . \n"
                         modQB.messegef(s1)
                         reciprocal_sequence = False
+                        Exit Function
                     End If
                     If UBound(subregions(iak).ent_name) < iis Then
                         ReDim Preserve subregions(iak).ent_name(iis)
@@ -100,6 +101,7 @@ Module modSI2SB3
                             s1 = "Increase MAX_ENTITIES_PER_SEQUENCE in 'qb_drv.h' . \n"
                             modQB.messegef(s1)
                             reciprocal_sequence = False
+                            Exit Function
                         End If
                         modORI_SAVE.StrCpy(subregions(iak).seq(icb).ent_s_name(i_max_ent_in_seq), entities(num_entities).name)
                         subregions1(iak).seq_arr(icb).i_ent_s(i_max_ent_in_seq) = num_entities
