@@ -36,6 +36,7 @@ Module modSI2SB5
         static_viene_tanto_cuanto = True
         ' Converts degrees to radians, e.g. 15 becomes about 0.2618.
         uaa = small_angle_limit * (Math.PI / 180.0)
+        p_start = modESD.Hypot(points(entities1(ibent_final).i_end_point).y - points(entities1(ibent_final).i_start_point).y, points(entities1(ibent_final).i_end_point).x - points(entities1(ibent_final).i_start_point).x)
         Select Case entities(ibent_final).Step_Definition
             Case modDataStructures.Enum_Step_Definition.STEP_DEFINED
                 boundary_initial_step = entities(ibent_final).step_size
@@ -154,7 +155,7 @@ Module modSI2SB5
         End If
 
         If icol = 2 Then
-            If Microsoft.VisualBasic.Left(entities(ibent_final).name, 1) = "L" And Microsoft.VisualBasic.Left(entities(ibent_final).name, 2) = "#" And (Microsoft.VisualBasic.Left(entities(ibent_final).name, 3) = "a" Or Microsoft.VisualBasic.Left(entities(ibent_final).name, 3) = "e") Then
+            If Microsoft.VisualBasic.Left(entities(ibent_final).name, 1) = "L" And Microsoft.VisualBasic.Mid(entities(ibent_final).name, 2, 1) = "#" And (Microsoft.VisualBasic.Mid(entities(ibent_final).name, 3, 1) = "a" Or Microsoft.VisualBasic.Mid(entities(ibent_final).name, 3, 1) = "e") Then
                 faulty_connection_encountered = True
                 GoTo L_return
             End If
@@ -296,7 +297,7 @@ Module modSI2SB5
             ' old end. Both halves get boundary_initial_step.
             entities1(ibent_final).i_end_point = nup
             modORI_SAVE.StrCpy(entities(ibent_final).end_point, points(nup).name)
-            If Microsoft.VisualBasic.Left(entities(ibent_final).name, 2) = "$" Then
+            If Microsoft.VisualBasic.Mid(entities(ibent_final).name, 2, 1) = "$" Then
                 i_new_segment = i_new_segment + 1
                 With entities(icengz3)
                     .name = ("L$" + modARCS.AddZerosInString(i_new_segment, 6)).ToCharArray
