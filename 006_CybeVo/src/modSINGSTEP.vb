@@ -133,6 +133,7 @@ Module modSINGSTEP
                             p0 = pa(2).Clone
                             pa(2) = pa(4).Clone
                             pa(4) = p0.Clone
+                            pa(0) = pa(4).Clone
                         End If
                         For jpoint = 1 To num_points
                             ' Only points whose name starts with T are tested, and one inside the
@@ -177,7 +178,7 @@ Stop_step:
             End If
         Next
         If jpoint > num_points Then
-            messegef(" Point %s not found in the list of points.\n")
+            messegef(" Point " & pname & " not found in the list of points.\n")
         End If
         Point_Number = 0
     End Function
