@@ -335,6 +335,7 @@ StopBandSfailed:
             ' none.
             If unprocessed_sequences_remain And coef_loc > 0.7 Then
                 coef_loc = coef_loc - 0.1
+                OK_i_or_Fault = True
                 GoTo Rigorous_Speed_Option
             Else
                 GoTo Finished_i_b
