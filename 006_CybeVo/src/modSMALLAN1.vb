@@ -47,7 +47,7 @@ L1:
                 ' A loop of fewer than 3 nodes has no angle to test, so the scan is skipped and
                 ' the loop is written back unchanged.
                 If (i_loop_node < 3) Then
-                    i_loop_node = 0
+                    GoTo L3
                 End If
                 For n1 = 1 To i_loop_node
 
@@ -219,15 +219,19 @@ L1:
                         End If
 
                         'get node number 1 of neighbour element
-                        If (ielem_local_side_number1 = 1) Then ielem_local_side_number1 = elements(ielem1).node1
-                        If (ielem_local_side_number1 = 2) Then ielem_local_side_number1 = elements(ielem1).node2
-                        If (ielem_local_side_number1 = 3) Then ielem_local_side_number1 = elements(ielem1).node3
-                        If (ielem_local_side_number1 = 4) Then ielem_local_side_number1 = elements(ielem1).node4
+                        Select Case ielem_local_side_number1
+                            Case 1 : ielem_local_side_number1 = elements(ielem1).node1
+                            Case 2 : ielem_local_side_number1 = elements(ielem1).node2
+                            Case 3 : ielem_local_side_number1 = elements(ielem1).node3
+                            Case 4 : ielem_local_side_number1 = elements(ielem1).node4
+                        End Select
                         'get node number 2 of neighbour element
-                        If (ielem_local_side_number2 = 1) Then ielem_local_side_number2 = elements(ielem2).node1
-                        If (ielem_local_side_number2 = 2) Then ielem_local_side_number2 = elements(ielem2).node2
-                        If (ielem_local_side_number2 = 3) Then ielem_local_side_number2 = elements(ielem2).node3
-                        If (ielem_local_side_number2 = 4) Then ielem_local_side_number2 = elements(ielem2).node4
+                        Select Case ielem_local_side_number2
+                            Case 1 : ielem_local_side_number2 = elements(ielem2).node1
+                            Case 2 : ielem_local_side_number2 = elements(ielem2).node2
+                            Case 3 : ielem_local_side_number2 = elements(ielem2).node3
+                            Case 4 : ielem_local_side_number2 = elements(ielem2).node4
+                        End Select
 
                         ' If both elements reach the same neighbour node, the bad-angle node is
                         ' left in place.
@@ -348,15 +352,19 @@ L1:
                             'Find the local edge involved in the loop (side 1 to side 4 edge)
 
                             'get node number 1 of neighbour element
-                            If (jeval1 = 1) Then jeval1 = elements(ielem1).node1
-                            If (jeval1 = 2) Then jeval1 = elements(ielem1).node2
-                            If (jeval1 = 3) Then jeval1 = elements(ielem1).node3
-                            If (jeval1 = 4) Then jeval1 = elements(ielem1).node4
+                            Select Case jeval1
+                                Case 1 : jeval1 = elements(ielem1).node1
+                                Case 2 : jeval1 = elements(ielem1).node2
+                                Case 3 : jeval1 = elements(ielem1).node3
+                                Case 4 : jeval1 = elements(ielem1).node4
+                            End Select
                             'get node number 2 of neighbour element
-                            If (jeval2 = 1) Then jeval2 = elements(jel2).node1
-                            If (jeval2 = 2) Then jeval2 = elements(jel2).node2
-                            If (jeval2 = 3) Then jeval2 = elements(jel2).node3
-                            If (jeval2 = 4) Then jeval2 = elements(jel2).node4
+                            Select Case jeval2
+                                Case 1 : jeval2 = elements(jel2).node1
+                                Case 2 : jeval2 = elements(jel2).node2
+                                Case 3 : jeval2 = elements(jel2).node3
+                                Case 4 : jeval2 = elements(jel2).node4
+                            End Select
 
                             If (jeval1 = jeval2) Then
                                 GoTo L2
@@ -504,6 +512,7 @@ L1:
                     End If
 L2:
                 Next
+L3:
 
                 ' Clear the entries freed by merges before the shorter loop is written back.
                 For n1 = i_loop_node + 1 To tmp_num_nodes_in_loop
