@@ -81,6 +81,7 @@ Module modSMALLANG
                         If max_n_nod = 3 Then
                             'create a triangle
                             add_element(num_elements, UBound(elements, 1), elements, nodnew(1), nodnew(2), nodnew(3), nodnew(1), subregions(subregions2(i_subregions2).ireg).name, subregions2(i_subregions2).ireg, "Small_Ang")
+                            If num_elements + 1 > UBound(vertices, 1) Then ReDim vertices(num_elements + 1)
                             max_n_nod = 0
                         Else
                             max_n_nod = 0
