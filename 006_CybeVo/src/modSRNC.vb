@@ -64,7 +64,7 @@ Module modSRNC
                                             Exit For
                                         End If
                                     Next ipoijs
-                                    For isi_end = 1 To 2 * jmax2
+                                    For isi_end = 1 To If(ipoijs <= num_entities, 2 * jmax2, 0)
                                         ' A match on either endpoint against any stored index
                                         ' counts as connected. Orientation is not checked.
                                         If ipoisstart = A(isi_end) Or ipoisend = A(isi_end) Then
