@@ -70,7 +70,7 @@ Partial Module modStrRalladorUtil
                         .ip_end = i + 1
                     Else
                         .end_point = ("P" & 1).ToCharArray
-                        .ip_end = i
+                        .ip_end = 1
                     End If
                     .ip_start = i
                 End With
@@ -185,6 +185,7 @@ Partial Module modStrRalladorUtil
 
             Catch ex As Exception
                 TotalQuads = 0
+                GoTo Error_In_Quad
             End Try
             ok = allocate_boundloops(nboundloop, subregion, arr_ent_Loops, dum3)
             If ok = False Then
@@ -458,14 +459,37 @@ Error_In_Quad:
             Points(L) = newP.Clone
             For iArea As Int32 = 1 To totAreas
                 If Areas(iArea).alive Then
+                    Dim hasK As Boolean = False
+                    Dim hasL As Boolean = False
                     For iP As Int32 = 1 To Areas(iArea).TotalPoints
                         If Areas(iArea).Points(iP).n = K Then
                             Areas(iArea).Points(iP) = newP.Clone
+                            hasK = True
                         End If
                         If Areas(iArea).Points(iP).n = L Then
                             Areas(iArea).Points(iP) = newP.Clone
+                            hasL = True
                         End If
                     Next
+                    If hasK AndAlso hasL Then
+                        If Areas(iArea).TotalPoints = 4 Then
+                            Dim t As Int32 = 0
+                            Dim seenK As Boolean = False
+                            For iP As Int32 = 1 To 4
+                                If Areas(iArea).Points(iP).n = K Then
+                                    If seenK Then Continue For
+                                    seenK = True
+                                End If
+                                t += 1
+                                Areas(iArea).Points(t) = Areas(iArea).Points(iP).Clone
+                            Next
+                            Areas(iArea).TotalPoints = 3
+                            Areas(iArea).Tag = "T"
+                            ReDim Preserve Areas(iArea).Points(3)
+                        Else
+                            Areas(iArea).alive = False
+                        End If
+                    End If
                 End If
             Next
 
