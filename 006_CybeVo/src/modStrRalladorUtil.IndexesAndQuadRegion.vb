@@ -410,6 +410,7 @@ Partial Module modStrRalladorUtil
             ' The line tree's root box is the point tree's root box, building the point tree first
             ' if it is missing. It is not computed from the lines.
             GetMaxMin(Nlamax, Nlamin)
+            If OctRegionsNotPossible Then Exit Sub
 
             If maxmingiven Then
                 For i = 1 To 3
@@ -462,6 +463,7 @@ Partial Module modStrRalladorUtil
 
             ' As for lines, the root box comes from the point tree.
             GetMaxMin(Naamax, Naamin)
+            If OctRegionsNotPossible Then Exit Sub
 
             If maxmingiven Then
                 For i = 1 To 3
@@ -570,6 +572,7 @@ Partial Module modStrRalladorUtil
 
         Private Sub GetMaxMin(ByRef max() As Double, ByRef min() As Double)
             If NumberOctRegionPoints = 0 Then CreateOctTreePoints(max, min, False)
+            If OctRegionsNotPossible Then Exit Sub
             max = OctRegionPoints(1).max.Clone
             min = OctRegionPoints(1).min.Clone
         End Sub
