@@ -653,7 +653,7 @@ Partial Module modStrRalladorUtil
             End If
         End Function
 
-        Friend Function FindAreasInPlanes(ByRef AreaXY As modStrRalladorUtil.udtSpArea, ByRef AreaYZ As modStrRalladorUtil.udtSpArea, AreaZX As modStrRalladorUtil.udtSpArea) As Boolean
+        Friend Function FindAreasInPlanes(ByRef AreaXY As modStrRalladorUtil.udtSpArea, ByRef AreaYZ As modStrRalladorUtil.udtSpArea, ByRef AreaZX As modStrRalladorUtil.udtSpArea) As Boolean
             AreaXY.Initialize()
             AreaYZ.Initialize()
             AreaZX.Initialize()
@@ -699,7 +699,7 @@ Partial Module modStrRalladorUtil
 
         End Function
 
-        Friend Function CalculateAreaIn3Planes(ByRef AreaXY As Double, ByRef AreaYZ As Double, AreaZX As Double) As Boolean
+        Friend Function CalculateAreaIn3Planes(ByRef AreaXY As Double, ByRef AreaYZ As Double, ByRef AreaZX As Double) As Boolean
             AreaXY = 0
             AreaYZ = 0
             AreaZX = 0
