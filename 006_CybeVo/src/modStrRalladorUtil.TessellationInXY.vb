@@ -569,6 +569,7 @@ Section:
                     For I1 = 0 To NoOfDivision
                         ArrHeight(ArrayNo + I1) = a - ((c / NoOfDivision) * I1)
                     Next I1
+                    ArrHeight(ArrayNo + NoOfDivision) = b
                     ArrayNo = ArrayNo + NoOfDivision
                 Next j
             End If
@@ -658,6 +659,7 @@ Section:
                     For I1 = 0 To NoOfDivision
                         ArrHeight(ArrayNo + I1) = a - ((c / NoOfDivision) * I1)
                     Next I1
+                    ArrHeight(ArrayNo + NoOfDivision) = b
                     ArrayNo = ArrayNo + NoOfDivision
                 Next j
             End If
