@@ -430,8 +430,8 @@ Partial Module modStrRalladorUtil
                 Return 0
             End If
 
-            ReDim Preserve x(Me.TotalPoints)
-            ReDim Preserve y(Me.TotalPoints)
+            ReDim Preserve x(iedges)
+            ReDim Preserve y(iedges)
 
             Dim care As Double
             care = CalculateAreaForChecking(x, y)
@@ -476,15 +476,15 @@ Partial Module modStrRalladorUtil
             ' A walk that used every point is the whole area, not a division of it.
             If iedges = Me.TotalPoints Then Return ang
 
+            ReDim Preserve x(iedges)
+            ReDim Preserve y(iedges)
+
             Dim care As Double
             care = CalculateArea(x, y)
             ' A piece with the same area as the whole area, within tolerance, is rejected as well.
             If Math.Abs(Math.Abs(care) - Me.GeometryArea) < modMesh.Dimensions.LengthTol Then
                 Return ang
             End If
-
-            ReDim Preserve x(Me.TotalPoints)
-            ReDim Preserve y(Me.TotalPoints)
 
             Dim tempArea As udtSpArea
             tempArea.TotalPoints = iedges
@@ -617,9 +617,9 @@ Partial Module modStrRalladorUtil
                             ' corners with undetermined normal
 
                             If j1 > 1 Then
-                                ang = FindNewAngles(PointIndex, j1 - 1)
+                                ang = FindNewAngles(j1 - 1, PointIndex)
                                 iu = UBound(ang)
-                                If Math.Abs((ang(iu) * 180 / Math.PI) - 180) < 1 Then
+                                If iu > 0 AndAlso Math.Abs((ang(1) * 180 / Math.PI) - 180) < 1 Then
                                     Continue For
                                 End If
                             End If
