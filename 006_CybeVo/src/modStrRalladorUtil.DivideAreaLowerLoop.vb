@@ -174,9 +174,9 @@ Partial Module modStrRalladorUtil
             If Math.Abs(Angles(PtInd) * 180 / Math.PI - 90) < 5 AndAlso Math.Abs(Angles(PtIndPost) * 180 / Math.PI - 90) < 5 Then
                Dim Dist As Double = Math.Sqrt((Me.Points(PtIndPostPost).X - Me.Points(PtIndPre).X) ^ 2 + (Me.Points(PtIndPostPost).Y - Me.Points(PtIndPre).Y) ^ 2)
                If Dist < MinDistance Then
-                  If FindSuitablePointIntersectionCheck(PtIndPre, PtIndPost) Then
+                  If FindSuitablePointIntersectionCheck(PtIndPre, PtIndPostPost) Then
                      ReDim OutAreas(2)
-                     If DivideAreaInToTwo(PtIndPre, PtIndPost, OutAreas(1), OutAreas(2), 2) Then
+                     If DivideAreaInToTwo(PtIndPre, PtIndPostPost, OutAreas(1), OutAreas(2), 2) Then
                         TotOutAreas = 2
                         OutAreas(1) = OutAreas(1).AddBoundaryPoints(AddedPointMinDistance)
                         OutAreas(2) = OutAreas(2).AddBoundaryPoints(AddedPointMinDistance)
@@ -520,7 +520,7 @@ Lbl_CheckBelow1:
          ' Rejects chords whose ends are MinimumLimit or fewer positions apart. With the default
          ' 2, a chord between the two neighbours of one vertex is refused; with 1 it is allowed
          ' and cuts off a triangle.
-         If Math.Abs(PointID1 - PointID2) <= MinimumLimit Then
+         If Math.Abs(PointID1 - PointID2) <= MinimumLimit OrElse TotalPoints - Math.Abs(PointID1 - PointID2) <= MinimumLimit Then
             Return False
          End If
          ' These are the wrap-around cases. 1 with TotalPoints is an existing edge, and 1 with
