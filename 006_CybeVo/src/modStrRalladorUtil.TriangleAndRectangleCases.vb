@@ -373,7 +373,21 @@ Partial Module modStrRalladorUtil
             Next i
 
             '' Middle Triangle Case---------------------------------------------------------------------
-            If nt = 2 Then
+            If nt = 1 Then
+                ' With one segment per side the outline is already a single triangle.
+                ReDim outAreas(1)
+                With outAreas(1)
+                    .TotalPoints = 3
+                    ReDim .Points(3)
+                    .Points(1).X = Xp1
+                    .Points(1).Y = Yp1
+                    .Points(2).X = Xp2
+                    .Points(2).Y = Yp2
+                    .Points(3).X = Xp3
+                    .Points(3).Y = Yp3
+                End With
+                Return True
+            ElseIf nt = 2 Then
                 '' This is the middle triangle case
 
                 Dim StiffCenterX As Double
