@@ -16,7 +16,7 @@ Partial Module modStrRalladorUtil
             Dim i As Integer
             For i = 1 To UBound(InAreas)
                 With InAreas(i)
-                    If TotalPoints <= 4 Then
+                    If .TotalPoints <= 4 Then
                         k += 1
                         ReDim Preserve OutAreas(k)
                         OutAreas(k) = .Clone
