@@ -686,6 +686,7 @@ ErrOverflow:
             Clone.RelDistance = RelDistance
             Clone.EdgeNO = EdgeNO
             Clone.Tag = Tag
+            Clone.tag2 = tag2
             Clone.alive = alive
             Clone.Story = Story
             Clone.tower = tower
@@ -696,7 +697,7 @@ ErrOverflow:
 
         End Function
         Public Shared Function FindAxesFromTwoPoints(pt1 As udtSpPoint, pt2 As udtSpPoint, ByRef Axis1 As udtSpPoint,
-                                                     Axis2 As udtSpPoint,
+                                                     ByRef Axis2 As udtSpPoint,
                                                      ByRef Axis3 As udtSpPoint) As Boolean
             Dim norm As Double
             Dim dX As udtSpPoint
@@ -706,9 +707,9 @@ ErrOverflow:
             Axis2.Initialize()
             Axis3.Initialize()
 
-            ' A zero-length pt1 gives no direction, so False is returned.
-            If pt1.VectorLength > 0.0# Then
-                Axis1 = pt1.Clone
+            ' Coincident points give no direction, so False is returned.
+            If dX.VectorLength > 0.0# Then
+                Axis1 = dX.Clone
                 Axis1.Normalize()
                 ' When Axis1 lies within 1e-6 of +Z or -Z, its cross product with Z would vanish,
                 ' so a fixed X and Y pair is used instead.
@@ -1021,6 +1022,8 @@ ErrOverflow:
             Clone.n = n
             Clone.pt1 = pt1.Clone
             Clone.Pt2 = Pt2.Clone
+            Clone.RealPt1 = RealPt1.Clone
+            Clone.RealPt2 = RealPt2.Clone
             Clone.Thickness = Thickness
             Clone.factor = factor
             Clone.Weight = Weight
