@@ -403,6 +403,15 @@ Partial Module modStrRalladorUtil
                     End If
                 End If
             Next i
+            If inArea.Points(u).X > 0 AndAlso inArea.Points(1).X < 0 Then
+                Count1 = Count1 + 1
+                If Count1 > UBound(LimitedXPts) Then
+                    ReDim Preserve LimitedXPts(Count1)
+                End If
+                LimitedXPts(Count1) = inArea.Points(1).Clone()
+                LimitedXPts(Count1).X = 0
+                LimitedXPts(Count1).Y = inArea.Points(u).Y + (inArea.Points(1).Y - inArea.Points(u).Y) / (inArea.Points(1).X - inArea.Points(u).X) * (-inArea.Points(u).X)
+            End If
             Dim Limted2Pts(Count1) As udtSpPoint
             Dim Count2 As Integer = 0
             For i As Integer = 1 To Count1
@@ -478,6 +487,15 @@ Partial Module modStrRalladorUtil
                     End If
                 End If
             Next i
+            If inArea.Points(u).Y > 0 AndAlso inArea.Points(1).Y < 0 Then
+                Count1 = Count1 + 1
+                If Count1 > UBound(LimitedXPts) Then
+                    ReDim Preserve LimitedXPts(Count1)
+                End If
+                LimitedXPts(Count1) = inArea.Points(1).Clone()
+                LimitedXPts(Count1).Y = 0
+                LimitedXPts(Count1).X = inArea.Points(u).X + (inArea.Points(1).X - inArea.Points(u).X) / (inArea.Points(1).Y - inArea.Points(u).Y) * (-inArea.Points(u).Y)
+            End If
             Dim Limted2Pts(Count1) As udtSpPoint
             Dim Count2 As Integer = 0
             For i As Integer = 1 To Count1
