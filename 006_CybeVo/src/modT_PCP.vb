@@ -24,7 +24,7 @@ Module modT_PCP
         i_end = entities1(k_dist_min).i_end_point
         i_close = 0
         For k_point = 1 To num_points
-            If Left(New String(points(k_point).name), 1) <> "T" Then
+            If k_point <> i AndAlso Left(New String(points(k_point).name), 1) <> "T" Then
                 Dim e_dist As Double = (points(i).y - points(k_point).y)
                 Dim e_length As Double = (points(i).x - points(k_point).x)
                 Dim dist = Hypot(e_dist, e_length)
@@ -67,7 +67,7 @@ Module modT_PCP
                 ' entity.
                 num_points = num_points + 1
                 If UBound(points) < num_points Then ReDim Preserve points(num_points)
-                If Left(New String(entities(k_dist_min).name), 2) = "$" Or Left(New String(entities(k_dist_min).name), 2) = "~" Then
+                If Mid(New String(entities(k_dist_min).name), 2, 1) = "$" Or Mid(New String(entities(k_dist_min).name), 2, 1) = "~" Then
                     i_new_point_tilda = i_new_point_tilda + 1
                     points(num_points).name = ("P~" + AddZerosInString(i_new_point_tilda, 6)).ToCharArray()
                 Else
@@ -122,13 +122,13 @@ UpdateConnectorLine:
                 ' the old end point.
                 num_entities = num_entities + 1
                 k_dist_min_add = num_entities
-                If Left(New String(entities(k_dist_min).name), 2) = "#" Then
+                If Mid(New String(entities(k_dist_min).name), 2, 1) = "#" Then
                     i_new_boundent = i_new_boundent + 1
                     entities(num_entities).name = ("L#" + AddZerosInString(i_new_boundent, 6)).ToCharArray()
-                ElseIf Left(New String(entities(k_dist_min).name), 2) = "$" Then
+                ElseIf Mid(New String(entities(k_dist_min).name), 2, 1) = "$" Then
                     i_new_segment = i_new_segment + 1
                     entities(num_entities).name = ("L$" + AddZerosInString(i_new_segment, 6)).ToCharArray()
-                ElseIf Left(New String(entities(k_dist_min).name), 2) = "~" Then
+                ElseIf Mid(New String(entities(k_dist_min).name), 2, 1) = "~" Then
                     i_new_segment_tilda = i_new_segment_tilda + 1
                     entities(num_entities).name = ("L~" + AddZerosInString(i_new_segment_tilda, 6)).ToCharArray()
                 Else
@@ -189,6 +189,8 @@ UpdateConnectorLine:
                 entities(num_entities).step_size = step_Renamed
                 entities(num_entities).ratio = 1.0
                 connector_length = Hypot((points(i_close).y - points(i_start).y), (points(i_close).x - points(i_start).x))
+                entities1(num_entities).original_number = i_subregion_number
+                StrCpy(entities1(num_entities).original_name, subregions1(i_subregion_number).original_name)
                 ' A nonzero iTP means the start point already has a tie point. That tie point is
                 ' tightened to the smaller step, the larger radius and a step no longer than the
                 ' connector.
@@ -205,6 +207,7 @@ UpdateConnectorLine:
                     End If
                 Else
                     num_points = num_points + 1
+                    If UBound(points) < num_points Then ReDim Preserve points(num_points)
                     points(num_points).iTP = i_start
                     points(i_start).iTP = num_points
                     ' The T~ name uses the point's own index, so the name matches its array slot.
@@ -253,6 +256,7 @@ UpdateConnectorLine:
                     End If
                 Else
                     num_points = num_points + 1
+                    If UBound(points) < num_points Then ReDim Preserve points(num_points)
                     points(num_points).iTP = i_end
                     points(i_end).iTP = num_points
                     points(num_points).name = ("T~" + AddZerosInString(num_points, 6)).ToCharArray()
