@@ -67,6 +67,7 @@ Module modT_PCP
                 ' entity.
                 num_points = num_points + 1
                 If UBound(points) < num_points Then ReDim Preserve points(num_points)
+                If UBound(points1) < num_points Then ReDim Preserve points1(num_points)
                 If Mid(New String(entities(k_dist_min).name), 2, 1) = "$" Or Mid(New String(entities(k_dist_min).name), 2, 1) = "~" Then
                     i_new_point_tilda = i_new_point_tilda + 1
                     points(num_points).name = ("P~" + AddZerosInString(i_new_point_tilda, 6)).ToCharArray()
@@ -208,6 +209,7 @@ UpdateConnectorLine:
                 Else
                     num_points = num_points + 1
                     If UBound(points) < num_points Then ReDim Preserve points(num_points)
+                    If UBound(points1) < num_points Then ReDim Preserve points1(num_points)
                     points(num_points).iTP = i_start
                     points(i_start).iTP = num_points
                     ' The T~ name uses the point's own index, so the name matches its array slot.
@@ -257,6 +259,7 @@ UpdateConnectorLine:
                 Else
                     num_points = num_points + 1
                     If UBound(points) < num_points Then ReDim Preserve points(num_points)
+                    If UBound(points1) < num_points Then ReDim Preserve points1(num_points)
                     points(num_points).iTP = i_end
                     points(i_end).iTP = num_points
                     points(num_points).name = ("T~" + AddZerosInString(num_points, 6)).ToCharArray()

@@ -12,11 +12,13 @@ Module modT_P_ON_E
 
 
         bln_success = True
-        If (Left(entities(k_dist_min).name, 2) = "$") Or (Left(entities(k_dist_min).name, 2) = "~") Then
+        If (Mid(entities(k_dist_min).name, 2, 1) = "$") Or (Mid(entities(k_dist_min).name, 2, 1) = "~") Then
             ' In this branch the new point takes the T point's exact coordinates, and the two are
             ' linked both ways through iTP.
             num_points = num_points + 1
             i_new_point_hush = i_new_point_hush + 1
+            If UBound(points) < num_points Then ReDim Preserve points(num_points)
+            If UBound(points1) < num_points Then ReDim Preserve points1(num_points)
             points(num_points).name = "P#" + AddZerosInString(i_new_point_hush, 6)
             points(i).iTP = num_points
             points(num_points).iTP = i
@@ -64,10 +66,11 @@ Module modT_P_ON_E
             'Cross of line
             num_points = num_points + 1
             i_new_point_hush = i_new_point_hush + 1
-            ' The points array grows here when full, which the branch above does not do.
+            ' The points and points1 arrays grow here when full, as in the branch above.
             If UBound(points) < num_points Then
                 ReDim Preserve points(num_points)
             End If
+            If UBound(points1) < num_points Then ReDim Preserve points1(num_points)
             points(num_points).name = "P#" + AddZerosInString(i_new_point_hush, 6)
             ' The new point starts at the foot of the perpendicular on the entity.
             points(num_points).x = pd(k_dist_min).Xcommon
