@@ -107,7 +107,9 @@ Module modT_US
                     If strcmp(subregions(jsub).ent_name(kr3), CStr(entities(k_dist_min).name)) = False Then
                         n_rows = n_rows + 1
 
-                        t_us_rows(n_rows) = jsub
+                        If n_rows <= UBound(t_us_rows) Then
+                            t_us_rows(n_rows) = jsub
+                        End If
 
 
                         ' ref is only ever raised to the floor, never lowered. For example, 0.05
@@ -232,8 +234,14 @@ Module modT_US
                                 kr = subregions(jrow).seq(kr3).num_ent_in_seq
                                 For jr = 1 To kr
                                     If strcmp(subregions(jrow).seq(kr3).ent_s_name(jr), entities(k_dist_min).name) = False Then
-                                        kr = kr + 1
+                                        subregions(jrow).seq(kr3).num_ent_in_seq = subregions(jrow).seq(kr3).num_ent_in_seq + 1
+                                        subregions(jrow).seq(kr3).CheckMemory()
+                                        kr = subregions(jrow).seq(kr3).num_ent_in_seq
+                                        If kr > UBound(subregions(jrow).seq(kr3).ent_s_name) Then
+                                            ReDim Preserve subregions(jrow).seq(kr3).ent_s_name(kr)
+                                        End If
                                         StrCpy(subregions(jrow).seq(kr3).ent_s_name(kr), entities(k_dist_min_add).name)
+                                        subregions1(jrow).seq_arr(kr3).i_ent_s(kr) = k_dist_min_add
                                         GoTo LRet
                                     End If
                                 Next jr
@@ -299,6 +307,10 @@ Module modT_US
                     ' Two matches: the connector is added as a separate one-entity sequence in js,
                     ' named as in case 1.
                     subregions(js).nseq = subregions(js).nseq + 1
+                    subregions(js).CheckMemorySeq()
+                    If UBound(subregions(js).seq) < subregions(js).nseq Then
+                        ReDim Preserve subregions(js).seq(subregions(js).nseq)
+                    End If
                     subregions(js).seq(subregions(js).nseq).num_ent_in_seq = 1
                     subregions(js).seq(subregions(js).nseq).CheckMemory()
                     StrCpy(subregions(js).seq(subregions(js).nseq).ent_s_name(1), entities(k_connector).name)
