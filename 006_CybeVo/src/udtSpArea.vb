@@ -530,13 +530,14 @@ skip:
             For j As Integer = i + 1 To TotalPoints
                 If DistanceBetweenPoints(i, j) > modMesh.Dimensions.LengthTol Then
                     isClosePoint(j) = True : isClosePoint(i) = True
-                    i = j
+                    i = j - 1
                     Exit For
                 Else
                     isClosePoint(j) = False
                 End If
             Next j
         Next i
+        If DistanceBetweenPoints(1, TotalPoints) <= modMesh.Dimensions.LengthTol Then isClosePoint(TotalPoints) = False
         For i As Integer = 1 To TotalPoints
             If isClosePoint(i) Then TotalClosePoint += 1
         Next i
@@ -688,7 +689,7 @@ skip:
         Area2 = Me.Clone
         If Area2.TotalPoints <> j Then
             Area2.TotalPoints = j
-            ReDim Area2.Points(j)
+            ReDim Preserve Area2.Points(j)
         End If
         For i = 1 To j
             Area2.Points(i).X = NX(i)
