@@ -39,9 +39,7 @@ Partial Public Class ELLAZOTextBox
         ' Cached before the blank check, so Edited also works when the control is entered empty.
         m_PreviousValue = Me.Text()
 
-        If Me.Text.Trim = "" Then Exit Sub
-
-        If IsNumber Then
+        If Me.Text.Trim <> "" AndAlso IsNumber Then
             mValue = CDbl(Me.Text)
         End If
 
@@ -102,9 +100,9 @@ Partial Public Class ELLAZOTextBox
                 MessageBox.Show("Please enter a numeric value.", "Invalid Value", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Me.Text = mValue.ToString
             End If
-        Else
-            MyBase.OnLostFocus(e)
         End If
+
+        MyBase.OnLostFocus(e)
 
     End Sub
 
