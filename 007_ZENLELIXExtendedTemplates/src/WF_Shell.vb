@@ -163,7 +163,7 @@ Public Class cSAPShell
         ReDim XArr(Points.Count())
 
         For Lct = 0 To Points.Count() - 1
-            XArr(Lct) = Points(Lct).X
+            XArr(Lct + 1) = Points(Lct).X
         Next
         Return XArr
     End Function
