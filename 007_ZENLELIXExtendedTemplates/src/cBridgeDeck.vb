@@ -95,10 +95,11 @@ Public Class cBridgeDeck
                 m_Depth = valueClass.m_Depth
                 m_LeftCabOffset = valueClass.m_LeftCabOffset
                 m_RightCabOffset = valueClass.m_RightCabOffset
-                ' The Dims array is shared with the source, not copied, so a clone and its
-                ' original see the same elements.
-                m_Dims = valueClass.m_Dims
+                ' The Dims array and the CLPath points are copied, so a clone and its original hold
+                ' separate elements.
+                m_Dims = If(valueClass.m_Dims Is Nothing, Nothing, CType(valueClass.m_Dims.Clone, Double()))
                 m_CLPath = valueClass.m_CLPath
+                If m_CLPath.Points IsNot Nothing Then m_CLPath.Points = CType(m_CLPath.Points.Clone, sPoint3D())
                 m_StartStays = valueClass.m_StartStays
                 m_EndStays = valueClass.m_EndStays
                 m_Material = valueClass.m_Material
@@ -566,7 +567,7 @@ Public Class cBridgeDeck
             End Set
         End Property
 
-        Private Function ShouldSerializeHeight() As Boolean
+        Private Function ShouldSerializeDepth() As Boolean
             Return False
         End Function
 
