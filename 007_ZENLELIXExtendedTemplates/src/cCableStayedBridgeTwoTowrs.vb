@@ -1165,6 +1165,15 @@ Public Class cCableStayedBridgeTwoTowrs
                             m_CableSetPier2.BackSpanSet.AddToVLines((.GetRightLegCline()))
                             m_CableSetPier2.BackSpanSet.AddToVLines((.GetLeftLegCline()))
                         End With
+                    Case BridgePylonTypes.AFrame
+                        With DirectCast(m_Pylon1, cPylonAFrame)
+                            m_CableSetPier1.BackSpanSet.AddToVLines((.GetMidCline()))
+                            m_CableSetPier1.BackSpanSet.AddToVLines((.GetMidCline()))
+                        End With
+                        With DirectCast(m_Pylon2, cPylonAFrame)
+                            m_CableSetPier2.BackSpanSet.AddToVLines((.GetMidCline()))
+                            m_CableSetPier2.BackSpanSet.AddToVLines((.GetMidCline()))
+                        End With
                     Case BridgePylonTypes.DiamondFrame
                         With DirectCast(m_Pylon1, cPylonDiamondFrame)
                             m_CableSetPier1.BackSpanSet.AddToVLines((.GetMidCline()))
@@ -1245,6 +1254,15 @@ Public Class cCableStayedBridgeTwoTowrs
                         With DirectCast(m_Pylon2, cPylonHFrame)
                             m_CableSetPier2.MainSpanSet.AddToVLines((.GetRightLegCline()))
                             m_CableSetPier2.MainSpanSet.AddToVLines((.GetLeftLegCline()))
+                        End With
+                    Case BridgePylonTypes.AFrame
+                        With DirectCast(m_Pylon1, cPylonAFrame)
+                            m_CableSetPier1.MainSpanSet.AddToVLines((.GetMidCline()))
+                            m_CableSetPier1.MainSpanSet.AddToVLines((.GetMidCline()))
+                        End With
+                        With DirectCast(m_Pylon2, cPylonAFrame)
+                            m_CableSetPier2.MainSpanSet.AddToVLines((.GetMidCline()))
+                            m_CableSetPier2.MainSpanSet.AddToVLines((.GetMidCline()))
                         End With
                     Case BridgePylonTypes.DiamondFrame
                         With DirectCast(m_Pylon1, cPylonDiamondFrame)
@@ -2058,8 +2076,8 @@ Public Class cCableStayedBridgeTwoTowrs
                 m_CableSetPier2.MainSpanSet.AddToHPaths((m_Deck.GetCenterCablePath()))
 
                 'Determine Cable Pattern Height
-                Dim pht1 As Double = m_CableSetPier1.BackSpanSet.StartDistX - m_CableSetPier1.BackSpanSet.EndDistX
-                Dim pht2 As Double = m_CableSetPier2.BackSpanSet.EndDistX - m_CableSetPier2.BackSpanSet.StartDistX
+                Dim pht1 As Double = m_CableSetPier1.MainSpanSet.EndDistX - m_CableSetPier1.MainSpanSet.StartDistX
+                Dim pht2 As Double = m_CableSetPier2.MainSpanSet.StartDistX - m_CableSetPier2.MainSpanSet.EndDistX
 
                 'Vertical Lines for PatternSet of Cables in The MainSpanSet
                 Select Case m_PylonType
@@ -2570,6 +2588,8 @@ Public Class cCableStayedBridgeTwoTowrs
 
                         pyl.WidthBot = widthBot
                         pyl.WidthTop = widthTop
+                        pyl2.WidthBot = widthBot
+                        pyl2.WidthTop = widthTop
 
                     Case BridgePylonTypes.SingleLeg
                         Dim pyl As cPylonSingle = DirectCast(m_Pylon1, cPylonSingle)
@@ -2678,14 +2698,14 @@ Public Class cCableStayedBridgeTwoTowrs
             GenDefaultPierFoundations()
 
             ' The same shrinking-list guard applies as in the pier removal above. This pass drops
-            ' every exact cFooting, cPileGroup or cBridgePier entry, whether it belongs to a pylon
+            ' every exact cFooting or cPileGroup entry and every cBridgePier, whether it belongs to a pylon
             ' or to a pier.
             For K As Integer = 0 To m_Objects.Count - 1
                 If K < m_Objects.Count AndAlso m_Objects(K) IsNot Nothing Then
                     Dim tp As Type = m_Objects(K).GetType
                     If tp = GetType(cPileGroup) OrElse
                        tp = GetType(cFooting) OrElse
-                       tp = GetType(cBridgePier) Then
+                       TypeOf m_Objects(K) Is cBridgePier Then
                         m_Objects.RemoveAt(K)
                         K -= 1
                     End If
