@@ -113,9 +113,9 @@ Public Class cConnectionPipePipe1
         End Get
         Set(ByVal value As Double)
             ' Accepted only if the main diameter is more than twice its wall thickness and at
-            ' least BranchDia / 0.8. With D2 8 and wall 0.4, D1 must be >= 10 and > 0.8. The
+            ' least BranchDia / 0.75. With D2 8 and wall 0.4, D1 must be >= about 10.67 and > 0.8. The
             ' first test is already implied by the third whenever BranchDia is not negative.
-            If value >= Me.m_BranchDia AndAlso value > Me.m_MainThickness * 2.0 AndAlso value * 0.8 >= Me.m_BranchDia Then
+            If value >= Me.m_BranchDia AndAlso value > Me.m_MainThickness * 2.0 AndAlso value * 0.75 >= Me.m_BranchDia Then
                 m_MainDia = value
             End If
 
