@@ -303,15 +303,15 @@ Public Class cConnectionPipePipe2
 #End Region
 
   ''' <summary>
-  ''' Upper bound for D2 at the current Angle2. Angles over 180 have 180 subtracted before use.
-  ''' The remainder is divided by 2.1 and D1 * sin of it is returned. For 120: 57.1 degrees, sin
-  ''' about 0.840, times 12 gives about 10.08. For 240: 60 becomes 28.6 degrees, giving about
-  ''' 5.74.
+  ''' Upper bound for D2 at the current Angle2. Angles over 180 are taken as 360 minus the angle
+  ''' before use. The result is divided by 2.1 and D1 * sin of it is returned. For 120: 57.1
+  ''' degrees, sin about 0.840, times 12 gives about 10.08. For 240: 120 is used, giving the same
+  ''' 10.08.
   ''' </summary>
   Private Function MaxDia2ForAngle() As Double
     Dim angleDeg As Double = Me.m_Angle2
     If Me.m_Angle2 > 180 Then
-      angleDeg = Me.m_Angle2 - 180
+      angleDeg = 360 - Me.m_Angle2
     End If
     angleDeg = angleDeg / 2.1
 

@@ -178,6 +178,18 @@ Public Class PipingTemplateTests
         f.Close()
     End Sub
 
+    ''' <summary>A branch past 180 degrees takes the diameters of its mirror below 180 (240 mirrors 120, where 9 fits).</summary>
+    <Fact>
+    Public Sub BranchPast180DegreesTakesItsDiameter()
+        Dim app As HostApp = Nothing
+        Dim f = Open(app)
+        Dim c = DirectCast(Add(f, eComponentCategories.Connections, eComponentConnections.ConnectionPipePipe2,
+                               New Dictionary(Of String, Object) From {{"Angle2", 240.0}, {"BranchDia", 9.0}}), cConnectionPipePipe2)
+        Assert.Equal(240.0, c.Angle2)
+        Assert.Equal(9.0, c.BranchDia)
+        f.Close()
+    End Sub
+
     <Fact>
     Public Sub ComponentEditorShowsItsButtons()
         Dim app As HostApp = Nothing
