@@ -134,7 +134,7 @@ Public Class cConnectionPipeRectPlate
             ' yy is the axial distance from where the pipe axis crosses the plate to the far edge
             ' of the oblique cut. The pipe must be longer than 1.2 times it. At 45 degrees with D
             ' 12, yy is 6, so the length must exceed 7.2.
-            Dim yy As Double = (value * 0.5) / Math.Tan(DegToRad(SlicedAngle))
+            Dim yy As Double = (value * 0.5) / Math.Abs(Math.Tan(DegToRad(SlicedAngle)))
             If m_PipeLen > 1.2 * yy Then
               m_PipeDia = value
             End If
@@ -156,7 +156,7 @@ Public Class cConnectionPipeRectPlate
       Select Case SlicedAngle
         Case 10 To 80, 100 To 170
           ' This is the same length rule as in PipeDia, applied to the new length.
-          Dim yy As Double = (m_PipeDia * 0.5) / Math.Tan(DegToRad(m_Angle))
+          Dim yy As Double = (m_PipeDia * 0.5) / Math.Abs(Math.Tan(DegToRad(m_Angle)))
           If value > 1.2 * yy Then
             m_PipeLen = value
           End If
@@ -194,7 +194,7 @@ Public Class cConnectionPipeRectPlate
         Dim yy As Double
         Select Case SlicedAngle
           Case 10 To 80, 100 To 170
-            yy = (m_PipeDia * 0.5) / Math.Tan(DegToRad(SlicedAngle))
+            yy = (m_PipeDia * 0.5) / Math.Abs(Math.Tan(DegToRad(SlicedAngle)))
             If m_PipeLen > 1.2 * yy Then
               m_Angle = value
             End If
