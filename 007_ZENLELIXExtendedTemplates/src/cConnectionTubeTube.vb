@@ -103,9 +103,9 @@ Public Class cConnectionTubeTube : Inherits cTemplateComponent
       ' current values of the other fields, so the order of edits matters. For example, a
       ' thicker wall is refused until the tube has been made large enough.
       Dim minDim = Math.Min(m_BranchA, m_BranchB)
-      ' The value must be more than twice the main wall and no larger than the smaller branch
-      ' side. With a 0.4 wall and a 6 x 8 branch, the value must be above 0.8 and at most 6.
-      If value > m_MainThickness * 2.0 AndAlso value <= minDim Then
+      ' The value must be more than twice the main wall and no smaller than the smaller branch
+      ' side. With a 0.4 wall and a 6 x 8 branch, the value must be above 0.8 and at least 6.
+      If value > m_MainThickness * 2.0 AndAlso value >= minDim Then
         m_MainA = value
       End If
     End Set
@@ -119,7 +119,7 @@ Public Class cConnectionTubeTube : Inherits cTemplateComponent
     End Get
     Set(ByVal value As Double)
       Dim minDim = Math.Min(m_BranchA, m_BranchB)
-      If value > m_MainThickness * 2.0 AndAlso value <= minDim Then
+      If value > m_MainThickness * 2.0 AndAlso value >= minDim Then
         m_MainB = value
       End If
     End Set
