@@ -29,6 +29,13 @@ Public Class cModelForSAP
     Public Sub New(ByVal value As cModelForSAP)
         MyBase.New()
         MyBase.Initialize()
+        mFrames = value.mFrames
+        mCables = value.mCables
+        mShells = value.mShells
+        mGrids = value.mGrids
+        mRestraints = value.mRestraints
+        mSolids = value.mSolids
+        mGroups = value.mGroups
     End Sub
     ''' <summary>
     ''' Creates only frames, cables, shells and solids. Grids, restraints and groups stay Nothing
