@@ -65,7 +65,7 @@ Public Class cPipeBentArc
             Return m_Thickness
         End Get
         Set(ByVal value As Double)
-            If value > 0 AndAlso value <= m_Diameter / 2 Then m_Thickness = value
+            If value > 0 AndAlso value < m_Diameter / 2 Then m_Thickness = value
         End Set
     End Property
 

@@ -188,9 +188,9 @@ Public Class cPipeBentSharply : Inherits cTemplateComponent
             Return m_Thickness
         End Get
         Set(ByVal Value As Double)
-            ' Any value up to and including half the diameter is accepted. Larger values are
-            ' dropped.
-            If Not (Value > m_Diameter / 2.0#) Then
+            ' Only values strictly between zero and half the diameter are accepted. Other values
+            ' are dropped.
+            If Value > 0 AndAlso Value < m_Diameter / 2.0# Then
                 m_Thickness = Value
             End If
         End Set

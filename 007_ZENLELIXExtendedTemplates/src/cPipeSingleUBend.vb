@@ -140,10 +140,10 @@ Public Class cPipeSingleUBend
             Return m_Thickness
         End Get
         Set(ByVal value As Double)
-            ' Only values above D/2 are rejected, so D/2 itself is kept, as are zero and negative
-            ' values. The check uses the current diameter, so the order in which D, t and R are
+            ' Only values strictly between zero and D/2 are kept. The check uses the current
+            ' diameter, so the order in which D, t and R are
             ' set decides which values get through.
-            If Not (value > m_Diameter / 2) Then
+            If value > 0 AndAlso value < m_Diameter / 2 Then
                 m_Thickness = value
             End If
         End Set

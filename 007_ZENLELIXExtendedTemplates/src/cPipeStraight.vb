@@ -97,9 +97,9 @@ Imports ZENLELIX.NAUtil.Gr3D
             Return m_Thickness
         End Get
         Set(value As Double)
-            ' Thickness is kept only up to half the current diameter, and equal to it is allowed.
-            ' With D = 12, any t up to 6 is accepted and anything larger is ignored.
-            If Not (value > m_Diameter / 2) Then m_Thickness = value
+            ' Thickness is kept only between zero and half the current diameter, both excluded.
+            ' With D = 12, any t above 0 and below 6 is accepted and anything else is ignored.
+            If value > 0 AndAlso value < m_Diameter / 2 Then m_Thickness = value
         End Set
     End Property
     <System.ComponentModel.Browsable(False)> Public Overrides Property NumMeshRadial As Integer

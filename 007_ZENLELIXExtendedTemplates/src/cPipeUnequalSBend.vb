@@ -137,9 +137,9 @@ Public Class cPipeUnequalSBend
 			Return Me.m_Thickness
 		End Get
 		Set
-			' Only values above half the current diameter are rejected. A value equal to half
-			' the diameter is taken.
-			If Not [Value] > m_Diameter / 2 Then
+			' Only values above zero and below half the current diameter are taken. Others are
+			' rejected.
+			If [Value] > 0 AndAlso [Value] < m_Diameter / 2 Then
 				Me.m_Thickness = [Value]
 			End If
 		End Set

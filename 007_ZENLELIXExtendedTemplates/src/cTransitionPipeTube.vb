@@ -173,7 +173,7 @@ Public Class cTransitionPipeTube
             'constraint
             Dim theta As Double = Math.Min(m_TubeA, m_TubeB)
             theta = Math.Min(theta, m_PipeDia)
-            If Not (value > theta / 2) Then
+            If value > 0 AndAlso value < theta / 2 Then
                 m_Thickness = value
             End If
         End Set

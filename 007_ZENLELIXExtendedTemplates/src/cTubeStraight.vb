@@ -173,10 +173,10 @@ Public Class cTubeStraight
     End Get
     Set(ByVal Value As Double)
       Dim G As Double = System.Math.Min(Me.m_DimA, Me.m_DimB)
-      ' A wall thicker than half the smaller side is ignored without error, and exactly half is
-      ' accepted. With A = 8 and B = 12 the limit is 4, so 4 is stored and 4.1 keeps the old
+      ' A wall of zero or less, or of half the smaller side or more, is ignored without error.
+      ' With A = 8 and B = 12 the limit is 4, so 3.9 is stored and 4 keeps the old
       ' value. Thinning the wall first lets a later, smaller A or B pass its own check.
-      If Not (Value > (G / 2.0#)) Then Me.m_Thickness = Value
+      If Value > 0 AndAlso Value < G / 2.0# Then Me.m_Thickness = Value
     End Set
   End Property
 
