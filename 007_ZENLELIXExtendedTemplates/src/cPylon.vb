@@ -252,9 +252,6 @@ Public Class cPylon
         <cCategoryAttribute(CategoryGeneral)>
         <cDisplayNameAttribute("Material Type")>
         <cDescriptionAttribute("Material Type to be used for this Pier.")>
-        <System.ComponentModel.Editor(GetType(cCalculatorEditor), GetType(System.Drawing.Design.UITypeEditor))>
-        <System.ComponentModel.TypeConverter(GetType(cGlobalConverter))>
-        <cUnit(cDisplayUnit.eType.Length)>
         Public Property Material As String
             Get
                 Return Parent.Material
