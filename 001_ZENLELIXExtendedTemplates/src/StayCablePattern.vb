@@ -353,7 +353,7 @@ Public Class cStayCablePattern
                 Else
                     ' Diameters are read from Data(1) to Data(NCables), so Data must hold
                     ' NCables + 1 entries, with slot 0 unused.
-                    Dim aCable As New sCylinder(m_Diameters.Data(n), p1, p2)
+                    Dim aCable As New sCylinder(m_Diameters.Data(n) / 2, p1, p2)
                     Dim acableEnts As cGMEntities = aCable.GetGlobalMesh(inDS.MeshPrefs, 0, 0)
                     acableEnts.AssignColor(xApp.DisplaySettings.GetColorForObjectTag(Me, BridgeObjectDisplayTags.Cable))
                     meshentities.Add(acableEnts)

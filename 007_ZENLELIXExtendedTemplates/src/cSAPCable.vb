@@ -233,7 +233,7 @@ Public Class cSAPCable
         Pt2.Move(inDx, inDy, inDz)
     End Sub
     Public Function GetGeometicMesh(inDS As cDisplaySettings) As cGMEntities
-        Dim tCyl As New sCylinder(Me.Diameter, Pt1.ToPoint3D, Pt2.ToPoint3D)
+        Dim tCyl As New sCylinder(Me.Diameter / 2, Pt1.ToPoint3D, Pt2.ToPoint3D)
         GetGeometicMesh = tCyl.GetGlobalMesh(inDS.MeshPrefs, 0, 0)
         GetGeometicMesh.AssignColor(Color.LightBlue.ToArgb)
     End Function

@@ -312,7 +312,7 @@ Public Class cStayCablePattern
                 Else
                     ' Diameters are read from Data(1) to Data(NCables), so Data must hold NCables
                     ' + 1 entries and slot 0 is never drawn.
-                    Dim s As New NAUtil.Gr3D.sCylinder(Me.m_Diameters.Data(j), p1, p2)
+                    Dim s As New NAUtil.Gr3D.sCylinder(Me.m_Diameters.Data(j) / 2, p1, p2)
                     Dim nGM As NAUtil.Gr3D.cGMEntities = s.GetGlobalMesh(inDS.MeshPrefs, 0, 0)
                     nGM.AssignColor(
                         xApp.DisplaySettings.GetColorForObjectTag(Me, BridgeObjectDisplayTags.Cable))

@@ -59,11 +59,11 @@ Public Class cSAPCable
     End Sub
 
     ''' <summary>
-    ''' The cylinder takes its size from Diameter, so a zero diameter gives no visible
+    ''' The cylinder's radius is half the Diameter, so a zero diameter gives no visible
     ''' thickness.
     ''' </summary>
     Public Function GetGeometicMesh(inDS As cDisplaySettings) As cGMEntities
-        Dim cyl As New sCylinder(Diameter, Pt1.ToPoint3D, Pt2.ToPoint3D)
+        Dim cyl As New sCylinder(Diameter / 2, Pt1.ToPoint3D, Pt2.ToPoint3D)
         Dim ents = cyl.GetGlobalMesh(inDS.MeshPrefs, 0, 0)
         ents.AssignColor(Drawing.Color.LightBlue.ToArgb)
         Return ents
