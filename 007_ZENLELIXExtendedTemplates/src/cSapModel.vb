@@ -49,7 +49,7 @@ Public Class cSapModel
         Next
         If Not bFound Then
             Dim AreaProp As New cSAPAreaProp(inThickness, inMat)
-            If inThickness = AreaProp.Thickness And inMat <> AreaProp.MatProp Then
+            If Me.m_AreaProps.Exists(Function(p) p.Thickness = inThickness And p.MatProp <> inMat) Then
                 AreaProp.Name &= "-" & inMat
             End If
             Me.m_AreaProps.Add(AreaProp)
