@@ -739,18 +739,20 @@ Public Class cSoilDataForKEditor
             LayerKsEditor.Text = "KS"
             LayerKsEditor.DataSource = TbIO
 
-            If LayerKsEditor.ShowDialog() = DialogResult.OK Then
-                ' The layers are updated in place, and the same object is returned. On cancel,
-                ' data is left as it was.
-                data.UpdateFromDataTable(LayerKsEditor.DataSource)
-            End If
-
-            LayerKsEditor.Dispose()
+            Try
+                If LayerKsEditor.ShowDialog() = DialogResult.OK Then
+                    ' The layers are updated in place, and the same object is returned. On cancel,
+                    ' data is left as it was.
+                    data.UpdateFromDataTable(LayerKsEditor.DataSource)
+                End If
+            Finally
+                LayerKsEditor.Dispose()
+            End Try
             Return value
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+            Return value
         End Try
-        ' Any exception in the editor is swallowed, and Nothing is returned.
         Return Nothing
     End Function
 End Class

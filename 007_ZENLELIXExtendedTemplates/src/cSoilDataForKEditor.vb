@@ -40,14 +40,19 @@ Public Class cSoilDataForKEditor
 
             lArrDlg.Text = "KS"
             lArrDlg.DataSource = lArrTable
-            If lArrDlg.ShowDialog() = DialogResult.OK Then
-                ' This replaces the whole Layers list rather than editing the existing
-                ' entries.
-                lVal.UpdateFromDataTable(lArrDlg.DataSource)
-            End If
-            lArrDlg.Dispose()
+            Try
+                If lArrDlg.ShowDialog() = DialogResult.OK Then
+                    ' This replaces the whole Layers list rather than editing the existing
+                    ' entries.
+                    lVal.UpdateFromDataTable(lArrDlg.DataSource)
+                End If
+            Finally
+                lArrDlg.Dispose()
+            End Try
             Return value
         Catch ex As Exception
+            MsgBox(ex.Message)
+            Return value
         End Try
         Return Nothing
     End Function
@@ -140,11 +145,12 @@ Public Class cSoilDataForK
     End Function
 
     Public Sub UpdateFromDataTable(ByVal inDataTable As DataTable)
-        Layers = New List(Of cSoilKVal)
+        Dim lLayers As New List(Of cSoilKVal)
         For i As Integer = 0 To inDataTable.Rows.Count - 1
             ' Each cell goes through CDbl, so every cell must convert to a Double.
-            Layers.Add(New cSoilKVal(CDbl(inDataTable.Rows(i)(0)), CDbl(inDataTable.Rows(i)(1))))
+            lLayers.Add(New cSoilKVal(CDbl(inDataTable.Rows(i)(0)), CDbl(inDataTable.Rows(i)(1))))
         Next
+        Layers = lLayers
     End Sub
 
 End Class

@@ -298,8 +298,8 @@ Public Class cSoilDataForKEditor
             vDataTable.Columns.Add(String.Format("Ks, {0}", vKsUnit))
             vDataTable.Columns.Add("Shear Factor")
 
-            ' value must be a cSoilDataForK. Any other type throws here, and the Catch turns
-            ' that into a Nothing result.
+            ' value must be a cSoilDataForK. Any other type throws here, and the Catch shows the
+            ' message and returns value unchanged.
             Dim vData As cSoilDataForK = DirectCast(value, cSoilDataForK)
             Dim vRowNumber As Integer = 1
 
@@ -323,17 +323,21 @@ Public Class cSoilDataForKEditor
             HelpConnection.SetHelp(DirectCast(vDlg, Form), vDlg.HelpProvider1, 914, 730)
 
             vDlg.DataSource = vDataTable           'display
-            If vDlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            Try
+                If vDlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-                ' Edits are written back into the same cSoilDataForK, and that same object is
-                ' returned. A cancelled dialog leaves it untouched.
-                vData.UpdateFromDataTable(vDlg.DataSource)
+                    ' Edits are written back into the same cSoilDataForK, and that same object is
+                    ' returned. A cancelled dialog leaves it untouched.
+                    vData.UpdateFromDataTable(vDlg.DataSource)
 
-            End If
-
-            vDlg.Dispose()
+                End If
+            Finally
+                vDlg.Dispose()
+            End Try
             Return value
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return value
         End Try
         Return Nothing
     End Function

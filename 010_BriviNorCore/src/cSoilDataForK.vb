@@ -74,17 +74,18 @@ Public Class cSoilDataForK
         Return String.Format("<Click to Modify ({0} values)>", If(Layers Is Nothing, 0, Layers.Count))
     End Function
     Public Sub UpdateFromDataTable(ByVal inDataTable As DataTable)
-        ' Replaces all existing layers rather than merging with them.
-        Layers = New List(Of cSoilKVal)
+        ' Replaces all existing layers rather than merging with them, once every row has converted.
+        Dim lLayers As New List(Of cSoilKVal)
         For i As Integer = 0 To inDataTable.Rows.Count - 1
             ' A blank caption on the first column marks it as a row header, so thickness, K and
             ' shear factor are read one column later. CDbl throws on empty or non-numeric cells.
             If inDataTable.Columns(0).Caption = " " Then
-                Layers.Add(New cSoilKVal(CDbl(inDataTable.Rows(i)(1)), CDbl(inDataTable.Rows(i)(2)), CDbl(inDataTable.Rows(i)(3))))
+                lLayers.Add(New cSoilKVal(CDbl(inDataTable.Rows(i)(1)), CDbl(inDataTable.Rows(i)(2)), CDbl(inDataTable.Rows(i)(3))))
             Else
-                Layers.Add(New cSoilKVal(CDbl(inDataTable.Rows(i)(0)), CDbl(inDataTable.Rows(i)(1)), CDbl(inDataTable.Rows(i)(2))))
+                lLayers.Add(New cSoilKVal(CDbl(inDataTable.Rows(i)(0)), CDbl(inDataTable.Rows(i)(1)), CDbl(inDataTable.Rows(i)(2))))
             End If
         Next i
+        Layers = lLayers
     End Sub
 End Class
 Public Class cSoilKVal
