@@ -66,7 +66,14 @@ Public Class cStayCablePattern
                 ' m_Location, SpanLength and HeightAboveDeck are not copied here.
                 m_PatternType = value.m_PatternType
                 m_NCables = value.m_NCables
-                m_Diameters = value.m_Diameters
+                If value.m_Diameters IsNot Nothing Then
+                    m_Diameters = New cGeneralDoubleArray(0)
+                    m_Diameters.Data = CType(value.m_Diameters.Data.Clone, Double())
+                    m_Diameters.StartIndex = value.m_Diameters.StartIndex
+                    m_Diameters.EndIndex = value.m_Diameters.EndIndex
+                Else
+                    m_Diameters = Nothing
+                End If
                 m_StartVDist = value.m_StartVDist
                 m_EndVDist = value.m_EndVDist
                 m_StartHDist = value.m_StartHDist
@@ -322,11 +329,10 @@ Public Class cStayCablePattern
         Dim mult As Integer = 1
         ' Cable n sits at StartVDist + (n - 1) * space on the pylon and StartHDist + (n - 1) *
         ' dSpace along the deck, so cable 1 is at the start distances and cable NCables at the
-        ' end distances. With 10 cables from 10 to 30, space is 20 / 9, about 2.222. NCables
-        ' must be at least 2, because with 1 the divisor is zero and the double result is
-        ' Infinity or NaN rather than an exception.
-        Dim space As Double = (m_EndVDist - m_StartVDist) / (m_NCables - 1)
-        Dim dSpace As Double = (m_EndHDist - m_StartHDist) / (m_NCables - 1)
+        ' end distances. With 10 cables from 10 to 30, space is 20 / 9, about 2.222. A single
+        ' cable sits at the start distances.
+        Dim space As Double = If(m_NCables > 1, (m_EndVDist - m_StartVDist) / (m_NCables - 1), 0.0)
+        Dim dSpace As Double = If(m_NCables > 1, (m_EndHDist - m_StartHDist) / (m_NCables - 1), 0.0)
         Dim endX2 As Double = 0
         ' Left patterns run the deck ends toward negative X from the pylon point. With p1.X =
         ' 100 and offset 10, the deck end is at 110 on the Right and 90 on the Left.
@@ -370,8 +376,8 @@ Public Class cStayCablePattern
         Dim mult As Integer = 1
         ' This geometry has to stay identical to GetGeometicMesh, so that the drawn cables and
         ' the analysis cables coincide.
-        Dim space As Double = (m_EndVDist - m_StartVDist) / (m_NCables - 1)
-        Dim dSpace As Double = (m_EndHDist - m_StartHDist) / (m_NCables - 1)
+        Dim space As Double = If(m_NCables > 1, (m_EndVDist - m_StartVDist) / (m_NCables - 1), 0.0)
+        Dim dSpace As Double = If(m_NCables > 1, (m_EndHDist - m_StartHDist) / (m_NCables - 1), 0.0)
         Dim endX2 As Double = 0
         If m_Location = eLeftRight.Left Then mult = -1
         For vpath As Integer = 1 To m_VLines.Count

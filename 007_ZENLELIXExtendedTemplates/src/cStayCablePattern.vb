@@ -74,9 +74,16 @@ Public Class cStayCablePattern
 
                 m_PatternType = v.m_PatternType
                 m_NCables = v.m_NCables
-                ' Diameters, VLines and HPaths are taken as the same references from the source,
-                ' not rebuilt here.
-                m_Diameters = v.m_Diameters
+                ' Diameters are copied into a new array; VLines and HPaths are taken as the same
+                ' references from the source, not rebuilt here.
+                If v.m_Diameters IsNot Nothing Then
+                    m_Diameters = New cGeneralDoubleArray(Math.Max(v.m_Diameters.Data.Length - 1, 0))
+                    m_Diameters.StartIndex = v.m_Diameters.StartIndex
+                    m_Diameters.EndIndex = v.m_Diameters.EndIndex
+                    Array.Copy(v.m_Diameters.Data, m_Diameters.Data, Math.Min(v.m_Diameters.Data.Length, m_Diameters.Data.Length))
+                Else
+                    m_Diameters = Nothing
+                End If
                 m_StartVDist = v.m_StartVDist
                 m_EndVDist = v.m_EndVDist
                 m_StartHDist = v.m_StartHDist
@@ -118,7 +125,7 @@ Public Class cStayCablePattern
         End Get
         Set
             m_Location = Value
-            Me.ImageName = String.Format("Cables_{0}_{1}", StayCablePatternTypes.Harp, m_Location.ToString)
+            Me.ImageName = String.Format("Cables_{0}_{1}", m_PatternType, m_Location.ToString)
         End Set
     End Property
     <Browsable(False)>
@@ -128,7 +135,7 @@ Public Class cStayCablePattern
         End Get
         Set
             m_PatternType = Value
-            Me.ImageName = String.Format("Cables_{0}_{1}", StayCablePatternTypes.Harp, m_Location.ToString)
+            Me.ImageName = String.Format("Cables_{0}_{1}", m_PatternType, m_Location.ToString)
         End Set
     End Property
 
@@ -291,10 +298,10 @@ Public Class cStayCablePattern
             ' count.
             Dim HLine As New NAUtil.Gr3D.sLine3D(m_HPaths(i).Points(1), m_HPaths(i).Points(2))
             ' Spacing divides the span between the first and last cable into NCables - 1 equal
-            ' steps, so at least two cables are needed. With the defaults (10 cables, 10 to 30),
+            ' steps; a single cable sits at the start. With the defaults (10 cables, 10 to 30),
             ' VSpan = 20 / 9 ≈ 2.222, so cable 1 sits at 10 and cable 10 at 30.
-            Dim VSpan As Double = (m_EndVDist - m_StartVDist) / (m_NCables - 1)
-            Dim HSpan As Double = (m_EndHDist - m_StartHDist) / (m_NCables - 1)
+            Dim VSpan As Double = If(m_NCables > 1, (m_EndVDist - m_StartVDist) / (m_NCables - 1), 0.0)
+            Dim HSpan As Double = If(m_NCables > 1, (m_EndHDist - m_StartHDist) / (m_NCables - 1), 0.0)
             For j = 1 To m_NCables
                 Dim VDist As Double = m_StartVDist + (j - 1) * VSpan
                 ' The pylon end is found by height (Z) on the pylon line, and the deck end by X on
@@ -330,8 +337,8 @@ Public Class cStayCablePattern
         For i = 1 To m_VLines.Count
             Dim VLine As NAUtil.Gr3D.sLine3D = m_VLines(i)
             Dim HLine As New NAUtil.Gr3D.sLine3D(m_HPaths(i).Points(1), m_HPaths(i).Points(2))
-            Dim VSpan As Double = (m_EndVDist - m_StartVDist) / (m_NCables - 1)
-            Dim HSpan As Double = (m_EndHDist - m_StartHDist) / (m_NCables - 1)
+            Dim VSpan As Double = If(m_NCables > 1, (m_EndVDist - m_StartVDist) / (m_NCables - 1), 0.0)
+            Dim HSpan As Double = If(m_NCables > 1, (m_EndHDist - m_StartHDist) / (m_NCables - 1), 0.0)
             For j = 1 To m_NCables
                 Dim VDist As Double = m_StartVDist + (j - 1) * VSpan
                 Dim p1 As NAUtil.Gr3D.sPoint3D = VLine.GetPointAtZ(VDist)

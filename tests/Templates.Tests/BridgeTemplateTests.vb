@@ -131,6 +131,39 @@ Public Class BridgeTemplateTests
         Next
     End Sub
 
+    Private Shared Function Bridge(ByVal f As fCableStayedMain2Towers) As cCableStayedBridgeTwoTowrs
+        Return DirectCast(GetType(fCableStayedMain2Towers).GetField("m_Bridge", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), cCableStayedBridgeTwoTowrs)
+    End Function
+
+    ''' <summary>A span set cut to one cable (as in the component details) gives that cable at the set's start distances, not at NaN.</summary>
+    <Fact>
+    Public Sub SpanSetOfOneCableLiesAtItsStart()
+        Dim f = Open(NewHost())
+        Dim cableSet = Bridge(f).CableSetPier1
+        cableSet.MainSpanSet.NCables = 1
+        Dim model As New cSapModel With {.CableProps = New cSAPCableProps}
+        model.AddStandardMaterials()
+        Dim cables = cableSet.MainSpanSet.GetCableObjects(New sSAPMeshOptions, model).Cast(Of cSAPCable).ToList
+        Assert.NotEmpty(cables)
+        For Each c In cables
+            For Each v In {c.Pt1.X, c.Pt1.Y, c.Pt1.Z, c.Pt2.X, c.Pt2.Y, c.Pt2.Z}
+                Assert.False(Double.IsNaN(v) OrElse Double.IsInfinity(v))
+            Next
+        Next
+        f.Close()
+    End Sub
+
+    ''' <summary>The component details edit a clone of the bridge: its cable diameters are its own, so Cancel leaves the form's bridge as it was.</summary>
+    <Fact>
+    Public Sub CloneOfTheBridgeHasItsOwnCableDiameters()
+        Dim f = Open(NewHost())
+        Dim before = Bridge(f).CableSetPier1.MainSpanSet.Diameters.Data(1)
+        Dim copy = DirectCast(Bridge(f).Clone, cCableStayedBridgeTwoTowrs)
+        copy.CableSetPier1.MainSpanSet.Diameters.Data(1) = before * 3
+        Assert.Equal(before, Bridge(f).CableSetPier1.MainSpanSet.Diameters.Data(1))
+        f.Close()
+    End Sub
+
     ''' <summary>Closes the program's message box (titled title) once it shows; returns the timer doing so.</summary>
     Private Shared Function CloseMessageBox(ByVal title As String) As Timer
         Dim t As New Timer With {.Interval = 100}
