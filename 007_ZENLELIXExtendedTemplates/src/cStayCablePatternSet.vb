@@ -62,11 +62,11 @@ Public Class cStayCablePatternSet
         Me.m_PatternType = tVal.m_PatternType
         Me.m_Material = tVal.m_Material
         Me.m_DefDiameter = tVal.m_DefDiameter
-        ' The three patterns are shared by reference, not cloned, so a copy made through Clone
-        ' and its source edit the same pattern objects.
-        Me.m_DefSet = tVal.m_DefSet
-        Me.m_BackSpanSet = tVal.m_BackSpanSet
-        Me.m_MainSpanSet = tVal.m_MainSpanSet
+        ' The three patterns are cloned, so a copy made through Clone and its source do not
+        ' share pattern objects.
+        Me.m_DefSet = If(tVal.m_DefSet Is Nothing, Nothing, tVal.m_DefSet.Clone)
+        Me.m_BackSpanSet = If(tVal.m_BackSpanSet Is Nothing, Nothing, tVal.m_BackSpanSet.Clone)
+        Me.m_MainSpanSet = If(tVal.m_MainSpanSet Is Nothing, Nothing, tVal.m_MainSpanSet.Clone)
       End If
     End If
     ' This branch is reached when inValue is Nothing or is not a cStayCablePatternSet.
