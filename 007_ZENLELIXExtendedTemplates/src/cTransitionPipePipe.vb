@@ -20,8 +20,8 @@ Public Class cTransitionPipePipe
     End Sub
     ''' <summary>
     ''' With DoInitialize False, all six dimensions stay at the Double default 0. In that state the
-    ''' diameter setters accept any positive value, and Thickness accepts only values of 0 or less
-    ''' until a diameter is set.
+    ''' diameter setters accept any positive value, and Thickness accepts no value until a
+    ''' diameter is set.
     ''' </summary>
     Public Sub New(DoInitialize As Boolean)
         MyBase.New(False)
@@ -199,10 +199,10 @@ Public Class cTransitionPipePipe
             ' The limit uses the diameters as they stand now, so when both change, set the
             ' diameters before the thickness.
             Dim Minimandia = Math.Min(m_Pipe1Dia, m_Pipe2Dia)
-            ' Thickness up to and including half the smaller diameter is kept; a larger value is
-            ' dropped without an exception. With D1 = 12 and D2 = 8 the limit is 4, so 4 is
-            ' accepted and 4.01 leaves the old value in place.
-            If Not (value > Minimandia / 2) Then Me.m_Thickness = value
+            ' Thickness above zero and below half the smaller diameter is kept; any other value is
+            ' dropped without an exception. With D1 = 12 and D2 = 8 the limit is 4, so 3.99 is
+            ' accepted and 4 leaves the old value in place.
+            If value > 0 AndAlso value < Minimandia / 2 Then Me.m_Thickness = value
         End Set
     End Property
 
