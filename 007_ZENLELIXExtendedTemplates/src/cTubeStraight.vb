@@ -708,12 +708,12 @@ Public Class cTubeStraight
     ' Do the ends.
     If Me.m_CloseEnds Then
 
-      Face = ZENLELIX.ExtendedTemplates.xMeshing.MeshRectangleInQuads(Me.m_DimA, Me.m_DimB, NumTangentialLayers, NumRadialLayers,
+      Face = ZENLELIX.ExtendedTemplates.xMeshing.MeshRectangleInQuads(Me.m_DimA, Me.m_DimB, NumRadialLayers, NumTangentialLayers,
                                                           Me.m_Thickness)
       Face.Rotate(eAxisDirections.Y, 0.0#, -1.0#)
       TheMesh.Add(Face)
 
-      Face = ZENLELIX.ExtendedTemplates.xMeshing.MeshRectangleInQuads(Me.m_DimA, Me.m_DimB, NumTangentialLayers, NumRadialLayers,
+      Face = ZENLELIX.ExtendedTemplates.xMeshing.MeshRectangleInQuads(Me.m_DimA, Me.m_DimB, NumRadialLayers, NumTangentialLayers,
                                                           Me.m_Thickness)
       Face.Rotate(eAxisDirections.Y, -1.0#, 0.0#)
       ' Only the far cap is moved, to x = L; the near cap keeps the position it was built at.
