@@ -134,7 +134,7 @@ Public Class cXMLStream
     Public Overridable Function WriteLine(ByVal inText As String) As Boolean
         Try
             myWriter.WriteLine(inText)
-            WriteLine = False
+            WriteLine = True
         Catch ex As Exception
             WriteLine = False
         End Try
