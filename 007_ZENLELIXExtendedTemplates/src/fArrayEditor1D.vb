@@ -70,7 +70,7 @@ Public Class fArrayEditor1D
 
 
             Me.txtDefault.IsNumber = True
-            Me.txtDefault.Text = m_Column2.Data(m_Column2.StartIndex)
+            Me.txtDefault.Text = xApp.WorkUnits.ConvertFromDBToDisplay(m_Column2.Data(m_Column2.StartIndex), Column2Unit)
 
         Else
             Dim i As Integer
@@ -194,7 +194,7 @@ Public Class fArrayEditor1D
     Private Sub btnDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         ' A nonzero count means a row is selected; MultiSelect is off, so at most one.
         If dgvMain.SelectedRows.Count Then
-            m_DataSource.Rows(Me.dgvMain.SelectedRows.Item(0).Index).Delete()
+            CType(Me.dgvMain.SelectedRows.Item(0).DataBoundItem, DataRowView).Row.Delete()
         End If
 
     End Sub

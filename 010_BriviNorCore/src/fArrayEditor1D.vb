@@ -65,7 +65,7 @@ Public Class fArrayEditor1D
             Next
 
             dgvMain.DataSource = m_DataSource
-            txtDefault.Text = xApp.FloatTxt(m_Column2.Data(m_Column2.StartIndex))
+            txtDefault.Text = xApp.FloatTxt(ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDBToDisplay(m_Column2.Data(m_Column2.StartIndex), Column2Unit))
 
         Else
             'Display existing DataTable
@@ -205,7 +205,7 @@ Public Class fArrayEditor1D
 
     Private Sub btnDelete_Click(sender As System.Object, e As System.EventArgs) Handles btnDelete.Click
         If m_DataSource.Rows.Count > 0 Then
-            m_DataSource.Rows(dgvMain.CurrentCell.RowIndex).Delete()
+            CType(dgvMain.CurrentRow.DataBoundItem, DataRowView).Row.Delete()
             Dim i As Integer = 0
             ' Column 0 is renumbered from 1 to n after a delete.
             For Each row As DataRow In m_DataSource.Rows

@@ -46,7 +46,7 @@ Public Class fArrayEditor1D
                 m_DataSource.Rows.Add(row)
             Next
             dgvMain.DataSource = m_DataSource
-            txtDefault.Text = xApp.FloatTxt(m_Column2.Data(m_Column2.StartIndex))
+            txtDefault.Text = xApp.FloatTxt(Common.xApp.WorkUnits.ConvertFromDBToDisplay(m_Column2.Data(m_Column2.StartIndex), Column2Unit))
         Else
             For I = 0 To m_DataSource.Rows.Count - 1
                 If m_DataSource.Columns(0).Caption() = " " Then
@@ -190,7 +190,7 @@ Public Class fArrayEditor1D
 
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
         If m_DataSource.Rows.Count > 0 Then
-            m_DataSource.Rows(dgvMain.CurrentCell.RowIndex).Delete()
+            CType(dgvMain.CurrentRow.DataBoundItem, DataRowView).Row.Delete()
             Dim I As Integer = 0
 
             ' The remaining rows are renumbered 1..n in column 0 after the removal.
