@@ -201,6 +201,7 @@ Public Class fModelView
 
         ' renew of sys and its DX device directx11 is necessary otherwise the device can not be read at mosf of time
         If (sys Is Nothing) OrElse inRenewDx Then
+            If Not sys Is Nothing Then sys.Shutdown()
             sys = New ZENLELIX.ZenvoTia.DX11.System.System
 
             ' Start DirectX and run
@@ -658,9 +659,9 @@ Public Class fModelView
     End Function
     Public Sub RefreshView(ByVal inRset As Boolean)
         If inRset Then
-            ' Without the renew flag an existing sys is kept, so this rebuilds only when none
-            ' exists. sys must not be Nothing here.
-            UpdateModelAndView()
+            ' The renew flag discards any existing sys and rebuilds it from the model. sys must
+            ' not be Nothing here.
+            UpdateModelAndView(True)
             sys.RenderFrame()
         Else
             RefreshView()
