@@ -55,8 +55,8 @@ Public Class sPolygonXS
         Return lRet
     End Function
     ''' <summary>
-    ''' Builds side walls only, with no end caps, from Z=0 to the full Pt1-Pt2 length; offsets are
-    ''' not subtracted here. Edges run 1..n-1, so the last point must repeat the first to close the
+    ''' Builds side walls only, with no end caps, from Z=0 to the Pt1-Pt2 length less Offset1 and
+    ''' Offset2. Edges run 1..n-1, so the last point must repeat the first to close the
     ''' tube.
     ''' </summary>
     Public Function GetLocalMesh(inMeshPref As cMeshPreferences) As cGMEntities
@@ -78,7 +78,7 @@ Public Class sPolygonXS
         Next
         ' Holds 4n+1 slots, but only 2(n-1) are filled; the result is sized to lT.
         Dim lTris(lN * 2 + lN * 2) As cGMTriangle : Dim lT As Integer = 0
-        Dim lDTot As Double = New sLine3D(Pt1, Pt2).Length
+        Dim lDTot As Double = New sLine3D(Pt1, Pt2).Length - (Offset1 + Offset2)
         For i As Integer = 1 To lN
             lPts0(i).Z = 0 : lPts(i).Z = lDTot
         Next
@@ -139,7 +139,7 @@ Public Class sPolygonXS
             If i < lN - 1 Then
                 Dim lDx2 = inParams.Points(i + 2).Offset2 - inParams.Points(i + 1).Offset2
                 Dim lDy2 = inParams.Points(i + 2).Offset3 - inParams.Points(i + 1).Offset3
-                Dim lDZ2 = lStat1 - lStat0
+                Dim lDZ2 = inParams.Points(i + 2).Station * lDTot + inParams.Points(i + 2).Offset1 - lStat1
                 lV1I = New sVector3(lDx2, lDy2, lDZ2)
                 lV1I.Normalize()
                 lM1 = sMatrix.GetMatrixForGlobalZToVector(lV1I)
@@ -152,7 +152,7 @@ Public Class sPolygonXS
             Else
                 Dim lDx2 = inParams.Points(lN - 1).Offset2 - inParams.Points(lN - 2).Offset2
                 Dim lDy2 = inParams.Points(lN - 1).Offset3 - inParams.Points(lN - 2).Offset3
-                Dim lDZ2 = lStat1 - lStat0
+                Dim lDZ2 = lStat0 - (inParams.Points(lN - 2).Station * lDTot + inParams.Points(lN - 2).Offset1)
                 lV1I = New sVector3(lDx2, lDy2, lDZ2)
                 lV1I.Normalize()
                 lM1 = sMatrix.GetMatrixForGlobalZToVector(lV1I)

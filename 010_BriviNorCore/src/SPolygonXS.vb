@@ -17,8 +17,7 @@ Public Class sPolygonXS
     Public Pt2 As sPoint3D
 
     ''' <summary>
-    ''' The variable mesh shortens its length by both offsets; the plain mesh keeps its full length
-    ''' and is only shifted by Offset1.
+    ''' Both meshes shorten their length by both offsets and are shifted by Offset1.
     ''' </summary>
     Public Offset1 As Double
     Public Offset2 As Double
@@ -93,7 +92,8 @@ Public Class sPolygonXS
     End Function
     ''' <summary>
     ''' Builds only the side walls, without end caps: two triangles per edge K to K+1, between z = 0
-    ''' and z = |Pt2 - Pt1|. The wall closes only if the last point repeats the first.
+    ''' and z = |Pt2 - Pt1| less Offset1 and Offset2. The wall closes only if the last point repeats
+    ''' the first.
     ''' </summary>
     Public Function GetLocalMesh(ByVal inMeshPref As cMeshPreferences) As cGMEntities
         Dim K As Integer
@@ -135,7 +135,7 @@ Public Class sPolygonXS
         ' Sized with room to spare; only slots 1 to KTris are filled and copied.
         ReDim tTris(tUB * 2 + tUB * 2)
         KTris = 0
-        tThickness = New sLine3D(Pt1, Pt2).Length
+        tThickness = New sLine3D(Pt1, Pt2).Length - (Offset1 + Offset2)
         For K = 1 To tUB
             ' Input Z is ignored: the "Loc" ring is the bottom at 0 and the "Glob" ring is the
             ' top.
@@ -258,13 +258,13 @@ Public Class sPolygonXS
                 tMatNextCorner = sMatrix.RotationZ(-System.Math.PI / 2)
             End If
 
-            ' The top ring is tilted by the next band's offset changes but uses this band's Z gap.
+            ' The top ring is tilted by the next band's offset changes over that band's Z gap.
             If K < tNPts - 1 Then
                 R = (inParams.Points(K + 2).Offset2 - inParams.Points(K + 1).Offset2)
                 tOffsetY = (inParams.Points(K + 2).Offset3 - inParams.Points(K + 1).Offset3)
 
 
-                tOffsetZ = tStep2 - tStep1
+                tOffsetZ = inParams.Points(K + 2).Station * tThickness + inParams.Points(K + 2).Offset1 - tStep2
                 tCornerLoc2 = New sVector3(R, tOffsetY, tOffsetZ)
                 tCornerLoc2.Normalize()
                 tMatGlobalCorner = sMatrix.GetMatrixForGlobalZToVector(tCornerLoc2)
@@ -276,13 +276,13 @@ Public Class sPolygonXS
                 End If
             Else
 
-                ' The last band's top ring uses the offset changes from point NPoints-2 to
-                ' NPoints-1.
+                ' The last band's top ring uses the offset changes and Z gap from point NPoints-2
+                ' to NPoints-1.
                 R = (inParams.Points(tNPts - 1).Offset2 - inParams.Points(tNPts - 2).Offset2)
                 tOffsetY = (inParams.Points(tNPts - 1).Offset3 - inParams.Points(tNPts - 2).Offset3)
 
 
-                tOffsetZ = tStep2 - tStep1
+                tOffsetZ = tStep1 - (inParams.Points(tNPts - 2).Station * tThickness + inParams.Points(tNPts - 2).Offset1)
                 tCornerLoc2 = New sVector3(R, tOffsetY, tOffsetZ)
                 tCornerLoc2.Normalize()
                 tMatGlobalCorner = sMatrix.GetMatrixForGlobalZToVector(tCornerLoc2)
