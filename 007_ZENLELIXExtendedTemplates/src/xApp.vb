@@ -27,7 +27,7 @@ Public Class xApp
         End If
 
         Dim values As New List(Of KeyValuePair(Of String, [Enum]))()
-        For Each en As Integer In [Enum].GetValues(t)
+        For Each en As [Enum] In [Enum].GetValues(t)
             Dim name As String = [Enum].GetName(t, en)
             Dim description As String = name
 
@@ -40,9 +40,8 @@ Public Class xApp
                     description = propName
                 End If
             End If
-            ' en is also used as an index into GetValues, so this holds only for enums whose
-            ' values run 0, 1, 2 ... in order; e.g. values 0, 1, 5 would index past the end.
-            values.Add(New KeyValuePair(Of String, [Enum])(description, DirectCast([Enum].GetValues(t).GetValue(en), [Enum])))
+            ' en is the enum value itself, so any set of member values pairs correctly.
+            values.Add(New KeyValuePair(Of String, [Enum])(description, en))
         Next
 
         ' Keeps declaration order. A ComboBox bound to a DataSource cannot be sorted.
