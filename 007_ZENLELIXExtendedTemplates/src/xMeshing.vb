@@ -326,8 +326,8 @@ Public Class xMeshing
     End Function
     ''' <summary>
     ''' Builds a centered rectangle inW by inH. A graded strip four divisions wide sits at one end
-    ''' and steps between inDivH1 and inDivH2 across the height; a regular grid with the smaller
-    ''' count fills the rest.
+    ''' and steps between inDivH1 and inDivH2 across the height; a regular grid with the count of
+    ''' the strip edge it meets fills the rest.
     ''' </summary>
     Public Shared Function MeshRectangleGradedAlongH(ByRef inW As Double,
                                               ByRef inH As Double,
@@ -378,7 +378,7 @@ Public Class xMeshing
                 areaUsingDivW = inDivH2
             Else
                 rotCos = -1
-                areaUsingDivW = inDivH1
+                areaUsingDivW = inDivH2
             End If
 
         Else
@@ -387,7 +387,7 @@ Public Class xMeshing
 
             If inDivH1 > inDivH2 Then
                 rotCos = 0
-                areaUsingDivW = inDivH2
+                areaUsingDivW = inDivH1
             Else
                 rotCos = -1
                 areaUsingDivW = inDivH1
@@ -1470,9 +1470,9 @@ Public Class xMeshing
 
 
         If cutLen > 4 * inMaxMeshLong Then
-            ' Example: cutLen 100 with inMaxMeshLong 10 grades the first 60 after the junction and
-            ' makes the last 40 a plain pipe. With cutLen 30, all of it is graded.
-            lenEnd = cutLen - 4 * inMaxMeshLong
+            ' Example: cutLen 100 with inMaxMeshLong 10 grades the first 40 after the junction and
+            ' makes the last 60 a plain pipe. With cutLen 30, all of it is graded.
+            lenEnd = 4 * inMaxMeshLong
         Else
             lenEnd = cutLen
         End If
@@ -1799,7 +1799,7 @@ Public Class xMeshing
             tmpmesh.Move(0, -tmpL / 2, 0)
             finmesh.Add(tmpmesh)
 
-            yar2 = CType((Math.Abs(t - (360 + f)) * inNRdialMesh) / 360, Integer)
+            yar2 = CType((Math.Abs(topcos - (360 + f)) * inNRdialMesh) / 360, Integer)
             If yar2 < 1 Then yar2 = 1
             tmpmesh = MeshCircularPipe(inRBig, tmpL, yar2, tmpDiv, inTh1, topcos, 360 + f, False)
             tmpmesh.Rotate(eAxisDirections.eZaxis, 0, -1)
@@ -2209,6 +2209,7 @@ Public Class xMeshing
         If inArcR <= 0.5 * inH Then
             angt = 90
             inArcR = 0.5 * inH
+            t = inArcR
         Else
             ' t is the sagitta of the chord inH. Example: inArcR 50 and inH 60 give (100 - 80) / 2
             ' = 10 and a half-angle of atan(30/40) = 36.87 degrees.
@@ -2221,7 +2222,7 @@ Public Class xMeshing
                                                         divy)
 
         For i = 1 To pt4.Count - 1
-            ' With t from the chord case, the arc ends land on x = -inW/2 and its middle lies t
+            ' With t as the sagitta, the arc ends land on x = -inW/2 and its middle lies t
             ' inside the rectangle.
             pt4(i).Move(-(0.5 * inW + inArcR - t), 0, 0)
         Next
