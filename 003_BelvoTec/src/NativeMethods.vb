@@ -53,6 +53,7 @@ End Class
 ''' </summary>
 Friend Module modOAPI
     Friend Sub AddResolveEventHandler()
+        RemoveHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf MyResolveEventHandler
         AddHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf MyResolveEventHandler
     End Sub
 

@@ -11,20 +11,20 @@ Friend Class wOAPI
     Public Sub New(ByVal objInner As Object)
         MyBase.New(objInner)
         ' The handler is registered before wSapModel is built, so a failed bind during that
-        ' construction already reaches it. Each new instance adds another handler.
+        ' construction already reaches it. The handler is shared, so only one stays registered.
+        RemoveHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf MyResolveEventHandler
         AddHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf MyResolveEventHandler
         Me.m_SapModel = New wSapModel(ObjInner.SapModel)
     End Sub
 
-    Private Function MyResolveEventHandler(ByVal sender As Object, ByVal args As ResolveEventArgs) As Assembly
+    Private Shared Function MyResolveEventHandler(ByVal sender As Object, ByVal args As ResolveEventArgs) As Assembly
         'This handler is called only when the common language runtime tries to bind to the assembly and fails .
         Dim resolvedAssem As Assembly = Nothing
         Dim myAssem As Assembly = Assembly.GetExecutingAssembly()
 
         ' Matches on the simple name, the text before the first comma, so a request for any
-        ' version of this assembly gets the loaded file. A name without a comma makes Substring
-        ' throw.
-        If myAssem.FullName.Substring(0, myAssem.FullName.IndexOf(",")) = args.Name.Substring(0, args.Name.IndexOf(",")) Then
+        ' version of this assembly gets the loaded file. A name without a comma is taken whole.
+        If myAssem.FullName.Substring(0, myAssem.FullName.IndexOf(",")) = args.Name.Split(","c)(0) Then
             resolvedAssem = Assembly.LoadFrom(myAssem.Location)
         End If
         Return resolvedAssem
@@ -69,6 +69,7 @@ Friend Class wOAPI
     ''' </summary>
     Public Sub New(ByVal channelName As String)
         MyBase.New(channelName)
+        RemoveHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf MyResolveEventHandler
         AddHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf MyResolveEventHandler
         Me.m_SapModel = New wSapModel(channelName)
     End Sub

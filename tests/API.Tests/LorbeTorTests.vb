@@ -18,4 +18,13 @@ Public Class LorbeTorTests
         Assert.Equal(0, model.PointObj.GetCoordCartesian(p2, x, y, z))
         Assert.Equal({"1", "0", "5", "0"}, {p1, CStr(x), CStr(y), CStr(z)})
     End Sub
+
+    <Fact>
+    Public Sub FailedLoadOfAPlainNameStaysAFileNotFound()
+        ' 009's and 021's wrappers add their assembly-resolve handlers, which see a name without a comma.
+        Dim app = Host.HostApp.Start(SAP2000v20Tests.ModelFile())
+        Dim older As LorbeTor.cOAPI = New LorbeTor.wOAPI(app.ApplicationObject(GetType(LorbeTor.cOAPI)))
+        Dim sap = app.ClientApplication(GetType(SAP2000v20.cOAPI))
+        Assert.Throws(Of IO.FileNotFoundException)(Sub() Reflection.Assembly.Load("NoSuchLibrary"))
+    End Sub
 End Class
