@@ -1,3 +1,4 @@
+Imports System.Globalization
 Imports CSSAUtil
 Imports ZENLELIX.ZenvoTia
 
@@ -142,9 +143,9 @@ Public Class BridgeFoundationProperty
               Dim strVals() As String = str.Split(",")
               If strVals.Count = 3 Then
                 Dim sk As New cSoilKVal(0, 0, 0.1)
-                Double.TryParse(strVals(0), sk.KVal)
-                Double.TryParse(strVals(1), sk.Thickness)
-                Double.TryParse(strVals(2), sk.ShearFactor)
+                Double.TryParse(strVals(0), NumberStyles.Float Or NumberStyles.AllowThousands, CultureInfo.InvariantCulture, sk.KVal)
+                Double.TryParse(strVals(1), NumberStyles.Float Or NumberStyles.AllowThousands, CultureInfo.InvariantCulture, sk.Thickness)
+                Double.TryParse(strVals(2), NumberStyles.Float Or NumberStyles.AllowThousands, CultureInfo.InvariantCulture, sk.ShearFactor)
                 SoilData.Layers.Add(sk)
               End If
             Next
@@ -188,8 +189,10 @@ Public Class BridgeFoundationProperty
     inXML.WriteValueLine("ShaftIsHollow", ShaftIsHollow, T) '20190718
     inXML.WriteValueLine("OverhangX", OverhangX, T)
     inXML.WriteValueLine("OverhangY", OverhangY, T)
-    ' Spring must be set before saving. Unlike SoilData, it has no Nothing check here.
-    inXML.WriteValueLine("Spring", Spring.AsString, T)
+    ' When Spring is Nothing its tag is left out, as with SoilData.
+    If Not Spring Is Nothing Then
+      inXML.WriteValueLine("Spring", Spring.AsString, T)
+    End If
     inXML.WriteValueLine("SoilCover", SoilCover, T)
     inXML.WriteValueLine("AverageKs", AverageKs, T)
     inXML.WriteValueLine("NKZones", NKZones, T)
@@ -199,7 +202,7 @@ Public Class BridgeFoundationProperty
       If Not SoilData.Layers Is Nothing Then
         Dim lStr As New List(Of String)
         For Each sk As cSoilKVal In SoilData.Layers
-          lStr.Add(String.Format("{0},{1},{2}", sk.KVal, sk.Thickness, sk.ShearFactor))
+          lStr.Add(String.Format(CultureInfo.InvariantCulture, "{0},{1},{2}", sk.KVal, sk.Thickness, sk.ShearFactor))
         Next
         inXML.WriteValueLine("Layers", String.Join("|", lStr), T)
       End If
