@@ -93,6 +93,7 @@ Public Class BridgePierFrame
                 End If
 
                 PierFrameType = MyValue.PierFrameType
+                ImageName = MyValue.ImageName
 
 
                 X0 = MyValue.X0
