@@ -193,11 +193,11 @@ Partial Friend Class Canvas3D
     Friend Sub RenderLinesAndAreas(modelLines As List(Of DX11.Graphics.Lines.ModelFormat()),
                                    frameLines As List(Of DX11.Graphics.Lines.ModelFormat()),
                                    areas As List(Of DX11.Graphics.UnShaddedAreas.ModelFormat()))
+        If IsInitialized = False Then Exit Sub
         'Initialize Bitmap
         Dim fgBitmap = GetImageWithFillColor1(RGB(119, 136, 153), 32)
         Dim fgBitmapWhite = GetImageWithFillColor1(RGB(240, 240, 240), 32)
 
-        If IsInitialized = False Then Exit Sub
         SyncLock ts
             Dim HasNewModel = True
             If HasModel = False Then HasModel = HasNewModel
@@ -359,19 +359,22 @@ Partial Friend Class Canvas3D
     Private Sub MeMouseMove(sender As Object, e As MouseEventArgs) Handles Me.MouseMove
         If CanRenderFrame Then
             SyncLock ts
-                Dim tPastMouseMode = ts.CurrentMouseMode
-                Dim tPastFixedMode = ts.FixedMouseMode
+                Static tPastMouseMode As String = Nothing
+                Static tPastFixedMode As Boolean = False
                 ' Holding the middle button switches to Pan with FixedMouseMode set before the
                 ' move is forwarded, so this same move already pans.
                 If e.Button = System.Windows.Forms.MouseButtons.Middle Then
                     If ts.CurrentMouseMode.Equals("Pan") = False Then
+                        tPastMouseMode = ts.CurrentMouseMode
+                        tPastFixedMode = ts.FixedMouseMode
                         ts.CurrentMouseMode = "Pan"
                         ts.FixedMouseMode = True
                     End If
                 Else
-                    If ts.CurrentMouseMode.Equals(tPastMouseMode) = False Then
+                    If tPastMouseMode IsNot Nothing Then
                         ts.CurrentMouseMode = tPastMouseMode
                         ts.FixedMouseMode = tPastFixedMode
+                        tPastMouseMode = Nothing
                     End If
 
                 End If
@@ -579,12 +582,12 @@ Partial Friend Class Canvas3D
         'Convert to View angle
         If (WMaxX - WMinX) / Me.Width > (WMaxY - WMinY) / Me.Height Then
             Dim WMidY = 0.5 * (WMaxY + WMinY)
-            Dim dy = (WMaxX - WMinX) / Me.Width * Me.Height
+            Dim dy = 0.5 * (WMaxX - WMinX) / Me.Width * Me.Height
             WMaxY = WMidY + dy
             WMinY = WMidY - dy
         Else
             Dim WMidX = 0.5 * (WMaxX + WMinX)
-            Dim dx = (WMaxY - WMinY) / Me.Height * Me.Width
+            Dim dx = 0.5 * (WMaxY - WMinY) / Me.Height * Me.Width
             WMaxX = WMidX + dx
             WMinX = WMidX - dx
         End If
