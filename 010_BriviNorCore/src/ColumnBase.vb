@@ -37,7 +37,7 @@ Public Class ColumnBase
     End Sub
 
     ''' <summary>
-    ''' Copies RefZLevel, TotalHeight and ColumnType from another ColumnBase after the base
+    ''' Copies RefZLevel, TotalHeight, ColumnType and the rigid offsets from another ColumnBase after the base
     ''' fields. Any other source gets the defaults instead.
     ''' </summary>
     Protected Overrides Sub InitializeMeFrom(ByVal inValue As cModelBase)
@@ -51,6 +51,8 @@ Public Class ColumnBase
                     RefZLevel = .RefZLevel
                     TotalHeight = .TotalHeight
                     ColumnType = .ColumnType
+                    StartRigidOffset = .StartRigidOffset
+                    EndRigidOffset = .EndRigidOffset
                 End With
             End If
         End If
