@@ -188,8 +188,8 @@ Public Class ColumnXSCircular
 
             End Set
         End Property
-        Private Function ShouldSerializeTaperHeight() As Boolean
-            ShouldSerializeTaperHeight = False
+        Private Function ShouldSerializeCircular() As Boolean
+            ShouldSerializeCircular = False
         End Function
 
         <[ReadOnly](False)> _
@@ -207,8 +207,8 @@ Public Class ColumnXSCircular
 
             End Set
         End Property
-        Private Function ShouldSerializeTaperEndHeight() As Boolean
-            ShouldSerializeTaperEndHeight = False
+        Private Function ShouldSerializeCircularEnd() As Boolean
+            ShouldSerializeCircularEnd = False
         End Function
 
 #End Region
