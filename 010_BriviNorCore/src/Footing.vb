@@ -92,6 +92,7 @@ Public Class Footing
         If Not (inValue Is Nothing) Then
             Dim mco As Footing = TryCast(inValue, Footing)
             If Not (mco Is Nothing) Then
+                StartOffset = mco.StartOffset
                 ' Connection points are copied one by one, so editing the copy's list leaves
                 ' the source untouched. A source with no list leaves this one unchanged.
                 If Not (mco.ConnectionPoints Is Nothing) Then
@@ -204,13 +205,13 @@ Public Class Footing
     End Sub
 
     ''' <summary>
-    ''' The bounding box is centred on X0, Y0, with the top at Z0 and the bottom at Z0 -
-    ''' Thickness.
+    ''' The bounding box spans X0 + StartOffset to X0 + StartOffset + LengthLx in X, is
+    ''' centred on Y0, with the top at Z0 and the bottom at Z0 - Thickness.
     ''' </summary>
     Public Overloads Overrides Sub UpdateBounds(ByRef inB As Gr3D.sBounds3D)
 
-        inB.UpdateFromValue(+LengthLx / 2.0 + X0, +LengthLy / 2.0 + Y0, Z0)
-        inB.UpdateFromValue(-LengthLx / 2.0 + X0, -LengthLy / 2.0 + Y0, Z0 - Thickness)
+        inB.UpdateFromValue(LengthLx + StartOffset + X0, +LengthLy / 2.0 + Y0, Z0)
+        inB.UpdateFromValue(StartOffset + X0, -LengthLy / 2.0 + Y0, Z0 - Thickness)
     End Sub
 
     Public Overrides Function GetGeometicMesh(inDS As Gr3D.cDisplaySettings) As Gr3D.cGMEntities
@@ -256,10 +257,10 @@ Public Class Footing
 
 
             For Each lCPT In lCPts
-                Dim lx1 As Double = -LengthLx / MaximumMeshSize
-                Dim lx2 As Double = LengthLx / MaximumMeshSize
-                Dim ly1 As Double = -LengthLy / MaximumMeshSize
-                Dim ly2 As Double = LengthLy / MaximumMeshSize
+                Dim lx1 As Double = lCPT.X - MaximumMeshSize
+                Dim lx2 As Double = lCPT.X + MaximumMeshSize
+                Dim ly1 As Double = lCPT.Y - MaximumMeshSize
+                Dim ly2 As Double = lCPT.Y + MaximumMeshSize
                 Dim lz As Double = 0
                 ' Only interior lines are searched, so j-1 and j+1 always exist. The match
                 ' uses exact equality with the connection point X.
