@@ -198,6 +198,8 @@ Public Class ModelViewHandler
         If items > -1 Then
             ' items is the last index written, so ReDim keeps items + 1 entries.
             ReDim Preserve inData(items)
+        Else
+            ReDim inData(-1)
         End If
         Return inData
     End Function
@@ -212,7 +214,7 @@ Public Class ModelViewHandler
             If SapModel.Frames(i) IsNot Nothing Then
                 Dim obj = SapModel.Frames(i)
                 Dim clr = XApp.DisplayOptions.GetColorOf(obj.FrameProp.MatUsage, 1)
-                Dim fl(2) As ZENLELIX.ZenvoTia.DX11.Graphics.Lines.ModelFormat
+                Dim fl(1) As ZENLELIX.ZenvoTia.DX11.Graphics.Lines.ModelFormat
                 fl(0) = New ZENLELIX.ZenvoTia.DX11.Graphics.Lines.ModelFormat
                 With fl(0)
                     .x = obj.X1 : .y = obj.Y1 : .z = obj.Z1
@@ -283,7 +285,7 @@ Public Class ModelViewHandler
                     Dim idxn = (j Mod (obj.Points.Count - 1)) + 1
                     Dim ptjp = obj.Points(j)
                     Dim ptjn = obj.Points(idxn)
-                    Dim fl(2) As ZENLELIX.ZenvoTia.DX11.Graphics.Lines.ModelFormat
+                    Dim fl(1) As ZENLELIX.ZenvoTia.DX11.Graphics.Lines.ModelFormat
                     Dim pt As New ZENLELIX.ZenvoTia.DX11.Graphics.Lines.ModelFormat()
                     pt.x = ptjp.X : pt.y = ptjp.Y : pt.z = ptjp.Z
                     pt.clr = clr
