@@ -390,7 +390,7 @@ Public Class PileBatter
 	Protected Sub UpdateSoilData()
 
 		'Update SoilData
-		SoilData = New cSoilDataForK(2, Me.NKZones, (Me.PileLength + Me.SoilCover * 2) / Me.NKZones, Me.AverageKs, Me.ShearFactor)
+		SoilData = New cSoilDataForK(2, Me.NKZones, (Me.PileLength + Me.SoilCover) / Me.NKZones, Me.AverageKs, Me.ShearFactor)
 
 	End Sub
 

@@ -152,10 +152,10 @@ Public Class PileGroup : Inherits FoundationBase
   End Sub
 
   ''' <summary>
-  ''' Soil zones run along the pile: (PileLength + 2 * SoilCover) / NKZones each.
+  ''' Soil zones run along the pile: (PileLength + SoilCover) / NKZones each.
   ''' </summary>
   Protected Overrides Sub UpdateSoilData()
-    Me.SoilData = New cSoilDataForK(2.0, Me.NKZones, (Me.PileLength + Me.SoilCover * 2) / Me.NKZones, Me.AverageKs, Me.ShearFactor)
+    Me.SoilData = New cSoilDataForK(2.0, Me.NKZones, (Me.PileLength + Me.SoilCover) / Me.NKZones, Me.AverageKs, Me.ShearFactor)
   End Sub
 
   ''' <summary>

@@ -793,10 +793,10 @@ Public Class PilePier
     End Sub
 
     Protected Sub UpdateSoilData()
-        ' Zone thickness is (PileLength + 2 * SoilCover) / NKZones. With the SI defaults, (12.5 +
-        ' 2 * 1) / 5 = 2.9 per zone. NKZones of 0 gives an infinite thickness instead of an
+        ' Zone thickness is (PileLength + SoilCover) / NKZones. With the SI defaults, (12.5 +
+        ' 1) / 5 = 2.7 per zone. NKZones of 0 gives an infinite thickness instead of an
         ' exception, because this is floating-point division.
-        Me.SoilData = New cSoilDataForK(2, Me.NKZones, (Me.PileLength + Me.SoilCover * 2) / Me.NKZones, Me.AverageKs, ShearFactor)
+        Me.SoilData = New cSoilDataForK(2, Me.NKZones, (Me.PileLength + Me.SoilCover) / Me.NKZones, Me.AverageKs, ShearFactor)
     End Sub
 
     ''' <summary>

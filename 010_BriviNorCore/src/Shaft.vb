@@ -822,10 +822,10 @@ Optional ByVal MyEnumType As System.Type = Nothing) As Object
     End Sub
 
     Protected Sub UpdateSoilData()
-        ' Each zone is (PileLength + 2 * SoilCover) / NKZones long. With the metric defaults that
-        ' is (12.5 + 2 * 1.0) / 5 = 2.9 per zone. NKZones must be above zero, because zero gives
+        ' Each zone is (PileLength + SoilCover) / NKZones long. With the metric defaults that
+        ' is (12.5 + 1.0) / 5 = 2.7 per zone. NKZones must be above zero, because zero gives
         ' an infinite zone length. Any layer data already held in SoilData is replaced.
-        SoilData = New cSoilDataForK(2, NKZones, (PileLength + SoilCover * 2) / NKZones, AverageKs, ShearFactor)
+        SoilData = New cSoilDataForK(2, NKZones, (PileLength + SoilCover) / NKZones, AverageKs, ShearFactor)
     End Sub
 
     ''' <summary>

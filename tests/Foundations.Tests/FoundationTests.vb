@@ -113,6 +113,19 @@ Public Class FoundationTests
         Assert.All(piles, Sub(s) Assert.Equal("4000Psi", s.Material))
     End Sub
 
+    ''' <summary>Below the first joint the soil zones are equally thick, the last one ending at the pile tip.</summary>
+    <Fact>
+    Public Sub PilePierSoilZonesEndAtThePileTip()
+        Assert.Equal(0, RunOnBlankModel("Pile Pier"))
+        For Each pile In Host.Model.Joints.Where(Function(j) j.Z < 0).GroupBy(Function(j) New With {Key j.X, Key j.Y})
+            Dim z = pile.Select(Function(j) j.Z).OrderByDescending(Function(v) v).ToList
+            Assert.Equal(-New PilePier().PileLength, z.Last, 6)
+            For i = 2 To z.Count - 1
+                Assert.Equal(z(0) - z(1), z(i - 1) - z(i), 6)
+            Next
+        Next
+    End Sub
+
     <Fact>
     Public Sub EveryFootingShellHasItsSectionAndSprings()
         Assert.Equal(0, RunOnBlankModel("Isolated Footing"))
