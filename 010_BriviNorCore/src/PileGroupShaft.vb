@@ -146,6 +146,8 @@ Public Class PileGroupShaft : Inherits PileGroup
         'Copy base specific values
         PileBaseDiameter = pVal.PileBaseDiameter
         PileBaseLength = pVal.PileBaseLength
+        IsHollow = pVal.IsHollow
+        WallThikness = pVal.WallThikness
 
       End If
     End If
@@ -443,9 +445,16 @@ Public Class PileGroupShaft : Inherits PileGroup
                 .Pt1 = New cSAPPoint(0, 0, Zi)
                 .Pt2 = New cSAPPoint(0, 0, Zj)
 
-                .StartXs = New cFrameSection(Name & "-Piles", _
-                                             eStandardMatUsage.Piles, _
-                                             PileDiameter)
+                If IsHollow And WallThikness > 0 Then
+                  .StartXs = New cFrameSection(Name & "-Shaft Hollow", _
+                                               eStandardMatUsage.Piles, _
+                                               eFrameSectionTypes.CircularHollow, _
+                                               PileDiameter, WallThikness)
+                Else
+                  .StartXs = New cFrameSection(Name & "-Piles", _
+                                               eStandardMatUsage.Piles, _
+                                               PileDiameter)
+                End If
                 .EndXs = .StartXs
 
                 .FrameProp = inMod.GetFrameProperty(PileMaterialGUID, eStandardMatUsage.Piles, .StartXs, .EndXs)
@@ -761,7 +770,7 @@ Public Class PileGroupShaft : Inherits PileGroup
         ' Adds one support per pile at the same plan offsets as the pile frames, with its six
         ' spring values taken from Spring.
         Dim R As New cSAPRestraint(dx - dxS, dy - dyS, _
-                                   -(PileLength - Thickness / 2), _
+                                   -PileLength, _
                                    Spring.Dx, Spring.Dy, Spring.Dz, _
                                    Spring.Rx, Spring.Ry, Spring.Rz)
 
