@@ -72,7 +72,7 @@ Public Class PilePier
         inStream.ReadNextLine()
 
         'Check Version
-        If inStream.TagText = "Classversion" Then
+        If StrComp(inStream.TagText, "ClassVersion", vbTextCompare) = 0 Then
             Version = inStream.ValInteger
         End If
 
