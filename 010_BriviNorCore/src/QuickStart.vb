@@ -295,8 +295,7 @@ Public Class QuickStart
         cDisplayName("Shear Factor"), _
         cModelNamed.cDescription("Factor that multiplies Ks to get the soil stiffness per unit area parallel to the surface of piles and footings."), _
         Editor(GetType(ZENLELIX.ZenvoTia.cCalculatorEditor), GetType(System.Drawing.Design.UITypeEditor)), _
-        TypeConverter(GetType(cGlobalConverter)), _
-        cUnit(cDisplayUnit.eType.kNm_M2)> _
+        TypeConverter(GetType(cGlobalConverter))> _
         Public Property ShearFactor() As Double
             Get
                 Return Me.Parent.ShearFactor
