@@ -674,6 +674,7 @@ Optional ByVal MyEnumType As System.Type = Nothing) As Object
                 NKZones = mValue.NKZones
                 PileTipVertStiff = mValue.PileTipVertStiff
                 ShearFactor = mValue.ShearFactor
+                ShearSpringFactor = mValue.ShearSpringFactor
 
                 ' Spring and SoilData are cloned so that later edits to the copy do not reach the
                 ' source. When the source holds Nothing, this instance keeps its own value.
