@@ -650,13 +650,13 @@ Public Class TemplatePropertiesForm
         If (Xm2 - Xm1) / Me.Width > (Ym2 - Ym1) / Me.Height Then
             scrtmp = (Ym2 + Ym1) / 2
             Dim d1 As Double = (Xm2 - Xm1) / Me.Width * Me.Height
-            Ym2 = scrtmp + d1
-            Ym1 = scrtmp - d1
+            Ym2 = scrtmp + d1 / 2
+            Ym1 = scrtmp - d1 / 2
         Else
             scrtmp = (Xm2 + Xm1) / 2
             Dim d1 As Double = (Ym2 - Ym1) / Me.Height * Me.Width
-            Xm2 = scrtmp + d1
-            Xm1 = scrtmp - d1
+            Xm2 = scrtmp + d1 / 2
+            Xm1 = scrtmp - d1 / 2
         End If
         ' Near plane is one tenth of the camera distance, far plane is 100 times it, and zoom is
         ' pixels per world unit across the final X window.
@@ -1314,6 +1314,8 @@ Public Class TemplatePropertiesForm
             .SetGraphicModel(BridgePierData.Name, BridgePierData.SubPropertyObject.GetGrapicModel(True))
             .ShowDialog(Me)
         End With
+        ParametricDefinitionsForm.Dispose()
+        ParametricDefinitionsForm = Nothing
     End Sub
 
     Private Sub InitializeView2D()
@@ -1470,6 +1472,23 @@ Public Class TemplatePropertiesForm
                 End If
                 If myBool = True Then
                     BridgePierData = existingCollectionSelectionForm.Item.Model
+                    Select Case BridgePierData.PierFrameType
+                        Case Templates.IsolatedFooting
+                            Me.Text = "Isolated Footing Foundation Property"
+                            HelpConnection.SetHelp(Me, HelpProvider1, 906, 1203)
+                        Case Templates.CombinedFooting
+                            Me.Text = "Combined Footing Foundation Property"
+                            HelpConnection.SetHelp(Me, HelpProvider1, 912, 1206)
+                        Case Templates.PileCap, Templates.PileBatter
+                            Me.Text = "Pile Group Foundation Property"
+                            HelpConnection.SetHelp(Me, HelpProvider1, 908, 1204)
+                        Case Templates.PilePier
+                            Me.Text = "Pile Pier Foundation Property"
+                            HelpConnection.SetHelp(Me, HelpProvider1, 910, 1205)
+                        Case Templates.Shaft
+                            Me.Text = "Pile Shaft Foundation Property"
+                            HelpConnection.SetHelp(Me, HelpProvider1, 918, 1207)
+                    End Select
                     ShowSelectedModel()
                 End If
             End If

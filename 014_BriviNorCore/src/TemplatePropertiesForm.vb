@@ -1719,6 +1719,23 @@ Public Class TemplatePropertiesForm
 
 				If doItTemplate Then
 					BridgePierData = myForm.Item.Model
+					Select Case BridgePierData.PierFrameType
+						Case Templates.IsolatedFooting
+							Me.Text = "Isolated Footing Foundation Property"
+							HelpConnection.SetHelp(Me, HelpProvider1, 906, 1203)
+						Case Templates.CombinedFooting
+							Me.Text = "Combined Footing Foundation Property"
+							HelpConnection.SetHelp(Me, HelpProvider1, 912, 1206)
+						Case Templates.PileCap, Templates.PileBatter
+							Me.Text = "Pile Group Foundation Property"
+							HelpConnection.SetHelp(Me, HelpProvider1, 908, 1204)
+						Case Templates.PilePier
+							Me.Text = "Pile Pier Foundation Property"
+							HelpConnection.SetHelp(Me, HelpProvider1, 910, 1205)
+						Case Templates.Shaft
+							Me.Text = "Pile Shaft Foundation Property"
+							HelpConnection.SetHelp(Me, HelpProvider1, 918, 1207)
+					End Select
 					Call ShowSelectedModel()
 				End If
 
