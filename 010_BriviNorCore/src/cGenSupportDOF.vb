@@ -174,6 +174,9 @@ Imports ZENLELIX.GRCommon.Helper
     Private Function ShouldSerializeMu() As Boolean
         Return False
     End Function
+    Private Function ShouldSerializeFrictionCoeff() As Boolean
+        Return False
+    End Function
 
     <System.ComponentModel.Browsable(True),
      System.ComponentModel.[ReadOnly](False),
