@@ -60,6 +60,7 @@ Imports ZENLELIX.ZenvoTia
                    ByVal inPileSpacingX As Double, _
                    ByVal inPileSpacingY As Double, _
                    ByVal inAverageKs As Double)
+        Me.New(True)
         Me.Name = inName
         Me.m_Material = inMaterial
         Me.m_TotalLength = inTotalLength
@@ -71,7 +72,7 @@ Imports ZENLELIX.ZenvoTia
         Me.m_NPilesY = inNPilesY
         Me.m_PileSpacingX = inPileSpacingX
         Me.m_PileSpacingY = inPileSpacingY
-        Me.m_AverageKs = inAverageKs
+        Me.AverageKs = inAverageKs
     End Sub
     ''' <summary>
     ''' Also sets the foundation centre that every mesh, frame, shell and restraint is shifted
@@ -92,6 +93,7 @@ Imports ZENLELIX.ZenvoTia
                    ByVal inX0 As Double, _
                    ByVal inY0 As Double, _
                    ByVal inZ0 As Double)
+        Me.New(True)
         Me.Name = inName
         Me.m_Material = inMaterial
         Me.m_TotalLength = inTotalLength
@@ -103,7 +105,7 @@ Imports ZENLELIX.ZenvoTia
         Me.m_NPilesY = inNPilesY
         Me.m_PileSpacingX = inPileSpacingX
         Me.m_PileSpacingY = inPileSpacingY
-        Me.m_AverageKs = inAverageKs
+        Me.AverageKs = inAverageKs
 
         Me.m_X0 = inX0
         Me.m_Y0 = inY0
@@ -308,12 +310,12 @@ Imports ZENLELIX.ZenvoTia
                 ' + TotalThickness puts its top at -TotalThickness. For L = 40 and T = 1.5 it
                 ' spans z = -41.5 to -1.5 before the move to the foundation centre.
                 pilemesh.Move(dxp - halfXs, dyp - halfYs, -(m_PileLength + m_TotalThickness))
+                pilemesh.AssignColor(xApp.DisplaySettings.GetColorForObjectTag(Me, BridgeObjectDisplayTags.Piles))
                 geoMesh.Add(pilemesh)
             Next
         Next
         ' move the geometic mesh by the center of the foundation
         geoMesh.Move(m_X0, m_Y0, m_Z0)
-        geoMesh.AssignColor(xApp.DisplaySettings.GetColorForObjectTag(Me, BridgeObjectDisplayTags.Piles))
         Return geoMesh
     End Function
     Public Overrides Function GetFrameObjects() As List(Of cSAPFrame)

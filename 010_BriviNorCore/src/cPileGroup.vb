@@ -46,6 +46,7 @@ Public Class cPileGroup
                    ByVal inPileSpacingX As Double, _
                    ByVal inPileSpacingY As Double, _
                    ByVal inAverageKs As Double)
+        Me.New(True)
         Name = inName
         m_LengthLx = inTotalLength
         m_Thickness = inTotalThickness
@@ -56,7 +57,7 @@ Public Class cPileGroup
         m_NPilesY = inNPilesY
         m_PileSpacingX = inPileSpacingX
         m_PileSpacingY = inPileSpacingY
-        m_AverageKs = inAverageKs
+        AverageKs = inAverageKs
         m_FootingType = ePierFoundationTypes.PileGroup
     End Sub
     Public Sub New(ByVal inName As String, _
@@ -73,6 +74,7 @@ Public Class cPileGroup
                    ByVal inX0 As Double, _
                    ByVal inY0 As Double, _
                    ByVal inZ0 As Double)
+        Me.New(True)
         Name = inName
         m_LengthLx = inTotalLength
         m_Thickness = inTotalThickness
@@ -83,7 +85,7 @@ Public Class cPileGroup
         m_NPilesY = inNPilesY
         m_PileSpacingX = inPileSpacingX
         m_PileSpacingY = inPileSpacingY
-        m_AverageKs = inAverageKs
+        AverageKs = inAverageKs
         m_X0 = inX0
         m_Y0 = inY0
         m_Z0 = inZ0
@@ -117,11 +119,11 @@ Public Class cPileGroup
             m_AverageKs = 3000
             m_NKZones = 5
             m_ShearFactor = 0.1
-            ' The zone table is built from the count, modulus and shear factor assigned just
-            ' above, so those assignments must stay ahead of it.
-            m_SoilData = New cSoilDataForK(m_NKZones, m_PileLength / m_NKZones, m_AverageKs, m_ShearFactor)
             ImageName = "Footing_Pile_Group"
             InitializeDefaultValues()
+            ' The zone table is built from the count, modulus and shear factor assigned above and
+            ' the pile length set by InitializeDefaultValues, so those must stay ahead of it.
+            m_SoilData = New cSoilDataForK(m_NKZones, m_PileLength / m_NKZones, m_AverageKs, m_ShearFactor)
         End If
     End Sub
     Private Sub InitializeDefaultValues()
@@ -326,13 +328,13 @@ Public Class cPileGroup
                 ' The cylinder runs from 0 up to m_PileLength. This move puts its top at z =
                 ' -m_Thickness and its tip at -(m_PileLength + m_Thickness).
                 PileGE.Move(xPile - TotX, yPile - TotY, -(m_PileLength + Me.m_Thickness))
+                PileGE.AssignColor(xApp.DisplaySettings.GetColorForObjectTag(Me, BridgeObjectDisplayTags.Piles))
                 GMList.Add(PileGE)
             Next
         Next
         ' Plate and piles are built about the local origin and then shifted to the insertion point
         ' together.
         GMList.Move(m_X0, m_Y0, m_Z0)
-        GMList.AssignColor(xApp.DisplaySettings.GetColorForObjectTag(Me, BridgeObjectDisplayTags.Piles))
         Return GMList
     End Function
     Public Overrides Function GetFrameObjects(ByVal inOpts As sSAPMeshOptions, ByVal inMod As cSapModel) As cSAPFrames
@@ -419,7 +421,7 @@ Public Class cPileGroup
             ' the full thickness.
             .StartXs = New cFrameSection(Me.Name & "-Dummy", eStandardMatUsage.PileCap, m_Thickness / 2, m_Thickness / 2)
             .EndXs = .StartXs
-            .FrameProp = inMod.GetFrameProperty(eStandardMatUsage.Piles, .StartXs, .EndXs)
+            .FrameProp = inMod.GetFrameProperty(eStandardMatUsage.PileCap, .StartXs, .EndXs)
             .AddGroup(StageGroup.Name)
         End With
         DummyFrame.Move(m_X0, m_Y0, m_Z0)
@@ -427,12 +429,12 @@ Public Class cPileGroup
 
         DummyFrame = New cSAPFrame
         With DummyFrame
-            .Name = Me.Name & "-Dummy" & PileNum
+            .Name = Me.Name & "-Dummy" & (PileNum + 1)
             .Pt1 = New cSAPPoint(-TotX / NumberDivisions, 0, elevation)
             .Pt2 = New cSAPPoint(TotX / NumberDivisions, 0, elevation)
             .StartXs = New cFrameSection(Me.Name & "-Dummy", eStandardMatUsage.PileCap, m_Thickness, m_Thickness)
             .EndXs = .StartXs
-            .FrameProp = inMod.GetFrameProperty(eStandardMatUsage.Piles, .StartXs, .EndXs)
+            .FrameProp = inMod.GetFrameProperty(eStandardMatUsage.PileCap, .StartXs, .EndXs)
             .AddGroup(StageGroup.Name)
         End With
         DummyFrame.Move(m_X0, m_Y0, m_Z0)

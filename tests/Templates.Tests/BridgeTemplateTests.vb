@@ -61,10 +61,10 @@ Public Class BridgeTemplateTests
         Dim app = NewHost()
         Dim expected = PressOK(Open(app))
         AssertWritten(expected, app.Model)
-        Assert.Equal(156, app.Model.Frames.Count)
+        Assert.Equal(516, app.Model.Frames.Count)
         Assert.Equal(80, TemplateData.Of(app.Model).Cables.Count)
         Assert.Equal(1474, FoundationData.Of(app.Model).Areas.Count)
-        Assert.Equal(1985, app.Model.Joints.Count)
+        Assert.Equal(2345, app.Model.Joints.Count)
         ' spans 500 + 1000 + 500 ft, with the approach piers' footings reaching past both ends
         Assert.Equal(2033.34, LengthX(app.Model), 2)
     End Sub
