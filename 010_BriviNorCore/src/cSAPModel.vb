@@ -143,7 +143,7 @@ Public Class cSapModel
     For i = 0 To AreaProps.Count - 1
       ' Thickness uses exact Double equality, so a computed thickness must equal the stored one
       ' exactly to be reused.
-      If AreaProps.Item(i).Thickness = inThickness And AreaProps.Item(i).MatProp.Usage = inMatUsage Then
+      If AreaProps.Item(i).Thickness = inThickness AndAlso AreaProps.Item(i).MatProp IsNot Nothing AndAlso AreaProps.Item(i).MatProp.Usage = inMatUsage Then
         iExisted = True : Exit For
       End If
     Next
