@@ -364,6 +364,7 @@ Public Class cXMLStream
                     T1 = InStr(tVals(K), myQuotes)
                     J1 = InStr(T1 + 1, tVals(K), myQuotes)
                     tStr = Mid(tVals(K), T1 + 1, J1 - T1 - 1)
+                    tStr = tStr.Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
                     tValsDbl(K) = CDbl(tStr)
                 Next K
             Else
@@ -372,7 +373,7 @@ Public Class cXMLStream
                 UB = tVals.GetUpperBound(0)
                 ReDim tValsDbl(UB + 1)
                 For K = 0 To UB
-                    tValsDbl(K + 1) = CDbl(tVals(K))
+                    tValsDbl(K + 1) = CDbl(tVals(K).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
                 Next K
 
             End If
