@@ -89,7 +89,7 @@ Partial Class fArrayEditor1D
         'btnApply
         '
         Me.btnApply.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.btnApply.Location = New System.Drawing.Point(346, 178)
+        Me.btnApply.Location = New System.Drawing.Point(346, 36)
         Me.btnApply.Margin = New System.Windows.Forms.Padding(4)
         Me.btnApply.Name = "btnApply"
         Me.btnApply.Size = New System.Drawing.Size(136, 42)

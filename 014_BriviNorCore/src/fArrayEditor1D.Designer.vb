@@ -85,7 +85,7 @@ Partial Class fArrayEditor1D
         ' btnApply
         ' 
         btnApply.Anchor = AnchorStyles.Bottom Or AnchorStyles.Left
-        btnApply.Location = New Point(346, 178)
+        btnApply.Location = New Point(346, 36)
         btnApply.Margin = New Padding(4)
         btnApply.Name = "btnApply"
         btnApply.Size = New Size(136, 42)
