@@ -190,9 +190,9 @@ Partial Public Class xApp
             Case ZENLELIX.NAUtil.Common.eLengthUnitType.Feet, ZENLELIX.NAUtil.Common.eLengthUnitType.Inches
 
                 If ZENLELIX.NAUtil.Common.xApp.WorkUnits.DBLengthUnit = ZENLELIX.NAUtil.Common.eLengthUnitType.Inches Then
-                    GetForceLengthFactor = (3.28)
-                Else
                     GetForceLengthFactor = (39.37)
+                Else
+                    GetForceLengthFactor = (3.28)
                 End If
 
             Case ZENLELIX.NAUtil.Common.eLengthUnitType.Millimeters, ZENLELIX.NAUtil.Common.eLengthUnitType.Centimeters, ZENLELIX.NAUtil.Common.eLengthUnitType.Meters
