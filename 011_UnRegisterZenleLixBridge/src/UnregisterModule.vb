@@ -74,6 +74,7 @@ Module UnregisterModule
                  , Nothing, Nothing _
                  )
         Catch ex As Exception
+            Console.WriteLine(" Cleaning leftover registrations failed: {0}", ex.Message)
         End Try
 
     End Sub
