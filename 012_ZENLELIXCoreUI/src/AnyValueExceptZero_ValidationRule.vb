@@ -14,6 +14,7 @@ Public Class AnyValueExceptZero_ValidationRule
         If Not GetNumericValueToValidate([value], numericValue) Then
             ' Error getting the value entered
             result = New ValidationResult(False, "Illegal value. Value must be numeric or numeric plus recognized units")
+            Return result
         End If
         ' Exact comparison, so a tiny nonzero value such as 1E-12 passes.
         If numericValue = CDbl(0) Then

@@ -13,6 +13,7 @@ Public Class GreaterThanZeroLessThanOrEqualToOneHalf_ValidationRule
         If Not GetNumericValueToValidate([value], numericValue) Then
             ' Error getting the value entered
             result = New ValidationResult(False, "Illegal value. Value must be numeric or numeric plus recognized units")
+            Return result
         End If
         ' Lower bound exclusive, upper bound inclusive, hence <= 0 and > 0.5 in the rejection
         ' test.

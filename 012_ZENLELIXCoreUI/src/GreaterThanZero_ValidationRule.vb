@@ -13,6 +13,7 @@ Public Class GreaterThanZero_ValidationRule
         If Not GetNumericValueToValidate([value], numericValue) Then
             ' Error getting the value entered
             result = New ValidationResult(False, "Illegal value. Value must be numeric or numeric plus recognized units")
+            Return result
         End If
         ' Strict bound: zero is rejected, unlike GreaterThanOrEqualToZero.
         If numericValue <= CDbl(0) Then
