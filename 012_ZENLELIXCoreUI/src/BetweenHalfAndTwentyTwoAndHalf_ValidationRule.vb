@@ -14,9 +14,8 @@ Public Class BetweenHalfAndTwentyTwoAndHalf_ValidationRule
         If Not GetNumericValueToValidate([value], numericValue) Then
             ' Error getting the value entered
             result = New ValidationResult(False, "Illegal value. Value must be numeric or numeric plus recognized units")
-        End If
         ' Both bounds are inclusive; the strict comparisons reject only values outside them.
-        If numericValue < 0.5 OrElse numericValue > 22.5 Then
+        ElseIf numericValue < 0.5 OrElse numericValue > 22.5 Then
             result = New ValidationResult(False, "Value must be between 0.5 and 22.5, inclusive:  0.5 <= Value <= 22.5")
         End If
 
