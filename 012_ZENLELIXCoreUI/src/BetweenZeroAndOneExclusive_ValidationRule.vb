@@ -15,7 +15,7 @@ Public Class BetweenZeroAndOneExclusive_ValidationRule
             result = New ValidationResult(False, "Illegal value. Value must be numeric or numeric plus recognized units")
         End If
         ' Both bounds are exclusive, hence <= and >= in the rejection test.
-        If numericValue <= 0 OrElse numericValue >= 1 Then
+        If result.IsValid AndAlso (numericValue <= 0 OrElse numericValue >= 1) Then
             result = New ValidationResult(False, "Value must be between 0 and 1, exclusive:  0 < Value < 1")
         End If
 
