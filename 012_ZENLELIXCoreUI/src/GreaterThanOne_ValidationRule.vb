@@ -13,9 +13,8 @@ Public Class GreaterThanOne_ValidationRule
         If Not GetNumericValueToValidate([value], numericValue) Then
             ' Error getting the value entered
             result = New ValidationResult(False, "Illegal value. Value must be numeric or numeric plus recognized units")
-        End If
-        ' Strict bound: 1 itself is rejected, unlike GreaterThanOrEqualToOne.
-        If numericValue <= 1 Then
+            ' Strict bound: 1 itself is rejected, unlike GreaterThanOrEqualToOne.
+        ElseIf numericValue <= 1 Then
             result = New ValidationResult(False, "Value must be greater than one")
         End If
 
