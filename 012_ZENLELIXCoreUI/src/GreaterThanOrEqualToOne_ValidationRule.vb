@@ -13,6 +13,7 @@ Public Class GreaterThanOrEqualToOne_ValidationRule
         If Not GetNumericValueToValidate([value], numericValue) Then
             ' Error getting the value entered
             result = New ValidationResult(False, "Illegal value. Value must be numeric or numeric plus recognized units")
+            Return result
         End If
         ' Inclusive bound: only values below 1 are rejected, unlike GreaterThanOne.
         If numericValue < 1 Then
