@@ -14,8 +14,8 @@ Public Class HelpProvider
     Public Delegate Function CallBackShowHelpTopic(ByVal helpTopicID As String) As Boolean
     Public Shared ShowHelpTopic As CallBackShowHelpTopic
 
-    Public Readonly SAP2000HelpTopicProperty As DependencyProperty = DependencyProperty.RegisterAttached("SAP2000HelpTopic", GetType(eSAP2000HelpTopic), GetType(HelpProvider))
-    Public Readonly ZENLELIXBridgeHelpTopicProperty As DependencyProperty = DependencyProperty.RegisterAttached("ZENLELIXBridgeHelpTopic", GetType(eZENLELIXBridgeHelpTopic), GetType(HelpProvider))
+    Public Shared ReadOnly SAP2000HelpTopicProperty As DependencyProperty = DependencyProperty.RegisterAttached("SAP2000HelpTopic", GetType(eSAP2000HelpTopic), GetType(HelpProvider))
+    Public Shared ReadOnly ZENLELIXBridgeHelpTopicProperty As DependencyProperty = DependencyProperty.RegisterAttached("ZENLELIXBridgeHelpTopic", GetType(eZENLELIXBridgeHelpTopic), GetType(HelpProvider))
 
     ''' <summary>
     ''' Each instance registers the binding on the FrameworkElement class, so Help from any element
@@ -52,19 +52,19 @@ Public Class HelpProvider
         End If
     End Sub
 
-    Public Function GetSAP2000HelpTopic(ByVal obj As DependencyObject) As eSAP2000HelpTopic
+    Public Shared Function GetSAP2000HelpTopic(ByVal obj As DependencyObject) As eSAP2000HelpTopic
         Return CType(obj.GetValue(SAP2000HelpTopicProperty), eSAP2000HelpTopic)
     End Function
 
-    Public Sub SetSAP2000HelpTopic(ByVal obj As DependencyObject, ByVal value As eSAP2000HelpTopic)
+    Public Shared Sub SetSAP2000HelpTopic(ByVal obj As DependencyObject, ByVal value As eSAP2000HelpTopic)
         obj.SetValue(SAP2000HelpTopicProperty, value)
     End Sub
 
-    Public Function GetZenleLixBridgeHelpTopic(ByVal obj As DependencyObject) As eZENLELIXBridgeHelpTopic
+    Public Shared Function GetZenleLixBridgeHelpTopic(ByVal obj As DependencyObject) As eZENLELIXBridgeHelpTopic
         Return CType(obj.GetValue(ZENLELIXBridgeHelpTopicProperty), eZENLELIXBridgeHelpTopic)
     End Function
 
-    Public Sub SetZenleLixBridgeHelpTopic(ByVal obj As DependencyObject, ByVal value As eZENLELIXBridgeHelpTopic)
+    Public Shared Sub SetZenleLixBridgeHelpTopic(ByVal obj As DependencyObject, ByVal value As eZENLELIXBridgeHelpTopic)
         obj.SetValue(ZENLELIXBridgeHelpTopicProperty, value)
     End Sub
 
