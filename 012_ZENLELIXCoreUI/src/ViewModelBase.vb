@@ -445,7 +445,7 @@ Public MustInherit Class ViewModelBase
                 End If
             End If
 
-            EnumVisualForOKButton(oneVisual)
+            If EnumVisualForOKButton(oneVisual) Then Return True
         Next
 
         Return False
@@ -467,7 +467,7 @@ Public MustInherit Class ViewModelBase
             End If
 
             ' Searches depth-first and compares the Tag with myTag ignoring case.
-            EnumVisualForButton(oneVisual, myTag, myButton)
+            If EnumVisualForButton(oneVisual, myTag, myButton) Then Return True
         Next
 
         Return False
@@ -1397,7 +1397,7 @@ Public MustInherit Class ViewModelBase
             myGridTemplateFactoryCellTemplate.SetBinding(StackPanel.IsEnabledProperty, GetIsEnabledPropertyBinding())
         End If
         myGridTemplateFactoryCellTemplate.SetValue(StackPanel.OrientationProperty, Orientation.Horizontal)
-        myGridTemplateFactoryCellTemplate.SetResourceReference(StackPanel.StyleProperty, " StackPanelEnabledBackGround")
+        myGridTemplateFactoryCellTemplate.SetResourceReference(StackPanel.StyleProperty, "StackPanelEnabledBackGround")
 
         Dim myBlock As New FrameworkElementFactory(GetType(Shapes.Rectangle))
         ' The row's ColorName string is used both as the swatch fill and as the text. WPF converts
