@@ -47,7 +47,7 @@ Public Module modGlobal
         If String1 = vbNullString Then String1 = ""
         If String2 = vbNullString Then String2 = ""
 
-        Return String.Compare(String1, String2, StringComparison.InvariantCultureIgnoreCase)
+        Return String.Compare(String1, String2, If(Compare = Microsoft.VisualBasic.CompareMethod.Binary, StringComparison.Ordinal, StringComparison.InvariantCultureIgnoreCase))
     End Function
 
     ''' <summary>
