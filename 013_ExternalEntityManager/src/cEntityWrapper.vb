@@ -23,6 +23,10 @@ Public Class cEntityWrapper
     ''' read from the stream when no entity could open them.
     ''' </summary>
     Dim ByteData As Byte()
+    ''' <summary>
+    ''' The data version read together with ByteData, kept so retained bytes can be written back.
+    ''' </summary>
+    Dim myDataVersion As Integer
 
     'Private Variables to be Used by Wrapper if Factory does not exist or is not selected
     Private Class cDummyEntity
@@ -320,10 +324,11 @@ Public Class cEntityWrapper
             If isActive Then
                 If myEntity IsNot Nothing Then
                     myEntity.ReferencedItems(index) = value
+                    Exit Property
                 End If
             End If
-            ' Also applied to the fallback list, so the index must be valid in that list as
-            ' well.
+            ' Applied to the fallback list when there is no active entity, so the index must be
+            ' valid in that list.
             myDummyEntity.ReferencedItems(index) = value
         End Set
     End Property
@@ -400,12 +405,17 @@ Public Class cEntityWrapper
                 ' not touch the other's.
                 CloneX.ByteData = New Byte(ByteData.Length - 1) {}
                 Array.Copy(ByteData, CloneX.ByteData, ByteData.Length)
+                .myDataVersion = myDataVersion
             End If
 
             If myDummyEntity IsNot Nothing Then
-                ' The clone shares this same cDummyEntity instance, so fallback values set on
-                ' either wrapper are seen by both.
-                .myDummyEntity = myDummyEntity
+                ' The clone gets its own copy of the fallback values, so values set on one
+                ' wrapper are not seen by the other.
+                .myDummyEntity = New cDummyEntity With {.Name = myDummyEntity.Name,
+                    .MyGUID = myDummyEntity.MyGUID, .EntityType = myDummyEntity.EntityType,
+                    .Version = myDummyEntity.Version, .SourceGUID = myDummyEntity.SourceGUID,
+                    .FactoryName = myDummyEntity.FactoryName, .FactoryVersion = myDummyEntity.FactoryVersion,
+                    .ReferencedItems = cReferencedItem.CloneiReferencedItemList(myDummyEntity.ReferencedItems.Cast(Of iReferencedItem).ToList)}
             End If
 
             If myEntity IsNot Nothing Then
@@ -492,9 +502,10 @@ Public Class cEntityWrapper
                 EntityType = tmpET
                 .Read("Version", Version)
                 .Read("SourceGUID", SourceGUID)
-                ' Held in a local and applied only after a successful Open. isActive is True
-                ' by then, so the setter updates both the entity and the fallback list.
+                ' Kept in the fallback list at once, and applied again after a successful Open.
+                ' isActive is True by then, so the setter updates both the entity and the fallback list.
                 .Read("ReferencedItems", _ReferencedItems)
+                myDummyEntity.ReferencedItems = _ReferencedItems
 
                 'Wrapper Properties
                 .Read("FactoryName", FactoryName)
@@ -507,6 +518,7 @@ Public Class cEntityWrapper
                     Dim _DataVersion As Integer
                     .Read("DataVersion", _DataVersion)
                     .Read("ByteData", ByteData)
+                    myDataVersion = _DataVersion
 
                     ' With no entity, or when Open fails, the raw bytes stay in ByteData and
                     ' the wrapper stays inactive.
@@ -564,8 +576,13 @@ Public Class cEntityWrapper
                     .Write("IsSaved", False)
                 End If
 
+            ElseIf ByteData IsNot Nothing Then
+                ' Without an active entity, bytes retained from reading are written back as read.
+                .Write("IsSaved", True)
+                .Write("DataVersion", myDataVersion)
+                .Write("ByteData", ByteData)
             Else
-                ' Without an active entity, no data block is written.
+                ' Without an active entity or retained bytes, no data block is written.
                 .Write("IsSaved", False)
             End If
         End With
