@@ -367,7 +367,7 @@ Partial Class FoundationSpringForm
         Me.numR3.Location = New System.Drawing.Point(329, 178)
         Me.numR3.Name = "numR3"
         Me.numR3.Size = New System.Drawing.Size(98, 20)
-        Me.numR3.TabIndex = 64
+        Me.numR3.TabIndex = 68
         '
         'FoundationSpringForm
         '
