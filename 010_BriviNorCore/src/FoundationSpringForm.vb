@@ -67,13 +67,26 @@ Public Class FoundationSpringForm
         ' Update spring data
         Dim force As cDisplayUnit.eType = CType(33, cDisplayUnit.eType)
         ' CDbl runs on every row, including hidden Free and Fixed rows, so each box must hold
-        ' numeric text. ValueBy then discards the number for those rows.
-        Spring.Dx = ValueBy(cmbU1.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numU1.Text), force))
-        Spring.Dy = ValueBy(cmbU2.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numU2.Text), force))
-        Spring.Dz = ValueBy(cmbU3.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numU3.Text), force))
-        Spring.Rx = ValueBy(cmbR1.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR1.Text), force))
-        Spring.Ry = ValueBy(cmbR2.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR2.Text), force))
-        Spring.Rz = ValueBy(cmbR3.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR3.Text), force))
+        ' numeric text. ValueBy then discards the number for those rows. A box that CDbl cannot
+        ' convert stops the method before any Spring field changes.
+        Dim dx, dy, dz, rx, ry, rz As Double
+        Try
+            dx = ValueBy(cmbU1.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numU1.Text), force))
+            dy = ValueBy(cmbU2.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numU2.Text), force))
+            dz = ValueBy(cmbU3.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numU3.Text), force))
+            rx = ValueBy(cmbR1.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR1.Text), force))
+            ry = ValueBy(cmbR2.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR2.Text), force))
+            rz = ValueBy(cmbR3.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR3.Text), force))
+        Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
+            System.Windows.Forms.MessageBox.Show(Me, "Enter a numeric stiffness value.", Me.Text)
+            Exit Sub
+        End Try
+        Spring.Dx = dx
+        Spring.Dy = dy
+        Spring.Dz = dz
+        Spring.Rx = rx
+        Spring.Ry = ry
+        Spring.Rz = rz
 
         ' Return dialog result as OK
         Me.DialogResult = System.Windows.Forms.DialogResult.OK

@@ -42,13 +42,25 @@ Public Class FoundationSpringForm
 
         ' All six boxes are parsed even when hidden, and their values are used only for Partial
         ' Fixity. Each assignment parses its own box, so any box whose text CDbl cannot convert
-        ' stops the method at that line.
-        Spring.Dx = ValueBy(cmbU1.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numU1.Text), uType))
-        Spring.Dy = ValueBy(cmbU2.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numU2.Text), uType))
-        Spring.Dz = ValueBy(cmbU3.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numU3.Text), uType))
-        Spring.Rx = ValueBy(cmbR1.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR1.Text), uType))
-        Spring.Ry = ValueBy(cmbR2.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR2.Text), uType))
-        Spring.Rz = ValueBy(cmbR3.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR3.Text), uType))
+        ' stops the method before any Spring field changes.
+        Dim dx, dy, dz, rx, ry, rz As Double
+        Try
+            dx = ValueBy(cmbU1.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numU1.Text), uType))
+            dy = ValueBy(cmbU2.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numU2.Text), uType))
+            dz = ValueBy(cmbU3.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numU3.Text), uType))
+            rx = ValueBy(cmbR1.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR1.Text), uType))
+            ry = ValueBy(cmbR2.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR2.Text), uType))
+            rz = ValueBy(cmbR3.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR3.Text), uType))
+        Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
+            System.Windows.Forms.MessageBox.Show(Me, "Enter a numeric stiffness value.", Me.Text)
+            Exit Sub
+        End Try
+        Spring.Dx = dx
+        Spring.Dy = dy
+        Spring.Dz = dz
+        Spring.Rx = rx
+        Spring.Ry = ry
+        Spring.Rz = rz
 
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
