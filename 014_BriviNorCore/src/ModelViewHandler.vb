@@ -206,7 +206,7 @@ Public Class ModelViewHandler
 
     ' Trims to the vertices written. For example, 5 entities of which 3 are triangles give cnt = 8
     ' and a 9-element array.
-    If cnt > -1 Then _
+    If cnt < outData.Length - 1 Then _
       ReDim Preserve outData(cnt)
 
     Return outData
