@@ -517,7 +517,7 @@ Public Class TemplatePropertiesForm
 	End Function
 
 	Private Function GetVerticesForFloor(ByVal tB As ZENLELIX.NAUtil.Gr3D.sBounds3D) As Data3D()
-		Dim vertices() As Data3D
+		Dim vertices(5) As Data3D
 		Dim textureScale As Double = 1
 		Dim index As Integer = -1
 
@@ -757,12 +757,12 @@ Public Class TemplatePropertiesForm
 		'Fit the window to the aspect ratio of the form
 		If (WMaxX - WMinX) / Width > (WMaxY - WMinY) / Height Then
 			Dim centerY As Double = (WMaxY + WMinY) / 2
-			Dim extentY As Double = (WMaxX - WMinX) / Width * Height
+			Dim extentY As Double = (WMaxX - WMinX) / Width * Height / 2
 			WMaxY = centerY + extentY
 			WMinY = centerY - extentY
 		Else
 			Dim centerX As Double = (WMaxX + WMinX) / 2
-			Dim extentX As Double = (WMaxY - WMinY) / Height * Width
+			Dim extentX As Double = (WMaxY - WMinY) / Height * Width / 2
 			WMaxX = centerX + extentX
 			WMinX = centerX - extentX
 		End If
@@ -1485,6 +1485,8 @@ Public Class TemplatePropertiesForm
 				.SetGraphicModel(BridgePierData.Name, BridgePierData.SubPropertyObject().GetGrapicModel(True))
 				.ShowDialog(Me)
 			End With
+			Me.ParametricDefinitionsForm.Dispose()
+			Me.ParametricDefinitionsForm = Nothing
 		End If
 	End Sub
 
