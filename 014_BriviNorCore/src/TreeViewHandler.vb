@@ -80,7 +80,7 @@ Public Class TreeViewHandler
     CurrentTreeNode = Nothing
     CurrentTreeNodeTagType = Nothing
 
-    If inNode IsNot Nothing And inNode.Tag IsNot Nothing Then
+    If inNode IsNot Nothing AndAlso inNode.Tag IsNot Nothing Then
       CurrentTreeNode = inNode
       CurrentTreeNodeTagType = inNode.Tag.GetType
 
