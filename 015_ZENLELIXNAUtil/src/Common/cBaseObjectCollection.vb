@@ -173,7 +173,7 @@ Public Class cBaseObjectCollection
 
         Else
 
-            Dim t_Type As Type = Type.GetType(itemType)
+            Dim t_Type As Type = Type.GetType(itemType, True)
             If t_Type IsNot Nothing AndAlso Not GetType(T).IsAssignableFrom(t_Type) Then
                 Throw New InvalidCastException("Type '" & itemType & "' is not a " & GetType(T).FullName & ".")
             End If
@@ -228,7 +228,7 @@ Public Class cBaseObjectCollection
     End Sub
     Public Overridable Function Clone(Optional ByVal inCloneMembers As Boolean = True) As cBaseObjectCollection
 
-        Dim t As Type = Type.GetType(Me.GetType.ToString)
+        Dim t As Type = Me.GetType
 
         If Not t Is Nothing Then
 
@@ -343,7 +343,7 @@ Public Class cBaseObjectCollection
 
     Public Overridable Overloads Sub InsertItemBefore(ByVal Index As Integer, ByVal inObj As cBaseObject)
         If Index > 0 And Index < Count() Then
-            List.Insert(Index - 1, inObj)
+            List.Insert(Index, inObj)
         ElseIf Index = 0 Then
             List.Insert(Index, inObj)
         End If
