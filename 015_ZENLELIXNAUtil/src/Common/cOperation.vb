@@ -39,6 +39,7 @@ Public Class cOperation
             TargetObjets = myObjects
         End Get
         Set(ByVal value As cBaseObjectCollection)
+            myObjects = New cBaseObjectCollection
             For i = 0 To value.Count - 1
                 myObjects.Add(value(i))
             Next i
