@@ -67,14 +67,17 @@ Public Class cTextArray
         Dim outputFile As System.IO.StreamWriter
         outputFile = New System.IO.StreamWriter(inFile)
 
+        Try
         For cline = 1 To NRows
             Dim outline As String = ""
             For I = 1 To NCols
-                outline += Data(cline, I).ToString() & ","
+                outline += Data(cline, I) & ","
             Next I
             outputFile.WriteLine(outline)
         Next cline
+        Finally
         outputFile.Close()
+        End Try
 
     End Sub
 End Class
