@@ -22,6 +22,19 @@ Public Class UnitsTests
     End Sub
 
     <Fact>
+    Public Sub VolumesRotationsAndPowersOfLengthTakeTheirOwnUnits()
+        xApp.InitializeApplication(New cUnits(cUnits.eLength.mm, cUnits.eForce.kN, cUnits.eTemperature.C))
+        Dim wu As cWorkUnitsZENLELIX = xApp.WorkUnits
+        wu.CalculateUnitsFactors()
+        Dim l As Double = wu.ConvertFromUSToDB(1.0, eDataTypes.Length)
+        Assert.Equal(1.0, wu.ConvertFromUSToDB(1.0, eDataTypes.LPower3) / l ^ 3, 6)
+        Assert.Equal(1.0, wu.ConvertFromUSToDB(1.0, eDataTypes.LPower4) / l ^ 4, 6)
+        Assert.Equal(1.0, wu.ConvertFromUSToDB(1.0, eDataTypes.RebarDia) / l, 6)
+        Assert.Equal(wu.UnitLabel(eDataTypes.Angle), wu.UnitLabel(eDataTypes.Rotation))
+        Assert.Equal(wu.UnitLabel(eDataTypes.LPower3), wu.UnitLabel(eDataTypes.BOQVol))
+    End Sub
+
+    <Fact>
     Public Sub OldUnitIndexesMapBothWays()
         Dim wu As New cWorkUnitsZENLELIX
         Dim u As New cUnits

@@ -495,7 +495,7 @@ Namespace Common
                 Case eDataTypes.BOQLength
                     Get_eType = cDisplayUnit.eType.LengthL2
                 Case eDataTypes.BOQVol
-                    Get_eType = cDisplayUnit.eType.Angle
+                    Get_eType = cDisplayUnit.eType.LengthL3
                 Case eDataTypes.BOQWeight
                     Get_eType = cDisplayUnit.eType.WeightM2
                 Case eDataTypes.BOQWPerL
@@ -543,7 +543,7 @@ Namespace Common
                 Case eDataTypes.RebarSpacing
                     Get_eType = cDisplayUnit.eType.LengthL2
                 Case eDataTypes.Rotation
-                    Get_eType = cDisplayUnit.eType.ForcePerLengthfpL
+                    Get_eType = cDisplayUnit.eType.Angle
                 Case eDataTypes.Strain
                     Get_eType = cDisplayUnit.eType.GenNumber
                 Case eDataTypes.Stress
@@ -582,12 +582,11 @@ Namespace Common
             End If
         End Function
         ''' <summary>
-        ''' This overload has no temperature branch; every type, temperature included, goes through
-        ''' the same division.
+        ''' This overload maps the type and hands it to the overload above, so temperature takes
+        ''' the same branch there.
         ''' </summary>
         Public Function ConvertFromDisplayToDB(ByRef inVal As Double, ByVal inType As eDataTypes) As Double
-            Dim TempFact As Double = cDisplayUnit.GetValueInDisplayUnits(1, Get_eType(inType))
-            Return (inVal / TempFact)
+            Return ConvertFromDisplayToDB(inVal, Get_eType(inType))
         End Function
         Public Function ConvertFromDBToDisplay(ByRef inVal As Double, ByVal inType As cDisplayUnit.eType) As Double
             Return cDisplayUnit.GetValueInDisplayUnits(inVal, inType)
@@ -609,9 +608,9 @@ Namespace Common
                 Case eDataTypes.Length
                     Return inVal / ToDbL
                 Case eDataTypes.LPower3
-                    Return inVal / ToDbL
+                    Return inVal / (ToDbA * ToDbL)
                 Case eDataTypes.LPower4
-                    Return inVal / ToDbL
+                    Return inVal / (ToDbA * ToDbA)
                 Case eDataTypes.Moment
                     Return inVal / ToDbM
                 Case eDataTypes.RebarArea
@@ -638,9 +637,9 @@ Namespace Common
                 Case eDataTypes.Length
                     Return inVal * ToDbL
                 Case eDataTypes.LPower3
-                    Return inVal * ToDbL
+                    Return inVal * (ToDbA * ToDbL)
                 Case eDataTypes.LPower4
-                    Return inVal * ToDbL
+                    Return inVal * (ToDbA * ToDbA)
                 Case eDataTypes.Moment
                     Return inVal * ToDbM
                 Case eDataTypes.RebarArea
@@ -655,7 +654,7 @@ Namespace Common
                 Case eDataTypes.RebarAreaPerL
                     Return inVal * ToDbL
                 Case eDataTypes.RebarDia
-                    Return inVal * ToDbA
+                    Return inVal * ToDbL
                 Case eDataTypes.XSSize
                     Return inVal * ToDbL
 
