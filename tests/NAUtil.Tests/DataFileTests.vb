@@ -73,4 +73,26 @@ Public Class DataFileTests
         Assert.False(New cTextArray().ReadFromFile(f))
     End Sub
 
+    <Fact>
+    Public Sub AmpersandsAndEmptyCellsAreWritten()
+        Dim f As String = TempFile(".xml")
+        Dim w As New cXMLrw.WriteXML(f)
+        w.WriteStart("Data")
+        w.Write("Caption", "Pier & Deck")
+        w.WriteEnd()
+        w.Close()
+        Dim r As New cXMLrw.ReadXML(f)
+        Dim back As String = ""
+        r.ReadStart("Data")
+        r.Read("Caption", back)
+        r.ReadEnd()
+        Assert.Equal("Pier & Deck", back)
+        ' A sheet with an unfilled cell is written whole.
+        Dim t As New cTextArray(2, 2)
+        t.Data(2, 2) = "7"
+        t.WriteSheet(f)
+        Assert.Equal({",,", ",7,"}, File.ReadAllLines(f))
+        File.Delete(f)
+    End Sub
+
 End Class

@@ -47,7 +47,7 @@ Namespace Common
         End Function
 
         Public Overrides Function ReadNextLine() As String
-            If myCurrLineCount <= myEstLineCount Then
+            If myCurrLineCount < myEstLineCount Then
                 myLineProgCounter += 1
                 myCurrLineCount += 1
                 myTag = ""
@@ -67,6 +67,7 @@ Namespace Common
         Public Function CloseArray() As Boolean
             ' Trims spare slots so the upper bound equals the last written index.
             ReDim Preserve myArray(CInt(myCurrLineCount))
+            myEstLineCount = myCurrLineCount
         End Function
 
         Public Function GetArray() As String()
@@ -570,6 +571,7 @@ Namespace Common
                 'replace htmlLike characters < and > with &lt; and &gt; respectively. 
                 '< and > usually make parsers think the end the value and the begining of a tag
                 If value IsNot Nothing Then
+                    value = value.Replace("&", "&amp;")
                     value = value.Replace("<", "&lt;")
                     value = value.Replace(">", "&gt;")
                 Else 'do not save the word "nothing"
@@ -732,8 +734,8 @@ Namespace Common
             Private fileWriter As BinaryWriter
 
             Public Sub New(ByVal filepath As String, Optional ByVal append As Boolean = False)
-                ' FileMode.Create replaces any existing file.
-                fileWriter = New BinaryWriter(File.Open(filepath, FileMode.Create))
+                ' FileMode.Create replaces any existing file; FileMode.Append adds to its end.
+                fileWriter = New BinaryWriter(File.Open(filepath, If(append, FileMode.Append, FileMode.Create)))
                 MyBase.WriteVersion()
             End Sub
 
