@@ -66,4 +66,16 @@ Public Class DrawingTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DraggingACalloutPointMovesThePointNotTheText()
+        Dim co As New cCallOut2D With {.Points = New cPoints2D(2)}
+        co.Points(1) = New sPoint2D(0, 0)
+        co.Points(2) = New sPoint2D(10, 0)
+        Dim ent As New cGrEntCOExtentWithDots(co, True, True, True)
+        ent.SizingHandles(1).Selected = True
+        ent.OnMouseMove(New sMouseMovement With {.X = 10, .Y = 5}, GrViewerModes.None)
+        Assert.Equal(New Double() {10, 5}, {co.Points(2).X, co.Points(2).Y})
+        Assert.Equal(New Double() {0, 0}, {co.TextOffset.X, co.TextOffset.Y})
+    End Sub
+
 End Class

@@ -213,7 +213,7 @@ Namespace Gr2D
 
 	''' <summary>
 	''' Callout entity whose handles move the callout points and the text. While text moves are
-	''' allowed, dragging a handle stores the text position relative to the first callout segment.
+	''' allowed, dragging the text handle stores the text position relative to the first callout segment.
 	''' </summary>
 	<System.ComponentModel.TypeConverter(GetType(cGrEntCOExtentWithDots.PropertyNameSorter))>
 	Public Class cGrEntCOExtentWithDots
@@ -327,7 +327,7 @@ Namespace Gr2D
 			Next
 
 			If myFound Then
-				If myAllowTextMove Then
+				If myAllowTextMove AndAlso myHandle = SizingHandles.Count() Then
 					' The handle's point is expressed relative to the segment from Points(1) to
 					' Points(2): shifted to its start, rotated by its angle and divided by its
 					' length. For points (0,0) and (10,0) with the handle at (5,2), the offset is
@@ -345,6 +345,10 @@ Namespace Gr2D
 
 					myCO.TextOffset.X = myTP.X / myLength
 					myCO.TextOffset.Y = myTP.Y / myLength
+				ElseIf myAllowMarkMove Then
+					Dim myPt As sPoint2D = myCO.Points(myHandle)
+					myPt.Move(myX - myPt.X, myY - myPt.Y)
+					myCO.Points(myHandle) = myPt
 				End If
 			Else
 				If Selected AndAlso myAllowMarkMove Then
