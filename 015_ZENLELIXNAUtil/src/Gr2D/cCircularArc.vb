@@ -59,8 +59,8 @@ Public Class cCircularArc
         GenerateArcData()
     End Sub
     ''' <summary>
-    ''' P1 and P2 stay at their default values here, while GetPoints(inDL) takes its first and last
-    ''' points from them.
+    ''' P1 and P2 stay at their default values here; GetPoints(inDL) computes its first and last
+    ''' points from the angles.
     ''' </summary>
     Public Sub New(ByVal inC0 As sPoint2D, ByVal inRad As Double, ByVal inStartAng As Double, ByVal inSweepAng As Double)
         Me.New(inDoInitialize:=True)
@@ -284,9 +284,9 @@ Public Class cCircularArc
             ' overwritten, which frees index 1.
             myPoints.Points(J + 1) = myPoints.Points(J)
         Next J
-        ' The ends are P1 and P2 as stored, not recomputed from the angles.
-        myPoints.Points(1) = P1
-        myPoints.Points(myNPts) = P2
+        ' The ends are computed from the start and end angles.
+        myPoints.Points(1) = GetPointAtFraction(0)
+        myPoints.Points(myNPts) = GetPointAtFraction(1)
         GetPoints = myPoints
 
 
