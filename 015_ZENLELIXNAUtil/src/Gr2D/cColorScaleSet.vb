@@ -72,7 +72,7 @@ Public Class cColorScaleSet
         myColors(4) = New sColorRGB(Color.MediumOrchid, inIDList.Values(3).ID, inIDList.Values(3).Caption)
       End If
       If mymaxsizenew > 4 Then
-        myColors(5) = New sColorRGB(Color.MediumVioletRed, inIDList.Values(4).ID, inIDList.Values(4).Caption)
+        myColors(5) = New sColorRGB(Color.MediumBlue, inIDList.Values(4).ID, inIDList.Values(4).Caption)
       End If
       If mymaxsizenew > 5 Then
         myColors(6) = New sColorRGB(Color.MediumSpringGreen, inIDList.Values(5).ID, inIDList.Values(5).Caption)
