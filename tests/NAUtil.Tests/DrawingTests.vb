@@ -67,6 +67,21 @@ Public Class DrawingTests
     End Sub
 
     <Fact>
+    Public Sub FittedEquationIsDrawnInsideItsRectangle()
+        Using bmp As New Bitmap(200, 200), g As Graphics = Graphics.FromImage(bmp)
+            g.Clear(Color.White)
+            Dim v As New cGraphicViewerGDI With {.ProjectedBounds = New sBounds2D(0, 0, 10, 10), .DeviceWidth = 200, .DeviceHeight = 200}
+            Dim eq As New cEquationBox("<w*L^2>/8", 1, 7, New sTextProperties(Color.Black, "Arial", 14)) With {.FitInRect = True, .Rectangle = New cRectangle2D(1, 1, 8, 3)}
+            eq.Draw2D(g, v)
+            ' The rectangle covers device rows 120 to 180.
+            Dim inked = Enumerable.Range(0, 200).Where(Function(y) Enumerable.Range(0, 200).Any(Function(x) bmp.GetPixel(x, y).GetBrightness < 0.5)).ToList
+            Assert.NotEmpty(inked)
+            Assert.InRange(inked.Min, 120, 180)
+            Assert.InRange(inked.Max, 120, 180)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DraggingACalloutPointMovesThePointNotTheText()
         Dim co As New cCallOut2D With {.Points = New cPoints2D(2)}
         co.Points(1) = New sPoint2D(0, 0)

@@ -67,6 +67,7 @@ Namespace Gr2D
             Me.New(True)
             Text = inTxt.Trim
             RefPoint = inPt
+            Angle = inAngle
             ParseEquation(Me.Text)
         End Sub
 
@@ -302,6 +303,7 @@ Namespace Gr2D
                 wPt.Y = wPt.Y - wAddH / 2
                 wSize.Width = wSize.Width + wAddH
                 wSize.Height = wSize.Height + wAddH
+                wPen.Dispose()
                 wPen = Rectangle.DrawProps.GetPen
                 ' Hexagon uses the same rectangle; Triangle and Diamond draw no outline.
                 Select Case Outline
@@ -350,7 +352,7 @@ Namespace Gr2D
         End Sub
 
         ''' <summary>
-        ''' In fitted mode the equation starts at the rectangle's X1, Y1. Errors are swallowed, so
+        ''' In fitted mode the equation starts at the rectangle's top-left corner (X1, Y2). Errors are swallowed, so
         ''' one bad box does not stop the rest of the drawing.
         ''' </summary>
         Private Sub DrawTextInRectangle(inPaper As Graphics, inViewer As cGraphicViewerGDI, _
@@ -408,11 +410,15 @@ Namespace Gr2D
                 End Select
 
                 mEquation.TextProperty = TextProps
-                mEquation.Location = New Point2S(Rectangle.X1, Rectangle.Y1)
+                Dim wCorner = inViewer.ProjectedToDevice(New sPoint2D(Rectangle.X1, Rectangle.GetY2))
+                Dim wMatrix As New System.Drawing.Drawing2D.Matrix()
+                wMatrix.Translate(wCorner.X, wCorner.Y)
+                inPaper.Transform = wMatrix
+                mEquation.Location = New Point2S(0, 0)
                 mEquation.Draw2D(inPaper, inViewer)
-                Rectangle.Draw2D(inPaper, inViewer)
             Catch ex As Exception
             End Try
+            inPaper.ResetTransform()
 
             wBrush.Dispose()
             wFont.Dispose()
@@ -1138,8 +1144,8 @@ Namespace Gr2D
                     If wIsNumber = False And wIsText = False And wOnAmp = False Then
                         If wString <> " " And wString <> vbTab Then
                             mList.Add(wString)
-                            wString = ""
                         End If
+                        wString = ""
                     ElseIf i = mEquation.Length - 1 Then
                         mList.Add(wString)
                     End If
@@ -1231,6 +1237,8 @@ Namespace Gr2D
                         ' The opening tag was inserted before the operator, so the operator now
                         ' sits one index further on.
                         mList(inIndex + 1) = "{x}"
+                    Else
+                        Return False
                     End If
                     ' The search starts from the operator's new index, so the closing tag lands
                     ' after the right-hand operand.
@@ -1244,6 +1252,8 @@ Namespace Gr2D
                     If wIndex <> -1 Then   'Add tags if new index is valid
                         mList.Insert(wIndex, "<msub>") 'To mElement, insert opening tag
                         mList(inIndex + 1) = "{x}"
+                    Else
+                        Return False
                     End If
                     wIndex = SearchForward(inIndex + 1)
                     If wIndex <> -1 Then
@@ -1270,6 +1280,8 @@ Namespace Gr2D
                     If wIndex <> -1 Then   'Add tags if new index is valid
                         mList.Item(inIndex) = "<msqrt>" 'To mElement, insert opening tag
                         mList.Insert(wIndex + 1, "</msqrt>") 'To mElement, insert closing tag
+                    Else
+                        Return False
                     End If
                     Return True
                 Else
@@ -1521,7 +1533,10 @@ Namespace Gr2D
             Protected Function MeasureStringExact(inPaper As Graphics, inViewer As cGraphicViewerGDI, inText As String, inTextProperty As sTextProperties) As SizeF
                 Try
                     Dim wSize As New Size(Int32.MaxValue, Int32.MaxValue)
-                    Dim wResult As SizeF = inPaper.MeasureString(inText, GetFont(inPaper, inViewer, inTextProperty, inText))
+                    Dim wResult As SizeF
+                    Using wMeasureFont As Font = GetFont(inPaper, inViewer, inTextProperty, inText)
+                        wResult = inPaper.MeasureString(inText, wMeasureFont)
+                    End Using
 
                     'Convert to projected value
                     wResult = New SizeF(Math.Abs(inViewer.DeviceToProjectedW(wResult.Width)), Math.Abs(inViewer.DeviceToProjectedH(wResult.Height)))
@@ -1577,6 +1592,7 @@ Namespace Gr2D
                         wFont = New Font(wOriginalFont.Name, wOriginalFont.Size)
                     End If
 
+                    wOriginalFont.Dispose()
                     Return wFont
 
                 Catch ex As Exception
@@ -1592,7 +1608,9 @@ Namespace Gr2D
             Protected Sub DrawString(inPaper As Graphics, inViewer As cGraphicViewerGDI, inText As String, inTextProperty As sTextProperties, inPoint As Point2S)
 
                 Dim wPointF As PointF = New PointF(inViewer.ProjectedToDeviceW(inPoint.X), inViewer.ProjectedToDeviceH(inPoint.Y))
-                inPaper.DrawString(inText, GetFont(inPaper, inViewer, inTextProperty, inText), inTextProperty.GetBrush(), wPointF)
+                Using wFont As Font = GetFont(inPaper, inViewer, inTextProperty, inText), wBrush As Brush = inTextProperty.GetBrush()
+                    inPaper.DrawString(inText, wFont, wBrush, wPointF)
+                End Using
 
             End Sub
 
@@ -2099,7 +2117,9 @@ Namespace Gr2D
                     Next
 
                     ' The stroke is 0.005 projected units wide, so it scales with the view.
-                    inPaper.DrawLines(New Pen(Brushes.Black, inViewer.ProjectedToDeviceW(0.005)), wPointF)
+                    Using wPen As New Pen(Brushes.Black, inViewer.ProjectedToDeviceW(0.005))
+                        inPaper.DrawLines(wPen, wPointF)
+                    End Using
                 End If
             End Sub
         End Class
@@ -2629,13 +2649,17 @@ Namespace Gr2D
                     Dim wPoint2 = New PointF(inViewer.ProjectedToDeviceW(Me.Location.X + mWidth), wFractionY)
 
                     ' The bar is 0.005 projected units thick, like the root sign.
-                    inPaper.DrawLine(New Pen(Brushes.Black, inViewer.ProjectedToDeviceW(0.005)), wPoint1, wPoint2)
+                    Using wPen As New Pen(Brushes.Black, inViewer.ProjectedToDeviceW(0.005))
+                        inPaper.DrawLine(wPen, wPoint1, wPoint2)
+                    End Using
                 Else
                     Dim wFractionY As Double = inViewer.ProjectedToDeviceH(Me.Location.Y + mAHeight)
                     Dim wPoint1 = New PointF(inViewer.ProjectedToDeviceW(Me.Location.X), wFractionY)
                     Dim wPoint2 = New PointF(inViewer.ProjectedToDeviceW(Me.Location.X + mWidth), wFractionY)
 
-                    inPaper.DrawLine(New Pen(Brushes.Black, inViewer.ProjectedToDeviceW(0.005)), wPoint1, wPoint2)
+                    Using wPen As New Pen(Brushes.Black, inViewer.ProjectedToDeviceW(0.005))
+                        inPaper.DrawLine(wPen, wPoint1, wPoint2)
+                    End Using
                 End If
 
             End Sub
@@ -2669,6 +2693,8 @@ Namespace Gr2D
                 .TextPrev = TextPrev
                 .DrawnRect = Me.DrawnRect.Duplicate
                 .myEdited = myEdited
+                .mEquation = mEquation
+                .mMathXML = mMathXML
 
 
             End With
@@ -2758,7 +2784,7 @@ Namespace Gr2D
 
         Public Sub UpdateBounds(ByRef inBound As sBounds2D) Implements iGraphicEntity2D.UpdateBounds
 
-            If RefPoint.X <> 0.0 And RefPoint.Y <> 0.0 Then
+            If RefPoint.X <> 0.0 Or RefPoint.Y <> 0.0 Then
                 RefPoint.UpdateBounds(inBound)
                 inBound.Update(TextProps.GetTextBounds(RefPoint, Text, Angle))
 
