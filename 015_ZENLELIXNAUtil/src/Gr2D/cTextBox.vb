@@ -334,7 +334,7 @@ Public Class cTextBox
                         Case HorAlignTypes.OutRight
                             RefPoint.X = Rectangle.GetX2
                         Case HorAlignTypes.Right
-                            RefPoint.X = Rectangle.X1
+                            RefPoint.X = Rectangle.GetX2
                         Case HorAlignTypes.Mid
                             RefPoint.X = Rectangle.GetMidX
                         Case Else
@@ -344,7 +344,7 @@ Public Class cTextBox
 
                     Select Case TextProps.VAlign
                         Case VerAlignTypes.Bot
-                            RefPoint.Y = Rectangle.GetMidY
+                            RefPoint.Y = Rectangle.Y1
                         Case VerAlignTypes.Mid
                             RefPoint.Y = Rectangle.GetMidY
                         Case VerAlignTypes.Top
@@ -358,8 +358,8 @@ Public Class cTextBox
 
             If Not mIsParsed Then
                 ' Re-wraps once with the real viewer scale, replacing the wrap the Text setter
-                ' made at mScale. mIsParsed is never reset, so later re-wraps happen only through
-                ' the Text setter.
+                ' made at mScale. The Text setter resets mIsParsed, so the next draw after a text
+                ' change re-wraps again.
                 BreakIntoLines(inPaper, inViewer)
                 mIsParsed = True
             End If
@@ -449,13 +449,14 @@ Public Class cTextBox
                             End If
                             aPt.X = aPt.X + aWi
                         Next
+                        aFontS.Dispose()
 
 
                     Else
                         ' Only the first stored line is drawn in this path, which is why
-                        ' NumberofLines reports 1 unless FitInRect. AllCaps and the leading space
-                        ' are not applied to this line.
-                        inPaper.DrawString(mTextLine(0).Text, aFont, aDBrush, aScreenPt)
+                        ' NumberofLines reports 1 unless FitInRect. The leading space is not
+                        ' applied to this line.
+                        inPaper.DrawString(If(TextProps.AllCaps, mTextLine(0).Text.ToUpper, mTextLine(0).Text), aFont, aDBrush, aScreenPt)
                     End If
                 Else
                     inPaper.DrawString(aText, aFont, aDBrush, aScreenPt)
@@ -467,10 +468,11 @@ Public Class cTextBox
                     Dim aDHt As Double = aTextBox.Height / 10.0F
                     aScreenPt.X = CSng(aScreenPt.X - aDLen / 2.0#)
                     aScreenPt.Y = CSng(aScreenPt.Y - aDHt / 2.0#)
-                    aTextBox.Width = aTextBox.Width + aDHt
+                    aTextBox.Width = aTextBox.Width + aDLen
                     aTextBox.Height = aTextBox.Height + aDHt
 
                     ' The outline pen comes from Rectangle.DrawProps, not from TextProps.
+                    aDPen.Dispose()
                     aDPen = Rectangle.DrawProps.GetPen
 
                     Select Case Outline
@@ -508,7 +510,9 @@ Public Class cTextBox
                     Dim aLineWidth As Double = inViewer.ProjectedToDeviceW(PageWidth)
                     Dim aPt1 As New PointF(aScreenPt.X, aScreenPt.Y + aTextBox.Height)
                     Dim aPt2 As New PointF(aScreenPt.X + aLineWidth, aPt1.Y)
-                    inPaper.DrawLine(New Pen(TextProps.LineColor, inViewer.ProjectedToDeviceW(0.005)), aPt1, aPt2)
+                    Using aLinePen As New Pen(TextProps.LineColor, inViewer.ProjectedToDeviceW(0.005))
+                        inPaper.DrawLine(aLinePen, aPt1, aPt2)
+                    End Using
                 End If
 
                 ' return things back to normal...
@@ -687,10 +691,11 @@ Public Class cTextBox
                             aLen = aLen - MeasureDisplayStringWidth(inPaper, item.Text, aFontScript)
                         End If
                     Next
+                    aFontScript.Dispose()
                 Else
                     ' Plain lines rely on StringFormat for alignment, and tab stops take effect
                     ' only here.
-                    inPaper.DrawString(aLine.Text, aFont, aBrush, New PointF(aScreenX + aRectF.X, aScreenY + aRectF.Y + aTextH.Height * (aCount)), aStringFormat)
+                    inPaper.DrawString(If(inTProps.AllCaps, aLine.Text.ToUpper, aLine.Text), aFont, aBrush, New PointF(aScreenX + aRectF.X, aScreenY + aRectF.Y + aTextH.Height * (aCount)), aStringFormat)
 
                 End If
 
@@ -928,6 +933,7 @@ Public Class cTextBox
             ' Every assignment replaces entity tags and re-wraps. The getter returns the converted
             ' text, so "&alpha;" comes back as one character.
             mText = value
+            mIsParsed = False
             WrapText()
         End Set
     End Property
@@ -1038,9 +1044,11 @@ Public Class cTextBox
 
                 ' Measuring surface for wrapping without a viewer; BreakIntoLines then falls back
                 ' to mScale.
-                Dim aBox As Drawing.Graphics = Drawing.Graphics.FromImage(New Drawing.Bitmap(100, 100))
-
-                BreakIntoLines(aBox, Nothing)
+                Using aBmp As New Drawing.Bitmap(100, 100)
+                    Using aBox As Drawing.Graphics = Drawing.Graphics.FromImage(aBmp)
+                        BreakIntoLines(aBox, Nothing)
+                    End Using
+                End Using
 
             Else
 
@@ -1146,6 +1154,7 @@ NoGreekCharacter:
 
             ' A NaN width leaves mTextLine empty, since it was cleared above.
             If Single.IsNaN(aRect.Width) Then
+                aFont.Dispose()
                 Exit Sub
             End If
 
@@ -1180,7 +1189,7 @@ NoGreekCharacter:
                             dTextBox = inPaper.MeasureString(aNewTextLine, aFont)
 
                             ' if larger than width
-                            If dTextBox.Width > aWidth Then
+                            If dTextBox.Width > aWidth AndAlso aLineBuilder.Length > 0 Then
 
                                 ' add line so far
                                 mTextLine.Add(New cTextLineParts(aLineBuilder.ToString, mIgnoreScript))
@@ -1248,6 +1257,8 @@ NoGreekCharacter:
             mWidth = Rectangle.Width
 
         End If
+
+        aFont.Dispose()
 
     End Sub
 
