@@ -85,7 +85,7 @@ Public Class cDisplaySettings
         'Changes required for New Changes with Mesh
         MeshPrefs = New cMeshPreferences(0.0)
         MeshPrefs.MeshEtityType = eMeshEnitityTypes.Triangles
-        ' From here until SetMeshPref assigns a new object, MeshPrefs and myMeshPrefBackup refer
+        ' From here until SetMeshPref or ReadSelf assigns a new object, MeshPrefs and myMeshPrefBackup refer
         ' to the same object. ReSetMeshPref therefore brings back this default.
         myMeshPrefBackup = MeshPrefs
         UseDevelopedCords = False
@@ -183,6 +183,7 @@ Public Class cDisplaySettings
                 MeshPrefs.ReadSelf(stream)
                 Results.ReadSelf(stream)
                 Sizes.ReadSelf(stream)
+                If myMeshPrefBackup Is MeshPrefs Then myMeshPrefBackup = New cMeshPreferences(0.0)
                 myMeshPrefBackup.ReadSelf(stream)
 
                 ' Enums are stored by name. If a name is unknown, TryParse sets the field to the
