@@ -261,7 +261,7 @@ Public Structure sPipeTee
         Dim Q(10) As cGMPolygon
 
         Q(1) = New cGMPolygon(AllPathL1(3), AllPathL1(4), AllPathCurve4(3), MidPointsCurve(3))
-        Q(2) = New cGMPolygon(AllPathL1(2), AllPathL1(3), MidPointsCurve(3), MidPointsCurve(1))
+        Q(2) = New cGMPolygon(AllPathL1(2), AllPathL1(3), MidPointsCurve(3), MidPointsCurve(2))
         Q(3) = New cGMPolygon(MidPointsCurve(3), AllPathCurve4(3), AllPathCurve4(2), MidPointsCurve(2))
         Q(4) = New cGMPolygon(AllPathL1(1), AllPathL1(2), MidPointsCurve(2), MidPointsCurve(1))
         Q(5) = New cGMPolygon(MidPointsCurve(1), MidPointsCurve(2), AllPathCurve4(2), AllPathCurve4(1))
