@@ -403,8 +403,9 @@ Public Structure sPlateDisk
     End Function
     ''' <summary>
     ''' Both circles start the same and are then moved to inZ0 - inTh/2 and inZ0 + inTh/2. The
-    ''' normals are X/Rad and Y/Rad, a radial unit vector for points on the circle. A diameter of 0
-    ''' makes Rad 0 and divides by it.
+    ''' normals are X/Rad and Y/Rad, a radial unit vector for points on the circle: outward, or inward
+    ''' when inCW is False (the bore, wound to face the axis). A diameter of 0 makes Rad 0 and
+    ''' divides by it.
     ''' </summary>
     Private Function GetDiskRing(ByVal inDia As Double, ByVal inTh As Double, _
                                  ByVal inZ0 As Double, ByVal inNDiv As Integer, _
@@ -417,6 +418,7 @@ Public Structure sPlateDisk
         nDiv = pts1.GetUpperBound(0)
         Dim Rad As Double
         Rad = inDia / 2
+        If Not inCW Then Rad = -Rad
         Select Case inMeshPref.MeshEtityType
             Case eMeshEnitityTypes.Quads
             Case eMeshEnitityTypes.Triangles
