@@ -79,6 +79,11 @@ Public Class cGMPolygon
         aArea.Tag = Me.Tag
         aArea.Tag1 = Me.Tag1
         aArea.Tag2 = Me.Tag2
+        aArea.Tag3 = Me.Tag3
+        aArea.ParamID = Me.ParamID
+        aArea.IsAlive = Me.IsAlive
+        aArea.ParentID = Me.ParentID
+        aArea.ParentType = Me.ParentType
 
         Return CType(aArea, iGeomEntity3D)
     End Function
