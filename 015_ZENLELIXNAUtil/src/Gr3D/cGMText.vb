@@ -63,12 +63,13 @@ Public Class cGMText
     End Sub
 
     ''' <summary>
-    ''' The caption, IsAlive, IDName, Tag, DisplayTag and parent properties are not copied, so the
-    ''' clone has a Nothing caption and IsAlive False.
+    ''' The IDName, Tag, DisplayTag and parent properties are not copied.
     ''' </summary>
     Public Function Clone() As iGeomEntity3D Implements iGeomEntity3D.Clone
         Dim aCpy As New cGMText
         aCpy.myEnt = myEnt
+        aCpy.Caption = Caption
+        aCpy.IsAlive = IsAlive
         aCpy.Pt1 = Pt1
         aCpy.Pt2 = Pt2
         aCpy.Pt3 = Pt3
