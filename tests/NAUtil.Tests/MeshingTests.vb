@@ -33,6 +33,18 @@ Public Class MeshingTests
     End Sub
 
     <Fact>
+    Public Sub ClonedModelMirrorsApartFromTheOriginal()
+        Dim m As New cGeomModel("Deck")
+        m.Entities.Add(New cGMTriangle(New sPoint3D(0, 0, 0), New sPoint3D(2, 0, 0), New sPoint3D(0, 1, 0)))
+        Dim c As cGeomModel = DirectCast(m.Clone, cGeomModel)
+        Assert.Equal("Deck", c.IDName)
+        ' Mirrored about the global YZ plane through its largest X.
+        c.MirrorAboutAxis(eMirrorPlaneTypes.GlobalYZ)
+        Assert.Equal(New Double() {2, 4}, {c.GetBounds.MinX, c.GetBounds.MaxX})
+        Assert.Equal(New Double() {0, 2}, {m.GetBounds.MinX, m.GetBounds.MaxX})
+    End Sub
+
+    <Fact>
     Public Sub MatrixTransformsAndGeometry()
         ' Turning global Z to a unit direction and back leaves a point where it was.
         Dim p As New sPoint3D(1, 2, 3)

@@ -74,7 +74,17 @@ Namespace Gr3D
             Next
         End Function
         Public Function Clone() As ZENLELIX.NAUtil.Gr3D.iGeomEntity3D Implements ZENLELIX.NAUtil.Gr3D.iGeomEntity3D.Clone
-            Return New cGeomModel
+            Dim aM As New cGeomModel(IDName)
+            For ii = 1 To Entities.Count
+                aM.Entities.Add(Entities.Item(ii).Clone)
+            Next
+            aM.SubModels = CType(SubModels.Clone, cGeomModels)
+            aM.GridSystems = GridSystems
+            If GridSystems.Lines IsNot Nothing Then aM.GridSystems.Lines = CType(GridSystems.Lines.Clone, sLine3D())
+            aM.Params = Params
+            aM.myEnt = myEnt
+            aM.myObjType = myObjType
+            Return aM
         End Function
         Public Sub AssignColor(ByVal inClr As Integer) Implements ZENLELIX.NAUtil.Gr3D.iGeomEntity3D.AssignColor
             Entities.AssignColor(inClr)
@@ -169,13 +179,13 @@ Namespace Gr3D
                     Dim aB As sBounds3D = GetBounds()
                     Move(-aB.MaxX, -aB.MidY, -aB.MidZ)
                     Select Case inAxis
-                        Case eMirrorPlaneTypes.LocalXZ
+                        Case eMirrorPlaneTypes.GlobalXZ
                             SubModels.MirrorAboutAxis(eMirrorPlaneTypes.GlobalXZ, False)
                             Entities.MirrorAboutAxis(eMirrorPlaneTypes.GlobalXZ, False)
-                        Case eMirrorPlaneTypes.LocalYZ
+                        Case eMirrorPlaneTypes.GlobalYZ
                             SubModels.MirrorAboutAxis(eMirrorPlaneTypes.GlobalYZ, False)
                             Entities.MirrorAboutAxis(eMirrorPlaneTypes.GlobalYZ, False)
-                        Case eMirrorPlaneTypes.LocalXY
+                        Case eMirrorPlaneTypes.GlobalXY
                             SubModels.MirrorAboutAxis(eMirrorPlaneTypes.GlobalXY, False)
                             Entities.MirrorAboutAxis(eMirrorPlaneTypes.GlobalXY, False)
                     End Select
