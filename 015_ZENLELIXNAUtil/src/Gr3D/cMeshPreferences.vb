@@ -189,6 +189,7 @@ Namespace Gr3D
                 .Read("ParentType", ParentType)
                 .Read("ParentID", ParentID)
             End With
+            Return True
         End Function
 
         Public Overrides Function WriteTo(stream As cXMLrw.Writer) As Boolean
@@ -206,6 +207,7 @@ Namespace Gr3D
                 .Write("ParentType", ParentType)
                 .Write("ParentID", ParentID)
             End With
+            Return True
         End Function
 
 #End Region
