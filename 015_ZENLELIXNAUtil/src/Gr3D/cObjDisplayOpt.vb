@@ -102,7 +102,9 @@ Namespace Gr3D
           Me.mFillColor = local_onew.mFillColor
           Me.mLineColor = local_onew.mLineColor
           Me.mTextColor = local_onew.mTextColor
+          Me.mTextAlign = local_onew.mTextAlign
           Me.mTextSize = local_onew.mTextSize
+          Me.mUsePointColor = local_onew.mUsePointColor
         End If
       End If
 
