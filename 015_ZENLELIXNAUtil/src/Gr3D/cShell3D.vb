@@ -886,7 +886,7 @@ Public Structure sPipeCross
 
         ReDim tPoly(10)
         tPoly(1) = New cGMPolygon(Pis(3), Pis(4), PNOd(3), N4Mid(3))
-        tPoly(2) = New cGMPolygon(Pis(2), Pis(3), N4Mid(3), N4Mid(1))
+        tPoly(2) = New cGMPolygon(Pis(2), Pis(3), N4Mid(3), N4Mid(2))
         tPoly(3) = New cGMPolygon(N4Mid(3), PNOd(3), PNOd(2), N4Mid(2))
         tPoly(4) = New cGMPolygon(Pis(1), Pis(2), N4Mid(2), N4Mid(1))
         tPoly(5) = New cGMPolygon(N4Mid(1), N4Mid(2), PNOd(2), PNOd(1))
