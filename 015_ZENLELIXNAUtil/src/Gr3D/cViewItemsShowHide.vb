@@ -403,6 +403,8 @@ Public Class cViewItemsShowHide
             .Dimensions = Me.Dimensions
             .Grid = Me.Grid
             .Axis = Me.Axis
+            .NorthSymbol = Me.NorthSymbol
+            .Labels = Me.Labels
             .DrawingPlane = Me.DrawingPlane
             .DrawingGrid = Me.DrawingGrid
             .ObjectShrink = Me.ObjectShrink
