@@ -45,6 +45,30 @@ Public Class MeshingTests
     End Sub
 
     <Fact>
+    Public Sub MeshNormalsPointOutOfTheSolid()
+        ' The other winding of a block keeps the unit face normals.
+        Dim tris As cGMEntities = New sBlock(2, 4, 6).GetTriangles(False)
+        For i As Integer = 1 To tris.Count
+            Dim t As cGMTriangle = DirectCast(tris(i), cGMTriangle)
+            Dim c As New sPoint3D((t.Pt1.X + t.Pt2.X + t.Pt3.X) / 3, (t.Pt1.Y + t.Pt2.Y + t.Pt3.Y) / 3, (t.Pt1.Z + t.Pt2.Z + t.Pt3.Z) / 3)
+            Assert.Equal(1.0, t.N1.DistanceFromPoint(New sPoint3D(0, 0, 0)), 6)
+            Assert.True(t.N1.X * c.X + t.N1.Y * c.Y + t.N1.Z * c.Z > 0)
+        Next
+        ' A plate disk's bore faces the axis and its rim faces away from it.
+        Dim disk As cGMEntities = New sPlateDisk(2, 6, 1).GetLocalMesh(New cMeshPreferences(8, 1, 32, 16, 8))
+        Dim rings As Integer = 0
+        For i As Integer = 1 To disk.Count
+            Dim t As cGMTriangle = DirectCast(disk(i), cGMTriangle)
+            Dim r As Double = Math.Sqrt(t.Pt1.X ^ 2 + t.Pt1.Y ^ 2)
+            If Math.Abs(Math.Sqrt(t.Pt2.X ^ 2 + t.Pt2.Y ^ 2) - r) + Math.Abs(Math.Sqrt(t.Pt3.X ^ 2 + t.Pt3.Y ^ 2) - r) < 0.0001 Then
+                rings += 1
+                Assert.Equal(r > 2, t.N1.X * t.Pt1.X + t.N1.Y * t.Pt1.Y > 0)
+            End If
+        Next
+        Assert.True(rings > 0)
+    End Sub
+
+    <Fact>
     Public Sub MatrixTransformsAndGeometry()
         ' Turning global Z to a unit direction and back leaves a point where it was.
         Dim p As New sPoint3D(1, 2, 3)

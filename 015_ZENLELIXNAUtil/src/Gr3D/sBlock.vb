@@ -57,20 +57,19 @@ Namespace Gr3D
         cg.Add(New cGMTriangle(p0, p3, p2, dc6, dc6, dc6))
         cg.Add(New cGMTriangle(p1, p0, p2, dc6, dc6, dc6))
       Else
-        ' The opposite winding passes the corner positions themselves in the slots where the other
-        ' branch passes dc1 to dc6.
-        cg.Add(New cGMTriangle(p3, p2, p6, p3, p2, p6))
-        cg.Add(New cGMTriangle(p3, p6, p7, p3, p6, p7))
-        cg.Add(New cGMTriangle(p2, p1, p5, p2, p1, p5))
-        cg.Add(New cGMTriangle(p2, p5, p6, p2, p5, p6))
-        cg.Add(New cGMTriangle(p1, p0, p4, p1, p0, p4))
-        cg.Add(New cGMTriangle(p1, p4, p5, p1, p4, p5))
-        cg.Add(New cGMTriangle(p0, p3, p7, p0, p3, p7))
-        cg.Add(New cGMTriangle(p0, p7, p4, p0, p7, p4))
-        cg.Add(New cGMTriangle(p7, p6, p5, p7, p6, p5))
-        cg.Add(New cGMTriangle(p7, p5, p4, p7, p5, p4))
-        cg.Add(New cGMTriangle(p2, p3, p0, p2, p3, p0))
-        cg.Add(New cGMTriangle(p2, p0, p1, p2, p0, p1))
+        ' The opposite winding passes the same dc1 to dc6 as the other branch, face by face.
+        cg.Add(New cGMTriangle(p3, p2, p6, dc1, dc1, dc1))
+        cg.Add(New cGMTriangle(p3, p6, p7, dc1, dc1, dc1))
+        cg.Add(New cGMTriangle(p2, p1, p5, dc2, dc2, dc2))
+        cg.Add(New cGMTriangle(p2, p5, p6, dc2, dc2, dc2))
+        cg.Add(New cGMTriangle(p1, p0, p4, dc3, dc3, dc3))
+        cg.Add(New cGMTriangle(p1, p4, p5, dc3, dc3, dc3))
+        cg.Add(New cGMTriangle(p0, p3, p7, dc4, dc4, dc4))
+        cg.Add(New cGMTriangle(p0, p7, p4, dc4, dc4, dc4))
+        cg.Add(New cGMTriangle(p7, p6, p5, dc5, dc5, dc5))
+        cg.Add(New cGMTriangle(p7, p5, p4, dc5, dc5, dc5))
+        cg.Add(New cGMTriangle(p2, p3, p0, dc6, dc6, dc6))
+        cg.Add(New cGMTriangle(p2, p0, p1, dc6, dc6, dc6))
       End If
       Return cg
     End Function
