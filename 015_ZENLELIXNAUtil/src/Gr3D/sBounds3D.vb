@@ -158,6 +158,7 @@ Namespace Gr3D
     Function WriteToXML(ByRef inFile As cXMLFile, inTabs As Integer, inTag As String) As Boolean
       inFile.WriteAttributeLine(inTag, inTabs, "MinX", DblToStr(MinX), "MinY", DblToStr(MinY), "MinZ", DblToStr(MinZ),
                                 "MaxX", DblToStr(MaxX), "MaxY", DblToStr(MaxY), "MaxZ", DblToStr(MaxZ))
+      Return True
     End Function
 #End Region
     ''' <summary>
