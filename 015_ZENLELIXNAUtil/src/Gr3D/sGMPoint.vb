@@ -201,21 +201,18 @@ Public Structure sGMPoint
     Public Sub MirrorAboutAxis(ByVal inAxis As eMirrorPlaneTypes) _
         Implements iGeomEntity3D.MirrorAboutAxis
 
-        ' Each case negates two coordinates and keeps the third, so GlobalYZ on (1,2,3) gives
-        ' (-1,2,-3). Global and local planes are treated alike, and any other value leaves the
+        ' Each case negates the coordinate normal to the plane and keeps the other two, so GlobalYZ
+        ' on (1,2,3) gives (-1,2,3). Global and local planes are treated alike, and any other value leaves the
         ' point as it is.
         Select Case inAxis
             Case Gr3D.eMirrorPlaneTypes.GlobalYZ, Gr3D.eMirrorPlaneTypes.LocalYZ
                 Me.X = -Me.X
-                Me.Z = -Me.Z
 
             Case Gr3D.eMirrorPlaneTypes.GlobalXZ, Gr3D.eMirrorPlaneTypes.LocalXZ
                 Me.Y = -Me.Y
-                Me.Z = -Me.Z
 
             Case Gr3D.eMirrorPlaneTypes.GlobalXY, Gr3D.eMirrorPlaneTypes.LocalXY
-                Me.Y = -Me.Y
-                Me.X = -Me.X
+                Me.Z = -Me.Z
         End Select
 
     End Sub
