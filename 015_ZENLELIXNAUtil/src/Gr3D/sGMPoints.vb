@@ -42,6 +42,8 @@ Public Structure sGMPoints
         ' copied. Changes to the clone's points do not reach this list.
         Dim aEnts As New sGMPoints(Me.myCount)
         aEnts.Items = CType(Me.Items.Clone, sGMPoint())
+        aEnts.myTag = Me.myTag
+        aEnts.Params = Me.Params
 
         Return aEnts
     End Function
@@ -55,7 +57,7 @@ Public Structure sGMPoints
         ' last slot, the array grows with 20 spare slots; for example, at upper bound 20 the 21st
         ' item resizes it to 41.
         Me.myCount += 1
-        If Me.myCount > Me.Items.GetUpperBound(0) Then ReDim Preserve Me.Items(Me.myCount + 20)
+        If Me.Items Is Nothing OrElse Me.myCount > Me.Items.GetUpperBound(0) Then ReDim Preserve Me.Items(Me.myCount + 20)
         Me.Items(Me.myCount) = CType(inVal, sGMPoint)
     End Sub
     ''' <summary>
@@ -73,7 +75,7 @@ Public Structure sGMPoints
         ' bound 20, so the array becomes 48.
         Me.myCount += aCnt
 
-        If Me.myCount > Me.Items.GetUpperBound(0) Then ReDim Preserve Me.Items(Me.myCount + 20)
+        If Me.Items Is Nothing OrElse Me.myCount > Me.Items.GetUpperBound(0) Then ReDim Preserve Me.Items(Me.myCount + 20)
 
         ' Source items are read from 1 to its Count, matching the one-based layout here. A source
         ' item that is not an sGMPoint fails the CType cast.
