@@ -34,10 +34,11 @@ Public Structure sGMStrip
         Implements iGeomEntity3D.Clone
 
         'Copies values
-        Dim aStr As New sGMStrip() With {.IDName = Me.myEnt.IDName,
-                  .Segmnets = CType(Me.Segmnets.Clone, sGMStripSegment()),
-                 .Location = Me.Location}
-        ' Only IDName, Location and the segments are carried over. Cloning the array copies each
+        Dim aStr As New sGMStrip() With {.myEnt = Me.myEnt,
+                  .Segmnets = If(Me.Segmnets Is Nothing, Nothing, CType(Me.Segmnets.Clone, sGMStripSegment())),
+                  .Supports = If(Me.Supports Is Nothing, Nothing, CType(Me.Supports.Clone, Double())),
+                 .Params = Me.Params}
+        ' The base properties, supports, parameters and segments are carried over. Cloning the array copies each
         ' segment because sGMStripSegment is a structure, so the copy's points and widths are its
         ' own.
         Return aStr
