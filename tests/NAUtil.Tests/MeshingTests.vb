@@ -88,4 +88,17 @@ Public Class MeshingTests
         Assert.Equal(5.0, New sPoint3D(3, 4, 0).DistanceFromPoint(New sPoint3D(0, 0, 0)), 6)
     End Sub
 
+    <Fact>
+    Public Sub HangersKeepTheirEndPointWhenMeshed()
+        ' A rod from a pipe running along X up to Z 1000: meshing lowers the rod's end only for the mesh.
+        Dim p1 As New sPoint3D(0, 0, 0), p2 As New sPoint3D(0, 0, 1000), p3 As New sPoint3D(100, 0, 0)
+        Dim pref As New cMeshPreferences(8, 2, 32, 16, 32)
+        Dim rigid As New sHangerRigid(20, 100, 30, 10, p1, p2, p3) : rigid.GetLocalMesh(pref)
+        Dim spring As New sHangerSpring(20, 100, 60, 0, 200, 30, 10, p1, p2, p3) : spring.GetLocalMesh(pref)
+        Dim constant As New sHangerSpringConstant(20, 100, 200, 10, 500, 30, 10, p1, p2, p3) : constant.GetLocalMesh(pref)
+        Dim snubber As New sHangerSnubber(20, 100, 60, 200, 30, 200, 30, 10, p1, p2, p3) : snubber.GetLocalMesh(pref)
+        Dim can As New sSpringCan(20, 100, 30, 10, p1, p2, p3) : can.GetLocalMesh(pref)
+        Assert.Equal({1000.0, 1000.0, 1000.0, 1000.0, 1000.0}, {rigid.Pt2.Z, spring.Pt2.Z, constant.Pt2.Z, snubber.Pt2.Z, can.Pt2.Z})
+    End Sub
+
 End Class

@@ -68,6 +68,7 @@ Namespace Gr3D
       ' Length is easy                                              2 clamp widths
       Dim ClampW As Double = (Me.ClampWidth) * (0.75)
       Dim Gm As New cGMEntities(0)
+      Dim SavedPt2 As sPoint3D = Me.Pt2
       Dim LenRod As Double
       ' Used only to choose the branch. A rod longer than the pipe diameter gets the clamp
       ' extension and a ring bolt; a shorter one gets neither. Example: Length 1000, no offsets,
@@ -102,8 +103,8 @@ Namespace Gr3D
           Pt.Move(Me.Pt1.X, Me.Pt1.Y, Me.Pt1.Z)
           Gm.Add(Gm1)
         End If
-        ' Shortens the rod by the height of the clamp top above Pt1 and writes the field Pt2. With
-        ' no clamp, Pt equals Pt1 and nothing moves.
+        ' Shortens the rod by the height of the clamp top above Pt1 and writes the field Pt2, which
+        ' is restored before returning. With no clamp, Pt equals Pt1 and nothing moves.
         Me.Pt2.Move(0.0, 0.0, -(Pt.Z - Me.Pt1.Z))
         ' this makes the actual rod 
         Dim Hanger As New sHangerRod(Me.RodDia, Me.Pt1, Me.Pt2, Me.Pt3, 0.0)
@@ -147,6 +148,7 @@ Namespace Gr3D
         Gm.Add(Gm2)
       End If
 
+      Me.Pt2 = SavedPt2
       Return Gm
     End Function
 
