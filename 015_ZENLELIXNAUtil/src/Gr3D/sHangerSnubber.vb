@@ -66,6 +66,7 @@ Public Structure sHangerSnubber
         ' The clamp mesh is built with three quarters of the clamp width.
         Dim aClampW As Double = ClampWidth * 0.75
         Dim aEnts As New cGMEntities(0)
+        Dim aPt2Orig As sPoint3D = Pt2
 
         ' The full snubber (clamp, rod, drum, piston) is drawn only when the length left after
         ' offsets and half the pipe exceeds one pipe diameter. For example, pipe 100 with length
@@ -154,6 +155,7 @@ Public Structure sHangerSnubber
         End If
 
 
+        Pt2 = aPt2Orig
         Return aEnts
     End Function
 
