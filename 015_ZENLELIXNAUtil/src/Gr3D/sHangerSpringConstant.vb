@@ -83,6 +83,7 @@ Namespace Gr3D
       ' this creates the rod + clamp (optional)
       'the clamp basically sits between structure and pipe.
       Dim Pt As sPoint3D = Me.Pt1
+      Dim SavedPt2 As sPoint3D = Me.Pt2
       If LenRod > Me.PipeDia Then
         '---all this just to get the Angle
         Dim LRod As New cLine2D(Pt1.ToPoint2D, Pt3.ToPoint2D)
@@ -104,8 +105,8 @@ Namespace Gr3D
           Pt.Move(Me.Pt1.X, Me.Pt1.Y, Me.Pt1.Z)
           Gm.Add(Gm1)
         End If
-        ' Shortens the rod by the height of the clamp top above Pt1 and writes the field Pt2. With
-        ' no clamp there is no shift.
+        ' Shortens the rod by the height of the clamp top above Pt1 and writes the field Pt2, which
+        ' is restored before returning. With no clamp there is no shift.
         Me.Pt2.Move(0.0, 0.0, -(Pt.Z - Me.Pt1.Z))
         ' this makes the actual rod 
         Dim Hanger As New sHangerRod(Me.RodDia, Me.Pt1, Me.Pt2, Me.Pt3, 0.0)
@@ -160,6 +161,7 @@ Namespace Gr3D
         Gm.Add(Gm2)
       End If
 
+      Me.Pt2 = SavedPt2
       Return Gm
     End Function
 
