@@ -138,8 +138,8 @@ Namespace Gr3D
               P0Sma(IX).RotateAboutZ(Ang1)
             Next
             Dim Rc0, Rc1 As Double
-            Rc0 = (PipeDia1 + (IY - 1) * CorR) / 2.0
-            Rc1 = (PipeDia1 + (IY - 0) * CorR) / 2.0
+            Rc0 = PipeDia1 / 2.0
+            Rc1 = PipeDia1 / 2.0
             For IX = 1 To Npts
               ' Normals come from the unmoved section points, rotated with the section but not
               ' shifted.
