@@ -86,6 +86,21 @@ Public Class MeshingTests
         Dim ln As New sLine3D(0, 0, 0, 3, 4, 0)
         Assert.Equal(5.0, ln.Length, 6)
         Assert.Equal(5.0, New sPoint3D(3, 4, 0).DistanceFromPoint(New sPoint3D(0, 0, 0)), 6)
+        ' A point before the start projects to before the start; crossing lines meet where they cross.
+        Dim onLn As sPoint3D
+        Assert.True(New sLine3D(0, 0, 0, 10, 0, 0).IsPointOnLine(New sPoint3D(-2, 0, 0), 0.001, onLn))
+        Assert.Equal(-2.0, onLn.X, 6)
+        Dim cross As sPoint3D = New sLine3D(0, 0, 0, 1, 0, 1).GetIntersection(New sLine3D(1, 0, 0, 0, 0, 1))
+        Assert.Equal({0.5, 0.0, 0.5}, {cross.X, cross.Y, cross.Z})
+        ' Global X sent to the X axis itself leaves a point where it was; a standard plane has its normal.
+        Dim x As New sPoint3D(5, 5, 0)
+        x.Transform(sMatrix.GetMatrixForGlobalXToVector(New sVector3(1, 0, 0)))
+        Assert.Equal(5.0, x.X, 4) : Assert.Equal(5.0, x.Y, 4)
+        Assert.Equal(1.0, Math.Abs(New sPlane(eStandardPlaneTypes.XY).UnitNormal.Z), 5)
+        ' Setting a point past the end stores it.
+        Dim pts As New sPoints3D(2)
+        pts(3) = New sPoint3D(7, 8, 9)
+        Assert.Equal(7.0, pts(3).X)
     End Sub
 
     <Fact>

@@ -153,14 +153,14 @@ Public Structure sLine3D
     ''' End points are matched in either order, so a reversed copy counts as the same line.
     ''' </summary>
     Public Function IsSameAsLine(ByVal inLin As sLine3D, ByVal inTol As Double) As Boolean
-        If Pt1.CheckOnPoint(inLin.Pt1) Then
-            If Pt2.CheckOnPoint(inLin.Pt2) Then
+        If Pt1.DistanceFromPoint(inLin.Pt1) <= inTol Then
+            If Pt2.DistanceFromPoint(inLin.Pt2) <= inTol Then
                 IsSameAsLine = True
             Else
                 IsSameAsLine = False
             End If
-        ElseIf Pt1.CheckOnPoint(inLin.Pt2) Then
-            If Pt2.CheckOnPoint(inLin.Pt1) Then
+        ElseIf Pt1.DistanceFromPoint(inLin.Pt2) <= inTol Then
+            If Pt2.DistanceFromPoint(inLin.Pt1) <= inTol Then
                 IsSameAsLine = True
             Else
                 IsSameAsLine = False
@@ -263,8 +263,8 @@ Public Structure sLine3D
         l12 = v3.Length()
 
         If l11 / l12 <= inTol Then
-            ' The fraction comes from the distance to Pt1 over the length and is not clamped.
-            d1 = (inPt.DistanceFromPoint(Pt1)) / l12
+            ' The fraction comes from the projection onto the line over the length and is not clamped.
+            d1 = ((inPt.X - Pt1.X) * Dx() + (inPt.Y - Pt1.Y) * Dy() + (inPt.Z - Pt1.Z) * Dz()) / (l12 * l12)
             outPtOnLine = GetPointAtXFraction(d1)
             Return True
         Else
@@ -292,17 +292,29 @@ Public Structure sLine3D
         Dim x0 As Double
         Dim y0 As Double
         Dim sc As Double
+        Dim w As sVector3
+        Dim a As Double
+        Dim b As Double
+        Dim c As Double
 
         v1 = sVector3.Subtract(Pt2.ToVector3, Pt1.ToVector3)
         v2 = sVector3.Subtract(inLine.Pt2.ToVector3, inLine.Pt1.ToVector3)
-        z0 = (Pt2.Z * v2.Z - inLine.Pt2.Z * v1.Z) / (v2.Z - v1.Z)
-        ' X and Y come from this line's own parameter at z0, so the result always lies on this
-        ' line's extension. This line needs a Z extent, because sc divides by v1.Z.
-        sc = (z0 - Pt1.Z) / v1.Z
+        w = sVector3.Subtract(Pt1.ToVector3, inLine.Pt1.ToVector3)
+        a = Dot3(v1, v1)
+        b = Dot3(v1, v2)
+        c = Dot3(v2, v2)
+        ' X, Y and Z come from this line's own parameter, so the result always lies on this
+        ' line's extension. The lines must not be parallel, because sc divides by a * c - b * b.
+        sc = (b * Dot3(v2, w) - c * Dot3(v1, w)) / (a * c - b * b)
+        z0 = sc * v1.Z + Pt1.Z
         x0 = sc * v1.X + Pt1.X
         y0 = sc * v1.Y + Pt1.Y
 
         GetIntersection = New sPoint3D(x0, y0, z0)
+    End Function
+
+    Private Shared Function Dot3(ByVal inA As sVector3, ByVal inB As sVector3) As Double
+        Dot3 = inA.X * inB.X + inA.Y * inB.Y + inA.Z * inB.Z
     End Function
 
     Public Function DirVector() As sVector3
@@ -320,6 +332,7 @@ Public Structure sLine3D
         ' Writes one element named inTag carrying six coordinate attributes in the order X1, Y1,
         ' Z1, X2, Y2, Z2.
         inFile.WriteAttributeLine(inTag, inTabs, {"X1", xApp.DblToStr(Pt1.X), "Y1", xApp.DblToStr(Pt1.Y), "Z1", xApp.DblToStr(Pt1.Z), "X2", xApp.DblToStr(Pt2.X), "Y2", xApp.DblToStr(Pt2.Y), "Z2", xApp.DblToStr(Pt2.Z)})
+        WriteToXML = True
     End Function
 End Structure
 End Namespace
