@@ -21,6 +21,8 @@ Public Structure sLines3D
         For i = 1 To Count
             Duplicate.Lines(i) = Lines(i)
         Next
+        Duplicate.XMLTag = XMLTag
+        Duplicate.Params = Params
     End Function
     ''' <summary>
     ''' An unset array counts as empty. Otherwise slot 0 is left out of the count.
@@ -36,10 +38,10 @@ Public Structure sLines3D
         Set(ByVal value As sLine3D)
             Dim n As Integer
             ' Setting past the end grows the array to Index and fills any gap with default lines.
-            ' Negative indices are ignored.
+            ' Zero and negative indices are ignored.
             If Index > 0 And Index <= Count() Then
                 Lines(Index) = value
-            ElseIf Index < 0 Then
+            ElseIf Index <= 0 Then
                 'do nothing
             Else
                 n = Index

@@ -19,6 +19,8 @@ Namespace Gr3D
             For i = 1 To Count
                 mycopy.Points(i) = Points(i)
             Next
+            mycopy.XMLTag = XMLTag
+            mycopy.Params = Params
             Return mycopy
         End Function
         ''' <summary>
