@@ -373,6 +373,18 @@ Public Class sMatrix
     Public Shared Function GetMatrixForGlobalXToVector(ByVal inVec As sVector3) As sMatrix
         Dim Mat As New sMatrix
         Dim v1 As New sVector3(1, 0, 0)
+        ' A vector within 0.0001 of the X axis in Y and Z would give a near-zero cross product
+        ' below, so it is handled directly. For negative X, X and Z are both negated: a half turn
+        ' about Y with determinant +1, not a mirror.
+        If (ZENLELIX.NAUtil.Common.xApp.IsEqual(inVec.Y, 0, 0.0001) And ZENLELIX.NAUtil.Common.xApp.IsEqual(inVec.Z, 0, 0.0001)) Then
+            If (inVec.X < 0) Then
+                With Mat
+                    .M11 = -1
+                    .M22 = 1
+                    .M33 = -1
+                End With
+            End If
+        Else
         v1 = sVector3.Cross(v1, inVec)
         v1.Normalize()
 
@@ -393,6 +405,7 @@ Public Class sMatrix
             .M33 = v2.Z
         End With
         Transpose(Mat)
+        End If
 
         Return Mat
     End Function
