@@ -70,7 +70,7 @@ Namespace Gr3D
             End If
 
             If inLT > 0 Then
-                pipe = New sCylinder(PipeDia / 2, New sPoint3D(0, 0, 0), _
+                pipe = New sCylinder(BranchDia / 2, New sPoint3D(0, 0, 0), _
                                      New sPoint3D(0, BendRadius + inLT, 0), _
                                      BendRadius, 0)
                 mesh.Add(pipe.GetGlobalMesh(inMeshPref, 0, 0))
