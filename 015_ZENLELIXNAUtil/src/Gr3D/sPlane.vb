@@ -28,6 +28,7 @@ Namespace Gr3D
                     Pt2 = New sPoint3D(100, 0, 0)
                     Pt3 = New sPoint3D(100, 0, 100)
             End Select
+            UnitNormal = Me.ComputeNormal
         End Sub
         ''' <summary>
         ''' Pt3 sits directly above Pt1 at Z = 100. That makes the plane vertical through the line,
