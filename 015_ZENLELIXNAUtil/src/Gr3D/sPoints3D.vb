@@ -125,6 +125,7 @@ Namespace Gr3D
                                         Points(j).Alive = False
                                     Else
                                         Points(i).Alive = False
+                                        Exit For
                                     End If
                                 End If
                             End If
@@ -177,7 +178,8 @@ Namespace Gr3D
                 If Index > 0 And Index <= Count() Then
                     Points(Index) = inPt
                 ElseIf Index >= 0 Then
-                    ReDim Preserve Points(Index)
+                    If Points Is Nothing OrElse Index > Count() Then ReDim Preserve Points(Index)
+                    Points(Index) = inPt
                 End If
             End Set
         End Property
