@@ -99,8 +99,9 @@ Namespace Gr3D
 
             End If
 
-            ' Lowers Pt2 by the insertion's Z drop. This changes the stored Pt2, so every call
-            ' shifts it again.
+            ' Lowers Pt2 by the insertion's Z drop. The stored Pt2 is put back before the mesh
+            ' is returned.
+            Dim myOrigPt2 As New sPoint3D(Me.Pt2.X, Me.Pt2.Y, Me.Pt2.Z)
             Me.Pt2.Move(0, 0, -(myCanInsertion.Z - Me.Pt1.Z))
             Dim myRod As New sHangerRod(Me.RodDia, Me.Pt1, Me.Pt2, Me.Pt3, 0.0)
             myRod.HasRing = False
@@ -139,6 +140,7 @@ Namespace Gr3D
             myRodCmp.Transform(myRotateMat)
             myRodCmp.Transform(sMatrix.GetMatrixForGlobalZToVector(DirVector))
             myRodCmp.Move(myCanInsertion.X, myCanInsertion.Y, myCanInsertion.Z)
+            Me.Pt2 = myOrigPt2
             cmp.Add(myRodCmp)
             Return cmp
         End Function
