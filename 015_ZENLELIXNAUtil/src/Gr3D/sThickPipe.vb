@@ -46,9 +46,9 @@ Namespace Gr3D
             'I have already rotated, so full extrusion
             Dim tdiv As Integer = inMeshPref.NPipeXSDiv
 
-            ' Both faces are built at Z 0 with the same winding. The second is moved by Length, so
+            ' Both faces are built at Z 0; the first with reversed winding so it faces -Z. The second is moved by Length, so
             ' the local mesh runs along +Z from 0 to Length.
-            Dim c1xs As cGMEntities = Me.GetDiskFace(Me.InnerRad1 * 2.0, Me.OuterRad1 * 2.0, 0, 0, tdiv, False, inMeshPref)
+            Dim c1xs As cGMEntities = Me.GetDiskFace(Me.InnerRad1 * 2.0, Me.OuterRad1 * 2.0, 0, 0, tdiv, True, inMeshPref)
             cmp.Add(c1xs)
             Dim c2xs As cGMEntities = Me.GetDiskFace(Me.InnerRad2 * 2.0, Me.OuterRad2 * 2.0, 0, 0, tdiv, False, inMeshPref)
             c2xs.Move(0, 0, Length())
