@@ -19,6 +19,7 @@ Imports System.Runtime.InteropServices
     Private acadDoc As Object
     Private moSpace As Object
     Private paSpace As Object
+    Private attachedToRunning As Boolean
 
     Private Const DWG_ISO_DASH = "ACAD_ISO02W100"
     Private Const DWG_ISO_DASH_SPACE = "ACAD_ISO03W100"
@@ -87,6 +88,7 @@ Imports System.Runtime.InteropServices
                     For jj As Integer = 0 To UBound(acadNum)
                         Try
                             acadApp = Marshal.GetActiveObject("AutoCAD.Application." & acadNum(jj))
+                            attachedToRunning = True
                             vbRetry = True
                             Exit For
                         Catch ex As Exception
@@ -114,7 +116,11 @@ Imports System.Runtime.InteropServices
     Public Overrides Function Initialize() As Common.FunctionResponse
         Const FN As String = "Initialize"
         If Not CreateAcadObject() Then Return Common.FunctionResponse.NotOK
-        acadDoc = acadApp.ActiveDocument
+        If attachedToRunning Then
+            acadDoc = acadApp.Documents.Add()
+        Else
+            acadDoc = acadApp.ActiveDocument
+        End If
 
         ' Layer and colour arrays are used from index 1, and index 0 is skipped. myColors
         ' needs at least as many entries as myLayers.
@@ -139,9 +145,13 @@ Imports System.Runtime.InteropServices
     End Function
 
     Public Overrides Function FinalizeWrite() As Common.FunctionResponse
-        ' Quit closes AutoCAD, so this must be the last call made on the writer.
-        acadDoc.SaveAs([myFileName])
-        acadApp.Quit()
+        ' Quit closes an AutoCAD that the writer started, also when SaveAs fails; a running one that
+        ' it attached to stays open with the new drawing. This must be the last call on the writer.
+        Try
+            acadDoc.SaveAs([myFileName])
+        Finally
+            If Not attachedToRunning Then acadApp.Quit()
+        End Try
     End Function
 
     Private Function GetACADLineType(ByVal inStyle As DashStyle) As String
@@ -269,7 +279,7 @@ Imports System.Runtime.InteropServices
             ' After this rotation the dimension runs along X, so Pt3.Y is the signed offset of
             ' the dimension line from the measured points.
             inObj.Rotate(DimAngle)
-            Dim RefAlpha As Double = inObj.Pt3.Y
+            Dim RefAlpha As Double = inObj.Pt3.Y * ScaleFcator
             ' An offset of almost zero would put the dimension line on top of the measured
             ' points, so one symbol size is used instead.
             If Math.Abs(RefAlpha) < 0.001 Then
@@ -648,13 +658,12 @@ Imports System.Runtime.InteropServices
                             CR = CR + 1
                             ReDim Preserve existingStr(CR)
                             ' A word wider than the current line gets a line to itself.
-                            ' Otherwise a further line is opened and the same word is handled
-                            ' again on the next pass, because i is stepped back.
+                            ' Otherwise the same word is handled again on the next pass, on
+                            ' the new line, because i is stepped back.
                             If curWord > wBuff Then
                                 existingStr(CR) = listOfWords(i)
+                                wBuff = curWord
                             Else
-                                CR = CR + 1
-                                ReDim Preserve existingStr(CR)
                                 wBuff = 0
                                 i = i - 1
                             End If
@@ -710,24 +719,25 @@ Imports System.Runtime.InteropServices
 
             Dim dv As Double = sh * 0.25
 
+            Dim att As Integer = 1
             Select Case inObj.TextProperties.HAlign
                 Case Common.HorAlignTypes.None, Common.HorAlignTypes.FullAuto, Common.HorAlignTypes.Left, Common.HorAlignTypes.OutLeft
                     Select Case inObj.TextProperties.VAlign
-                        Case Common.VerAlignTypes.Bot, Common.VerAlignTypes.OutBot : refPt.Move(de, -szX)
-                        Case Common.VerAlignTypes.Mid, Common.VerAlignTypes.None, Common.VerAlignTypes.FullAuto : refPt.Move(de, -szX * 0.5)
-                        Case Common.VerAlignTypes.Top, Common.VerAlignTypes.OutTop : refPt.Move(de, -dv)
+                        Case Common.VerAlignTypes.Bot, Common.VerAlignTypes.OutBot : refPt.Move(de, -szX) : att = 7
+                        Case Common.VerAlignTypes.Mid, Common.VerAlignTypes.None, Common.VerAlignTypes.FullAuto : refPt.Move(de, -szX * 0.5) : att = 4
+                        Case Common.VerAlignTypes.Top, Common.VerAlignTypes.OutTop : refPt.Move(de, -dv) : att = 1
                     End Select
                 Case Common.HorAlignTypes.Mid
                     Select Case inObj.TextProperties.VAlign
-                        Case Common.VerAlignTypes.Bot, Common.VerAlignTypes.OutBot : refPt.Move(szY * 0.5, -szX)
-                        Case Common.VerAlignTypes.Mid, Common.VerAlignTypes.None, Common.VerAlignTypes.FullAuto : refPt.Move(szY * 0.5, -szX * 0.5)
-                        Case Common.VerAlignTypes.Top, Common.VerAlignTypes.OutTop : refPt.Move(szY * 0.5, -dv)
+                        Case Common.VerAlignTypes.Bot, Common.VerAlignTypes.OutBot : refPt.Move(szY * 0.5, -szX) : att = 8
+                        Case Common.VerAlignTypes.Mid, Common.VerAlignTypes.None, Common.VerAlignTypes.FullAuto : refPt.Move(szY * 0.5, -szX * 0.5) : att = 5
+                        Case Common.VerAlignTypes.Top, Common.VerAlignTypes.OutTop : refPt.Move(szY * 0.5, -dv) : att = 2
                     End Select
                 Case Common.HorAlignTypes.Right, Common.HorAlignTypes.OutRight
                     Select Case inObj.TextProperties.VAlign
-                        Case Common.VerAlignTypes.Bot, Common.VerAlignTypes.OutBot : refPt.Move(szY - de, -szX)
-                        Case Common.VerAlignTypes.Mid, Common.VerAlignTypes.None, Common.VerAlignTypes.FullAuto : refPt.Move(szY - de, -szX * 0.5)
-                        Case Common.VerAlignTypes.Top, Common.VerAlignTypes.OutTop : refPt.Move(szY - de, -dv)
+                        Case Common.VerAlignTypes.Bot, Common.VerAlignTypes.OutBot : refPt.Move(szY - de, -szX) : att = 9
+                        Case Common.VerAlignTypes.Mid, Common.VerAlignTypes.None, Common.VerAlignTypes.FullAuto : refPt.Move(szY - de, -szX * 0.5) : att = 6
+                        Case Common.VerAlignTypes.Top, Common.VerAlignTypes.OutTop : refPt.Move(szY - de, -dv) : att = 3
                     End Select
             End Select
 
@@ -749,9 +759,9 @@ Imports System.Runtime.InteropServices
             ' The height is TextProps.Size times ScaleFactor, not GetTextSize as in
             ' WriteTextBox2D.
             acTextBoxHeight.Height = sh
-            ' Attachment point 1 is top left, so the computed point sets the text's upper-left
-            ' corner.
-            acTextBoxHeight.AttachmentPoint = 1
+            ' The attachment point matches the alignment used for the computed point.
+            acTextBoxHeight.AttachmentPoint = att
+            acTextBoxHeight.Rotation = Common.xApp.DegToRad(ang)
         Catch ex As Exception
         End Try
     End Function
