@@ -280,6 +280,9 @@ Imports System.Runtime.InteropServices
             ' the dimension line from the measured points.
             inObj.Rotate(DimAngle)
             Dim RefAlpha As Double = inObj.Pt3.Y * ScaleFcator
+            ' Put the caller's object back where it was
+            inObj.Rotate(-DimAngle)
+            inObj.Move(RefPt.X, RefPt.Y)
             ' An offset of almost zero would put the dimension line on top of the measured
             ' points, so one symbol size is used instead.
             If Math.Abs(RefAlpha) < 0.001 Then

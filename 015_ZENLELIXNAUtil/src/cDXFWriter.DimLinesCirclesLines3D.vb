@@ -69,7 +69,10 @@ Partial Public Class cDXFWriter
         ' its perpendicular offset.
         inObj.Rotate(angle)
 
-        Dim dY As Double = inObj.Pt3.Y
+        Dim dY As Double = inObj.Pt3.Y * sFact
+        ' Put the caller's object back where it was
+        inObj.Rotate(-angle)
+        inObj.Move(sPt.X, sPt.Y)
         ' A zero offset would put the dimension on the measured line, so symbolSize is used
         ' instead. dY2 lies on the opposite side, so the extension lines run past the baseline:
         ' symbolSize 2.5 with dY 10 gives y from 10 to -2.5.
@@ -219,7 +222,7 @@ Partial Public Class cDXFWriter
         PrintLine(DimFileNumber, "0.0")
 
         PrintLine(DimFileNumber, " 40")
-        PrintLine(DimFileNumber, Trim(txtSize))
+        PrintLine(DimFileNumber, Trim(Str(txtSize)))
 
         PrintLine(DimFileNumber, " 41")
         PrintLine(DimFileNumber, "0.0")
@@ -239,7 +242,7 @@ Partial Public Class cDXFWriter
         PrintLine(DimFileNumber, " 50")
 
 
-        PrintLine(DimFileNumber, Str(angle))
+        PrintLine(DimFileNumber, Str(angle * Math.PI / 180.0#))
 
 
         PrintLine(DimFileNumber, "  0")
@@ -365,8 +368,8 @@ Partial Public Class cDXFWriter
         If inDP.Layer = "" Then lyr = "General" Else lyr = inDP.Layer
 
         'Write Line to the current file
-        MakeZ52AddLine(myTempFileNo, inObj.Pt1.X * sFact, inObj.Pt1.Y * sFact, inObj.Pt1.Z, _
-                          inObj.Pt2.X * sFact, inObj.Pt2.Y * sFact, inObj.Pt2.Z, _
+        MakeZ52AddLine(myTempFileNo, inObj.Pt1.X * sFact, inObj.Pt1.Y * sFact, inObj.Pt1.Z * sFact, _
+                          inObj.Pt2.X * sFact, inObj.Pt2.Y * sFact, inObj.Pt2.Z * sFact, _
                           lyr, layerColor, lt)
         Return FunctionResponse.OK
     End Function

@@ -9,7 +9,7 @@ Public Class DXFExportTests
     Friend Shared Function WriteDrawing(ByVal inWrite As Action(Of cDXFWriter)) As List(Of KeyValuePair(Of Integer, String))
         Dim f As String = Path.Combine(Path.GetTempPath, "nautil_" & Guid.NewGuid.ToString("N") & ".dxf")
         Dim w As New cDXFWriter(f, {"", "Beams"}, {"", "5"})
-        w.Initialize()
+        Assert.Equal(FunctionResponse.OK, w.Initialize())
         inWrite(w)
         Assert.Equal(FunctionResponse.OK, w.FinalizeWrite())
         Dim lines() As String = File.ReadAllLines(f)
@@ -88,6 +88,35 @@ Public Class DXFExportTests
         Dim poly = ents.First(Function(e) e(0).Value = "LWPOLYLINE")
         Assert.Equal("0", Code(poly, 90))
         Assert.DoesNotContain(poly, Function(p) p.Key = 10)
+    End Sub
+
+    <Fact>
+    Public Sub NumbersAndTextsStayReadableAndHeadsStayOnTheirLayer()
+        ' Written where numbers take a decimal comma: a vertical dimension, texts with line breaks
+        ' and two arrow pointers (head drawn as lines, head drawn as a polygon).
+        Dim dimLn As New cDimLine2D(New sPoint2D(2, 1), New sPoint2D(2, 11), New sPoint2D(5, 6), "10") With {.DrawProps = BeamProps}
+        Dim fitBox As New cTextBox("Span" & vbCr & "1", New sPoint2D(2, 2), 0, 20) With {.FitInRect = True}
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim pairs As List(Of KeyValuePair(Of Integer, String))
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            pairs = WriteDrawing(Sub(w)
+                                     w.WriteDimLine2D(dimLn)
+                                     w.WriteTextBox2D(New cTextBox("Span" & vbLf & "1", New sPoint2D(2, 2), 0))
+                                     w.WriteTextBox2D(fitBox)
+                                     w.WriteArrowPointer(New sPoint2D(0, 0), New sPoint2D(1, 1), New sPoint2D(2, 1), New sArrowHead(eArrowHeadTypes.Simple), BeamProps)
+                                     w.WriteArrowPointer(New sPoint2D(0, 0), New sPoint2D(1, 1), New sPoint2D(2, 1), New sArrowHead(eArrowHeadTypes.Triangle), BeamProps)
+                                 End Sub)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.All(pairs.Where(Function(p) p.Key >= 10 AndAlso p.Key < 60), Sub(p) Assert.DoesNotContain(",", p.Value))
+        Assert.Contains(pairs, Function(p) p.Key = 1 AndAlso p.Value = "Span 1")
+        ' The dimension's caption is turned in radians, and the caller's dimension stays where it was.
+        Dim rot As String = pairs.Skip(pairs.FindIndex(Function(p) p.Value = "MTEXT")).First(Function(p) p.Key = 50).Value
+        Assert.Equal(Math.PI / 2, Double.Parse(rot, Globalization.CultureInfo.InvariantCulture), 6)
+        Assert.Equal({2.0, 1.0, 5.0, 6.0}, {dimLn.Pt1.X, dimLn.Pt1.Y, dimLn.Pt3.X, dimLn.Pt3.Y}.Select(Function(v) Math.Round(v, 9)))
+        Assert.All(Entities(pairs).Where(Function(e) {"LINE", "LWPOLYLINE"}.Contains(e(0).Value)), Sub(e) Assert.Equal("Beams", Code(e, 8)))
     End Sub
 
 End Class
