@@ -268,7 +268,8 @@ Partial Public Class cDXFWriter
         End If
         PrintLine(filno, strTemp)
         PrintLine(filno, "1")
-        PrintLine(filno, myText)
+        ' The value must sit on one line of the file, so line breaks become spaces.
+        PrintLine(filno, Replace(Replace(Replace(myText, vbCrLf, " "), vbCr, " "), vbLf, " "))
         PrintLine(filno, "50")
         If Angle < 0 Then
             strTemp = Str(Angle)

@@ -135,8 +135,8 @@ Partial Public Class cDXFWriter
 			PrintLine(myStream, "1")
 			Dim myText As String = inObj.Text
 			' Each group value must sit on one line of the file, so CR LF pairs become spaces. A
-			' bare CR or LF is not replaced.
-			myText = myText.Replace(vbCrLf, " ")
+			' bare CR or LF also becomes a space.
+			myText = myText.Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " ")
 
 			PrintLine(myStream, myText)
 			PrintLine(myStream, " 73")
@@ -266,13 +266,12 @@ Partial Public Class cDXFWriter
 								myNoOfLines += 1
 								ReDim Preserve myArray(myNoOfLines)
 								' A word wider than the current run takes the new line alone.
-								' Otherwise one more line is opened, the run reset and the same
-								' word retried.
+								' Otherwise the run is reset and the same word retried on the
+								' new line.
 								If myWordWidth > myLineWidth Then
 									myArray(myNoOfLines) = myWords(myCount)
+									myLineWidth = myWordWidth
 								Else
-									myNoOfLines += 1
-									ReDim Preserve myArray(myNoOfLines)
 									myLineWidth = 0
 									myCount -= 1
 								End If
