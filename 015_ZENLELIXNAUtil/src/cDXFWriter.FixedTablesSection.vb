@@ -246,27 +246,27 @@ Partial Public Class cDXFWriter
         ' The total pattern length in group 40 must equal the sum of the absolute dash and gap
         ' lengths that follow. Here 2*LDIM + SDIM + LDIM + SDIM is 8 times the symbol size. With a
         ' symbol size of 0.5 the total is 4.0, built from 2.0, -0.5, 1.0 and -0.5.
-        PrintLine(f2n, CStr(2 * LDIM + SDIM + LDIM + SDIM))
+        PrintLine(f2n, (2 * LDIM + SDIM + LDIM + SDIM).ToString(System.Globalization.CultureInfo.InvariantCulture))
 
         PrintLine(f2n, "49")
         ' Within a pattern, a positive group 49 value is a drawn dash and a negative value is a
         ' gap. Group 73 above must equal the number of 49 entries, which is 4 here.
-        PrintLine(f2n, CStr(2 * LDIM))
+        PrintLine(f2n, (2 * LDIM).ToString(System.Globalization.CultureInfo.InvariantCulture))
         PrintLine(f2n, "74")
         PrintLine(f2n, "0")
 
         PrintLine(f2n, "49")
-        PrintLine(f2n, CStr(-SDIM))
+        PrintLine(f2n, (-SDIM).ToString(System.Globalization.CultureInfo.InvariantCulture))
         PrintLine(f2n, "74")
         PrintLine(f2n, "0")
 
         PrintLine(f2n, "49")
-        PrintLine(f2n, CStr(LDIM))
+        PrintLine(f2n, LDIM.ToString(System.Globalization.CultureInfo.InvariantCulture))
         PrintLine(f2n, "74")
         PrintLine(f2n, "0")
 
         PrintLine(f2n, "49")
-        PrintLine(f2n, CStr(-SDIM))
+        PrintLine(f2n, (-SDIM).ToString(System.Globalization.CultureInfo.InvariantCulture))
         PrintLine(f2n, "74")
         PrintLine(f2n, "0")
 
@@ -292,14 +292,14 @@ Partial Public Class cDXFWriter
         PrintLine(f2n, "40")
         ' The Dashed total is LDIM + SDIM, which is 3 times the symbol size. It matches the 2x
         ' dash and the 1x gap that follow.
-        PrintLine(f2n, CStr(LDIM + SDIM))
+        PrintLine(f2n, (LDIM + SDIM).ToString(System.Globalization.CultureInfo.InvariantCulture))
         PrintLine(f2n, "49")
-        PrintLine(f2n, CStr(LDIM))
+        PrintLine(f2n, LDIM.ToString(System.Globalization.CultureInfo.InvariantCulture))
         PrintLine(f2n, "74")
         PrintLine(f2n, "0")
 
         PrintLine(f2n, "49")
-        PrintLine(f2n, CStr(-SDIM))
+        PrintLine(f2n, (-SDIM).ToString(System.Globalization.CultureInfo.InvariantCulture))
         PrintLine(f2n, "74")
         PrintLine(f2n, "0")
 
@@ -325,13 +325,13 @@ Partial Public Class cDXFWriter
         PrintLine(f2n, "40")
         ' The Hidden total is 2*LDIM + SDIM, which is 5 times the symbol size. It matches the 4x
         ' dash and the 1x gap that follow.
-        PrintLine(f2n, CStr(2 * LDIM + SDIM))
+        PrintLine(f2n, (2 * LDIM + SDIM).ToString(System.Globalization.CultureInfo.InvariantCulture))
         PrintLine(f2n, "49")
-        PrintLine(f2n, CStr(2 * LDIM))
+        PrintLine(f2n, (2 * LDIM).ToString(System.Globalization.CultureInfo.InvariantCulture))
         PrintLine(f2n, "74")
         PrintLine(f2n, "0")
         PrintLine(f2n, "49")
-        PrintLine(f2n, CStr(-SDIM))
+        PrintLine(f2n, (-SDIM).ToString(System.Globalization.CultureInfo.InvariantCulture))
         PrintLine(f2n, "74")
         PrintLine(f2n, "0")
 

@@ -310,10 +310,10 @@ Partial Public Class cDXFWriter
         ' The total pattern length is the sum of the absolute element lengths. With a symbol size
         ' of 1.0, that is 2*2 + 1 + 0.5 + 1 = 6.5, which matches 4 + 1 + 0.5 + 1 from the 49
         ' entries below.
-        PrintLine(f2n, CStr(2 * CatMedSize + CatFein + CatClein + CatFein)) 
+        PrintLine(f2n, (2 * CatMedSize + CatFein + CatClein + CatFein).ToString(System.Globalization.CultureInfo.InvariantCulture)) 
         'value specifies the dash and space elements. 
         PrintLine(f2n, "49")
-        PrintLine(f2n, CStr(2 * CatMedSize))
+        PrintLine(f2n, (2 * CatMedSize).ToString(System.Globalization.CultureInfo.InvariantCulture))
         'value specifies the dash and space elements. 
         PrintLine(f2n, "74")
         ' A 74 value of 0 marks a plain dash with no embedded shape or text, so no further codes
@@ -323,17 +323,17 @@ Partial Public Class cDXFWriter
         ' long dash, gap, short dash, gap.
         PrintLine(f2n, "49") 
         'value specifies the dash and space elements 
-        PrintLine(f2n, CStr(-CatFein))
+        PrintLine(f2n, (-CatFein).ToString(System.Globalization.CultureInfo.InvariantCulture))
         PrintLine(f2n, "74")
         PrintLine(f2n, "0")
         PrintLine(f2n, "49")
         'value specifies the dash and space elements 
-        PrintLine(f2n, CStr(CatClein))
+        PrintLine(f2n, CatClein.ToString(System.Globalization.CultureInfo.InvariantCulture))
         PrintLine(f2n, "74")
         PrintLine(f2n, "0")
         PrintLine(f2n, "49")
         'value specifies the dash and space elements. 
-        PrintLine(f2n, CStr(-CatFein))
+        PrintLine(f2n, (-CatFein).ToString(System.Globalization.CultureInfo.InvariantCulture))
         PrintLine(f2n, "74")
         PrintLine(f2n, "0")
         PrintLine(f2n, "0")
@@ -365,16 +365,16 @@ Partial Public Class cDXFWriter
         PrintLine(f2n, "40")
         ' With a symbol size of 1.0 the total is 2 + 1 = 3.0, which matches the dash 2.0 and gap
         ' -1.0 below.
-        PrintLine(f2n, CStr(CatMedSize + CatFein)) 
+        PrintLine(f2n, (CatMedSize + CatFein).ToString(System.Globalization.CultureInfo.InvariantCulture)) 
         'value specifies the dash and space elements. 
         PrintLine(f2n, "49")
-        PrintLine(f2n, CStr(CatMedSize))
+        PrintLine(f2n, CatMedSize.ToString(System.Globalization.CultureInfo.InvariantCulture))
         'value specifies the dash and space elements. 
         PrintLine(f2n, "74")
         PrintLine(f2n, "0")
         PrintLine(f2n, "49")
         'value specifies the dash and space elements 
-        PrintLine(f2n, CStr(-CatFein))
+        PrintLine(f2n, (-CatFein).ToString(System.Globalization.CultureInfo.InvariantCulture))
         PrintLine(f2n, "74")
         PrintLine(f2n, "0")
         PrintLine(f2n, "0")
@@ -406,16 +406,16 @@ Partial Public Class cDXFWriter
         PrintLine(f2n, "40")
         ' With a symbol size of 1.0 the total is 4 + 2 = 6.0, which matches the dash 4.0 and gap
         ' -2.0 below. This is the same dash/gap ratio as Dashed at twice the length.
-        PrintLine(f2n, CStr(2 * CatMedSize + 2 * CatFein)) 
+        PrintLine(f2n, (2 * CatMedSize + 2 * CatFein).ToString(System.Globalization.CultureInfo.InvariantCulture)) 
         'value specifies the dash and space elements. 
         PrintLine(f2n, "49")
-        PrintLine(f2n, CStr(2 * CatMedSize))
+        PrintLine(f2n, (2 * CatMedSize).ToString(System.Globalization.CultureInfo.InvariantCulture))
         'value specifies the dash and space elements. 
         PrintLine(f2n, "74")
         PrintLine(f2n, "0")
         PrintLine(f2n, "49")
         'value specifies the dash and space elements 
-        PrintLine(f2n, CStr(-2 * CatFein))
+        PrintLine(f2n, (-2 * CatFein).ToString(System.Globalization.CultureInfo.InvariantCulture))
         PrintLine(f2n, "74")
         PrintLine(f2n, "0")
         PrintLine(f2n, "  0")
