@@ -129,6 +129,8 @@ Partial Public Class cDXFWriter
         Exit Function
 
 1:
+        If OldfileNumber <> 0 Then FileClose(OldfileNumber)
+        If ThumbNailNumber <> 0 Then FileClose(ThumbNailNumber)
         MakeZ8EndOfFile = False
 
 
