@@ -550,6 +550,7 @@ Imports System.Runtime.InteropServices
                 curveOb.Move(InPoint.X, InPoint.Y)
                 For j As Integer = 1 To curveOb.Count() - 1
                     Dim tmpLine = New Gr2D.cLine2D(curveOb(j).X, curveOb(j).Y, curveOb(j + 1).X, curveOb(j + 1).Y)
+                    tmpLine.DrawProps = inFmt
                     WriteLine2D(tmpLine)
                 Next
             Else
@@ -558,7 +559,8 @@ Imports System.Runtime.InteropServices
                 indx = UBound(lines.Lines)
                 For i = 1 To indx
                     tmpl = lines.Lines(i)
-                    WriteLine2D(lines.Lines(i))
+                    tmpl.DrawProps = inFmt
+                    WriteLine2D(tmpl)
                 Next
             End If
 
@@ -566,6 +568,7 @@ Imports System.Runtime.InteropServices
             ' after index 0.
             If UBound(polyOb.Points) > 0 Then
                 Dim tmpP = New Gr2D.cPolygon2D(polyOb.Points)
+                tmpP.DrawProps = inFmt
                 tmpP.Rotate(-inAngle)
                 tmpP.Move(InPoint.X, InPoint.Y)
                 WritePolygon2D(tmpP)

@@ -309,14 +309,15 @@ Partial Public Class cDXFWriter
         ' None leaves the function at once, returning False.
         If inAr.HeadType = ZENLELIX.NAUtil.Common.eArrowHeadTypes.None Then Exit Function
 
-        Dim lin As cLines2D = Nothing
-        Dim pts As cPoints2D = Nothing
-        Dim dxfpts As cPoints2D = Nothing
+        Dim lin As New cLines2D
+        Dim pts As New cPoints2D
+        Dim dxfpts As New cPoints2D
 
         Dim i1 As Integer
         Dim myScaleFactor As Double = ScaleFactor
         ReDim lin.Lines(i1)
         ReDim pts.Points(i1)
+        ReDim dxfpts.Points(i1)
 
         Dim xs As Double   ' width of symbol
         Dim ys As Double  ' height of symbol
@@ -409,6 +410,7 @@ Partial Public Class cDXFWriter
             dxfpts.Move(InPoint.X, InPoint.Y)
             For ii As Integer = 1 To dxfpts.Count - 1
                 Dim mylin As New cLine2D(dxfpts(ii).X, dxfpts(ii).Y, dxfpts(ii + 1).X, dxfpts(ii + 1).Y)
+                mylin.DrawProps = inFmt
                 Me.WriteLine2D(mylin)
             Next
         Else
@@ -417,7 +419,8 @@ Partial Public Class cDXFWriter
             i1 = UBound(lin.Lines)
             For Z As Integer = 1 To i1
                 Dim tmp As cLine2D = lin.Lines(Z)
-                Me.WriteLine2D(lin.Lines(Z))
+                tmp.DrawProps = inFmt
+                Me.WriteLine2D(tmp)
             Next Z
         End If
 
@@ -426,6 +429,7 @@ Partial Public Class cDXFWriter
         ' TriangleShort has filled points 1 to 4.
         If UBound(pts.Points) > 0 Then
             Dim mypop As New cPolygon2D(pts.Points)
+            mypop.DrawProps = inFmt
             mypop.Rotate(-inAngle)
             mypop.Move(InPoint.X, InPoint.Y)
             Me.WritePolygon2D(mypop)
