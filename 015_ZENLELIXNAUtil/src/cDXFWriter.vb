@@ -42,7 +42,11 @@ Partial Public Class cDXFWriter
         myTempFile = TempDirectory & "TempDXF.DXF"
         myTempFileNo = FreeFile()
         FileOpen(myTempFileNo, myTempFile, OpenMode.Output)
-        MakeZ0IntialDXFfile(myTempFileNo, myLayers, myColors)
+        If MakeZ0IntialDXFfile(myTempFileNo, myLayers, myColors) Then
+            Return FunctionResponse.OK
+        Else
+            Return FunctionResponse.NotOK
+        End If
     End Function
     Public Overrides Function FinalizeWrite() As FunctionResponse
 
