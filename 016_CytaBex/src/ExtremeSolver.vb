@@ -120,8 +120,8 @@ Friend Class ExtremeSolver
                 q = ata(k, k)
                 ' The pivot here is the diagonal after earlier elimination steps, tested against
                 ' eps from the original diagonals. A negligible pivot has its row and column
-                ' cleared and is set to 1, so later steps ignore it and substitution never divides
-                ' by zero.
+                ' cleared and is set to 1, and its unknown to zero, so later steps ignore it and
+                ' substitution never divides by zero.
                 If (Math.Abs(q) <= eps) Then
                     p = 0
                     Do While (p <= m)
@@ -130,6 +130,7 @@ Friend Class ExtremeSolver
                         p = p + 1
                     Loop
                     ata(k, k) = 1.0#
+                    x(k) = 0.0#
                 Else
                     kp = k + 1
                     Do While (kp <= m)
@@ -157,6 +158,7 @@ Friend Class ExtremeSolver
                                     p = p + 1
                                 Loop
                                 ata(kp, kp) = 1.0#
+                                x(kp) = 0.0#
                             End If
                         End If
                         kp = kp + 1
