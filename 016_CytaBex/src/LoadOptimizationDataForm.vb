@@ -1211,6 +1211,7 @@ Friend Class LoadOptimizationDataForm
 
                 ' Set variables
                 _currentLOD.OutputFileName = fileNameExt
+                _currentLOD.OutputPath = Path.GetDirectoryName(saveFileDialog.FileName)
 
                 ' Get an output stream
                 outFile = cSerializerFactory.CreateSerializer(
@@ -1292,8 +1293,11 @@ Friend Class LoadOptimizationDataForm
                         ' Makes the combo box handlers keep the loaded object and its assignments
                         ' instead of creating a new object from the model.
                         _loadingDataFile = True
-                        FillFormWithData()
-                        _loadingDataFile = False
+                        Try
+                            FillFormWithData()
+                        Finally
+                            _loadingDataFile = False
+                        End Try
                         ' This must follow FillFormWithData, whose name change clears the flag.
                         _isFileNamed = True
                     Else
