@@ -54,6 +54,7 @@ Friend Class SapProcesses
         ' File.CreateText overwrites an existing file of the same name, so each run replaces the
         ' previous log and report.
         _logWriter = File.CreateText(impLogFile)
+        Try
 
         Dim impReportFile As String = _LOD.OutputPath + sep + _LOD.OutputFileName + ".LoadOptReport"
         _reportWriter = File.CreateText(impReportFile)
@@ -264,6 +265,7 @@ Friend Class SapProcesses
         End If
 
 TerminateAnalysis:
+        Finally
         ' Close the log and report files.
         Try
             _logWriter.WriteLine()
@@ -272,6 +274,7 @@ TerminateAnalysis:
             _reportWriter.Close()
         Catch ex As Exception
 
+        End Try
         End Try
 
     End Sub
