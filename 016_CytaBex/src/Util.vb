@@ -363,7 +363,7 @@ Class Util
                 For i As Integer = 0 To vect.Length - 1
                     ' The "e" format gives six decimals and a three-digit signed exponent, e.g.
                     ' 1234.567 -> "1.234567e+003", 13 characters.
-                    If vect(i) >= 0 Then
+                    If vect(i) >= 0 OrElse Double.IsNaN(vect(i)) OrElse Double.IsInfinity(vect(i)) Then
                         writer.WriteLine(String.Format("{0:e}", vect(i)) + " " + labelVect(i))
                     Else
                         ' The minus sign makes a negative one character longer. Removing index 7,
@@ -396,7 +396,7 @@ Class Util
                 For j As Integer = 0 To matrix.GetLength(1) - 1
                     ' Same width rule as PrintVectwLabels: negative entries lose the character at
                     ' index 7.
-                    If matrix(i, j) >= 0 Then
+                    If matrix(i, j) >= 0 OrElse Double.IsNaN(matrix(i, j)) OrElse Double.IsInfinity(matrix(i, j)) Then
                         writer.Write(String.Format("{0:e}", matrix(i, j)))
                     Else
                         writer.Write(String.Format("{0:e}", matrix(i, j)).Remove(7, 1))
@@ -478,7 +478,7 @@ Class Util
         If matrix.Length > 0 Then
             For i As Integer = 0 To matrix.GetLength(0) - 1
                 For j As Integer = 0 To matrix.GetLength(1) - 1
-                    If matrix(i, j) >= 0 Then
+                    If matrix(i, j) >= 0 OrElse Double.IsNaN(matrix(i, j)) OrElse Double.IsInfinity(matrix(i, j)) Then
                         Console.Write(String.Format("{0:e}", matrix(i, j)))
                     Else
                         Console.Write(String.Format("{0:e}", matrix(i, j)).Remove(7, 1))
