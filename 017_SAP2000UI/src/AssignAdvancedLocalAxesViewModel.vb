@@ -899,6 +899,8 @@ Public Class AssignAdvancedLocalAxesViewModel
         ' Recomputed from the description for every case, because only the Joint case sets _Plane2
         ' itself.
         _Plane2 = cEnumTypeConverter.GetEnumIntegerValueFromDescription(GetType(ePlane2), _SelectedPlane2)
+        _PlaneDir1 = cEnumTypeConverter.GetEnumIntegerValueFromDescription(GetType(eCoordinateDirection), _PlaneSelectedDirName1)
+        _PlaneDir2 = cEnumTypeConverter.GetEnumIntegerValueFromDescription(GetType(eCoordinateDirection), _PlaneSelectedDirName2)
         ' Plane notifications go out for every axes type, because all of them reset the plane
         ' vector.
         OnPropertyChanged(cReflectionHelper.GetPropertyName(Of AssignAdvancedLocalAxesViewModel, String)(Function(obj) obj.SelectedPlane2))
@@ -920,6 +922,7 @@ Public Class AssignAdvancedLocalAxesViewModel
         ' Frames and areas keep theirs.
         Select Case _AxesFor
             Case eAxesFor.Joint, eAxesFor.Solid, eAxesFor.Link
+                _AxialDir1 = cEnumTypeConverter.GetEnumIntegerValueFromDescription(GetType(eCoordinateDirection), _AxialSelectedDirName1)
                 OnPropertyChanged(cReflectionHelper.GetPropertyName(Of AssignAdvancedLocalAxesViewModel, eVectorOption)(Function(obj) obj.AxialVectorOpt))
                 OnPropertyChanged(cReflectionHelper.GetPropertyName(Of AssignAdvancedLocalAxesViewModel, String)(Function(obj) obj.AxialSelectedCSysName))
                 OnPropertyChanged(cReflectionHelper.GetPropertyName(Of AssignAdvancedLocalAxesViewModel, String)(Function(obj) obj.AxialSelectedDirName1))
