@@ -596,9 +596,10 @@ Public Class AssignAreaEdgeReleasesViewModel
                 CurrentPointNumber = 1
             End If
         End If
-        ' Whenever there is at least one point, this replaces the 0 set above for the all-edges
-        ' option. After this, CurrentPointNumber is 0 only when NumberPoints is 0.
-        If CurrentPointNumber = 0 AndAlso NumberPoints > 0 Then CurrentPointNumber = 1
+        ' Whenever there is at least one point, a 0 is replaced by 1 unless the all-edges option is
+        ' chosen. After this, CurrentPointNumber is 0 only for the all-edges option or when
+        ' NumberPoints is 0.
+        If CurrentPointNumber = 0 AndAlso NumberPoints > 0 AndAlso EdgeReleaseOption <> eEdgeReleaseOption.OnSelectedEdges Then CurrentPointNumber = 1
 
         OnPropertyChanged(cReflectionHelper.GetPropertyName(Of AssignAreaEdgeReleasesViewModel, String)(Function(obj) obj.EdgeNumber))
         OnPropertyChanged(cReflectionHelper.GetPropertyName(Of AssignAreaEdgeReleasesViewModel, String)(Function(obj) obj.EdgeEndPointLabels))
