@@ -285,6 +285,7 @@ Public Class AssignFrameHingeOverwritesViewModel
         _RelativeLength.Value = 0.02
         _IsDoNotDropLoad = False
         _LimitingNegativeStiffnessRatio.Value = 0.1
+        _UseHingeLengthOverwriteInstead = True
 
         OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As AssignFrameHingeOverwritesViewModel) obj.IsAutoSubdivideParameters))
         OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As AssignFrameHingeOverwritesViewModel) obj.IsHingeBehaviorParameters))
@@ -295,6 +296,9 @@ Public Class AssignFrameHingeOverwritesViewModel
         OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As AssignFrameHingeOverwritesViewModel) obj.LimitingNegativeStiffnessRatio))
         OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As AssignFrameHingeOverwritesViewModel) obj.IsNotAutoSubdivide))
         OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As AssignFrameHingeOverwritesViewModel) obj.IsNotDoNotDropLoad))
+        OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As AssignFrameHingeOverwritesViewModel) obj.UseHingeLengthOverwriteInstead))
+        OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As AssignFrameHingeOverwritesViewModel) obj.IsNotAutoSubdivideParameters))
+        OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As AssignFrameHingeOverwritesViewModel) obj.IsNotHingeBehaviorParameters))
     End Sub
     ''' <summary>
     ''' The shared fields outlive this instance. They seed the next dialog and are the values handed
@@ -390,7 +394,7 @@ Public Class AssignFrameHingeOverwritesViewModel
     Private Shared SavedIsAutoSubdivideParameters As Boolean = True
     Private Shared SavedIsHingeBehaviorParameters As Boolean = True
     Private Shared SavedIsAutoSubdivide As Boolean = False
-    Private Shared SavedRelativeLength As Double = 0.2
+    Private Shared SavedRelativeLength As Double = 0.02
     Private Shared SavedIsDoNotDropLoad As Boolean = False
     Private Shared SavedLimitingNegativeStiffnessRatio As Double = 0.1
     Private Shared SavedUseHingeLengthOverwriteInstead As Boolean = True
