@@ -252,6 +252,10 @@ Namespace SAP2000UI
             ' Each per-option structure is tagged with its own distribution type. A picked-up
             ' assignment below replaces only the structure whose type it carries; the other four
             ' keep these tags and their initialized values.
+            _FrameHingeAssignForNonlinearBeamColumn.Initialize()
+            _FrameHingeAssignForDistributedPlasticity.Initialize()
+            _FrameHingeAssignForEqualSpacing.Initialize()
+            _FrameHingeAssignForContinuousSpringSupport.Initialize()
             _FrameHingeAssignForNonlinearBeamColumn.HingeDistributionType = 1 ' for properties below to carry over
             _FrameHingeAssignForDistributedPlasticity.HingeDistributionType = 2
             _FrameHingeAssignForEqualSpacing.HingeDistributionType = 3
