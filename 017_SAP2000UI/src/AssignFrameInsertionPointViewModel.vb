@@ -507,13 +507,14 @@ Namespace SAP2000UI
 
             If _CSysNameList.Count > 0 Then
                 ' If the desired name is no longer present, the selection falls to the first entry
-                ' after sorting. The field is set directly, so _CSys and the axis labels are not
-                ' recomputed here.
+                ' after sorting. _CSys and the axis labels are then recomputed from the selected
+                ' name.
                 If desiredSelectedName <> "" AndAlso _CSysNameList.Contains(desiredSelectedName) Then
                     _SelectedCSysName = desiredSelectedName
                 Else
                     _SelectedCSysName = _CSysNameList(0)
                 End If
+                Call CSysWasChanged()
             Else
                 _SelectedCSysName = Nothing
             End If
