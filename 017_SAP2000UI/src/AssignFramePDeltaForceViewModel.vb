@@ -421,6 +421,7 @@ Public Class AssignFramePDeltaForceViewModel
             Else
                 _SelectedCSysName = _CSysNameList(0)
             End If
+            CSysWasChanged()
 
         Else
 
