@@ -124,7 +124,7 @@ Public Class AssignJointMergeNumbersViewModel
     End Function
 
     Protected Overrides Sub SaveSharedData()
-        SavedMergeNumber = _MergeNumber.Value
+        If _MergeNumber IsNot Nothing Then SavedMergeNumber = _MergeNumber.Value
     End Sub
 
     Protected Overrides Sub UpdateApply()
