@@ -468,6 +468,7 @@ Public Class AssignJointSpringsViewModel
     ''' </summary>
     Private Sub CoordSystemsChanged()
         UpdateCSysNameList(_SelectedCSysName)
+        CSysWasChanged()
     End Sub
     Private Sub UpdateCSysNameList(Optional ByVal desiredSelectedName As String = "")
         Dim csysList As New List(Of String)
