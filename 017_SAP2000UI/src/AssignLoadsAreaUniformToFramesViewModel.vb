@@ -193,6 +193,7 @@ Namespace SAP2000UI
         ''' starts from them.
         ''' </summary>
         Protected Overrides Sub SaveSharedData()
+            SavedCoordSystem = _CoordSystem
             SavedLoadDirection = _LoadDirection
             SavedLoadDistribution = _LoadDistribution
             SavedLoad = _Load.Value
