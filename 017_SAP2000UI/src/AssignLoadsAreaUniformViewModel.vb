@@ -125,6 +125,7 @@ Namespace SAP2000UI
         ''' Copies the current entries into the Shared fields for the next dialog of this class.
         ''' </summary>
         Protected Overrides Sub SaveSharedData()
+            SavedCoordSystem = _CoordSystem
             SavedLoadDirection = _LoadDirection
             SavedLoad = _Load.Value
             SavedSelectedLoadPatternName = _SelectedLoadPatternName
