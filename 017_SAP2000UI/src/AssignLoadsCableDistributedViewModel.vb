@@ -142,6 +142,7 @@ Namespace SAP2000UI
         ''' dialog brings back each earlier value.
         ''' </summary>
         Protected Overrides Sub SaveSharedData()
+            SavedCoordSystem = _CoordSystem
             SavedLoadDirection = _LoadDirection
             SavedLoadType = _LoadType
             SavedForceUniform = _ForceUniform.Value
