@@ -181,6 +181,7 @@ Namespace SAP2000UI
     ''' sets are saved, whichever type is current.
     ''' </summary>
     Protected Overrides Sub SaveSharedData()
+      SavedCoordSystem = Me._CoordSystem
       SavedLoadDirection = Me._LoadDirection
       SavedLoadType = Me._LoadType
       SavedDistanceType = Me._DistanceType
