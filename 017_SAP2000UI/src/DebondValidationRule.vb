@@ -19,7 +19,7 @@ Namespace SAP2000UI
             ' Stays 0 when only one length is entered, so "0.3" checks only the start.
             Dim debondEnd As Double
 
-            If Not Double.TryParse(MultiTendonPositions(0), debondStart) Then
+            If MultiTendonPositions.Length = 0 OrElse Not Double.TryParse(MultiTendonPositions(0), debondStart) Then
                 Return New ValidationResult(False,
                         String.Format(cI18N.GT("'{0} is not a valid debonding length.", "TendonLayoutDataSuperT"), value.ToString))
             Else
