@@ -76,13 +76,13 @@ Namespace SAP2000UI
             End Set
         End Property
         ''' <summary>
-        ''' Equal ends show as one value, and differing ends as "start;end"; with no start value the
-        ''' result is empty.
+        ''' Equal ends, or a missing end, show as one value, and differing ends as "start;end"; with
+        ''' no start value the result is empty.
         ''' </summary>
         Private Function GetDebondLength() As String
             Dim ret As String = String.Empty
             If DebondLengthStart IsNot Nothing AndAlso DebondLengthStart.HasValue Then
-                If DebondLengthEnd IsNot Nothing AndAlso DebondLengthEnd.HasValue AndAlso DebondLengthStart.Value = DebondLengthEnd.Value Then
+                If DebondLengthEnd Is Nothing OrElse Not DebondLengthEnd.HasValue OrElse DebondLengthStart.Value = DebondLengthEnd.Value Then
                     ret = cDisplayUnit.GetDisplayValue(DebondLengthStart.Value, CType(3, cDisplayUnit.eType))
                 Else
                     ret = String.Format("{0};{1}", cDisplayUnit.GetDisplayValue(DebondLengthStart.Value, CType(3, cDisplayUnit.eType)), cDisplayUnit.GetDisplayValue(DebondLengthEnd.Value, CType(3, cDisplayUnit.eType)))
@@ -106,7 +106,7 @@ Namespace SAP2000UI
                 ' An entry that fails to parse leaves the length at 0.
                 Double.TryParse(debondLengthArray(0), length1)
                 Double.TryParse(debondLengthArray(0), length2)
-            Else
+            ElseIf debondLengthArray.Count() > 1 Then
                 Double.TryParse(debondLengthArray(0), length1)
                 Double.TryParse(debondLengthArray(1), length2)
             End If
