@@ -756,7 +756,6 @@ Public Class DisplayAsolidStressesViewModel
                     Case eLoadCaseType.Static, eLoadCaseType.NonLinear_Static, eLoadCaseType.Response_Spectrum, eLoadCaseType.Moving_Load, eLoadCaseType.Static_MultiStep, eLoadCaseType.Staged_Construction, eLoadCaseType.NonLinear_Staged_Construction
                         _StepNumber.Value = StepNumber
                     Case eLoadCaseType.Modal, eLoadCaseType.Buckling
-                        StepNumber = DisplayAsolidStressesViewModel.SavedModeNumber
                         _ModeNumber.Value = StepNumber
                     Case eLoadCaseType.Modal_History, eLoadCaseType.NonLinear_Modal_History, eLoadCaseType.Direct_Integration_History, eLoadCaseType.NonLinear_Direct_Integration_History
                         ' The window reports a step number, but history cases keep a time in the
