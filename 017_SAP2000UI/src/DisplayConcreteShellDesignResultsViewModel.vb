@@ -1510,6 +1510,8 @@ Namespace SAP2000UI
             Me.OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.ContourMaxFOverL))
             Me.OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.ContourMinRebarAreasOverL))
             Me.OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.ContourMaxRebarAreasOverL))
+            Me.OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.ContourMinRebarAreasOverLOverL))
+            Me.OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.ContourMaxRebarAreasOverLOverL))
             Me.OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.ContourMinLength))
             Me.OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.ContourMaxLength))
             Me.OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.ContourMinStressRatio))
@@ -1523,6 +1525,8 @@ Namespace SAP2000UI
             Me.ContourMaxFOverL.Value = Me.ContourMaxFOverL.Value 'need to force reevaluation on validation
             Me.ContourMinRebarAreasOverL.Value = Me.ContourMinRebarAreasOverL.Value 'need to force reevaluation on validation
             Me.ContourMaxRebarAreasOverL.Value = Me.ContourMaxRebarAreasOverL.Value 'need to force reevaluation on validation
+            Me.ContourMinRebarAreasOverLOverL.Value = Me.ContourMinRebarAreasOverLOverL.Value 'need to force reevaluation on validation
+            Me.ContourMaxRebarAreasOverLOverL.Value = Me.ContourMaxRebarAreasOverLOverL.Value 'need to force reevaluation on validation
             Me.ContourMinLength.Value = Me.ContourMinLength.Value 'need to force reevaluation on validation
             Me.ContourMaxLength.Value = Me.ContourMaxLength.Value 'need to force reevaluation on validation
             Me.ContourMinStressRatio.Value = Me.ContourMinStressRatio.Value 'need to force reevaluation on validation
@@ -1704,6 +1708,7 @@ Namespace SAP2000UI
             OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.UserContoursStressVisible))
             OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.UserContoursFOverLVisible))
             OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.UserContoursRebarAreasOverLVisible))
+            OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.UserContoursRebarAreasOverLOverLVisible))
             OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.UserContoursLengthVisible))
             OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.UserContoursStressRatioVisible))
             OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.ContourMaxStress))
@@ -1712,6 +1717,8 @@ Namespace SAP2000UI
             OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.ContourMinFOverL))
             OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.ContourMaxRebarAreasOverL))
             OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.ContourMinRebarAreasOverL))
+            OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.ContourMaxRebarAreasOverLOverL))
+            OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.ContourMinRebarAreasOverLOverL))
             OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.ContourMaxLength))
             OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.ContourMinLength))
             OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.ContourMaxStressRatio))
@@ -1719,6 +1726,7 @@ Namespace SAP2000UI
 
 
 
+            OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.ShowDeformedShape))
             OnPropertyChanged(GetPropertyName(Function(obj As DisplayConcreteShellDesignResultsViewModel) obj.ShowContinuousContours))
 
             OKCommand.RaiseCanExecuteChanged()
@@ -1784,7 +1792,6 @@ Namespace SAP2000UI
                             CSIMDIForm.cEnumerations.eLoadCaseType.eCaseType_Watcher
                             Me._StepNumber.Value = iMultiStepNumber
                         Case CSIMDIForm.cEnumerations.eLoadCaseType.eCaseType_Modal, CSIMDIForm.cEnumerations.eLoadCaseType.eCaseType_CABLE
-                            iMultiStepNumber = SavedModeNumber
                             Me._ModeNumber.Value = iMultiStepNumber
                         Case CSIMDIForm.cEnumerations.eLoadCaseType.eCaseType_NonLinearStaticMod, _
                             CSIMDIForm.cEnumerations.eLoadCaseType.eCaseType_Buckling, _
