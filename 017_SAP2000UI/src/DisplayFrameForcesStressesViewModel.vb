@@ -1122,6 +1122,7 @@ Namespace SAP2000UI
             OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As DisplayFrameForcesStressesViewModel) obj.PhaseAngle))
             OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As DisplayFrameForcesStressesViewModel) obj.TimeStep))
             OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As DisplayFrameForcesStressesViewModel) obj.Frequency))
+            OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As DisplayFrameForcesStressesViewModel) obj.ScaleFactor))
             OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As DisplayFrameForcesStressesViewModel) obj.ContourMin))
             OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As DisplayFrameForcesStressesViewModel) obj.ContourMax))
 
@@ -1129,6 +1130,7 @@ Namespace SAP2000UI
             Me.PhaseAngle.Value = Me.PhaseAngle.Value
             Me.TimeStep.Value = Me.TimeStep.Value
             Me.Frequency.Value = Me.Frequency.Value
+            Me.ScaleFactor.Value = Me.ScaleFactor.Value
             Me.ContourMin.Value = Me.ContourMin.Value
             Me.ContourMax.Value = Me.ContourMax.Value
 
@@ -1253,9 +1255,8 @@ Namespace SAP2000UI
 
                         Case eLoadCaseType.LINEAR_EIGEN,
                             eLoadCaseType.NONLINEAR_EIGEN
-                            ' For eigen cases the mode number comes from SavedModeNumber, not from
-                            ' the step number the window reported.
-                            StepNumber = SavedModeNumber
+                            ' For eigen cases the step number the window reported is the mode
+                            ' number.
                             _ModeNumber.Value = StepNumber
 
                         Case eLoadCaseType.HYPERDYNAMIC,
