@@ -548,7 +548,6 @@ Public Class DisplayJointReactionsViewModel
                     Case cEnumerations.eLoadCaseType.LinearStatic, cEnumerations.eLoadCaseType.NonlinearStatic, cEnumerations.eLoadCaseType.MovingLoad, cEnumerations.eLoadCaseType.BridgeMovingLoad, cEnumerations.eLoadCaseType.Pushover, cEnumerations.eLoadCaseType.Settlement, cEnumerations.eLoadCaseType.StagedConstruction
                         _StepNumber.Value = SelectedStepNumberOrEnvelopeFlag
                     Case cEnumerations.eLoadCaseType.ModalEigen, cEnumerations.eLoadCaseType.ModalRitz
-                        SelectedStepNumberOrEnvelopeFlag = SavedModeNumber
                         _ModeNumber.Value = SelectedStepNumberOrEnvelopeFlag
                     Case cEnumerations.eLoadCaseType.LinearTimeHistory, cEnumerations.eLoadCaseType.NonlinearModalTimeHistory, cEnumerations.eLoadCaseType.NonlinearLinearTimeHistory, cEnumerations.eLoadCaseType.NonlinearTimeHistory
                         ' For time history, steady-state and power cases the window's step number
