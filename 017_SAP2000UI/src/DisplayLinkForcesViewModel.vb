@@ -712,7 +712,6 @@ Public Class DisplayLinkForcesViewModel
                     Case eLoadCaseType.LinearStatic, eLoadCaseType.NonLinearStaticStaged, eLoadCaseType.LinearMovingLoad, eLoadCaseType.LinearMultiValue, eLoadCaseType.NonLinearBuckling, eLoadCaseType.Hyperstatic, eLoadCaseType.ExternalResults
                         _StepNumber.Value = StepNumber
                     Case eLoadCaseType.LinearModal, eLoadCaseType.LinearResponseSpectrum
-                        StepNumber = SavedModeNumber
                         _ModeNumber.Value = StepNumber
                     Case eLoadCaseType.LinearTimeHistory, eLoadCaseType.NonLinearStatic, eLoadCaseType.NonLinearModalTimeHistory, eLoadCaseType.NonLinearDirectIntegrationTimeHistory
                         _TimeStep.Value = CallBackDefinitions.ConvertCaseStepNumberToX(CaseOrLoadCombo, CaseOrComboIndex, StepNumber)
