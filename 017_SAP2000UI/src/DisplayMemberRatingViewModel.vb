@@ -268,12 +268,14 @@ Public Class DisplayMemberRatingViewModel
             End If
         Next i
 
-        ' The saved request name wins only if it is still in the filtered list. Otherwise the
-        ' first listed request is used, so a request that was deleted or lost its results falls
-        ' back to item 0.
+        ' The desired request name wins if it is still in the filtered list, then the saved one.
+        ' Otherwise the first listed request is used, so a request that was deleted or lost its
+        ' results falls back to item 0.
         If _RequestNameList.Count > 0 Then
             Dim requestName As String = ""
-            If SavedSelectedRequestName <> "" AndAlso _RequestNameList.Contains(SavedSelectedRequestName) Then
+            If desiredRequestName <> "" AndAlso _RequestNameList.Contains(desiredRequestName) Then
+                requestName = desiredRequestName
+            ElseIf SavedSelectedRequestName <> "" AndAlso _RequestNameList.Contains(SavedSelectedRequestName) Then
                 requestName = SavedSelectedRequestName
             End If
             If requestName <> "" Then
