@@ -270,6 +270,18 @@ Public Class DisplayMiscAssignsCableObjectsViewModel
         OnPropertyChanged(cReflectionHelper.GetPropertyName(Of DisplayMiscAssignsCableObjectsViewModel, OKCommandDelegate)(Function(obj) obj.OKCommand))
     End Sub
 
+    ''' <summary>
+    ''' Mirrors the AddHandler list in DoNewActions; ViewBase calls it when the window closes.
+    ''' </summary>
+    Public Overrides Sub RemoveEventHandlers()
+        MyBase.RemoveEventHandlers()
+        RemoveHandler Events.CablePropertyModifierAssignsChanged, AddressOf CablePropertyModifierAssignsChanged
+        RemoveHandler Events.CableMaterialOverwriteAssignsChanged, AddressOf CableMaterialOverwriteAssignsChanged
+        RemoveHandler Events.CableLineMassAssignsChanged, AddressOf CableLineMassAssignsChanged
+        RemoveHandler Events.CableMaterialTemperatureAssignsChanged, AddressOf CableMaterialTemperatureAssignsChanged
+        RemoveHandler Events.CableVehicleResponseComponentOverwritesAssignsChanged, AddressOf CableVehRespCompAssignsChanged
+    End Sub
+
     Protected Overrides Sub Apply(Optional ByVal fromOK As Boolean = False)
 
         ' Without a view there is nothing to validate, so the choice is saved and applied
