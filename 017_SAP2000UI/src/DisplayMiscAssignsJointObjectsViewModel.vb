@@ -93,9 +93,9 @@ Namespace SAP2000UI
 			Call JointPatternAssignsChanged()
 			Call JointVehRespCompAssignsChanged()
 
-			' No name is passed here, so for Spring Matrix the selected joint moves to the first
-			' listed joint on every activation.
-			UpdatePointObjectNameList()
+			' The current name is passed, so for Spring Matrix the selected joint is kept while it
+			' is still listed.
+			UpdatePointObjectNameList(_SelectedPointObjectName)
 
 			ApplyCommand.RaiseCanExecuteChanged()
 			OnPropertyChanged(GetPropertyName(Function(obj As DisplayMiscAssignsJointObjectsViewModel) obj.ApplyCommand))
