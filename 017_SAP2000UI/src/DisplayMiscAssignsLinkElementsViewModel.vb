@@ -342,7 +342,7 @@ Namespace SAP2000UI
 
         Public ReadOnly Property txtRubberIsolatorProperties As String
             Get
-                Return GetTranslation("Rubber Isolator Properties Properties")
+                Return GetTranslation("Rubber Isolator Properties")
             End Get
         End Property
 
