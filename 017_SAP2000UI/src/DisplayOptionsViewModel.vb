@@ -817,8 +817,8 @@ Public Class DisplayOptionsViewModel
 #Region "Command Properties and Variables"
 
     ''' <summary>
-    ''' Written only by SetSelectedGroupsOptionSelected, which only the ViewByColorsOf setter calls.
-    ''' Code that assigns _ViewByColorsOf directly leaves this flag as it was.
+    ''' Written only by SetSelectedGroupsOptionSelected, which the ViewByColorsOf setter and
+    ''' DoOnPropertyChangedForFormUpdate call.
     ''' </summary>
     Private _SelectedGroupsOptionSelected As Boolean
     ''' <summary>
@@ -1232,7 +1232,7 @@ Public Class DisplayOptionsViewModel
         ElseIf _JointObjectsExist = False Then
             _JointLabels = False
             _JointRestraints = False
-            _JointSprings = True
+            _JointSprings = False
             _JointLocalAxes = False
             _JointInvisible = False
             _JointNotInView = False
@@ -1240,7 +1240,7 @@ Public Class DisplayOptionsViewModel
         If _FrameObjectsExist = False Then
             _FrameLabels = False
             _FrameSections = False
-            _FrameReleases = True
+            _FrameReleases = False
             _FrameLocalAxes = False
             _FrameNotInView = False
         End If
@@ -1489,6 +1489,7 @@ Public Class DisplayOptionsViewModel
         OnPropertyChanged(cReflectionHelper.GetPropertyName(Of DisplayOptionsViewModel, eViewByColorsOf)(Function(obj) obj.ViewByColorsOf))
         OnPropertyChanged(cReflectionHelper.GetPropertyName(Of DisplayOptionsViewModel, eViewType)(Function(obj) obj.ViewType))
         OnPropertyChanged(cReflectionHelper.GetPropertyName(Of DisplayOptionsViewModel, Boolean)(Function(obj) obj.ApplyToAllWindows))
+        SetSelectedGroupsOptionSelected()
     End Sub
 
     Private Sub JointRestraintAssignsChanged()
