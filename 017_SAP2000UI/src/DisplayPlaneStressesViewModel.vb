@@ -809,7 +809,6 @@ Public Class DisplayPlaneStressesViewModel
                               CType(13, eLoadCaseType), CType(16, eLoadCaseType), CType(17, eLoadCaseType) 'Multivalued cases where stepnumber used
                         _StepNumber.Value = stepNumber
                     Case CType(3, eLoadCaseType), CType(10, eLoadCaseType) 'Multivalued cases where modenumber used
-                        stepNumber = SavedModeNumber
                         _ModeNumber.Value = stepNumber
                     Case CType(5, eLoadCaseType), CType(6, eLoadCaseType), _
                               CType(7, eLoadCaseType), CType(8, eLoadCaseType) 'Multivalue cases where TimeStep is used
