@@ -2349,6 +2349,7 @@ Public Class DisplayShellStressesViewModel
         OnPropertyChanged(GetPropertyName(Function(obj As DisplayShellStressesViewModel) obj.ShowFMaxAndFMinAsArrowsIsVisible))
         OnPropertyChanged(GetPropertyName(Function(obj As DisplayShellStressesViewModel) obj.ShowMMaxAndMMinAsArrowsIsVisible))
         OnPropertyChanged(GetPropertyName(Function(obj As DisplayShellStressesViewModel) obj.ShowSMaxAndSMinAsArrowsIsVisible))
+        OnPropertyChanged(GetPropertyName(Function(obj As DisplayShellStressesViewModel) obj.ShowEMaxAndEMinAsArrowsIsVisible))
         OnPropertyChanged(GetPropertyName(Function(obj As DisplayShellStressesViewModel) obj.NormalizeStressesByMaterialStrength))
         OnPropertyChanged(GetPropertyName(Function(obj As DisplayShellStressesViewModel) obj.StressAveraging))
         OnPropertyChanged(GetPropertyName(Function(obj As DisplayShellStressesViewModel) obj.StressAveragingNoneSelected))
@@ -2475,7 +2476,6 @@ Public Class DisplayShellStressesViewModel
                         _StepNumber.Value = StepNumber
                     Case cEnumerations.eLoadCaseType.Modal,
                         cEnumerations.eLoadCaseType.Buckling
-                        StepNumber = SavedModeNumber
                         _ModeNumber.Value = StepNumber
                     Case cEnumerations.eLoadCaseType.LinearModHistory,
                         cEnumerations.eLoadCaseType.NLModHistory,

@@ -1191,10 +1191,8 @@ Public Class DisplaySolidStressesViewModel
         If CallBackDefinitions.GetCaseOrCombo(_SelectedCaseComboName, OACI, OACST) Then
             If OACST = 0 Then ' Is CaseType
                 Select Case SAPData.AnalysisCase(OACI).casetype
-                    ' Modal and buckling take the saved mode number rather than the step number
-                    ' read from the window.
+                    ' Modal and buckling show the window's step number as the mode number.
                     Case CSIMDIForm.cEnumerations.eLoadCaseType.ModalCaseType, CSIMDIForm.cEnumerations.eLoadCaseType.BucklingCaseType
-                        stepNumber = SavedModeNumber
                         _ModeNumber.Value = stepNumber
                     Case CSIMDIForm.cEnumerations.eLoadCaseType.LinearStaticCaseType, CSIMDIForm.cEnumerations.eLoadCaseType.NonLinearStaticCaseType, CSIMDIForm.cEnumerations.eLoadCaseType.SpectralResponseCaseType, CSIMDIForm.cEnumerations.eLoadCaseType.MovingLoadCaseType, CSIMDIForm.cEnumerations.eLoadCaseType.LinearMultiStepStaticCaseType, CSIMDIForm.cEnumerations.eLoadCaseType.StagedConstructionCaseType, CSIMDIForm.cEnumerations.eLoadCaseType.NonLinearMultiStepStaticCaseType
                         _StepNumber.Value = stepNumber
