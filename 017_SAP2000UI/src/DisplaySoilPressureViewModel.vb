@@ -719,7 +719,6 @@ Public Class DisplaySoilPressureViewModel
                         _StepNumber.Value = stepNum
 
                     Case cEnumerations.eLoadCaseType.Modal_Eigen, cEnumerations.eLoadCaseType.Modal_Ritz
-                        stepNum = SavedModeNumber
                         _ModeNumber.Value = stepNum
 
                     Case cEnumerations.eLoadCaseType.Moving_Load, cEnumerations.eLoadCaseType.Time_History_Periodic, _
