@@ -310,10 +310,9 @@ Public Class EditPointAddGridLineViewModel
             End If
         Next LoopX
 
-        ' Called before the orientation is reset, so its remapping acts on the old orientation and
-        ' ConstantX is assigned afterwards.
-        CoordSystemWasChanged()
+        ' Called after the orientation is reset, so its remapping acts on ConstantX.
         _Orientation = eOrientation.ConstantX
+        CoordSystemWasChanged()
         _Angle.Value = 0
 
         'Repaint property values
@@ -379,6 +378,7 @@ Public Class EditPointAddGridLineViewModel
 
     Private Sub CoordSystemsChanged()
         UpdateCoordSystemNameList(_SelectedCSysName)
+        CoordSystemWasChanged()
     End Sub
 
     Private Sub UpdateCoordSystemNameList(Optional ByVal desiredSelectedName As String = "")
