@@ -167,6 +167,7 @@ Public Class Events
         JointConstraintsChanged = 103
         JointPatternsChanged = 104
         LoadPatternsChanged = 105
+        JointSpringsChanged = 106
         JointRestraintAssignsChanged = 111
         JointConstraintAssignsChanged = 112
         JointSpringAssignsChanged = 113
@@ -231,6 +232,7 @@ Public Class Events
         GroupsChanged = 401
         AnalysisCasesChanged = 501
         CombosChanged = 502
+        RequestsChanged = 503
         LayoutLinesChanged = 601
         ModelUnlocked = 701
         PWChanged = 702
@@ -345,6 +347,8 @@ Public Class Events
                 RaiseEvent JointPatternsChanged()
             Case eEvent.LoadPatternsChanged
                 RaiseEvent LoadPatternsChanged()
+            Case eEvent.JointSpringsChanged
+                RaiseEvent JointSpringsChanged()
             Case eEvent.JointRestraintAssignsChanged
                 RaiseEvent JointRestraintAssignsChanged()
             Case eEvent.JointConstraintAssignsChanged
@@ -480,6 +484,8 @@ Public Class Events
                 RaiseEvent AnalysisCasesChanged()
             Case eEvent.CombosChanged
                 RaiseEvent CombosChanged()
+            Case eEvent.RequestsChanged
+                RaiseEvent RequestsChanged()
 
 
             Case eEvent.LayoutLinesChanged
