@@ -122,22 +122,21 @@ Namespace SAP2000UI
 
         Public ReadOnly Property txtXCoordinate() As String
             Get
-                ' CoordinateSystem holds a 1-based system number and the list is 0-based, so
-                ' number 3 reads element 2. The label is taken by list position; CoordSys.Index is
-                ' not consulted.
-                Return _CoordinateSystems(_CoordinateSystem - 1).Name & Space(1) & GetTranslation("X")
+                ' CoordinateSystem holds a 1-based system number. The label is taken from the
+                ' list entry whose CoordSys.Index matches that number.
+                Return _CoordinateSystems.Find(Function(c As CoordSys) c.Index = _CoordinateSystem).Name & Space(1) & GetTranslation("X")
             End Get
         End Property
 
         Public ReadOnly Property txtYCoordinate() As String
             Get
-                Return _CoordinateSystems(_CoordinateSystem - 1).Name & Space(1) & GetTranslation("Y")
+                Return _CoordinateSystems.Find(Function(c As CoordSys) c.Index = _CoordinateSystem).Name & Space(1) & GetTranslation("Y")
             End Get
         End Property
 
         Public ReadOnly Property txtZCoordinate() As String
             Get
-                Return _CoordinateSystems(_CoordinateSystem - 1).Name & Space(1) & GetTranslation("Z")
+                Return _CoordinateSystems.Find(Function(c As CoordSys) c.Index = _CoordinateSystem).Name & Space(1) & GetTranslation("Z")
             End Get
         End Property
 
@@ -506,6 +505,8 @@ Namespace SAP2000UI
                 ' _OneLayoutLine is replaced by a copy, so the edited line is reached through
                 ' OneLayoutLine, not through the object passed to the constructor.
                 _OneLayoutLine = HorizontalLayoutLine.Clone()
+                OnPropertyChanged(cReflectionHelper.GetPropertyName(Of LayoutLineDataViewModel, DrawingImage)(Function(obj As LayoutLineDataViewModel) obj.HorizontalCurveImage))
+                OnPropertyChanged(cReflectionHelper.GetPropertyName(Of LayoutLineDataViewModel, DrawingImage)(Function(obj As LayoutLineDataViewModel) obj.VerticalCurveImage))
             End If
         End Sub
 
@@ -516,6 +517,8 @@ Namespace SAP2000UI
             Dim _ViewModel = New VerticalLayoutDataViewModel(Me, VerticalLayoutLine, _ActualViewAction)
             If Not _ViewModel.ViewCancelled OrElse _ActualViewAction = eViewAction.Addnew Then
                 _OneLayoutLine = VerticalLayoutLine.Clone()
+                OnPropertyChanged(cReflectionHelper.GetPropertyName(Of LayoutLineDataViewModel, DrawingImage)(Function(obj As LayoutLineDataViewModel) obj.HorizontalCurveImage))
+                OnPropertyChanged(cReflectionHelper.GetPropertyName(Of LayoutLineDataViewModel, DrawingImage)(Function(obj As LayoutLineDataViewModel) obj.VerticalCurveImage))
             End If
         End Sub
 
