@@ -252,6 +252,8 @@ Public Class LayoutLinesViewModel
         ' oneLayoutLine is only filled and used when the form reports success.
         success = CallBackDefinitions.ShowLayoutLineFromGenRefLineForm(oneLayoutLine)
 
+        currentlyEditingThisItem = -1
+
         If success Then
             Dim dataView As New LayoutLineDataViewModel(Me, oneLayoutLine, _ActualViewAction)
 
@@ -443,11 +445,11 @@ Public Class LayoutLinesViewModel
     End Function
 
     Protected Overloads Overrides Sub SetCurrentListIndex()
-        ' Finds the first entry with a case-insensitive name match, or -1 when none matches, as
+        ' Finds the first alive entry with a case-insensitive name match, or -1 when none matches, as
         ' after deleting the last name.
         Dim i As Integer
         For i = 0 To _LayoutLines.Count - 1
-            If StrCompX(_SelectedName, _LayoutLines(i).name, CompareMethod.Text) = 0 Then
+            If _LayoutLines(i).alive AndAlso StrCompX(_SelectedName, _LayoutLines(i).name, CompareMethod.Text) = 0 Then
                 CurrentListIndex = i
                 Exit Sub
             End If
