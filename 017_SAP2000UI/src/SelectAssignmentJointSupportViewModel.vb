@@ -532,6 +532,12 @@ Public Class SelectAssignmentJointSupportViewModel
         End If
         OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As SelectAssignmentJointSupportViewModel) obj.SelectedCoordSystemName))
         OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As SelectAssignmentJointSupportViewModel) obj.CoordSystemNameList))
+        OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As SelectAssignmentJointSupportViewModel) obj.U1Text))
+        OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As SelectAssignmentJointSupportViewModel) obj.U2Text))
+        OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As SelectAssignmentJointSupportViewModel) obj.U3Text))
+        OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As SelectAssignmentJointSupportViewModel) obj.R1Text))
+        OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As SelectAssignmentJointSupportViewModel) obj.R2Text))
+        OnPropertyChanged(cReflectionHelper.GetPropertyName(Function(obj As SelectAssignmentJointSupportViewModel) obj.R3Text))
     End Sub
 
 End Class
