@@ -578,21 +578,20 @@ Public Class SelectLabelsViewModel
                         Dim bAddToList As Boolean = False
                         Select Case eObjectTypeSelected
 
-                            ' As coded, Frame takes LineType 0 or 1, Cable takes 2 and Tendon
-                            ' takes 3.
+                            ' As coded, Frame takes LineType 0, Cable takes 2 and Tendon
+                            ' takes 1.
                             Case eObjectType.Frame
                                 ' LineType 0 =  LINELINE
                                 ' LineType 1 =  LINETENDON
                                 ' LineType 2 =  LINECABLE
                                 ' LineType 3 =  LINECONNECTTOR
-                                If SAPData.LineObjects(i).LineType = 0 OrElse _
-                                    SAPData.LineObjects(i).LineType = 1 Then bAddToList = True
+                                If SAPData.LineObjects(i).LineType = 0 Then bAddToList = True
 
                             Case eObjectType.Cable
                                 If SAPData.LineObjects(i).LineType = 2 Then bAddToList = True
 
                             Case eObjectType.Tendon
-                                If SAPData.LineObjects(i).LineType = 3 Then bAddToList = True
+                                If SAPData.LineObjects(i).LineType = 1 Then bAddToList = True
 
                         End Select
 
