@@ -1791,8 +1791,8 @@ Public Class Set2DViewViewModel
 
         End If
 
-        ' -Fix(-x) rounds up: 3.5 becomes 4 and 4.0 stays 4.
-        Return CInt(-Fix(-nStep))
+        ' Math.Ceiling rounds up: 3.5 becomes 4 and 4.0 stays 4.
+        Return CInt(Math.Ceiling(nStep))
 
     End Function
 
