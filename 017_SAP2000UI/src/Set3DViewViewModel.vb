@@ -14,9 +14,9 @@ Public Class Set3DViewViewModel
     Inherits ViewModelBaseDisplay
 
 
-    Private _PlanAngle As cValueDouble
-    Private _ElevationAngle As cValueDouble
-    Private _ApertureAngle As cValueDouble
+    Private _PlanAngle As New cValueDouble(SavedPlanAngle, cDisplayUnit.eType.Angle)
+    Private _ElevationAngle As New cValueDouble(SavedElevationAngle, cDisplayUnit.eType.Angle)
+    Private _ApertureAngle As New cValueDouble(SavedApertureAngle, cDisplayUnit.eType.Angle)
 
     ''' <summary>
     ''' Shared, so the last applied angles outlive a single dialog instance within the process. The
