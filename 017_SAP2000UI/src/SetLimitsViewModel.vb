@@ -755,7 +755,7 @@ Namespace SAP2000UI
             Next k
 
             'now draw the current selection outline
-            If hLimitMax > hLimitMin AndAlso vLimitMax > vLimitMin Then
+            If hLimitMax > hLimitMin AndAlso vLimitMax > vLimitMin AndAlso (_IgnoreLimitSettings OrElse ThirdAxisLimitsInOrder()) Then
                 ' Apply and OK read this flag. It is set only here, so it holds the result of the
                 ' last completed draw.
                 illegalValuesExist = False
@@ -784,6 +784,18 @@ Namespace SAP2000UI
             End If
 
         End Sub
+
+        Private Function ThirdAxisLimitsInOrder() As Boolean
+            Select Case _Plane
+                Case ePlane.XY
+                    Return _MaxZ.Value >= _MinZ.Value
+                Case ePlane.XZ
+                    Return _MaxY.Value >= _MinY.Value
+                Case ePlane.YZ
+                    Return _MaxX.Value >= _MinX.Value
+            End Select
+            Return True
+        End Function
         ''' <summary>
         ''' Here maxPoints is the parameter, which hides the field of the same name. The returned
         ''' step is always at least 1.
