@@ -109,6 +109,7 @@ Public Class TendonLayoutDataPrecastBoxViewModel
 
     Sub New(ByVal viewAction As eViewAction)
         SetViewAction(viewAction)
+        _TendonSectionNameList = New List(Of String)
         DoNewActions()
     End Sub
 
@@ -639,6 +640,7 @@ Public Class TendonLayoutDataPrecastBoxViewModel
     Protected Sub SaveSharedData()
 
         _TendonLayoutData.TendonSectionName = SelectedTendonSectionName
+        _TendonLayoutData.DebondingDataSymmetrical = DebondingDataSymmetrical
         _TendonLayoutData.TopCoverThickness = TopVerticalCover.Value
         _TendonLayoutData.TopHorizFromCenter = TopHorizontalLocationFromCenter.Value
         _TendonLayoutData.TopHorizSpacing = TopHorizontalSpacing.Value

@@ -97,6 +97,7 @@ Public Class TendonLayoutDataSuperTViewModel
 
     Public Sub New(ByVal viewAction As ZENLELIX.Core.UI.eViewAction)
         SetViewAction(viewAction)
+        _TendonSectionNameList = New List(Of String)
         DoNewActions()
     End Sub
 
