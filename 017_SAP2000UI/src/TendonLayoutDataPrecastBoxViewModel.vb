@@ -145,6 +145,11 @@ Public Class TendonLayoutDataPrecastBoxViewModel
 
     End Sub
 
+    Public Overrides Sub RemoveEventHandlers()
+        MyBase.RemoveEventHandlers()
+        RemoveHandler Events.TendonPropertiesChanged, AddressOf TendonPropertiesChanged
+    End Sub
+
 #End Region
 #Region "Public Properties - Data"
 
@@ -1330,8 +1335,8 @@ Public Class TendonLayoutDataPrecastBoxViewModel
     End Sub
 
     ''' <summary>
-    ''' The load dialog edits a clone with Alive set True. _TendonLoad is replaced only when
-    ''' ViewCancelled is False afterwards.
+    ''' The load dialog edits a clone with Alive set True. _TendonLoad is replaced only when the
+    ''' load dialog's ViewCancelled is False afterwards.
     ''' </summary>
     Private Sub ModifyShowTendonLoads()
 
@@ -1341,7 +1346,7 @@ Public Class TendonLayoutDataPrecastBoxViewModel
         Dim tempList As FrameSectionTendonLoadsViewModel = Nothing
         Dim tempView As FrameSectionTendonLoadViewModel
         tempView = New FrameSectionTendonLoadViewModel(tempList, myTendonLoad, CType(-1, eViewAction))
-        Dim bCanceled As Boolean = ViewCancelled
+        Dim bCanceled As Boolean = tempView.ViewCancelled
         If Not bCanceled Then
             _TendonLoad = myTendonLoad.Clone
         End If

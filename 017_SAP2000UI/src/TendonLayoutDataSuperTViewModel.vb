@@ -124,6 +124,11 @@ Public Class TendonLayoutDataSuperTViewModel
 
     End Sub
 
+    Public Overrides Sub RemoveEventHandlers()
+        MyBase.RemoveEventHandlers()
+        RemoveHandler Events.TendonPropertiesChanged, AddressOf TendonPropertiesChanged
+    End Sub
+
 #End Region
 
 #Region " View Properties "
@@ -684,6 +689,7 @@ Public Class TendonLayoutDataSuperTViewModel
         _TendonLayoutData.BotHorizFromCenter = BottomHorizontalLocationFromCenter.Value
         _TendonLayoutData.BotVertSpacing = BottomVerticalSpacing.Value
         _TendonLayoutData.TendonSpacing = BottomHorizontalSpacing.Value
+        _TendonLayoutData.DebondingDataSymmetrical = DebondingDataSymmetrical
 
         If DebondingDistanceType = eDistanceType.Absolute Then
             _TendonLayoutData.IsDebondingDistanceRelative = False
@@ -1372,15 +1378,15 @@ Lab3:
     End Sub
 
     Private Sub ModifyShowTendonLoads()
-        ' The loads dialog works on a clone. _TendonLoad is replaced only when ViewCancelled is
-        ' False afterwards.
+        ' The loads dialog works on a clone. _TendonLoad is replaced only when the loads dialog's
+        ' ViewCancelled is False afterwards.
         Dim tendonLoadCopy As New S_TendonLoad
         tendonLoadCopy = _TendonLoad.Clone
 
         tendonLoadCopy.Alive = True
         Dim vm As FrameSectionTendonLoadsViewModel = Nothing
         Dim tendonLoadViewModel As New FrameSectionTendonLoadViewModel(vm, tendonLoadCopy, ZENLELIX.Core.UI.eViewAction.UnDefined)
-        If Not ViewCancelled Then
+        If Not tendonLoadViewModel.ViewCancelled Then
             _TendonLoad = tendonLoadCopy.Clone
         End If
 

@@ -211,6 +211,11 @@ Public Class TendonLayoutDataViewModel
         CreateView(ViewEnum.TendonLayoutData, Nothing)
     End Sub
 
+    Public Overrides Sub RemoveEventHandlers()
+        MyBase.RemoveEventHandlers()
+        RemoveHandler Events.TendonPropertiesChanged, AddressOf TendonPropertiesChanged
+    End Sub
+
     Public Property OneFrameSection() As SAP2000Form.SECTIONARRAY
         Get
             Return _OneFrameSection
