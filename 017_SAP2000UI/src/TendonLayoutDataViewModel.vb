@@ -128,7 +128,7 @@ Public Class TendonLayoutDataViewModel
             ' A new layout gets 50 mm or 2 in of cover, side cover and spacing, converted to
             ' database units. For example, this is 0.05 when the database length unit is the
             ' metre.
-            _TendonLayoutData.Initialize()
+            _TendonLayoutData = _OneFrameSection.TendonLayoutData(1).Clone
 
             If (CType(xApplication.ObjectModel, cModel)).DatabaseUnitsAreMetric Then
                 _TendonLayoutData.BottomCoverThickness = 50.0 * cDisplayUnit.LengthFactorUnitToDB(cUnits.eLength.Millimeter)
@@ -139,7 +139,7 @@ Public Class TendonLayoutDataViewModel
                 _TendonLayoutData.SideCover = 2.0 * cDisplayUnit.LengthFactorUnitToDB(cUnits.eLength.Inch)
                 _TendonLayoutData.TendonSpacing = 2.0 * cDisplayUnit.LengthFactorUnitToDB(cUnits.eLength.Inch)
             End If
-            _TendonLoad.Initialize()
+            _TendonLoad = _TendonLayoutData.TendonLoads(1).Clone
             _TendonPickData.Initialize()
             GetSavedData()
         End If
@@ -1400,7 +1400,7 @@ Public Class TendonLayoutDataViewModel
 
         Dim _ThisVM As FrameSectionTendonLoadsViewModel = Nothing
         Dim vm As New FrameSectionTendonLoadViewModel(_ThisVM, oneTendonLoads, -1)
-        If Not ViewCancelled Then
+        If Not vm.ViewCancelled Then
             Me._TendonLoad = oneTendonLoads.Clone
         End If
     End Sub
@@ -1706,14 +1706,13 @@ Public Class TendonLayoutDataViewModel
     ''' of clearance from the outline. All six canvases are then redrawn.
     ''' </summary>
     Private Sub GenerateTendonGridPoint(ByVal clearExisting As Boolean)
-        ' Clearing drops every picked tendon and resets the pick data both here and in the
-        ' section's stored layout, because picks refer to positions on the old grid.
+        ' Clearing drops every picked tendon and resets the pick data of this dialog, because
+        ' picks refer to positions on the old grid.
         If clearExisting Then
             TendonGridPoints.Clear()
             ScaledTendonGridPoints.Clear()
             Call ClearTendonPoints()
             _TendonPickData.Initialize()
-            _OneFrameSection.m_TendonLayoutData(1).m_PickData.Initialize()
         End If
         ' The grid starts at the cover height, and a zero cover is refused here before any points
         ' are made.
@@ -2390,7 +2389,7 @@ Public Class TendonLayoutDataViewModel
                 DebondedTendonPoints.Add(New Windows.Point(_TendonPickData.DebondedTendonMiddleX(i), _TendonPickData.DebondedTendonMiddleY(i)))
             Next
         End If
-        If _TendonPickData.HarpedTendonLeftX.Count > 0 Then
+        If _TendonPickData.HarpedTendonMiddleX.Count > 0 Then
             For i = 1 To _TendonPickData.HarpedTendonMiddleX.Count - 1
                 HarpedTendonsDictionary.Add(New Windows.Point(_TendonPickData.HarpedTendonMiddleX(i), _TendonPickData.HarpedTendonMiddleY(i)), New Windows.Point(_TendonPickData.HarpedCorrespondingStraightTendonMiddleX(i), _TendonPickData.HarpedCorrespondingStraightTendonMiddleY(i)))
             Next
@@ -2449,33 +2448,43 @@ Public Class TendonLayoutDataViewModel
             ' The value objects may still be Nothing. Each handler refreshes its matching text,
             ' and for a symmetrical left value it also refreshes the right one.
             If _DebondedDistanceRelativeLeft IsNot Nothing Then
+                RemoveHandler _DebondedDistanceRelativeLeft.PropertyChanged, AddressOf SetDebondedDistanceRelativeLeft
                 AddHandler _DebondedDistanceRelativeLeft.PropertyChanged, AddressOf SetDebondedDistanceRelativeLeft
             End If
             If _DebondedDistanceRelativeRight IsNot Nothing Then
+                RemoveHandler _DebondedDistanceRelativeRight.PropertyChanged, AddressOf SetDebondedDistanceRelativeRight
                 AddHandler _DebondedDistanceRelativeRight.PropertyChanged, AddressOf SetDebondedDistanceRelativeRight
             End If
             If _DebondedDistanceAbsoluteLeft IsNot Nothing Then
+                RemoveHandler _DebondedDistanceAbsoluteLeft.PropertyChanged, AddressOf SetDebondedDistanceAbsoluteLeft
                 AddHandler _DebondedDistanceAbsoluteLeft.PropertyChanged, AddressOf SetDebondedDistanceAbsoluteLeft
             End If
             If _DebondedDistanceAbsoluteRight IsNot Nothing Then
+                RemoveHandler _DebondedDistanceAbsoluteRight.PropertyChanged, AddressOf SetDebondedDistanceAbsoluteRight
                 AddHandler _DebondedDistanceAbsoluteRight.PropertyChanged, AddressOf SetDebondedDistanceAbsoluteRight
             End If
             If _HarpedDistanceRelativeLeft IsNot Nothing Then
+                RemoveHandler _HarpedDistanceRelativeLeft.PropertyChanged, AddressOf SetHarpedDistanceRelativeLeft
                 AddHandler _HarpedDistanceRelativeLeft.PropertyChanged, AddressOf SetHarpedDistanceRelativeLeft
             End If
             If _HarpedDistanceRelativeRight IsNot Nothing Then
+                RemoveHandler _HarpedDistanceRelativeRight.PropertyChanged, AddressOf SetHarpedDistanceRelativeRight
                 AddHandler _HarpedDistanceRelativeRight.PropertyChanged, AddressOf SetHarpedDistanceRelativeRight
             End If
             If _HarpedDistanceAbsoluteLeft IsNot Nothing Then
+                RemoveHandler _HarpedDistanceAbsoluteLeft.PropertyChanged, AddressOf SetHarpedDistanceAbsoluteLeft
                 AddHandler _HarpedDistanceAbsoluteLeft.PropertyChanged, AddressOf SetHarpedDistanceAbsoluteLeft
             End If
             If _HarpedDistanceAbsoluteRight IsNot Nothing Then
+                RemoveHandler _HarpedDistanceAbsoluteRight.PropertyChanged, AddressOf SetHarpedDistanceAbsoluteRight
                 AddHandler _HarpedDistanceAbsoluteRight.PropertyChanged, AddressOf SetHarpedDistanceAbsoluteRight
             End If
             If _BottomCoverThickness IsNot Nothing Then
+                RemoveHandler _BottomCoverThickness.PropertyChanged, AddressOf SetGridBottomCover
                 AddHandler _BottomCoverThickness.PropertyChanged, AddressOf SetGridBottomCover
             End If
             If _TendonSpacing IsNot Nothing Then
+                RemoveHandler _TendonSpacing.PropertyChanged, AddressOf SetGridTendonSpacing
                 AddHandler _TendonSpacing.PropertyChanged, AddressOf SetGridTendonSpacing
             End If
             windowInitialized = True

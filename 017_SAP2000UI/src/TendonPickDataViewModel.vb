@@ -1603,7 +1603,7 @@ finished2:
                 DebondedTendonPoints.Add(New Point(_TendonPickData.DebondedTendonMiddleX(i), _TendonPickData.DebondedTendonMiddleY(i)))
             Next
         End If
-        If _TendonPickData.HarpedTendonLeftX.Count > 0 Then
+        If _TendonPickData.HarpedTendonMiddleX.Count > 0 Then
             For i = 1 To _TendonPickData.HarpedTendonMiddleX.Count - 1
                 HarpedTendonsDictionary.Add(New Point(_TendonPickData.HarpedTendonMiddleX(i), _TendonPickData.HarpedTendonMiddleY(i)), _
                                                    New Point(_TendonPickData.HarpedCorrespondingStraightTendonMiddleX(i), _TendonPickData.HarpedCorrespondingStraightTendonMiddleY(i)))
