@@ -67,6 +67,7 @@ Namespace SAP2000UI
                 poly.Points.Add(New Point(x, y))
             Next
             backgroundCancas.Children.Add(poly)
+            ScaledTendonGridPoints.Clear()
             For i = 0 To TendonGridPoints.Count - 1
                 Dim e = New System.Windows.Shapes.Ellipse
                 e.Stroke = Brushes.Black
