@@ -358,7 +358,7 @@ Public Class DisplayMiscAssignsLinkObjectsViewModel
 
     Public ReadOnly Property txtRubberIsolatorProperties() As String
         Get
-            Return GetTranslation("Rubber Isolator Properties Properties")
+            Return GetTranslation("Rubber Isolator Properties")
         End Get
     End Property
 
