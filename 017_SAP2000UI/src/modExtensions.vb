@@ -31,7 +31,7 @@ Module modExtensions
         SelectedIndex = dataGrid.SelectedIndex
         If SelectedIndex >= 0 Then
             CellIsEditing = GetContainerFromIndex(Of DataGridRow)(dataGrid, SelectedIndex)
-            If CellIsEditing.IsEditing Then
+            If CellIsEditing IsNot Nothing AndAlso CellIsEditing.IsEditing Then
                 Return CellIsEditing
             End If
         End If
@@ -40,7 +40,7 @@ Module modExtensions
             ' The selected row was already checked above, so it is skipped here.
             If irow <> SelectedIndex Then
                 Dim cCellIsEditing = GetContainerFromIndex(Of DataGridRow)(dataGrid, irow)
-                If cCellIsEditing.IsEditing Then
+                If cCellIsEditing IsNot Nothing AndAlso cCellIsEditing.IsEditing Then
                     Return cCellIsEditing
                 End If
             End If
