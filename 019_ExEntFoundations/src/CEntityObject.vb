@@ -151,8 +151,10 @@ Public Class CEntityObject
         inXML.WriteNodeEnd("MyBase", newTab)
 
         inXML.WriteNodeStart("MySelf", newTab)
-        ' MyProperty must not be Nothing here, or GetType throws and nothing more is written.
-        inXML.WriteValueLine("DataClass", Me.MyProperty.GetType().ToString(), relativeTab)
+        ' The DataClass line is written only when MyProperty is set.
+        If Me.MyProperty IsNot Nothing Then
+            inXML.WriteValueLine("DataClass", Me.MyProperty.GetType().ToString(), relativeTab)
+        End If
         'since CEntityObject doesn't have data, the shared data is the data in MyBase., This is normally where individual class data
         '   properties will be saved...
         inXML.WriteNodeEnd("MySelf", newTab)
