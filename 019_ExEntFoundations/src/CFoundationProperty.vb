@@ -21,9 +21,9 @@ Public Class CFoundationProperty
         Dim mySource As CFoundationProperty = TryCast(entity, CFoundationProperty)
         If mySource IsNot Nothing Then
             Me.NumberConnections = mySource.NumberConnections
-            ' Arrays are reference types, so this assigns the source's array itself and the copy
-            ' and the source share its elements.
-            Me.ConnectionType = mySource.ConnectionType
+            ' Arrays are reference types, so the source's array is copied and the copy and the
+            ' source keep separate elements.
+            Me.ConnectionType = If(mySource.ConnectionType Is Nothing, Nothing, CType(mySource.ConnectionType.Clone(), Integer()))
     Me.VerticalOffset = mySource.VerticalOffset
         End If
     End Sub
@@ -62,7 +62,7 @@ Public Overrides Function Clone() As ZenleLixExternalEntity.iEntityBase
                 Case ("ConnectionType")
                     ' Values are "|"-separated, e.g. "2|0|5" becomes {2, 0, 5}. Unlike the
                     ' TryParse fields, an empty or non-numeric piece makes Integer.Parse throw.
-                    Dim temp() As String = inXML.ValString.Split("|"c)
+                    Dim temp() As String = If(String.IsNullOrEmpty(inXML.ValString), New String() {}, inXML.ValString.Split("|"c))
                     Me.ConnectionType = Array.ConvertAll(temp, New Converter(Of String, Integer)(Function(str) Integer.Parse(str)))
         Case ("VerticalOffset")
                 Double.TryParse(inXML.ValString, Me.VerticalOffset)
