@@ -1,4 +1,5 @@
 Imports BriviNor.Core
+Imports System.Globalization
 
 
 ''' <summary>
@@ -150,7 +151,7 @@ Public Class CTemplateProperty
   End Function
 
   ''' <summary>
-  ''' Reads tags until the closing "/BridgeFoundationProperty" tag or the end of the stream. Unknown
+  ''' Reads tags until the closing "/BridgeFoundationProperty" or "/CTemplateProperty" tag or the end of the stream. Unknown
   ''' tags are skipped, and the result is always True.
   ''' </summary>
   Function Open(inXML As cXMLStream) As Boolean
@@ -233,14 +234,14 @@ Public Class CTemplateProperty
               ' A field that fails to parse is set to 0 by TryParse. A bad shear value therefore
               ' replaces the 0.1 given here.
               Dim cv As New BriviNor.Core.cSoilKVal(0, 0, 0.1)
-              Double.TryParse(lsi(0), cv.KVal)
-              Double.TryParse(lsi(1), cv.Thickness)
-              Double.TryParse(lsi(2), cv.ShearFactor)
+              Double.TryParse(lsi(0), NumberStyles.Float, CultureInfo.InvariantCulture, cv.KVal)
+              Double.TryParse(lsi(1), NumberStyles.Float, CultureInfo.InvariantCulture, cv.Thickness)
+              Double.TryParse(lsi(2), NumberStyles.Float, CultureInfo.InvariantCulture, cv.ShearFactor)
               SoilData.Layers.Add(cv)
             End If
           Next
 
-        Case "/BridgeFoundationProperty"
+        Case "/BridgeFoundationProperty", "/CTemplateProperty"
           Exit While
 
       End Select
@@ -291,9 +292,9 @@ Public Class CTemplateProperty
       If Not SoilData.Layers Is Nothing Then
         Dim slist As New List(Of String)
         For Each ev As BriviNor.Core.cSoilKVal In SoilData.Layers
-          ' This formatting and the parsing in Open both use the current culture. The comma and
+          ' This formatting and the parsing in Open both use the invariant culture. The comma and
           ' bar separators assume neither character appears inside a number.
-          slist.Add(String.Format("{0},{1},{2}", ev.KVal, ev.Thickness, ev.ShearFactor))
+          slist.Add(String.Format(CultureInfo.InvariantCulture, "{0},{1},{2}", ev.KVal, ev.Thickness, ev.ShearFactor))
         Next
         inXML.WriteValueLine("Layers", String.Join("|", slist), tab)
       End If
