@@ -40,26 +40,28 @@ Friend Class wOAPI
     Public Sub New(objInner As Object)
         MyBase.New(objInner)
         ' Registered before m_SapModel is built, so assembly loads from then on can be
-        ' answered by the handler. A handler is added for each instance and is not removed
-        ' here.
+        ' answered by the handler. Any earlier registration is removed first, so only one
+        ' handler stays registered for the domain.
+        RemoveHandler System.AppDomain.CurrentDomain.AssemblyResolve, AddressOf MyResolveEventHandler
         AddHandler System.AppDomain.CurrentDomain.AssemblyResolve, AddressOf MyResolveEventHandler
         m_SapModel = New wSapModel(ObjInner.SapModel)
     End Sub
 
     Public Sub New(channelName As String)
         MyBase.New(channelName)
+        RemoveHandler System.AppDomain.CurrentDomain.AssemblyResolve, AddressOf MyResolveEventHandler
         AddHandler System.AppDomain.CurrentDomain.AssemblyResolve, AddressOf MyResolveEventHandler
         ' The same channel name is handed to the model wrapper, so both use one channel.
         m_SapModel = New wSapModel(channelName)
     End Sub
 
-    Private Function MyResolveEventHandler(sender As Object, args As System.ResolveEventArgs) As System.Reflection.Assembly
+    Private Shared Function MyResolveEventHandler(sender As Object, args As System.ResolveEventArgs) As System.Reflection.Assembly
         Dim MyAssembly As System.Reflection.Assembly = Nothing
         Dim myExecutingAssembly As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
         ' Only the simple name, the text before the first comma, is compared. A request for
         ' any version of this library's name therefore loads this file. A name with no comma
-        ' makes Substring throw.
-        If myExecutingAssembly.FullName.Substring(0, myExecutingAssembly.FullName.IndexOf(",")) = args.Name.Substring(0, args.Name.IndexOf(",")) Then
+        ' is compared whole.
+        If myExecutingAssembly.FullName.Split(","c)(0) = args.Name.Split(","c)(0) Then
             MyAssembly = System.Reflection.Assembly.LoadFrom(myExecutingAssembly.Location)
         End If
         ' Nothing means this handler does not resolve the request.
