@@ -184,10 +184,10 @@ Public Class fArrayEditor1D
 
     Private Sub btnApply_Click(sender As System.Object, e As System.EventArgs) Handles btnApply.Click
         'Assign txtDefault to each row in dataTable
-        For i As Integer = m_Column2.StartIndex To m_Column2.EndIndex
-            ' Offsetting by StartIndex makes row 0 match Data(StartIndex). Only column 1 is set,
+        For i As Integer = 0 To m_DataSource.Rows.Count - 1
+            ' Every current row is set. Only column 1 is set,
             ' and the text is converted to DB units on OK.
-            m_DataSource.Rows(i - m_Column2.StartIndex)(1) = txtDefault.Text
+            m_DataSource.Rows(i)(1) = txtDefault.Text
         Next
     End Sub
 
@@ -218,8 +218,8 @@ Public Class fArrayEditor1D
 
     Private Sub dgvMain_KeyDown(sender As Object, e As Windows.Forms.KeyEventArgs) Handles dgvMain.KeyDown
         If e.Control AndAlso e.KeyCode = Keys.V Then
-            ' Any exception, such as a parse failure or a row past the end, is swallowed. Rows
-            ' written before it stay, and the renumbering below is skipped.
+            ' Any exception, such as a parse failure or a row past the end, is shown in a message.
+            ' Rows written before it stay, and the renumbering below is skipped.
             Try
                 Dim s As String = My.Computer.Clipboard.GetText() 'contents of the clipboard copied as text
                 'multiple lines are separated by a vbNewLine
@@ -236,10 +236,10 @@ Public Class fArrayEditor1D
                             'Paste one value to many cells
                             For Each cell As DataGridViewCell In dgvMain.SelectedCells
                                 If cell.ColumnIndex = 1 Then
-                                    cell.Value = xApp.FloatTxt(ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(s), Column1Unit))
+                                    cell.Value = xApp.FloatTxt(CDbl(s))
                                 Else
                                     If cell.ColumnIndex = 2 Then
-                                        cell.Value = xApp.FloatTxt(ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(s), Column2Unit))
+                                        cell.Value = xApp.FloatTxt(CDbl(s))
                                     Else
                                         cell.Value = s
                                     End If
@@ -268,19 +268,19 @@ Public Class fArrayEditor1D
                         Next
 
                         Dim sColIndex As Integer 'column index
-                        For iCellRow As Integer = minRowIndex To maxRowIndex
+                        For iCellRow As Integer = minRowIndex To minRowIndex
                             'for each word (in each row of clipboard)
                             For index As Integer = 0 To words.Count - 1
                                 sColIndex = index + minColIndex
-                                ' Columns 1 and 2 are converted from display to DB units. Columns
+                                ' Columns 1 and 2 are parsed and kept in display units. Columns
                                 ' 0 and 3 are copied as text, and any other column is skipped.
                                 Select Case sColIndex
                                     Case 0, 3
                                         m_DataSource.Rows(iRow + iCellRow)(sColIndex) = words(index)
                                     Case 1
-                                        m_DataSource.Rows(iRow + iCellRow)(sColIndex) = xApp.FloatTxt(ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(words(index)), Column1Unit))
+                                        m_DataSource.Rows(iRow + iCellRow)(sColIndex) = xApp.FloatTxt(CDbl(words(index)))
                                     Case 2
-                                        m_DataSource.Rows(iRow + iCellRow)(sColIndex) = xApp.FloatTxt(ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(words(index)), Column2Unit))
+                                        m_DataSource.Rows(iRow + iCellRow)(sColIndex) = xApp.FloatTxt(CDbl(words(index)))
                                 End Select
 
                             Next
@@ -300,7 +300,7 @@ Public Class fArrayEditor1D
                 Next
 
             Catch ex As Exception
-
+                MessageBox.Show(Me, ex.Message)
             End Try
 
 

@@ -170,10 +170,10 @@ Public Class fArrayEditor1D
 
     Private Sub btnApply_Click(sender As Object, e As EventArgs) Handles btnApply.Click
         Dim I As Integer
-        For I = m_Column2.StartIndex To m_Column2.EndIndex
-            ' The row offset I - StartIndex puts the first array element in row 0. The text goes
+        For I = 0 To m_DataSource.Rows.Count - 1
+            ' Every current row is set. The text goes
             ' in exactly as typed.
-            m_DataSource.Rows(I - m_Column2.StartIndex)(1) = txtDefault.Text
+            m_DataSource.Rows(I)(1) = txtDefault.Text
         Next
     End Sub
 
@@ -215,9 +215,9 @@ Public Class fArrayEditor1D
                         If IsNumeric(list) Then
                             For Each cellSelect As DataGridViewCell In dgvMain.SelectedCells
                                 If cellSelect.ColumnIndex = 1 Then
-                                    cellSelect.Value = xApp.FloatTxt(Common.xApp.WorkUnits.ConvertFromDisplayToDB(list, Column1Unit))
+                                    cellSelect.Value = xApp.FloatTxt(CDbl(list))
                                 ElseIf cellSelect.ColumnIndex = 2 Then
-                                    cellSelect.Value = xApp.FloatTxt(Common.xApp.WorkUnits.ConvertFromDisplayToDB(list, Column2Unit))
+                                    cellSelect.Value = xApp.FloatTxt(CDbl(list))
                                 Else
                                     cellSelect.Value = list
                                 End If
@@ -248,7 +248,7 @@ Public Class fArrayEditor1D
                         Next
                         Dim ColumnTarget As Integer
                         'rowCount + rowIdx is the target row
-                        For rowIdx As Integer = lowRow To highRow
+                        For rowIdx As Integer = lowRow To lowRow
                             'the target columnIndex
                             For J As Integer = 0 To cellList.Count() - 1
                                 ColumnTarget = J + lowColumn
@@ -256,9 +256,9 @@ Public Class fArrayEditor1D
                                     'Columns 0 and 3 take the text as it is
                                     m_DataSource.Rows(rowCount + rowIdx)(ColumnTarget) = cellList.GetValue(J)
                                 ElseIf ColumnTarget = 1 Then
-                                    m_DataSource.Rows(rowCount + rowIdx)(ColumnTarget) = xApp.FloatTxt(Common.xApp.WorkUnits.ConvertFromDisplayToDB(cellList.GetValue(J), Column1Unit))
+                                    m_DataSource.Rows(rowCount + rowIdx)(ColumnTarget) = xApp.FloatTxt(CDbl(cellList.GetValue(J)))
                                 ElseIf ColumnTarget = 2 Then
-                                    m_DataSource.Rows(rowCount + rowIdx)(ColumnTarget) = xApp.FloatTxt(Common.xApp.WorkUnits.ConvertFromDisplayToDB(cellList.GetValue(J), Column2Unit))
+                                    m_DataSource.Rows(rowCount + rowIdx)(ColumnTarget) = xApp.FloatTxt(CDbl(cellList.GetValue(J)))
                                 End If
 
                             Next J
@@ -274,9 +274,9 @@ Public Class fArrayEditor1D
                     row(0) = I
                 Next
             Catch ex As Exception
-                ' A row index past the end throws and lands here. Rows written before the failure
-                ' keep their values, and the renumbering below is skipped.
-                Debug.Print(ex.Message)
+                ' A row index past the end throws and lands here and is shown in a message. Rows
+                ' written before the failure keep their values, and the renumbering is skipped.
+                MessageBox.Show(Me, ex.Message)
             End Try
         End If
     End Sub
