@@ -134,8 +134,7 @@ Public Class sPolygonXS
                 lMT0 = sMatrix.RotationZ(-Math.PI / 2.0)
             End If
             ' The far end of a segment takes its direction from the next segment. The last segment
-            ' reuses points lN-2 and lN-1, so NPoints must be at least 3 for these indices to stay
-            ' at 1 or above.
+            ' takes its own, from points lN-1 to lN.
             If i < lN - 1 Then
                 Dim lDx2 = inParams.Points(i + 2).Offset2 - inParams.Points(i + 1).Offset2
                 Dim lDy2 = inParams.Points(i + 2).Offset3 - inParams.Points(i + 1).Offset3
@@ -150,9 +149,9 @@ Public Class sPolygonXS
                     lMT1 = sMatrix.RotationZ(-Math.PI / 2.0)
                 End If
             Else
-                Dim lDx2 = inParams.Points(lN - 1).Offset2 - inParams.Points(lN - 2).Offset2
-                Dim lDy2 = inParams.Points(lN - 1).Offset3 - inParams.Points(lN - 2).Offset3
-                Dim lDZ2 = lStat0 - (inParams.Points(lN - 2).Station * lDTot + inParams.Points(lN - 2).Offset1)
+                Dim lDx2 = inParams.Points(lN).Offset2 - inParams.Points(lN - 1).Offset2
+                Dim lDy2 = inParams.Points(lN).Offset3 - inParams.Points(lN - 1).Offset3
+                Dim lDZ2 = lStat1 - lStat0
                 lV1I = New sVector3(lDx2, lDy2, lDZ2)
                 lV1I.Normalize()
                 lM1 = sMatrix.GetMatrixForGlobalZToVector(lV1I)

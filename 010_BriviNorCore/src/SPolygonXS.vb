@@ -276,13 +276,13 @@ Public Class sPolygonXS
                 End If
             Else
 
-                ' The last band's top ring uses the offset changes and Z gap from point NPoints-2
-                ' to NPoints-1.
-                R = (inParams.Points(tNPts - 1).Offset2 - inParams.Points(tNPts - 2).Offset2)
-                tOffsetY = (inParams.Points(tNPts - 1).Offset3 - inParams.Points(tNPts - 2).Offset3)
+                ' The last band's top ring uses the offset changes and Z gap from point NPoints-1
+                ' to NPoints.
+                R = (inParams.Points(tNPts).Offset2 - inParams.Points(tNPts - 1).Offset2)
+                tOffsetY = (inParams.Points(tNPts).Offset3 - inParams.Points(tNPts - 1).Offset3)
 
 
-                tOffsetZ = tStep1 - (inParams.Points(tNPts - 2).Station * tThickness + inParams.Points(tNPts - 2).Offset1)
+                tOffsetZ = tStep2 - tStep1
                 tCornerLoc2 = New sVector3(R, tOffsetY, tOffsetZ)
                 tCornerLoc2.Normalize()
                 tMatGlobalCorner = sMatrix.GetMatrixForGlobalZToVector(tCornerLoc2)
@@ -352,8 +352,8 @@ Public Class sPolygonXS
                 x2 = tPointsGlob(K2 + 1).X - tPointsGlob(K2).X
                 y2 = tPointsGlob(K2 + 1).Y - tPointsGlob(K2).Y
                 mag2 = System.Math.Sqrt(x2 * x2 + (y2 * y2))
-                tNormalsGlob(K2).X = y / mag
-                tNormalsGlob(K2).Y = -x / mag
+                tNormalsGlob(K2).X = y2 / mag2
+                tNormalsGlob(K2).Y = -x2 / mag2
                 tNormalsGlob(K2).Z = 0
 
                 tNormalsLocFlat(K2).Transform(tMatLocalCorner)
