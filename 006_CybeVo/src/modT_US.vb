@@ -221,7 +221,7 @@ Module modT_US
                             ' The sequence name is the connector name with its first character
                             ' replaced by S. For example, "C12" gives "S12", "C" gives "S", and an
                             ' empty name gives "S".
-                            infos = "S" + Right(infos, CInt(strLen(infos) - 1))
+                            infos = "S" + Right(infos, strLen(infos) - 1)
                         Else
                             infos = "S"
                         End If
@@ -318,7 +318,7 @@ Module modT_US
 
                     infos = CStr(entities(k_connector).name)
                     If strLen(infos) > 0 Then
-                        infos = "S" + Right(infos, CInt(strLen(infos) - 1))
+                        infos = "S" + Right(infos, strLen(infos) - 1)
                     Else
                         infos = "S"
                     End If
@@ -378,7 +378,7 @@ LRet:
 
                         StrCpy(entity_name_connector, entities(k_connector).name)
                         If strLen(entity_name_connector) > 0 Then
-                            entity_name_connector = "S" + Right(entity_name_connector, CInt(strLen(entity_name_connector) - 1))
+                            entity_name_connector = "S" + Right(entity_name_connector, strLen(entity_name_connector) - 1)
                         Else
                             entity_name_connector = "S"
                         End If
