@@ -194,7 +194,7 @@ Module modARCSERV1
                     points(num_points).y = yo
                     ' This name does not start with "M", so the point survives the purge at the
                     ' end.
-                    points(num_points).name = CStr("Pac" + AddZerosInString(num_points, 5))
+                    points(num_points).name = "Pac" + AddZerosInString(num_points, 5)
                     kk = num_points
                 Else
                     kk = ip_center
