@@ -13,8 +13,8 @@ Module modLOOP46
     ''' </summary>
     Public Function MergeN1AndN2(nn1 As Integer, nn2 As Integer, ByRef num_nodes As Integer, ByRef num_nodes_allocated As Integer, ByRef nodes() As Type_Node, ByRef num_elements As Integer, ByRef num_elements_allocated As Integer, ByRef elements() As Type_Element, ByRef n46 As Integer, ByRef ar_nod() As Integer, ByRef subregion_name As String, ByRef ireg As Integer, ByRef ret_code As Return_Code) As Boolean
 
-        ' asd is indexed by old node number, from 0 to num_nodes.
-        Dim asd(num_nodes) As Integer
+        ' new_node_number is indexed by old node number, from 0 to num_nodes.
+        Dim new_node_number(num_nodes) As Integer
         Dim i As Integer, im As Integer, k As Integer, node_number As Integer
         Dim es(0) As Type_BoundLoop
         Dim xcurrent As Double, ycurrent As Double
@@ -34,7 +34,7 @@ Module modLOOP46
             For k = 1 To num_elements
 
                 ' Every reference to nn2 must become nn1 before the renumbering below.
-                ' asd(nn2) keeps the old number, and after compaction that number belongs to a
+                ' new_node_number(nn2) keeps the old number, and after compaction that number belongs to a
                 ' different node.
                 If elements(k).node1 = nn2 Then elements(k).node1 = nn1
                 If elements(k).node2 = nn2 Then elements(k).node2 = nn1
@@ -49,14 +49,14 @@ Module modLOOP46
             Next i
 
 
-            ' Starts as an identity map. asd(0) is never set and stays 0, so a 0 entry maps to
+            ' Starts as an identity map. new_node_number(0) is never set and stays 0, so a 0 entry maps to
             ' 0.
             For im = 1 To num_nodes
-                asd(im) = im
+                new_node_number(im) = im
             Next
 
             ' Compacts the node array by dropping nn2. Writing to nodes(node_number) never
-            ' overwrites an unread entry, because node_number never exceeds i. asd maps each
+            ' overwrites an unread entry, because node_number never exceeds i. new_node_number maps each
             ' old number to its new one. For example, with 10 nodes and nn2 = 4, old nodes
             ' 5..10 become 4..9.
             node_number = 0
@@ -64,7 +64,7 @@ Module modLOOP46
                 If i <> nn2 Then
                     node_number = node_number + 1
                     nodes(node_number) = nodes(i).Clone
-                    asd(i) = node_number
+                    new_node_number(i) = node_number
                 End If
             Next
             ' The slot after the new count still holds the last node's old data. Only
@@ -72,16 +72,16 @@ Module modLOOP46
             num_nodes = node_number
 
             For k = 1 To num_elements
-                elements(k).node1 = asd(elements(k).node1)
-                elements(k).node2 = asd(elements(k).node2)
-                elements(k).node3 = asd(elements(k).node3)
-                elements(k).node4 = asd(elements(k).node4)
+                elements(k).node1 = new_node_number(elements(k).node1)
+                elements(k).node2 = new_node_number(elements(k).node2)
+                elements(k).node3 = new_node_number(elements(k).node3)
+                elements(k).node4 = new_node_number(elements(k).node4)
             Next
 
             ' The loop array is renumbered as well, so code that reads ar_nod after the merge
             ' sees the new numbers.
             For i = 1 To n46
-                ar_nod(i) = asd(ar_nod(i))
+                ar_nod(i) = new_node_number(ar_nod(i))
             Next
 
         End If
