@@ -280,16 +280,16 @@ Public Const MAX_ADJ_ENT As Short = 30
                     If Left(New String(points(iT2).name), 1) = "T" Then
                         ' The tolerance is 10 * sqrt(double epsilon), about 1.49E-7. A T point
                         ' whose rad or step is below it is set to 0 and is never paired.
-                        If points(iT2).rad < 10 * sqrt(2.22044604925031E-16) Then
+                        If points(iT2).rad < 10 * sqrt(DBL_EPSILON) Then
                             points(iT2).rad = 0.0
                         Else
-                            If points(iT2).step_Renamed < 10 * sqrt(2.22044604925031E-16) Then
+                            If points(iT2).step_Renamed < 10 * sqrt(DBL_EPSILON) Then
                                 points(iT2).step_Renamed = 0.0
                             Else
                                 ' The points are paired when they coincide within the tolerance,
                                 ' or when an earlier call already linked them both ways. The first
                                 ' such T point wins because of the Exit For.
-                                If Hypot(points(iT2).x - points(iT1).x, points(iT2).y - points(iT1).y) < 10 * sqrt(2.22044604925031E-16) Or (points(iT2).iTP = iT1 And points(iT1).iTP = iT2) Then
+                                If Hypot(points(iT2).x - points(iT1).x, points(iT2).y - points(iT1).y) < 10 * sqrt(DBL_EPSILON) Or (points(iT2).iTP = iT1 And points(iT1).iTP = iT2) Then
                                     points(iT1).iTP = iT2
                                     ptbp(iT1).iT = iT2
                                     points(iT2).iTP = iT1
