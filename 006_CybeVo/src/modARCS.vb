@@ -73,7 +73,7 @@ Module modARCS
         Dim rdum As Double = 10000#
         ' Relative end-point tolerance: 10000 * sqrt(2.22e-16) is about 1.49e-4, so for radius 2
         ' the chain must close within about 3e-4 of the end point.
-        epsilonr_default = rdum * sqrt(2.22044604925031E-16)
+        epsilonr_default = rdum * sqrt(DBL_EPSILON)
         For start_entity = 1 To total_segments
             ' Non-arc entities jump to break2, which only advances the loop.
             If (entities(start_entity).Entity_Type <> Enum_Entity_Type.CWA_ENTITY) And (entities(start_entity).Entity_Type <> Enum_Entity_Type.CCWA_ENTITY) Then GoTo break2
@@ -136,7 +136,7 @@ Module modARCS
                     entities(ent_tTp_end).ratio = -1.0#
                     ' Every line made from an arc gets step_size scaled by 1 + sqrt(2.22e-16),
                     ' about 1 + 1.49e-8.
-                    entities(ent_tTp_end).step_size = step_size * (1.0# + sqrt(2.22044604925031E-16))
+                    entities(ent_tTp_end).step_size = step_size * (1.0# + sqrt(DBL_EPSILON))
                     entities(ent_tTp_end).Step_Definition = Enum_Step_Definition.STEP_DEFINED
                 Else
                     ' The original entity is reused as the first segment, from begin_pt to the
@@ -150,7 +150,7 @@ Module modARCS
                     StrCpy(entities(ent_tTp_end).name, points(entities(ent_tTp_end).ip_end).name)
                     entities(ent_tTp_end).name = CType("L#" & New String(entities(ent_tTp_end).name), Char())
                     entities(ent_tTp_end).ratio = -1.0#
-                    entities(ent_tTp_end).step_size = step_size * (1.0# + sqrt(2.22044604925031E-16))
+                    entities(ent_tTp_end).step_size = step_size * (1.0# + sqrt(DBL_EPSILON))
                     entities(ent_tTp_end).Step_Definition = Enum_Step_Definition.STEP_DEFINED
                     ' Appended segments link interior point iseg to the next one, and the last
                     ' segment links to the arc's end point.
@@ -187,7 +187,7 @@ Module modARCS
                             entities(num_e).name = CType("L#e" & New String(entities(num_e).name), Char())
                         End If
                         entities(num_e).ratio = -1.0#
-                        entities(num_e).step_size = step_size * (1.0# + sqrt(2.22044604925031E-16))
+                        entities(num_e).step_size = step_size * (1.0# + sqrt(DBL_EPSILON))
                         entities(num_e).Step_Definition = Enum_Step_Definition.STEP_DEFINED
                         ' Each segment keeps the arc's radius and center, which
                         ' push_nodes_along_radii reads through radius and ip_center.
