@@ -83,7 +83,7 @@ Module modARCSERV2
                     ' is taken as lying on the arc and is projected onto the radius at its own
                     ' angle.
                     rTtemp = Math.Abs(dist_temp - radius) / radius
-                    If rTtemp < 10 * sqrt(2.22044604925031E-16) Then
+                    If rTtemp < 10 * sqrt(DBL_EPSILON) Then
                         '              ' Note: ent_len may be changed below
                         xtemp = points(inter_center_pt).x + radius * Math.Cos(sita_t_angle)
                         yytemp = points(inter_center_pt).y + radius * Math.Sin(sita_t_angle)
