@@ -35,7 +35,7 @@ break:
                 ' Ratio of radius to node distance: radius 2 at distance 2.5 gives 0.8. A node
                 ' exactly on the center gives an infinite ratio and is not moved.
                 temp = entities(i).radius / Hypot((nodes(ic).y - points(entities(i).ip_center).y), (nodes(ic).x - points(entities(i).ip_center).x))
-                If (temp < 1.0# - 10 * Math.Sqrt(2.22044604925031E-16)) Then
+                If (temp < 1.0# - 10 * Math.Sqrt(DBL_EPSILON)) Then
                     MessegeF1(MsgS)
                     If Left((entities(i).original_name), 1) = "C" Then
                         MessegeF1(MsgS)
