@@ -104,7 +104,7 @@ Module modCADCLEAN
         If (ymax - ymin) > small_side Then small_side = ymax - ymin
         'Calculations of the new distance tolerance that is used to merge points
         '*****************************************************************************
-        new_tol = 100.0# * sqrt(2.22044604925031E-16) * small_side
+        new_tol = 100.0# * sqrt(DBL_EPSILON) * small_side
         'First pass: Detection of the CD points that are nearly duplicated but have
         '            different names. If they do exist, they are merged to a unique one
         '            and all the entities that contain them are re-arranged. After the
