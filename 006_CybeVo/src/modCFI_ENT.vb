@@ -28,7 +28,7 @@ Module modCFI_ENT
             Else
                 ' The threshold is absolute, 10 times the square root of the double machine
                 ' epsilon (about 1.49E-7), and does not scale with the model size.
-                If entities(i).step_size < 10.0 * sqrt(2.22044604925031E-16) Then
+                If entities(i).step_size < 10.0 * sqrt(DBL_EPSILON) Then
                     msg = "Entity " & CStr(i) & " is too small: its step size is " & CStr(entities(i).step_size)
                     messegef(msg)
                     ok = False
