@@ -95,7 +95,7 @@ Module modI2B_2
                 ' end, so a hit on such a short entity is always marked below.
                 If ((2.0 * step_here) > length1) Then
                     Dim temp1 As Double = length1 / 2.0
-                    step_here = temp1 + sqrt(2.22044604925031E-16) '  2 rizik step_here > length1
+                    step_here = temp1 + sqrt(DBL_EPSILON) '  2 rizik step_here > length1
 
                 End If
                 ' Step_here Is Short , Shorter Than Length 1 ,
