@@ -71,7 +71,7 @@ Module modI2B_5
                 bent_step = entities(ibent_final).step_size
             Case Enum_Step_Definition.SEGMENTS_DEFINED
                 '/* Assume approximately uniform length segments. */
-                bent_step = bent_length / entities(ibent_final).num_segments * (1.0 + 10.0 * modT_CDTE.sqrt(2.22044604925031E-16))
+                bent_step = bent_length / entities(ibent_final).num_segments * (1.0 + 10.0 * modT_CDTE.sqrt(DBL_EPSILON))
         End Select
 
         i_start = entities1(ibent_final).i_start_point
