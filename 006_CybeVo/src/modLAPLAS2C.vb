@@ -106,7 +106,7 @@ Module modLAPLAS2C
                 
                 ' The tolerance is 100 * sqrt(machine epsilon), about 1.49e-6 rad. A larger
                 ' mismatch means the current corner order does not trace the boundary.
-                If (System.Math.Abs(angle_sum - 2 * System.Math.PI) > 100 * System.Math.Sqrt(2.22044604925031E-16)) Then
+                If (System.Math.Abs(angle_sum - 2 * System.Math.PI) > 100 * System.Math.Sqrt(DBL_EPSILON)) Then
                     
                     Dim na, nb, nc, nd As Integer
                     
@@ -163,7 +163,7 @@ Module modLAPLAS2C
                     
                     angle_sum = angle_a + angle_b + angle_c + angle_d
                     
-                    If (System.Math.Abs(angle_sum - 2 * System.Math.PI) > 100 * System.Math.Sqrt(2.22044604925031E-16)) Then
+                    If (System.Math.Abs(angle_sum - 2 * System.Math.PI) > 100 * System.Math.Sqrt(DBL_EPSILON)) Then
                         
                         ' The second try exchanges the first and last of the original corners.
                         elements(ie).node1 = nd
@@ -208,7 +208,7 @@ Module modLAPLAS2C
                         
                         angle_sum = angle_a + angle_b + angle_c + angle_d
                         
-                        If (System.Math.Abs(angle_sum - 2 * System.Math.PI) > 100 * System.Math.Sqrt(2.22044604925031E-16)) Then
+                        If (System.Math.Abs(angle_sum - 2 * System.Math.PI) > 100 * System.Math.Sqrt(DBL_EPSILON)) Then
                             
                             ' The third try exchanges the original second and third corners.
                             elements(ie).node1 = na
@@ -253,7 +253,7 @@ Module modLAPLAS2C
                             
                             angle_sum = angle_a + angle_b + angle_c + angle_d
                             
-                            If (System.Math.Abs(angle_sum - 2 * System.Math.PI) > 100 * System.Math.Sqrt(2.22044604925031E-16)) Then
+                            If (System.Math.Abs(angle_sum - 2 * System.Math.PI) > 100 * System.Math.Sqrt(DBL_EPSILON)) Then
                                 
                                 ' The fourth try exchanges the original second and fourth corners.
                                 elements(ie).node1 = na
@@ -300,7 +300,7 @@ Module modLAPLAS2C
                                 
                                 ' All four orders failed. The element keeps the last order tried
                                 ' and still goes through the angle checks below.
-                                If (System.Math.Abs(angle_sum - 2 * System.Math.PI) > 100 * System.Math.Sqrt(2.22044604925031E-16)) Then
+                                If (System.Math.Abs(angle_sum - 2 * System.Math.PI) > 100 * System.Math.Sqrt(DBL_EPSILON)) Then
                                     
                                     trouble = True
                                     
