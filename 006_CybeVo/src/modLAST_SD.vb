@@ -98,7 +98,7 @@ Module modLAST_SD
                 
                 ' A corner within about 1.49e-6 rad of π has its vertex on the line through its
                 ' two neighbours. Only the first such corner is used.
-                If (Math.Abs(d_angle(nodes(nvertex).x, nodes(nvertex).y, nodes(nright).x, nodes(nright).y, nodes(nleft).x, nodes(nleft).y) - Math.PI) < 100 * Math.Sqrt(2.22044604925031E-16)) Then
+                If (Math.Abs(d_angle(nodes(nvertex).x, nodes(nvertex).y, nodes(nright).x, nodes(nright).y, nodes(nleft).x, nodes(nleft).y) - Math.PI) < 100 * Math.Sqrt(DBL_EPSILON)) Then
                     
                     Exit For
                     
