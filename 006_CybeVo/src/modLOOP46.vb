@@ -263,17 +263,17 @@ Module modLOOP46
                 ' by reference. Every test below reads both arrays as that call leaves them.
                 first(ar_nod(imax_angle), 6, ar_nod, alf, ret_code)
 
-                ' 2.22044604925031E-16 is the double-precision machine epsilon, so 10 * sqrt
+                ' DBL_EPSILON is the double-precision machine epsilon, so 10 * sqrt
                 ' of it is about 1.5E-7 radians. Angles within that distance of π count as
                 ' straight. A reflex first corner is cut along the diagonal from ar_nod(1) to
                 ' ar_nod(4) into two four-node elements.
-                If alf(1) > Math.PI + 10 * sqrt(2.22044604925031E-16) Then
+                If alf(1) > Math.PI + 10 * sqrt(DBL_EPSILON) Then
                     If Not div2(num_elements, num_elements_allocated, elements, ar_nod, subregion_name, ireg) Then
                         messegef(" Out of memory (2) in 'loop_46'\n")
                         ret_code = Return_Code.QG_OUT_OF_MEMORY
                         allok = False
                     End If
-                ElseIf alf(1) > Math.PI + 10 * sqrt(2.22044604925031E-16) Or alf(1) < Math.PI - 10 * sqrt(2.22044604925031E-16) Then
+                ElseIf alf(1) > Math.PI + 10 * sqrt(DBL_EPSILON) Or alf(1) < Math.PI - 10 * sqrt(DBL_EPSILON) Then
                     ' Only the lower bound can hold at this point, so this branch is a first
                     ' corner clearly below π. Node 4 is opposite node 1. When alf(4) is more
                     ' than 80% of both of its neighbours, the 1–4 diagonal gives two four-node
@@ -296,11 +296,11 @@ Module modLOOP46
                     ' This holds whenever both tests above fail, unless alf(1) is NaN. In that
                     ' case every comparison is false and the final Else reports an internal
                     ' error.
-                    If Math.Abs(alf(1) - Math.PI) < 10 * sqrt(2.22044604925031E-16) Then
+                    If Math.Abs(alf(1) - Math.PI) < 10 * sqrt(DBL_EPSILON) Then
                         'Count other angles equal to PI
                         j = 0
                         For i = 2 To 6
-                            If Math.Abs(alf(i) - Math.PI) < 10 * sqrt(2.22044604925031E-16) Then j = j + 1
+                            If Math.Abs(alf(i) - Math.PI) < 10 * sqrt(DBL_EPSILON) Then j = j + 1
                         Next
                         If j = 0 Then
 
@@ -322,10 +322,10 @@ Module modLOOP46
                             ' A straight corner next to the first gives two adjacent straight
                             ' corners. div32 receives them as n1 and n2, with the indices
                             ' rotated when the neighbour is node 6.
-                            If Math.Abs(alf(2) - Math.PI) < 10 * sqrt(2.22044604925031E-16) Or
-                               Math.Abs(alf(6) - Math.PI) < 10 * sqrt(2.22044604925031E-16) Then
+                            If Math.Abs(alf(2) - Math.PI) < 10 * sqrt(DBL_EPSILON) Or
+                               Math.Abs(alf(6) - Math.PI) < 10 * sqrt(DBL_EPSILON) Then
                                 'Two consequent angles = PI
-                                If Math.Abs(alf(2) - Math.PI) < 10 * sqrt(2.22044604925031E-16) Then
+                                If Math.Abs(alf(2) - Math.PI) < 10 * sqrt(DBL_EPSILON) Then
                                     allok = div32(1, 2, 3, 4, 5, 6, num_nodes, num_nodes_allocated,
                                                   nodes, num_elements, num_elements_allocated,
                                                   elements, ar_nod, subregion_name, ireg)
@@ -338,7 +338,7 @@ Module modLOOP46
                                     messegef(" Out of memory in (6)'loop_46'\n")
                                     ret_code = Return_Code.QG_OUT_OF_MEMORY
                                 End If
-                            ElseIf Math.Abs(alf(4) - Math.PI) < 10 * sqrt(2.22044604925031E-16) Then
+                            ElseIf Math.Abs(alf(4) - Math.PI) < 10 * sqrt(DBL_EPSILON) Then
 
                                 ' Straight corners at 1 and 4 lie at both ends of the 1–4
                                 ' diagonal.
@@ -348,8 +348,8 @@ Module modLOOP46
                                     allok = False
                                 End If
 
-                            ElseIf Math.Abs(alf(3) - Math.PI) < 10 * sqrt(2.22044604925031E-16) Or
-                                   Math.Abs(alf(5) - Math.PI) < 10 * sqrt(2.22044604925031E-16) Then
+                            ElseIf Math.Abs(alf(3) - Math.PI) < 10 * sqrt(DBL_EPSILON) Or
+                                   Math.Abs(alf(5) - Math.PI) < 10 * sqrt(DBL_EPSILON) Then
 
                                 ' Straight corners at 1 and 3, or at 1 and 5, take the
                                 ' centre-node split.
@@ -364,7 +364,7 @@ Module modLOOP46
                         ElseIf j = 2 Then
 
                             ' Straight corners at 1, 3 and 5 alternate around the loop.
-                            If Math.Abs(alf(3) - Math.PI) < 10 * sqrt(2.22044604925031E-16) And Math.Abs(alf(5) - Math.PI) < 10 * sqrt(2.22044604925031E-16) Then
+                            If Math.Abs(alf(3) - Math.PI) < 10 * sqrt(DBL_EPSILON) And Math.Abs(alf(5) - Math.PI) < 10 * sqrt(DBL_EPSILON) Then
 
                                 If Not div42(num_nodes, num_nodes_allocated, nodes, num_elements, num_elements_allocated,
                                              elements, ar_nod, subregion_name, ireg) Then
@@ -380,9 +380,9 @@ Module modLOOP46
                                 ' passed is always that of ar_nod(n3). For example,
                                 ' (4,5,6,1,2,3) with straight corners 1, 4 and 6 gives n1 = 4,
                                 ' n3 = 6 and n4 = 1.
-                                If (Math.Abs(alf(1) - Math.PI) < 10 * sqrt(2.22044604925031E-16) And
-                                    Math.Abs(alf(3) - Math.PI) < 10 * sqrt(2.22044604925031E-16) And
-                                    Math.Abs(alf(4) - Math.PI) < 10 * sqrt(2.22044604925031E-16)) Then
+                                If (Math.Abs(alf(1) - Math.PI) < 10 * sqrt(DBL_EPSILON) And
+                                    Math.Abs(alf(3) - Math.PI) < 10 * sqrt(DBL_EPSILON) And
+                                    Math.Abs(alf(4) - Math.PI) < 10 * sqrt(DBL_EPSILON)) Then
 
                                     If Not div41_a(1, 2, 3, 4, 5, 6, num_nodes, num_nodes_allocated,
                                                    nodes, num_elements, num_elements_allocated,
@@ -392,9 +392,9 @@ Module modLOOP46
                                         allok = False
                                     End If
 
-                                ElseIf (Math.Abs(alf(1) - Math.PI) < 10 * sqrt(2.22044604925031E-16) And
-                                        Math.Abs(alf(4) - Math.PI) < 10 * sqrt(2.22044604925031E-16) And
-                                        Math.Abs(alf(5) - Math.PI) < 10 * sqrt(2.22044604925031E-16)) Then
+                                ElseIf (Math.Abs(alf(1) - Math.PI) < 10 * sqrt(DBL_EPSILON) And
+                                        Math.Abs(alf(4) - Math.PI) < 10 * sqrt(DBL_EPSILON) And
+                                        Math.Abs(alf(5) - Math.PI) < 10 * sqrt(DBL_EPSILON)) Then
 
                                     If Not div41_b(1, 2, 3, 4, 5, 6, num_nodes, num_nodes_allocated,
                                                    nodes, num_elements, num_elements_allocated,
@@ -404,9 +404,9 @@ Module modLOOP46
                                         allok = False
                                     End If
 
-                                ElseIf (Math.Abs(alf(1) - Math.PI) < 10 * sqrt(2.22044604925031E-16) And
-                                        Math.Abs(alf(2) - Math.PI) < 10 * sqrt(2.22044604925031E-16) And
-                                        Math.Abs(alf(5) - Math.PI) < 10 * sqrt(2.22044604925031E-16)) Then
+                                ElseIf (Math.Abs(alf(1) - Math.PI) < 10 * sqrt(DBL_EPSILON) And
+                                        Math.Abs(alf(2) - Math.PI) < 10 * sqrt(DBL_EPSILON) And
+                                        Math.Abs(alf(5) - Math.PI) < 10 * sqrt(DBL_EPSILON)) Then
 
                                     If Not div41_a(5, 6, 1, 2, 3, 4, num_nodes, num_nodes_allocated,
                                                    nodes, num_elements, num_elements_allocated,
@@ -416,9 +416,9 @@ Module modLOOP46
                                         allok = False
                                     End If
 
-                                ElseIf (Math.Abs(alf(1) - Math.PI) < 10 * sqrt(2.22044604925031E-16) And
-                                        Math.Abs(alf(3) - Math.PI) < 10 * sqrt(2.22044604925031E-16) And
-                                        Math.Abs(alf(6) - Math.PI) < 10 * sqrt(2.22044604925031E-16)) Then
+                                ElseIf (Math.Abs(alf(1) - Math.PI) < 10 * sqrt(DBL_EPSILON) And
+                                        Math.Abs(alf(3) - Math.PI) < 10 * sqrt(DBL_EPSILON) And
+                                        Math.Abs(alf(6) - Math.PI) < 10 * sqrt(DBL_EPSILON)) Then
 
                                     If Not div41_b(3, 4, 5, 6, 1, 2, num_nodes, num_nodes_allocated,
                                                    nodes, num_elements, num_elements_allocated,
@@ -428,9 +428,9 @@ Module modLOOP46
                                         allok = False
                                     End If
 
-                                ElseIf (Math.Abs(alf(1) - Math.PI) < 10 * sqrt(2.22044604925031E-16) And
-                                        Math.Abs(alf(4) - Math.PI) < 10 * sqrt(2.22044604925031E-16) And
-                                        Math.Abs(alf(6) - Math.PI) < 10 * sqrt(2.22044604925031E-16)) Then
+                                ElseIf (Math.Abs(alf(1) - Math.PI) < 10 * sqrt(DBL_EPSILON) And
+                                        Math.Abs(alf(4) - Math.PI) < 10 * sqrt(DBL_EPSILON) And
+                                        Math.Abs(alf(6) - Math.PI) < 10 * sqrt(DBL_EPSILON)) Then
 
                                     If Not div41_a(4, 5, 6, 1, 2, 3, num_nodes, num_nodes_allocated,
                                                    nodes, num_elements, num_elements_allocated,
@@ -440,9 +440,9 @@ Module modLOOP46
                                         allok = False
                                     End If
 
-                                ElseIf (Math.Abs(alf(1) - Math.PI) < 10 * sqrt(2.22044604925031E-16) And
-                                        Math.Abs(alf(2) - Math.PI) < 10 * sqrt(2.22044604925031E-16) And
-                                        Math.Abs(alf(4) - Math.PI) < 10 * sqrt(2.22044604925031E-16)) Then
+                                ElseIf (Math.Abs(alf(1) - Math.PI) < 10 * sqrt(DBL_EPSILON) And
+                                        Math.Abs(alf(2) - Math.PI) < 10 * sqrt(DBL_EPSILON) And
+                                        Math.Abs(alf(4) - Math.PI) < 10 * sqrt(DBL_EPSILON)) Then
 
                                     If Not div41_b(4, 5, 6, 1, 2, 3, num_nodes, num_nodes_allocated,
                                                    nodes, num_elements, num_elements_allocated,
@@ -461,34 +461,34 @@ Module modLOOP46
                                     ' radians, looks for a run of three in any rotation. The
                                     ' middle node of the run is passed to first, and div2 then
                                     ' cuts from ar_nod(1) to ar_nod(4).
-                                    If (Math.Abs(alf(1) - Math.PI) < 100 * sqrt(2.22044604925031E-16) And
-                                        Math.Abs(alf(2) - Math.PI) < 100 * sqrt(2.22044604925031E-16) And
-                                        Math.Abs(alf(3) - Math.PI) < 100 * sqrt(2.22044604925031E-16)) Then
+                                    If (Math.Abs(alf(1) - Math.PI) < 100 * sqrt(DBL_EPSILON) And
+                                        Math.Abs(alf(2) - Math.PI) < 100 * sqrt(DBL_EPSILON) And
+                                        Math.Abs(alf(3) - Math.PI) < 100 * sqrt(DBL_EPSILON)) Then
                                         first(ar_nod(2), 6, ar_nod, alf, ret_code)
 
-                                    ElseIf (Math.Abs(alf(2) - Math.PI) < 100 * sqrt(2.22044604925031E-16) And
-                                            Math.Abs(alf(3) - Math.PI) < 100 * sqrt(2.22044604925031E-16) And
-                                            Math.Abs(alf(4) - Math.PI) < 100 * sqrt(2.22044604925031E-16)) Then
+                                    ElseIf (Math.Abs(alf(2) - Math.PI) < 100 * sqrt(DBL_EPSILON) And
+                                            Math.Abs(alf(3) - Math.PI) < 100 * sqrt(DBL_EPSILON) And
+                                            Math.Abs(alf(4) - Math.PI) < 100 * sqrt(DBL_EPSILON)) Then
                                         first(ar_nod(3), 6, ar_nod, alf, ret_code)
 
-                                    ElseIf (Math.Abs(alf(3) - Math.PI) < 100 * sqrt(2.22044604925031E-16) And
-                                            Math.Abs(alf(4) - Math.PI) < 100 * sqrt(2.22044604925031E-16) And
-                                            Math.Abs(alf(5) - Math.PI) < 100 * sqrt(2.22044604925031E-16)) Then
+                                    ElseIf (Math.Abs(alf(3) - Math.PI) < 100 * sqrt(DBL_EPSILON) And
+                                            Math.Abs(alf(4) - Math.PI) < 100 * sqrt(DBL_EPSILON) And
+                                            Math.Abs(alf(5) - Math.PI) < 100 * sqrt(DBL_EPSILON)) Then
                                         first(ar_nod(4), 6, ar_nod, alf, ret_code)
 
-                                    ElseIf (Math.Abs(alf(4) - Math.PI) < 100 * sqrt(2.22044604925031E-16) And
-                                            Math.Abs(alf(5) - Math.PI) < 100 * sqrt(2.22044604925031E-16) And
-                                            Math.Abs(alf(6) - Math.PI) < 100 * sqrt(2.22044604925031E-16)) Then
+                                    ElseIf (Math.Abs(alf(4) - Math.PI) < 100 * sqrt(DBL_EPSILON) And
+                                            Math.Abs(alf(5) - Math.PI) < 100 * sqrt(DBL_EPSILON) And
+                                            Math.Abs(alf(6) - Math.PI) < 100 * sqrt(DBL_EPSILON)) Then
                                         first(ar_nod(5), 6, ar_nod, alf, ret_code)
 
-                                    ElseIf (Math.Abs(alf(5) - Math.PI) < 100 * sqrt(2.22044604925031E-16) And
-                                            Math.Abs(alf(6) - Math.PI) < 100 * sqrt(2.22044604925031E-16) And
-                                            Math.Abs(alf(1) - Math.PI) < 100 * sqrt(2.22044604925031E-16)) Then
+                                    ElseIf (Math.Abs(alf(5) - Math.PI) < 100 * sqrt(DBL_EPSILON) And
+                                            Math.Abs(alf(6) - Math.PI) < 100 * sqrt(DBL_EPSILON) And
+                                            Math.Abs(alf(1) - Math.PI) < 100 * sqrt(DBL_EPSILON)) Then
                                         first(ar_nod(6), 6, ar_nod, alf, ret_code)
 
-                                    ElseIf (Math.Abs(alf(6) - Math.PI) < 100 * sqrt(2.22044604925031E-16) And
-                                            Math.Abs(alf(1) - Math.PI) < 100 * sqrt(2.22044604925031E-16) And
-                                            Math.Abs(alf(2) - Math.PI) < 100 * sqrt(2.22044604925031E-16)) Then
+                                    ElseIf (Math.Abs(alf(6) - Math.PI) < 100 * sqrt(DBL_EPSILON) And
+                                            Math.Abs(alf(1) - Math.PI) < 100 * sqrt(DBL_EPSILON) And
+                                            Math.Abs(alf(2) - Math.PI) < 100 * sqrt(DBL_EPSILON)) Then
                                         first(ar_nod(1), 6, ar_nod, alf, ret_code)
                                     Else
                                         messegef("Internal error (A) in loop_46()\n")
