@@ -16,7 +16,7 @@ Module modPT_COINS
 
         ' Smaller box side times sqrt of double epsilon (about 1.49e-8): a 10 by 4 box gives about
         ' 6e-8. A flat box gives 0 and flags no pair.
-        dist_min_pts *= Math.Sqrt(2.22044604925031E-16)
+        dist_min_pts *= Math.Sqrt(DBL_EPSILON)
         check_check_error = True
 
         For i = 1 To num_points
