@@ -323,7 +323,7 @@ next_m2:
                                     side2 = points(m).x - points(ips).x
                                     ' A T-point within 10*sqrt(2.22E-16), about 1.5E-7, of any
                                     ' non-T point is left where it is.
-                                    If Hypot(side1, side2) < 10.0 * sqrt(2.22044604925031E-16) Then GoTo next_ips
+                                    If Hypot(side1, side2) < 10.0 * sqrt(DBL_EPSILON) Then GoTo next_ips
                                 End If
                             Next m
                             If strcmp(points(ips).subregion_name, subregions(base).name) Then GoTo next_ips
