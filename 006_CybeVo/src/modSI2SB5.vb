@@ -41,7 +41,7 @@ Module modSI2SB5
             Case modDataStructures.Enum_Step_Definition.STEP_DEFINED
                 boundary_initial_step = entities(ibent_final).step_size
             Case modDataStructures.Enum_Step_Definition.SEGMENTS_DEFINED
-                boundary_initial_step = p_start / CDbl(entities(ibent_final).num_segments) * (1.0 + 10.0 * modT_CDTE.sqrt(2.22044604925031E-16))
+                boundary_initial_step = p_start / CDbl(entities(ibent_final).num_segments) * (1.0 + 10.0 * modT_CDTE.sqrt(DBL_EPSILON))
         End Select
         ivz = entities1(ibent_final).i_start_point
         icol_eXact_start = entities1(ibent_final).i_start_point
