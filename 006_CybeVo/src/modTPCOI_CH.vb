@@ -7,7 +7,7 @@ Module modTPCOI_CH
                     If (Left(points(kkk1).name, 1) <> "T") Then
                         ' A non-T point closer than 10*sqrt(double epsilon), about 1.5e-7, to a T
                         ' point fails unless each point's iTP names the other.
-                        If (Not (Hypot(points(kkk1).y - points(kkk).y, points(kkk1).x - points(kkk).x) > 10.0 * sqrt(2.22044604925031E-16)) AndAlso ((points(kkk).iTP <> kkk1) Or (points(kkk1).iTP <> kkk))) Then
+                        If (Not (Hypot(points(kkk1).y - points(kkk).y, points(kkk1).x - points(kkk).x) > 10.0 * sqrt(DBL_EPSILON)) AndAlso ((points(kkk).iTP <> kkk1) Or (points(kkk1).iTP <> kkk))) Then
                             Return False
                         End If
                     End If
