@@ -30,7 +30,7 @@ Module modT_PCP
                 Dim dist = Hypot(e_dist, e_length)
                 ' Coincidence tolerance is 100*sqrt(2.22e-16), about 1.49e-6. Names starting with
                 ' "T" are skipped, so a tie point is never picked as the match.
-                If dist < 100 * sqrt(2.22044604925031E-16) Then
+                If dist < 100 * sqrt(DBL_EPSILON) Then
                     points(k_point).iTP = i
                     points(i).iTP = k_point
                     i_close = k_point
@@ -167,7 +167,7 @@ UpdateConnectorLine:
                 entities(num_entities).Circle_Definition = Enum_Circle_Definition.NONE
                 entities(num_entities).Step_Definition = Enum_Step_Definition.STEP_DEFINED
                 entities(num_entities).step_size = step_Renamed
-                If entities(num_entities).step_size > pd(k_dist_min).e_dist / 2 Then entities(num_entities).step_size = pd(k_dist_min).e_dist / 2 + 10 * sqrt(2.22044604925031E-16)
+                If entities(num_entities).step_size > pd(k_dist_min).e_dist / 2 Then entities(num_entities).step_size = pd(k_dist_min).e_dist / 2 + 10 * sqrt(DBL_EPSILON)
                 entities1(num_entities).original_number = i_subregion_number
                 StrCpy(entities1(num_entities).original_name, subregions1(i_subregion_number).original_name)
                 If entities(num_entities).step_size > points(i).step_Renamed Then entities(num_entities).step_size = points(i).step_Renamed
