@@ -98,7 +98,7 @@ Partial Module modT_POINTS
             If Left(points(i_T).name, 1) = "T" Then
                 ' Steps below 100*sqrt(2.22e-16), about 1.49e-6, count as zero. Zeroing rad as
                 ' well makes the refinement at label 21 skip this point.
-                If (points(i_T).step_Renamed <= 100 * Math.Sqrt(2.22044604925031E-16)) And (points(i_T).step_Renamed <> 0) Then
+                If (points(i_T).step_Renamed <= 100 * Math.Sqrt(DBL_EPSILON)) And (points(i_T).step_Renamed <> 0) Then
                     points(i_T).step_Renamed = 0
                     points(i_T).rad = 0
                 End If
@@ -106,7 +106,7 @@ Partial Module modT_POINTS
                 ' These values come from rad before it is raised to step below. For example, rad 6
                 ' and step 0.5 give a maximum of 1, a head distance of 2, and a minimum of 2/1.414
                 ' + 2*0.5, about 2.414.
-                dist_dist_min = points(i_T).step_Renamed * (1 + Math.Sqrt(2.22044604925031E-16))
+                dist_dist_min = points(i_T).step_Renamed * (1 + Math.Sqrt(DBL_EPSILON))
                 maximum_distance_from_t_min = points(i_T).rad / 6
                 dist_Head_and_T_min = 2 * maximum_distance_from_t_min
                 minimum_distance_from_t_min = dist_Head_and_T_min / Math.Sqrt(2) + 2 * dist_dist_min
@@ -260,7 +260,7 @@ Partial Module modT_POINTS
                                 ' So here I will let an error trap just for my debugging purposes.
                                 ' and the program will tell me if it runs into a subregion containing only openings.
 
-                                If (Math.Abs(polygon(0).x - polygon(1).x) < 10 * Math.Sqrt(2.22044604925031E-16)) And (Math.Abs(polygon(0).y - polygon(1).y) < 10 * sqrt(2.22044604925031E-16)) Then ' the first two points are coinciding.
+                                If (Math.Abs(polygon(0).x - polygon(1).x) < 10 * Math.Sqrt(DBL_EPSILON)) And (Math.Abs(polygon(0).y - polygon(1).y) < 10 * sqrt(DBL_EPSILON)) Then ' the first two points are coinciding.
 
                                     t_name = " Internal error in T_points.c:"
                                     messegef(t_name)
@@ -371,7 +371,7 @@ Continue1:
                 If (Left(points(N1).name, 1) = "P" And Left(points(N2).name, 1) = "T") Or (Left(points(N2).name, 1) = "P" And Left(points(N1).name, 1) = "T") Then
                     ' The tolerance is about 1.49e-6. Only one P and one T form a pair, and two
                     ' points of the same letter never merge.
-                    If Hypot(points(N2).y - points(N1).y, points(N2).x - points(N1).x) < 100 * Math.Sqrt(2.22044604925031E-16) Then
+                    If Hypot(points(N2).y - points(N1).y, points(N2).x - points(N1).x) < 100 * Math.Sqrt(DBL_EPSILON) Then
                         ' merge the two points if they practically coincide.
                         points(N1).iTP = N2
                         points(N2).iTP = N1
