@@ -77,7 +77,7 @@ Module modT_P_ON_E
             points(num_points).y = pd(k_dist_min).Ycommon
 
             ' Within about 1.49e-7 of the T point, the foot is linked to it without being moved.
-            If Hypot(points(num_points).y - points(i).y, points(num_points).x - points(i).x) < 10 * sqrt(2.22044604925031E-16) Then
+            If Hypot(points(num_points).y - points(i).y, points(num_points).x - points(i).x) < 10 * sqrt(DBL_EPSILON) Then
                 points(num_points).iTP = i
                 points(i).iTP = num_points
             End If
