@@ -56,7 +56,7 @@ Module modT_VAL_CH
                         ' The tolerance is the square root of the double machine epsilon, about
                         ' 1.5e-8. If either value is at or below it, both are zeroed, so rad 0
                         ' with step 5 becomes 0 and 0.
-                        If (points(j).rad <= sqrt(2.22044604925031E-16) Or points(j).step_Renamed <= sqrt(2.22044604925031E-16)) Then
+                        If (points(j).rad <= sqrt(DBL_EPSILON) Or points(j).step_Renamed <= sqrt(DBL_EPSILON)) Then
                             messegef(" The case rad <= some REAL tolerance is rurly possible. Do not accept.")
                             points(j).rad = 0
                             points(j).step_Renamed = 0
@@ -105,7 +105,7 @@ LContinue:
                         If (j <> i) Then
                             ' Each ordered pair is tested, so every close pair is reported twice.
                             Dist = Hypot(points(i).y - points(j).y, points(i).x - points(j).x)
-                            If (Dist < Dist_T_Min / MIN_T_DIST_COEF - sqrt(2.22044604925031E-16)) Then
+                            If (Dist < Dist_T_Min / MIN_T_DIST_COEF - sqrt(DBL_EPSILON)) Then
                                 messegef(" Error in input data structure. min dist < Dist_T_Min / MIN_T_DIST_COEF ")
 
                                 messegef(vbLf + " Error in input data structure. Call Prof. John Doe on ")
