@@ -694,7 +694,7 @@ L3:
 
         angle4 = modD_ANGLE.d_angle(x4, y4, x1, y1, x3, y3)
 
-        pi = 3.141592653589793
+        pi = Math.PI
         If (angle1 > pi Or angle2 > pi Or angle3 > pi Or angle4 > pi) Then
             goto_continue_i = True
         Else
