@@ -79,7 +79,7 @@ Module modI2B_2
                 Dim length1 As Double = Hypot(points(ip_end).y - (points(ip_start).y), (points(ip_end).x - points(ip_start).x))
                 '   Chord Of Investigated Boundary Segment
                 Dim step_here As Double
-                If (entities(ient_hit).Step_Definition = 0) Then
+                If (entities(ient_hit).Step_Definition = Enum_Step_Definition.STEP_DEFINED) Then
                     step_here = entities(ient_hit).step_size
 
                 Else
