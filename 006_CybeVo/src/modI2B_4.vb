@@ -24,7 +24,7 @@ Module modI2B_4
 
             Dim length1 As Double = Hypot(points(ieEnd).y - (points(ieStart).y), (points(ieEnd).x - points(ieStart).x))
             Dim step_here As Double
-            If (entities(ie).Step_Definition = 0) Then
+            If (entities(ie).Step_Definition = Enum_Step_Definition.STEP_DEFINED) Then
                 step_here = entities(ie).step_size
                 ' A fixed step longer than half the entity is cut to just over half. Example:
                 ' length 3.0 with step 2.0 gives 3.0/1.9999999 ≈ 1.50000008. A segment-based
@@ -104,7 +104,7 @@ Module modI2B_4
 
             Dim length1 As Double = Hypot(points(ieEnd).y - (points(ieStart).y), (points(ieEnd).x - points(ieStart).x))
             Dim step_here As Double
-            If (entities(ie).Step_Definition = 0) Then
+            If (entities(ie).Step_Definition = Enum_Step_Definition.STEP_DEFINED) Then
                 step_here = entities(ie).step_size
                 If (step_here > (length1 / 2.0)) Then
                     step_here = (length1 / 1.9999999)
@@ -167,7 +167,7 @@ Module modI2B_4
 
                 Dim length1 As Double = Hypot(points(ip2).y - (points(ip1).y), (points(ip2).x - points(ip1).x))
                 Dim step_here As Double
-                If (entities(lstart).Step_Definition = 0) Then
+                If (entities(lstart).Step_Definition = Enum_Step_Definition.STEP_DEFINED) Then
                     step_here = entities(lstart).step_size
                     If (step_here > (length1 / 2.0)) Then
                         step_here = (length1 / 1.9999999)
@@ -241,7 +241,7 @@ Module modI2B_4
 
                 Dim length1 As Double = Hypot(points(ip2).y - (points(ip1).y), (points(ip2).x - points(ip1).x))
                 Dim step_here As Double
-                If (entities(lstart).Step_Definition = 0) Then
+                If (entities(lstart).Step_Definition = Enum_Step_Definition.STEP_DEFINED) Then
                     step_here = entities(lstart).step_size
                     If (step_here > (length1 / 2.0)) Then
                         step_here = (length1 / 1.9999999)
