@@ -120,7 +120,7 @@ Partial Module modTPSP
                     in_out = modPOLYPOIN.polypoin(subregions(i_Regions_1_Quantity).num_ent_in_reg, BoundPoints, points(i))
 
                     ' polypoin returning 0 is treated as an error.
-                    If (in_out = 0) Then
+                    If (in_out = Type_In_Or_Out.e) Then
 
                         temp = "Error encountered in polypoin() called from\n" & _
                         "   T_points_subregion_names()\n"
