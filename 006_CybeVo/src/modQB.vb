@@ -1309,9 +1309,9 @@ end_:
             'so it can be drawn on an image of the MeshingDisplay
             SetEntitiesForDisplay(NN, NE, nodes, elements)
 
-            Dim tmpForm66 As New frmMeshingDisplay()
-            tmpForm66.Text = StageDoing
-            tmpForm66.ShowDialog()
+            Dim TmpMeshingDisplay As New frmMeshingDisplay()
+            TmpMeshingDisplay.Text = StageDoing
+            TmpMeshingDisplay.ShowDialog()
         End If
         Return True
     End Function
@@ -1358,15 +1358,15 @@ end_:
             If DisplayInformation Then
                 SetEntitiesForDisplay(NN, NE, NLoop, nodes, elements, boundloops)
 
-                Dim tmpForm66 As New frmMeshingDisplay()
-                tmpForm66.FillPoly = FillPoly
-                tmpForm66.FillElement = FillElement
-                tmpForm66.DisplayBoundaryName = DisplayBoundaryName
-                tmpForm66.DisplayElemementName = DisplayElemementName
-                tmpForm66.DisplayPointName = DisplayPointName
-                tmpForm66.Text = StageDoing
+                Dim TmpMeshingDisplay As New frmMeshingDisplay()
+                TmpMeshingDisplay.FillPoly = FillPoly
+                TmpMeshingDisplay.FillElement = FillElement
+                TmpMeshingDisplay.DisplayBoundaryName = DisplayBoundaryName
+                TmpMeshingDisplay.DisplayElemementName = DisplayElemementName
+                TmpMeshingDisplay.DisplayPointName = DisplayPointName
+                TmpMeshingDisplay.Text = StageDoing
 
-                tmpForm66.ShowDialog()
+                TmpMeshingDisplay.ShowDialog()
 
             End If
         End If
