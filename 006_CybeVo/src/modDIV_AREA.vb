@@ -428,7 +428,7 @@ nextloop:
             If (Not all_loops_divided) Then
                 ret_code = modDataStructures.Return_Code.MESHING_UNSUCCESSFUL
             Else
-                all_loops_divided = CBool(Ttrue)
+                all_loops_divided = Ttrue
                 ret_code = modDataStructures.Return_Code.QG_SUCCESS
             End If
 
