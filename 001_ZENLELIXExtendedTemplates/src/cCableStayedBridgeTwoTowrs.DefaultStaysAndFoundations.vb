@@ -598,7 +598,7 @@ Partial Public Class cCableStayedBridgeTwoTowrs
             PierCline = aPier.GetCLine
             Select Case m_PierFootingType
                 Case = ePierFoundationTypes.PileGroup '//pilegroup
-                    SpanH = CType(m_PileDepth, Double)
+                    SpanH = m_PileDepth
                     Dim defPileWOD As Double = GetConvertedValue(1.5)
                     ' A pile group ignores the pier section. Every pier gets the same square
                     ' cap of 0.75 × deck width, 1.5 × a sixth of it thick, with piles
@@ -692,7 +692,7 @@ Partial Public Class cCableStayedBridgeTwoTowrs
             PierCline = aPier.GetCLine
             Select Case m_PierFootingType
                 Case ePierFoundationTypes.PileGroup
-                    SpanH = CType(m_PileDepth, Double)
+                    SpanH = m_PileDepth
                     Dim defPileWOD As Double = GetConvertedValue(1.5)
                     Dim PCapW As Double = m_DeckW * 0.75
                     DeckW = Math.Round(PCapW, 2)

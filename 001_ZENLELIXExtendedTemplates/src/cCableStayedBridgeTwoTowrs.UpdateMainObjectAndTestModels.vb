@@ -300,25 +300,25 @@ Partial Public Class cCableStayedBridgeTwoTowrs
                     ' to m_Pylon2, so the order of pylons in the collection decides which tower
                     ' gets which object.
                     If Npylons = 1 Then
-                        Me.m_Objects.Item(i) = CType(Me.m_Pylon1, cBridgeComponent)
+                        Me.m_Objects.Item(i) = Me.m_Pylon1
                     Else
-                        Me.m_Objects.Item(i) = CType(Me.m_Pylon2, cBridgeComponent)
+                        Me.m_Objects.Item(i) = Me.m_Pylon2
                     End If
                     '******* Update deck *******
                 ElseIf TempType Is GetType(cGirderSlabDeck) _
                 Or TempType Is GetType(cSingleCellBoxDeck) Then
                     ' Any deck entry is replaced so the collection holds the instance currently in
                     ' m_Deck.
-                    Me.m_Objects.Item(i) = CType(Me.m_Deck, cBridgeComponent)
+                    Me.m_Objects.Item(i) = Me.m_Deck
                     '******* Update cable sets *******
                 ElseIf TempType Is GetType(cStayCablePatternSet) Then
                     Ncables += 1
                     ' Cable sets follow the same rule as pylons: the first one found becomes
                     ' m_CableSetPier1 and any later one becomes m_CableSetPier2.
                     If Ncables = 1 Then
-                        Me.m_Objects.Item(i) = CType(Me.m_CableSetPier1, cBridgeComponent)
+                        Me.m_Objects.Item(i) = Me.m_CableSetPier1
                     Else
-                        Me.m_Objects.Item(i) = CType(Me.m_CableSetPier2, cBridgeComponent)
+                        Me.m_Objects.Item(i) = Me.m_CableSetPier2
                     End If
                     '******* Update Pile Length *******
                 ElseIf TempType Is GetType(cPileGroup) Then
