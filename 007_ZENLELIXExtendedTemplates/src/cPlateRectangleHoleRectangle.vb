@@ -83,12 +83,12 @@ Public Class cPlateRectangleHoleRectangle : Inherits cTemplateComponent
 
             ' Both mesh sizes are 10% of the default height. With a factor of 1, each is 16 x 0.1
             ' = 1.6.
-            MaxMeshSizeW = CDbl(m_Height * 0.1)
-            MaxMeshSizeH = CDbl(m_Height * 0.1)
+            MaxMeshSizeW = m_Height * 0.1
+            MaxMeshSizeH = m_Height * 0.1
             m_NumMeshRadial = 2
 
             ' This also starts at 10% of the height, which is 1.6 with a factor of 1.
-            m_MeshSizeLong = CDbl(m_Height * 0.1)
+            m_MeshSizeLong = m_Height * 0.1
             m_Category = eComponentCategories.PlatesRect
         End If
     End Sub
