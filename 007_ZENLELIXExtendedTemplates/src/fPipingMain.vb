@@ -887,7 +887,7 @@ Public Class fPipingMain
 		gX = MyFocus.X
 		gY = MyFocus.Y
 		gZ = MyFocus.Z
-		lDist = CDbl(Math.Sqrt((xo - gX) ^ 2 + (yo + gY) ^ 2 + (zo - gZ) ^ 2))
+		lDist = Math.Sqrt((xo - gX) ^ 2 + (yo + gY) ^ 2 + (zo - gZ) ^ 2)
 
 		' Zero distances are replaced by 1 so the ratio below never divides by zero.
 		If (lDist = 0) Then
@@ -1167,8 +1167,8 @@ Public Class fPipingMain
 		tNorm.Normalize()
 		Dim tColor As New SharpDX.Vector4(1 / 4, 1 / 4, 1 / 4, 1)
 
-		Dim tDX As Double = Math.Max(Math.Abs(CDbl(tB.MaxX - tB.MinX)), 1)
-		Dim tDy As Double = Math.Max(Math.Abs(CDbl(tB.MaxY - tB.MinY)), 1)
+		Dim tDX As Double = Math.Max(Math.Abs(tB.MaxX - tB.MinX), 1)
+		Dim tDy As Double = Math.Max(Math.Abs(tB.MaxY - tB.MinY), 1)
 
 
 		If tDX > tDy Then
