@@ -30,7 +30,7 @@ Public Class ELLAZOComboBox
         MyBase.OnEnter(e)
         ' Cache the text each time the control is entered. Edited is measured against this value,
         ' not the text at load.
-        m_PreviousValue = CStr(Me.Text)
+        m_PreviousValue = Me.Text
 
     End Sub
 
