@@ -676,7 +676,7 @@ Public Class cPlateCircleHoleRectangle : Inherits ZENLELIX.ExtendedTemplates.cTe
         ' ArcAngle is the polar angle in degrees of the rectangle corner (W/2, H/2). For W = 12, H
         ' = 8: atan(8 / 12) = 33.69, and AngleToAdd = 56.31. With Width 0 and a positive Height, H
         ' / W is +Infinity in Double arithmetic, so ArcAngle is 90 and AngleToAdd is 0.
-        Dim ArcAngle = Math.Atan(Me.m_Height / Me.m_Width) * (180 / Math.PI)
+        Dim ArcAngle = Math.Atan(Me.m_Height / Me.m_Width) * xMeshing.conPI180
         Dim AngleToAdd = 90 - ArcAngle
         Dim MshRadial = 1
         Dim MshHorizontal = 1

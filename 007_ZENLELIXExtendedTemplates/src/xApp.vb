@@ -94,7 +94,7 @@ Public Class xApp
     End Function
 
     Public Shared Function RadToDeg(ByVal inVal As Double) As Double
-        Return inVal * (180 / Math.PI)
+        Return inVal * xMeshing.conPI180
 
 
     End Function
