@@ -19,8 +19,7 @@ Public Class MaterialListConvertor
 
     Public Overrides Function EditValue(context As ITypeDescriptorContext, provider As IServiceProvider, value As Object) As Object
 
-        Dim tDt As cSoilDataForK = CType(value, cSoilDataForK)
-        Return tDt
+        Return CType(value, cSoilDataForK)
 
     End Function
 
@@ -57,8 +56,7 @@ Public Class SoilKValuesEditor
 
     Public Overrides Function EditValue(context As ITypeDescriptorContext, provider As IServiceProvider, value As Object) As Object
 
-        Dim tDt As cSoilDataForK = CType(value, cSoilDataForK)
-        Return tDt
+        Return CType(value, cSoilDataForK)
 
     End Function
 
