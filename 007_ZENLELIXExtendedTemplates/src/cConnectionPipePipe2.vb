@@ -315,8 +315,7 @@ Public Class cConnectionPipePipe2
     End If
     angleDeg = angleDeg / 2.1
 
-    Dim maxDia As Double = Me.m_MainDia * Math.Sin(xApp.DegToRad(angleDeg))
-    Return maxDia
+    Return Me.m_MainDia * Math.Sin(xApp.DegToRad(angleDeg))
   End Function
 
   Private Function MinAngle2ForDia2() As Double
