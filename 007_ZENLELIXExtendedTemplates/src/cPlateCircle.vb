@@ -123,8 +123,7 @@ Public Class cPlateCircle
         Dim NumPtsT As Integer = xMeshing.CalculateDivTForMeshSize(m_Radius, 0, 360, m_MaxMeshSizeAve, 8, 4)
         ' The mesh is rebuilt from the current radius, thickness and mesh size on every call.
         ' Nothing is cached.
-        Dim xGM As cGMEntities = xMeshing.MeshCircleInQuads(m_Radius, NumPtsT, m_Thickness)
-        Return xGM
+        Return xMeshing.MeshCircleInQuads(m_Radius, NumPtsT, m_Thickness)
     End Function
 
 #Region "Property Subclasses and Sorters"
