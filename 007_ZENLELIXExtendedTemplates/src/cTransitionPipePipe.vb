@@ -276,8 +276,7 @@ Public Class cTransitionPipePipe
         ' The circumferential division count comes from the pipe 1 diameter only, and that single
         ' count is passed for both pipes and the joint.
         Dim numA = xMeshing.GetAngularMeshNumber(m_Pipe1Dia, Me.m_NumMeshRadial)
-        Dim mesh = xMeshing.MeshPipeToPipeJoint(R1, R2, m_Pipe1Len, m_JointLen, m_Pipe2Len, m_MeshSizeLong, numA, m_Thickness, m_CloseEnds)
-        Return mesh
+        Return xMeshing.MeshPipeToPipeJoint(R1, R2, m_Pipe1Len, m_JointLen, m_Pipe2Len, m_MeshSizeLong, numA, m_Thickness, m_CloseEnds)
     End Function
 
 #End Region
