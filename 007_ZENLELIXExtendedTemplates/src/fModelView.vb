@@ -191,8 +191,7 @@ Public Class fModelView
         If TransFactor > 255 Then TransFactor = 255
         If TransFactor < 0 Then TransFactor = 0
 
-        Dim cOut As System.Drawing.Color = System.Drawing.Color.FromArgb(TransFactor, r, g, b)
-        Return cOut
+        Return System.Drawing.Color.FromArgb(TransFactor, r, g, b)
     End Function
 
     Private Sub StartRenderedView(Optional ByVal inRenewDx As Boolean = False)
