@@ -171,7 +171,7 @@ Partial Public Class cCableStayedBridgeTwoTowrs
                             inPier2.AddToVLines(.GetMidCline)
                         End With
                 End Select
-            Case 0 '//singleplane-center
+            Case StayCablePlanes.SinglePlane '//singleplane-center
                 inPier1.AddToHPaths(m_Deck.GetCenterCablePath)
                 inPier2.AddToHPaths(m_Deck.GetCenterCablePath)
                 ' In a single plane each pattern gets one centre path and one vertical line.
