@@ -591,12 +591,12 @@ Public Class fCableStayedMain2Towers
         ' Pylon index 1 forces both cable-plane combos to index 1 and locks them. They are marked
         ' Edited so the next flag update passes the forced values on. Other pylon types re-enable
         ' the combos but keep their current selection.
-        If cboPylonType.SelectedIndex = 1 Then
-            Me.cboEndCable.SelectedIndex = 1
+        If cboPylonType.SelectedIndex = BridgePylonTypes.HFrame Then
+            Me.cboEndCable.SelectedIndex = StayCablePlanes.DoublePlane
             Me.cboEndCable.Edited = True
             Me.cboEndCable.Enabled = False
 
-            Me.cboMainCable.SelectedIndex = 1
+            Me.cboMainCable.SelectedIndex = StayCablePlanes.DoublePlane
             Me.cboMainCable.Edited = True
             Me.cboMainCable.Enabled = False
         Else
@@ -612,28 +612,28 @@ Public Class fCableStayedMain2Towers
     Private Sub ValidateCablePattern(ByVal inShowMessage As Boolean)
         Dim myMessage As String = "Parallel cable pattern could not be used " & _
                                   "on the selected pylon type."
-        If cboPylonType.SelectedIndex = 2 AndAlso cboCablePattern.SelectedIndex = 2 Then
+        If cboPylonType.SelectedIndex = BridgePylonTypes.AFrame AndAlso cboCablePattern.SelectedIndex = StayCablePatternTypes.Parallel Then
             If inShowMessage Then
                 MessageBox.Show(myMessage, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
             ' Setting SelectedIndex here raises cboCablePattern_SelectedIndexChanged, which calls
             ' this method again. The pattern is then 1, so neither test matches and it does not
             ' recurse further.
-            Me.cboCablePattern.SelectedIndex = 1
+            Me.cboCablePattern.SelectedIndex = StayCablePatternTypes.Harp
         End If
 
-        If cboPylonType.SelectedIndex = 3 AndAlso cboCablePattern.SelectedIndex = 2 Then
+        If cboPylonType.SelectedIndex = BridgePylonTypes.DiamondFrame AndAlso cboCablePattern.SelectedIndex = StayCablePatternTypes.Parallel Then
             If inShowMessage Then
                 MessageBox.Show(myMessage, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
-            Me.cboCablePattern.SelectedIndex = 1
+            Me.cboCablePattern.SelectedIndex = StayCablePatternTypes.Harp
         End If
     End Sub
 
     Private Sub cboPylonFootingType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboPylonFootingType.SelectedIndexChanged
         ' Only footing index 2 enables the depth box. When it is disabled, its value is still read
         ' by UpdateObject.
-        If cboPylonFootingType.SelectedIndex = 2 Then
+        If cboPylonFootingType.SelectedIndex = ePylonFoundationTypes.PileGroup Then
             txtFoundDepth.Enabled = True
         Else
             txtFoundDepth.Enabled = False
