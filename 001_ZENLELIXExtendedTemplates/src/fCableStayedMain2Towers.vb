@@ -80,19 +80,19 @@ Public Class fCableStayedMain2Towers
         ' sets the shared xApp.ApproxLFactor. Each factor is roughly the count of that unit in one
         ' inch, e.g. 25 for millimetres (25.4) and 0.025 for metres (0.0254).
         Select Case SAP2000PresentUnit
-            Case 1, 3
+            Case SAP2000v20.eUnits.lb_in_F, SAP2000v20.eUnits.kip_in_F
                 pLengthUnit = cUnits.eLength.Inch
                 xApp.ApproxLFactor = 1
-            Case 2, 4
+            Case SAP2000v20.eUnits.lb_ft_F, SAP2000v20.eUnits.kip_ft_F
                 pLengthUnit = cUnits.eLength.Feet
                 xApp.ApproxLFactor = 0.1
-            Case 5, 7, 9, 11
+            Case SAP2000v20.eUnits.kN_mm_C, SAP2000v20.eUnits.kgf_mm_C, SAP2000v20.eUnits.N_mm_C, SAP2000v20.eUnits.Ton_mm_C
                 pLengthUnit = cUnits.eLength.Millimeter
                 xApp.ApproxLFactor = 25
-            Case 6, 8, 10, 12
+            Case SAP2000v20.eUnits.kN_m_C, SAP2000v20.eUnits.kgf_m_C, SAP2000v20.eUnits.N_m_C, SAP2000v20.eUnits.Ton_m_C
                 pLengthUnit = cUnits.eLength.Meter
                 xApp.ApproxLFactor = 0.025
-            Case 13, 14, 15, 16
+            Case SAP2000v20.eUnits.kN_cm_C, SAP2000v20.eUnits.kgf_cm_C, SAP2000v20.eUnits.N_cm_C, SAP2000v20.eUnits.Ton_cm_C
                 pLengthUnit = cUnits.eLength.Centimeter
                 xApp.ApproxLFactor = 2
             Case Else
@@ -111,17 +111,17 @@ Public Class fCableStayedMain2Towers
         ' Codes 1 and 2 give Pounds, codes 3 and 4 give Kips. Example: code 6
         ' gives kilonewtons, metres and Celsius across the three functions.
         Select Case SAP2000PresentUnit
-            Case 1, 2
+            Case SAP2000v20.eUnits.lb_in_F, SAP2000v20.eUnits.lb_ft_F
                 pForceUnit = cUnits.eForce.Pounds
-            Case 3, 4
+            Case SAP2000v20.eUnits.kip_in_F, SAP2000v20.eUnits.kip_ft_F
                 pForceUnit = cUnits.eForce.Kips
-            Case 5, 6, 13
+            Case SAP2000v20.eUnits.kN_mm_C, SAP2000v20.eUnits.kN_m_C, SAP2000v20.eUnits.kN_cm_C
                 pForceUnit = cUnits.eForce.Kilonewtons
-            Case 7, 8, 14
+            Case SAP2000v20.eUnits.kgf_mm_C, SAP2000v20.eUnits.kgf_m_C, SAP2000v20.eUnits.kgf_cm_C
                 pForceUnit = cUnits.eForce.Kilograms
-            Case 9, 10, 15
+            Case SAP2000v20.eUnits.N_mm_C, SAP2000v20.eUnits.N_m_C, SAP2000v20.eUnits.N_cm_C
                 pForceUnit = cUnits.eForce.Newtons
-            Case 11, 12, 16
+            Case SAP2000v20.eUnits.Ton_mm_C, SAP2000v20.eUnits.Ton_m_C, SAP2000v20.eUnits.Ton_cm_C
                 pForceUnit = cUnits.eForce.Tons
             Case Else
                 pForceUnit = cUnits.eForce.Pounds
@@ -137,7 +137,7 @@ Public Class fCableStayedMain2Towers
         Dim pTempratureUnit As cUnits.eTemperature
         ' Codes 1 to 4 are Fahrenheit. Every other code, including unknown ones, is Celsius.
         Select Case SAP2000PresentUnit
-            Case 1, 2, 3, 4 'Fahrenheit
+            Case SAP2000v20.eUnits.lb_in_F, SAP2000v20.eUnits.lb_ft_F, SAP2000v20.eUnits.kip_in_F, SAP2000v20.eUnits.kip_ft_F 'Fahrenheit
                 pTempratureUnit = cUnits.eTemperature.Fahrenheit
             Case Else 'SI Celsius
                 pTempratureUnit = cUnits.eTemperature.Celsius
