@@ -7,154 +7,126 @@ Friend Class wAnalysisResultsSetup
     Inherits cWrapper(Of cAnalysisResultsSetup)
     Implements cAnalysisResultsSetup
     Private Function cAnalysisResultsSetup_DeselectAllCasesAndCombosForOutput() As Integer Implements cAnalysisResultsSetup.DeselectAllCasesAndCombosForOutput
-        Dim _result As Integer = Me.ObjInner.DeselectAllCasesAndCombosForOutput()
-        Return _result
+        Return Me.ObjInner.DeselectAllCasesAndCombosForOutput()
     End Function
     ''' <summary>
     ''' Selected comes back ByRef. The return value is the inner call's integer, not the
     ''' selection.
     ''' </summary>
     Private Function cAnalysisResultsSetup_GetCaseSelectedForOutput(ByVal Name As String, ByRef Selected As Boolean) As Integer Implements cAnalysisResultsSetup.GetCaseSelectedForOutput
-        Dim _result As Integer = Me.ObjInner.GetCaseSelectedForOutput(Name, Selected)
-        Return _result
+        Return Me.ObjInner.GetCaseSelectedForOutput(Name, Selected)
     End Function
     Private Function cAnalysisResultsSetup_GetComboSelectedForOutput(ByVal Name As String, ByRef Selected As Boolean) As Integer Implements cAnalysisResultsSetup.GetComboSelectedForOutput
-        Dim _result As Integer = Me.ObjInner.GetComboSelectedForOutput(Name, Selected)
-        Return _result
+        Return Me.ObjInner.GetComboSelectedForOutput(Name, Selected)
     End Function
     ''' <summary>
     ''' All three coordinates come back ByRef in one call, and each is written only by the inner
     ''' call.
     ''' </summary>
     Private Function cAnalysisResultsSetup_GetOptionBaseReactLoc(ByRef GX As Double, ByRef GY As Double, ByRef GZ As Double) As Integer Implements cAnalysisResultsSetup.GetOptionBaseReactLoc
-        Dim _result As Integer = Me.ObjInner.GetOptionBaseReactLoc(GX, GY, GZ)
-        Return _result
+        Return Me.ObjInner.GetOptionBaseReactLoc(GX, GY, GZ)
     End Function
     ''' <summary>
     ''' The start, end and all flag are read together and should be written back together
     ''' through SetOptionBucklingMode.
     ''' </summary>
     Private Function cAnalysisResultsSetup_GetOptionBucklingMode(ByRef BuckModeStart As Integer, ByRef BuckModeEnd As Integer, ByRef BuckModeAll As Boolean) As Integer Implements cAnalysisResultsSetup.GetOptionBucklingMode
-        Dim _result As Integer = Me.ObjInner.GetOptionBucklingMode(BuckModeStart, BuckModeEnd, BuckModeAll)
-        Return _result
+        Return Me.ObjInner.GetOptionBucklingMode(BuckModeStart, BuckModeEnd, BuckModeAll)
     End Function
     Private Function cAnalysisResultsSetup_GetOptionDirectHist(ByRef Value As Integer) As Integer Implements cAnalysisResultsSetup.GetOptionDirectHist
-        Dim _result As Integer = Me.ObjInner.GetOptionDirectHist(Value)
-        Return _result
+        Return Me.ObjInner.GetOptionDirectHist(Value)
     End Function
     Private Function cAnalysisResultsSetup_GetOptionModalHist(ByRef Value As Integer) As Integer Implements cAnalysisResultsSetup.GetOptionModalHist
-        Dim _result As Integer = Me.ObjInner.GetOptionModalHist(Value)
-        Return _result
+        Return Me.ObjInner.GetOptionModalHist(Value)
     End Function
     Private Function cAnalysisResultsSetup_GetOptionModeShape(ByRef ModeShapeStart As Integer, ByRef ModeShapeEnd As Integer, ByRef ModeShapesAll As Boolean) As Integer Implements cAnalysisResultsSetup.GetOptionModeShape
-        Dim _result As Integer = Me.ObjInner.GetOptionModeShape(ModeShapeStart, ModeShapeEnd, ModeShapesAll)
-        Return _result
+        Return Me.ObjInner.GetOptionModeShape(ModeShapeStart, ModeShapeEnd, ModeShapesAll)
     End Function
     Private Function cAnalysisResultsSetup_GetOptionMultiStepStatic(ByRef Value As Integer) As Integer Implements cAnalysisResultsSetup.GetOptionMultiStepStatic
-        Dim _result As Integer = Me.ObjInner.GetOptionMultiStepStatic(Value)
-        Return _result
+        Return Me.ObjInner.GetOptionMultiStepStatic(Value)
     End Function
     Private Function cAnalysisResultsSetup_GetOptionMultiValuedCombo(ByRef Value As Integer) As Integer Implements cAnalysisResultsSetup.GetOptionMultiValuedCombo
-        Dim _result As Integer = Me.ObjInner.GetOptionMultiValuedCombo(Value)
-        Return _result
+        Return Me.ObjInner.GetOptionMultiValuedCombo(Value)
     End Function
     Private Function cAnalysisResultsSetup_GetOptionNLStatic(ByRef Value As Integer) As Integer Implements cAnalysisResultsSetup.GetOptionNLStatic
-        Dim _result As Integer = Me.ObjInner.GetOptionNLStatic(Value)
-        Return _result
+        Return Me.ObjInner.GetOptionNLStatic(Value)
     End Function
     ''' <summary>
     ''' When Selected is omitted, the default is filled in before forwarding, so the inner
     ''' member always receives an explicit value.
     ''' </summary>
     Private Function cAnalysisResultsSetup_SetCaseSelectedForOutput(ByVal Name As String, Optional ByVal Selected As Boolean = True) As Integer Implements cAnalysisResultsSetup.SetCaseSelectedForOutput
-        Dim _result As Integer = Me.ObjInner.SetCaseSelectedForOutput(Name, Selected)
-        Return _result
+        Return Me.ObjInner.SetCaseSelectedForOutput(Name, Selected)
     End Function
     Private Function cAnalysisResultsSetup_SetComboSelectedForOutput(ByVal Name As String, Optional ByVal Selected As Boolean = True) As Integer Implements cAnalysisResultsSetup.SetComboSelectedForOutput
-        Dim _result As Integer = Me.ObjInner.SetComboSelectedForOutput(Name, Selected)
-        Return _result
+        Return Me.ObjInner.SetComboSelectedForOutput(Name, Selected)
     End Function
     ''' <summary>
     ''' GX, GY and GZ are forwarded as given, with no range check.
     ''' </summary>
     Private Function cAnalysisResultsSetup_SetOptionBaseReactLoc(ByVal GX As Double, ByVal GY As Double, ByVal GZ As Double) As Integer Implements cAnalysisResultsSetup.SetOptionBaseReactLoc
-        Dim _result As Integer = Me.ObjInner.SetOptionBaseReactLoc(GX, GY, GZ)
-        Return _result
+        Return Me.ObjInner.SetOptionBaseReactLoc(GX, GY, GZ)
     End Function
     ''' <summary>
     ''' The wrapper does not check that BuckModeStart is not greater than BuckModeEnd.
     ''' BuckModeAll is always passed explicitly, using the default when omitted.
     ''' </summary>
     Private Function cAnalysisResultsSetup_SetOptionBucklingMode(ByVal BuckModeStart As Integer, ByVal BuckModeEnd As Integer, Optional ByVal BuckModeAll As Boolean = False) As Integer Implements cAnalysisResultsSetup.SetOptionBucklingMode
-        Dim _result As Integer = Me.ObjInner.SetOptionBucklingMode(BuckModeStart, BuckModeEnd, BuckModeAll)
-        Return _result
+        Return Me.ObjInner.SetOptionBucklingMode(BuckModeStart, BuckModeEnd, BuckModeAll)
     End Function
     Private Function cAnalysisResultsSetup_SetOptionDirectHist(ByVal Value As Integer) As Integer Implements cAnalysisResultsSetup.SetOptionDirectHist
-        Dim _result As Integer = Me.ObjInner.SetOptionDirectHist(Value)
-        Return _result
+        Return Me.ObjInner.SetOptionDirectHist(Value)
     End Function
     Private Function cAnalysisResultsSetup_SetOptionModalHist(ByVal Value As Integer) As Integer Implements cAnalysisResultsSetup.SetOptionModalHist
-        Dim _result As Integer = Me.ObjInner.SetOptionModalHist(Value)
-        Return _result
+        Return Me.ObjInner.SetOptionModalHist(Value)
     End Function
     ''' <summary>
     ''' As with the buckling setter, the start and end are not compared here, and ModeShapesAll
     ''' is always passed explicitly.
     ''' </summary>
     Private Function cAnalysisResultsSetup_SetOptionModeShape(ByVal ModeShapeStart As Integer, ByVal ModeShapeEnd As Integer, Optional ByVal ModeShapesAll As Boolean = False) As Integer Implements cAnalysisResultsSetup.SetOptionModeShape
-        Dim _result As Integer = Me.ObjInner.SetOptionModeShape(ModeShapeStart, ModeShapeEnd, ModeShapesAll)
-        Return _result
+        Return Me.ObjInner.SetOptionModeShape(ModeShapeStart, ModeShapeEnd, ModeShapesAll)
     End Function
     Private Function cAnalysisResultsSetup_SetOptionMultiStepStatic(ByVal Value As Integer) As Integer Implements cAnalysisResultsSetup.SetOptionMultiStepStatic
-        Dim _result As Integer = Me.ObjInner.SetOptionMultiStepStatic(Value)
-        Return _result
+        Return Me.ObjInner.SetOptionMultiStepStatic(Value)
     End Function
     Private Function cAnalysisResultsSetup_SetOptionMultiValuedCombo(ByVal Value As Integer) As Integer Implements cAnalysisResultsSetup.SetOptionMultiValuedCombo
-        Dim _result As Integer = Me.ObjInner.SetOptionMultiValuedCombo(Value)
-        Return _result
+        Return Me.ObjInner.SetOptionMultiValuedCombo(Value)
     End Function
     Private Function cAnalysisResultsSetup_SetOptionNLStatic(ByVal Value As Integer) As Integer Implements cAnalysisResultsSetup.SetOptionNLStatic
-        Dim _result As Integer = Me.ObjInner.SetOptionNLStatic(Value)
-        Return _result
+        Return Me.ObjInner.SetOptionNLStatic(Value)
     End Function
     Private Function cAnalysisResultsSetup_GetOptionPSD(ByRef Value As Integer) As Integer Implements cAnalysisResultsSetup.GetOptionPSD
-        Dim _result As Integer = Me.ObjInner.GetOptionPSD(Value)
-        Return _result
+        Return Me.ObjInner.GetOptionPSD(Value)
     End Function
     ''' <summary>
     ''' This getter returns two values, unlike the other single-value option getters.
     ''' SetOptionSteadyState takes the same two values in the same order.
     ''' </summary>
     Private Function cAnalysisResultsSetup_GetOptionSteadyState(ByRef Value As Integer, ByRef SteadyStateOption As Integer) As Integer Implements cAnalysisResultsSetup.GetOptionSteadyState
-        Dim _result As Integer = Me.ObjInner.GetOptionSteadyState(Value, SteadyStateOption)
-        Return _result
+        Return Me.ObjInner.GetOptionSteadyState(Value, SteadyStateOption)
     End Function
     Private Function cAnalysisResultsSetup_GetSectionCutSelectedForOutput(ByVal Name As String, ByRef Selected As Boolean) As Integer Implements cAnalysisResultsSetup.GetSectionCutSelectedForOutput
-        Dim _result As Integer = Me.ObjInner.GetSectionCutSelectedForOutput(Name, Selected)
-        Return _result
+        Return Me.ObjInner.GetSectionCutSelectedForOutput(Name, Selected)
     End Function
     ''' <summary>
     ''' Selected has no default here, unlike the case and combo setters, so callers must pass
     ''' it.
     ''' </summary>
     Private Function cAnalysisResultsSetup_SelectAllSectionCutsForOutput(ByVal Selected As Boolean) As Integer Implements cAnalysisResultsSetup.SelectAllSectionCutsForOutput
-        Dim _result As Integer = Me.ObjInner.SelectAllSectionCutsForOutput(Selected)
-        Return _result
+        Return Me.ObjInner.SelectAllSectionCutsForOutput(Selected)
     End Function
     Private Function cAnalysisResultsSetup_SetOptionPSD(ByVal Value As Integer) As Integer Implements cAnalysisResultsSetup.SetOptionPSD
-        Dim _result As Integer = Me.ObjInner.SetOptionPSD(Value)
-        Return _result
+        Return Me.ObjInner.SetOptionPSD(Value)
     End Function
     Private Function cAnalysisResultsSetup_SetOptionSteadyState(ByVal Value As Integer, ByVal SteadyStateOption As Integer) As Integer Implements cAnalysisResultsSetup.SetOptionSteadyState
-        Dim _result As Integer = Me.ObjInner.SetOptionSteadyState(Value, SteadyStateOption)
-        Return _result
+        Return Me.ObjInner.SetOptionSteadyState(Value, SteadyStateOption)
     End Function
     ''' <summary>
     ''' Selected has no default here either, unlike SetCaseSelectedForOutput.
     ''' </summary>
     Private Function cAnalysisResultsSetup_SetSectionCutSelectedForOutput(ByVal Name As String, ByVal Selected As Boolean) As Integer Implements cAnalysisResultsSetup.SetSectionCutSelectedForOutput
-        Dim _result As Integer = Me.ObjInner.SetSectionCutSelectedForOutput(Name, Selected)
-        Return _result
+        Return Me.ObjInner.SetSectionCutSelectedForOutput(Name, Selected)
     End Function
     Public Sub New(ByVal objInner As Object)
         MyBase.New(objInner)
@@ -172,36 +144,31 @@ Friend Class wExternalAnalysisResults
     Inherits cWrapper(Of cExternalAnalysisResults)
     Implements cExternalAnalysisResults
     Private Function cExternalAnalysisResults_DeleteAllFrameForces() As Integer Implements cExternalAnalysisResults.DeleteAllFrameForces
-        Dim _result As Integer = Me.ObjInner.DeleteAllFrameForces()
-        Return _result
+        Return Me.ObjInner.DeleteAllFrameForces()
     End Function
     ''' <summary>
     ''' Name is ByRef, so any change the inner call makes to it reaches the caller's variable.
     ''' GetFrameStations, PresetFrameCases and SetFrameStations pass Name the same way.
     ''' </summary>
     Private Function cExternalAnalysisResults_DeleteFrameForces(ByRef Name As String) As Integer Implements cExternalAnalysisResults.DeleteFrameForces
-        Dim _result As Integer = Me.ObjInner.DeleteFrameForces(Name)
-        Return _result
+        Return Me.ObjInner.DeleteFrameForces(Name)
     End Function
     ''' <summary>
     ''' NumberStations and the six arrays come back together. Nothing here checks that
     ''' NumberStations matches the array lengths.
     ''' </summary>
     Private Function cExternalAnalysisResults_GetFrameForce(ByVal Name As String, ByVal LoadCase As String, ByVal StepNum As Integer, ByRef NumberStations As Integer, ByRef P As Double(), ByRef V2 As Double(), ByRef V3 As Double(), ByRef T As Double(), ByRef M2 As Double(), ByRef M3 As Double()) As Integer Implements cExternalAnalysisResults.GetFrameForce
-        Dim _result As Integer = Me.ObjInner.GetFrameForce(Name, LoadCase, StepNum, NumberStations, P, V2, V3, T, M2, M3)
-        Return _result
+        Return Me.ObjInner.GetFrameForce(Name, LoadCase, StepNum, NumberStations, P, V2, V3, T, M2, M3)
     End Function
     Private Function cExternalAnalysisResults_GetFrameStations(ByRef Name As String, ByRef NumberStations As Integer, ByRef ObjSta As Double()) As Integer Implements cExternalAnalysisResults.GetFrameStations
-        Dim _result As Integer = Me.ObjInner.GetFrameStations(Name, NumberStations, ObjSta)
-        Return _result
+        Return Me.ObjInner.GetFrameStations(Name, NumberStations, ObjSta)
     End Function
     ''' <summary>
     ''' Count is passed alongside LoadCase, and no check is made here that it matches the array
     ''' length.
     ''' </summary>
     Private Function cExternalAnalysisResults_PresetFrameCases(ByRef Name As String, ByVal Count As Integer, ByRef LoadCase As String()) As Integer Implements cExternalAnalysisResults.PresetFrameCases
-        Dim _result As Integer = Me.ObjInner.PresetFrameCases(Name, Count, LoadCase)
-        Return _result
+        Return Me.ObjInner.PresetFrameCases(Name, Count, LoadCase)
     End Function
     ''' <summary>
     ''' StepNum is an Integer here, while the cut result readers in this namespace return
@@ -209,16 +176,14 @@ Friend Class wExternalAnalysisResults
     ''' them.
     ''' </summary>
     Private Function cExternalAnalysisResults_SetFrameForce(ByVal Name As String, ByVal LoadCase As String, ByVal StepNum As Integer, ByRef P As Double(), ByRef V2 As Double(), ByRef V3 As Double(), ByRef T As Double(), ByRef M2 As Double(), ByRef M3 As Double()) As Integer Implements cExternalAnalysisResults.SetFrameForce
-        Dim _result As Integer = Me.ObjInner.SetFrameForce(Name, LoadCase, StepNum, P, V2, V3, T, M2, M3)
-        Return _result
+        Return Me.ObjInner.SetFrameForce(Name, LoadCase, StepNum, P, V2, V3, T, M2, M3)
     End Function
     ''' <summary>
     ''' ObjSta is ByRef even though it is an input, so the caller's array variable can be
     ''' replaced by the inner call.
     ''' </summary>
     Private Function cExternalAnalysisResults_SetFrameStations(ByRef Name As String, ByRef ObjSta As Double()) As Integer Implements cExternalAnalysisResults.SetFrameStations
-        Dim _result As Integer = Me.ObjInner.SetFrameStations(Name, ObjSta)
-        Return _result
+        Return Me.ObjInner.SetFrameStations(Name, ObjSta)
     End Function
     ''' <summary>
     ''' The name, case and step arrays are ByVal, so the inner call cannot replace them for the
@@ -226,8 +191,7 @@ Friend Class wExternalAnalysisResults
     ''' force arrays are ByRef. No count is checked against any array length.
     ''' </summary>
     Private Function cExternalAnalysisResults_SetFrameForceMultiple(ByVal NumberFrameNames As Integer, ByVal FrameName As String(), ByVal NumberLoadCases As Integer, ByVal LoadCase As String(), ByVal FirstStep As Integer(), ByVal LastStep As Integer(), ByRef P As Double(), ByRef V2 As Double(), ByRef V3 As Double(), ByRef T As Double(), ByRef M2 As Double(), ByRef M3 As Double()) As Integer Implements cExternalAnalysisResults.SetFrameForceMultiple
-        Dim _result As Integer = Me.ObjInner.SetFrameForceMultiple(NumberFrameNames, FrameName, NumberLoadCases, LoadCase, FirstStep, LastStep, P, V2, V3, T, M2, M3)
-        Return _result
+        Return Me.ObjInner.SetFrameForceMultiple(NumberFrameNames, FrameName, NumberLoadCases, LoadCase, FirstStep, LastStep, P, V2, V3, T, M2, M3)
     End Function
     Public Sub New(ByVal objInner As Object)
         MyBase.New(objInner)
@@ -245,93 +209,79 @@ Friend Class wAnalyze
     Inherits cWrapper(Of cAnalyze)
     Implements cAnalyze
     Private Function cAnalyze_CreateAnalysisModel() As Integer Implements cAnalyze.CreateAnalysisModel
-        Dim _result As Integer = Me.ObjInner.CreateAnalysisModel()
-        Return _result
+        Return Me.ObjInner.CreateAnalysisModel()
     End Function
     ''' <summary>
     ''' All is always forwarded, as False when omitted. Name is sent even when All is True.
     ''' </summary>
     Private Function cAnalyze_DeleteResults(ByVal Name As String, Optional ByVal All As Boolean = False) As Integer Implements cAnalyze.DeleteResults
-        Dim _result As Integer = Me.ObjInner.DeleteResults(Name, All)
-        Return _result
+        Return Me.ObjInner.DeleteResults(Name, All)
     End Function
     ''' <summary>
     ''' DOF is ByRef in both GetActiveDOF and SetActiveDOF, so even the setter can hand back a
     ''' different array.
     ''' </summary>
     Private Function cAnalyze_GetActiveDOF(ByRef DOF As Boolean()) As Integer Implements cAnalyze.GetActiveDOF
-        Dim _result As Integer = Me.ObjInner.GetActiveDOF(DOF)
-        Return _result
+        Return Me.ObjInner.GetActiveDOF(DOF)
     End Function
     ''' <summary>
     ''' NumberItems, CaseName and Status come back together, with no length check between them
     ''' here.
     ''' </summary>
     Private Function cAnalyze_GetCaseStatus(ByRef NumberItems As Integer, ByRef CaseName As String(), ByRef Status As Integer()) As Integer Implements cAnalyze.GetCaseStatus
-        Dim _result As Integer = Me.ObjInner.GetCaseStatus(NumberItems, CaseName, Status)
-        Return _result
+        Return Me.ObjInner.GetCaseStatus(NumberItems, CaseName, Status)
     End Function
     Private Function cAnalyze_GetRunCaseFlag(ByRef NumberItems As Integer, ByRef CaseName As String(), ByRef Run As Boolean()) As Integer Implements cAnalyze.GetRunCaseFlag
-        Dim _result As Integer = Me.ObjInner.GetRunCaseFlag(NumberItems, CaseName, Run)
-        Return _result
+        Return Me.ObjInner.GetRunCaseFlag(NumberItems, CaseName, Run)
     End Function
     Private Function cAnalyze_GetSolverOption(ByRef SolverType As Integer, ByRef Force32BitSolver As Boolean, ByRef StiffCase As String) As Integer Implements cAnalyze.GetSolverOption
-        Dim _result As Integer = Me.ObjInner.GetSolverOption(SolverType, Force32BitSolver, StiffCase)
-        Return _result
+        Return Me.ObjInner.GetSolverOption(SolverType, Force32BitSolver, StiffCase)
     End Function
     ''' <summary>
     ''' The _1 form adds SolverProcessType between SolverType and Force32BitSolver. Each form
     ''' forwards to its own inner member, never to the other.
     ''' </summary>
     Private Function cAnalyze_GetSolverOption_1(ByRef SolverType As Integer, ByRef SolverProcessType As Integer, ByRef Force32BitSolver As Boolean, ByRef StiffCase As String) As Integer Implements cAnalyze.GetSolverOption_1
-        Dim _result As Integer = Me.ObjInner.GetSolverOption_1(SolverType, SolverProcessType, Force32BitSolver, StiffCase)
-        Return _result
+        Return Me.ObjInner.GetSolverOption_1(SolverType, SolverProcessType, Force32BitSolver, StiffCase)
     End Function
     ''' <summary>
     ''' Stage and Original are always forwarded, using the defaults shown when omitted, so the
     ''' inner member never sees them as missing.
     ''' </summary>
     Private Function cAnalyze_ModifyUndeformedGeometry(ByVal CaseName As String, ByVal SF As Double, Optional ByVal Stage As Integer = -1, Optional ByVal Original As Boolean = False) As Integer Implements cAnalyze.ModifyUndeformedGeometry
-        Dim _result As Integer = Me.ObjInner.ModifyUndeformedGeometry(CaseName, SF, Stage, Original)
-        Return _result
+        Return Me.ObjInner.ModifyUndeformedGeometry(CaseName, SF, Stage, Original)
     End Function
     ''' <summary>
     ''' Mode, MaxDispl and Direction are forwarded unchecked. Original is always passed
     ''' explicitly.
     ''' </summary>
     Private Function cAnalyze_ModifyUndeformedGeometryModeShape(ByVal CaseName As String, ByVal Mode As Integer, ByVal MaxDispl As Double, ByVal Direction As Integer, Optional ByVal Original As Boolean = False) As Integer Implements cAnalyze.ModifyUndeformedGeometryModeShape
-        Dim _result As Integer = Me.ObjInner.ModifyUndeformedGeometryModeShape(CaseName, Mode, MaxDispl, Direction, Original)
-        Return _result
+        Return Me.ObjInner.ModifyUndeformedGeometryModeShape(CaseName, Mode, MaxDispl, Direction, Original)
     End Function
     ''' <summary>
     ''' Returns the inner run's integer directly. There is no retry or status check here, and
     ''' case status has to be read through GetCaseStatus.
     ''' </summary>
     Private Function cAnalyze_RunAnalysis() As Integer Implements cAnalyze.RunAnalysis
-        Dim _result As Integer = Me.ObjInner.RunAnalysis()
-        Return _result
+        Return Me.ObjInner.RunAnalysis()
     End Function
     Private Function cAnalyze_SetActiveDOF(ByRef DOF As Boolean()) As Integer Implements cAnalyze.SetActiveDOF
-        Dim _result As Integer = Me.ObjInner.SetActiveDOF(DOF)
-        Return _result
+        Return Me.ObjInner.SetActiveDOF(DOF)
     End Function
     ''' <summary>
     ''' All is always forwarded, as False when omitted. Name is still sent when All is True.
     ''' </summary>
     Private Function cAnalyze_SetRunCaseFlag(ByVal Name As String, ByVal Run As Boolean, Optional ByVal All As Boolean = False) As Integer Implements cAnalyze.SetRunCaseFlag
-        Dim _result As Integer = Me.ObjInner.SetRunCaseFlag(Name, Run, All)
-        Return _result
+        Return Me.ObjInner.SetRunCaseFlag(Name, Run, All)
     End Function
     ''' <summary>
     ''' StiffCase is always forwarded, using the default shown when omitted.
     ''' </summary>
     Private Function cAnalyze_SetSolverOption(ByVal SolverType As Integer, ByVal Force32BitSolver As Boolean, Optional ByVal StiffCase As String = "") As Integer Implements cAnalyze.SetSolverOption
-        Dim _result As Integer = Me.ObjInner.SetSolverOption(SolverType, Force32BitSolver, StiffCase)
-        Return _result
+        Return Me.ObjInner.SetSolverOption(SolverType, Force32BitSolver, StiffCase)
     End Function
     Private Function cAnalyze_SetSolverOption_1(ByVal SolverType As Integer, ByVal SolverProcessType As Integer, ByVal Force32BitSolver As Boolean, Optional ByVal StiffCase As String = "") As Integer Implements cAnalyze.SetSolverOption_1
-        Dim _result As Integer = Me.ObjInner.SetSolverOption_1(SolverType, SolverProcessType, Force32BitSolver, StiffCase)
-        Return _result
+        Return Me.ObjInner.SetSolverOption_1(SolverType, SolverProcessType, Force32BitSolver, StiffCase)
     End Function
     Public Sub New(ByVal objInner As Object)
         MyBase.New(objInner)

@@ -12,8 +12,7 @@ Friend Class wBASConcBox
     ''' to it lands in the caller's variable.
     ''' </summary>
     Private Function cBASConcBox_CountSuperCutWebStressPoint(ByVal Name As String, ByVal CutIndex As Integer, ByVal WebIndex As Integer, ByRef Count As Integer) As Integer Implements cBASConcBox.CountSuperCutWebStressPoint
-        Dim _result As Integer = Me.ObjInner.CountSuperCutWebStressPoint(Name, CutIndex, WebIndex, Count)
-        Return _result
+        Return Me.ObjInner.CountSuperCutWebStressPoint(Name, CutIndex, WebIndex, Count)
     End Function
     ''' <summary>
     ''' All six outputs are ByRef, including the five arrays. If the inner call replaces an
@@ -21,32 +20,28 @@ Friend Class wBASConcBox
     ''' Nothing here checks that RebarCount matches the array lengths.
     ''' </summary>
     Private Function cBASConcBox_GetSuperCutGirderRebarLong(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByRef Mat As String, ByRef RebarCount As Integer, ByRef RebarX As Double(), ByRef RebarY As Double(), ByRef DType As Integer(), ByRef RebarSize As String(), ByRef NumberBars As Integer()) As Integer Implements cBASConcBox.GetSuperCutGirderRebarLong
-        Dim _result As Integer = Me.ObjInner.GetSuperCutGirderRebarLong(Name, CutIndex, GirderIndex, Mat, RebarCount, RebarX, RebarY, DType, RebarSize, NumberBars)
-        Return _result
+        Return Me.ObjInner.GetSuperCutGirderRebarLong(Name, CutIndex, GirderIndex, Mat, RebarCount, RebarX, RebarY, DType, RebarSize, NumberBars)
     End Function
     ''' <summary>
     ''' DistBefore and DistAfter go in by value. Mat and RebarTransV come back only through
     ''' ByRef, never through the return value.
     ''' </summary>
     Private Function cBASConcBox_GetSuperCutGirderRebarTransv(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByVal DistBefore As Double, ByVal DistAfter As Double, ByRef Mat As String, ByRef RebarTransV As Double) As Integer Implements cBASConcBox.GetSuperCutGirderRebarTransv
-        Dim _result As Integer = Me.ObjInner.GetSuperCutGirderRebarTransv(Name, CutIndex, GirderIndex, DistBefore, DistAfter, Mat, RebarTransV)
-        Return _result
+        Return Me.ObjInner.GetSuperCutGirderRebarTransv(Name, CutIndex, GirderIndex, DistBefore, DistAfter, Mat, RebarTransV)
     End Function
     ''' <summary>
     ''' Y and AboveY are inputs. YCG, Area and Inertia are filled only through the ByRef
     ''' parameters, and the integer return is the inner call's own result.
     ''' </summary>
     Private Function cBASConcBox_GetSuperCutSectionPropsAtY(ByVal Name As String, ByVal CutIndex As Integer, ByVal Y As Double, ByVal AboveY As Boolean, ByRef YCG As Double, ByRef Area As Double, ByRef Inertia As Double) As Integer Implements cBASConcBox.GetSuperCutSectionPropsAtY
-        Dim _result As Integer = Me.ObjInner.GetSuperCutSectionPropsAtY(Name, CutIndex, Y, AboveY, YCG, Area, Inertia)
-        Return _result
+        Return Me.ObjInner.GetSuperCutSectionPropsAtY(Name, CutIndex, Y, AboveY, YCG, Area, Inertia)
     End Function
     ''' <summary>
     ''' Item is forwarded without a range check, so an out-of-range Item is left for the inner
     ''' call to handle.
     ''' </summary>
     Private Function cBASConcBox_GetSuperCutSectionValues(ByVal Name As String, ByVal CutIndex As Integer, ByVal Item As Integer, ByRef Value As Double) As Integer Implements cBASConcBox.GetSuperCutSectionValues
-        Dim _result As Integer = Me.ObjInner.GetSuperCutSectionValues(Name, CutIndex, Item, Value)
-        Return _result
+        Return Me.ObjInner.GetSuperCutSectionValues(Name, CutIndex, Item, Value)
     End Function
     ''' <summary>
     ''' This is a separate interface member from GetSuperCutSectionValues. It also takes Ct, Cw
@@ -54,36 +49,31 @@ Friend Class wBASConcBox
     ''' four-argument one.
     ''' </summary>
     Private Function cBASConcBox_GetSuperCutSectionValues_1(ByVal Name As String, ByVal CutIndex As Integer, ByVal Item As Integer, ByVal Ct As Double, ByVal Cw As Double, ByVal Cb As Double, ByRef Value As Double) As Integer Implements cBASConcBox.GetSuperCutSectionValues_1
-        Dim _result As Integer = Me.ObjInner.GetSuperCutSectionValues_1(Name, CutIndex, Item, Ct, Cw, Cb, Value)
-        Return _result
+        Return Me.ObjInner.GetSuperCutSectionValues_1(Name, CutIndex, Item, Ct, Cw, Cb, Value)
     End Function
     ''' <summary>
     ''' Status and the four Y outputs are written only by the inner call. This wrapper reads
     ''' none of them, so Status must be checked by the caller.
     ''' </summary>
     Private Function cBASConcBox_GetSuperCutSlabCoordsAtX(ByVal Name As String, ByVal CutIndex As Integer, ByVal X As Double, ByRef Status As Integer, ByRef Y1 As Double, ByRef Y2 As Double, ByRef Y3 As Double, ByRef Y4 As Double) As Integer Implements cBASConcBox.GetSuperCutSlabCoordsAtX
-        Dim _result As Integer = Me.ObjInner.GetSuperCutSlabCoordsAtX(Name, CutIndex, X, Status, Y1, Y2, Y3, Y4)
-        Return _result
+        Return Me.ObjInner.GetSuperCutSlabCoordsAtX(Name, CutIndex, X, Status, Y1, Y2, Y3, Y4)
     End Function
     ''' <summary>
     ''' PointIndex is not compared with the count from CountSuperCutWebStressPoint or any other
     ''' count before forwarding.
     ''' </summary>
     Private Function cBASConcBox_GetSuperCutStressPoint(ByVal Name As String, ByVal CutIndex As Integer, ByVal PointIndex As Integer, ByRef X As Double, ByRef Y As Double, ByRef MatProp As String, ByRef Location As Integer, ByRef Note As String) As Integer Implements cBASConcBox.GetSuperCutStressPoint
-        Dim _result As Integer = Me.ObjInner.GetSuperCutStressPoint(Name, CutIndex, PointIndex, X, Y, MatProp, Location, Note)
-        Return _result
+        Return Me.ObjInner.GetSuperCutStressPoint(Name, CutIndex, PointIndex, X, Y, MatProp, Location, Note)
     End Function
     ''' <summary>
     ''' Both names come back through ByRef strings. TendonIndex is passed as given, with no
     ''' bounds check here.
     ''' </summary>
     Private Function cBASConcBox_GetSuperCutTendonNames(ByVal Name As String, ByVal CutIndex As Integer, ByVal TendonIndex As Integer, ByRef BridgeTendon As String, ByRef TendonObj As String) As Integer Implements cBASConcBox.GetSuperCutTendonNames
-        Dim _result As Integer = Me.ObjInner.GetSuperCutTendonNames(Name, CutIndex, TendonIndex, BridgeTendon, TendonObj)
-        Return _result
+        Return Me.ObjInner.GetSuperCutTendonNames(Name, CutIndex, TendonIndex, BridgeTendon, TendonObj)
     End Function
     Private Function cBASConcBox_GetSuperCutTendonValues(ByVal Name As String, ByVal CutIndex As Integer, ByVal TendonIndex As Integer, ByVal Item As Integer, ByRef Value As Double) As Integer Implements cBASConcBox.GetSuperCutTendonValues
-        Dim _result As Integer = Me.ObjInner.GetSuperCutTendonValues(Name, CutIndex, TendonIndex, Item, Value)
-        Return _result
+        Return Me.ObjInner.GetSuperCutTendonValues(Name, CutIndex, TendonIndex, Item, Value)
     End Function
     ''' <summary>
     ''' NumberWebs and the three arrays are returned together. The wrapper never compares
@@ -91,19 +81,16 @@ Friend Class wBASConcBox
     ''' inner call keeping them in step.
     ''' </summary>
     Private Function cBASConcBox_GetSuperCutWebCoordsAtY(ByVal Name As String, ByVal CutIndex As Integer, ByVal Y As Double, ByRef NumberWebs As Integer, ByRef WebIsCut As Boolean(), ByRef WebLeft As Double(), ByRef WebRight As Double()) As Integer Implements cBASConcBox.GetSuperCutWebCoordsAtY
-        Dim _result As Integer = Me.ObjInner.GetSuperCutWebCoordsAtY(Name, CutIndex, Y, NumberWebs, WebIsCut, WebLeft, WebRight)
-        Return _result
+        Return Me.ObjInner.GetSuperCutWebCoordsAtY(Name, CutIndex, Y, NumberWebs, WebIsCut, WebLeft, WebRight)
     End Function
     ''' <summary>
     ''' Unlike GetSuperCutStressPoint, this form adds a WebIndex and has no Location output.
     ''' </summary>
     Private Function cBASConcBox_GetSuperCutWebStressPoint(ByVal Name As String, ByVal CutIndex As Integer, ByVal WebIndex As Integer, ByVal PointIndex As Integer, ByRef X As Double, ByRef Y As Double, ByRef MatProp As String, ByRef Note As String) As Integer Implements cBASConcBox.GetSuperCutWebStressPoint
-        Dim _result As Integer = Me.ObjInner.GetSuperCutWebStressPoint(Name, CutIndex, WebIndex, PointIndex, X, Y, MatProp, Note)
-        Return _result
+        Return Me.ObjInner.GetSuperCutWebStressPoint(Name, CutIndex, WebIndex, PointIndex, X, Y, MatProp, Note)
     End Function
     Private Function cBASConcBox_GetSuperCutWebValues(ByVal Name As String, ByVal CutIndex As Integer, ByVal WebIndex As Integer, ByVal Item As Integer, ByRef Value As Double) As Integer Implements cBASConcBox.GetSuperCutWebValues
-        Dim _result As Integer = Me.ObjInner.GetSuperCutWebValues(Name, CutIndex, WebIndex, Item, Value)
-        Return _result
+        Return Me.ObjInner.GetSuperCutWebValues(Name, CutIndex, WebIndex, Item, Value)
     End Function
     ''' <summary>
     ''' Both constructors only hand their argument to cWrapper. This class keeps no fields of
@@ -133,60 +120,50 @@ Friend Class wBASConcBox2
     ''' GetSuperCutStressPointGirder are not checked against it.
     ''' </summary>
     Private Function cBASConcBox2_CountSuperCutStressPointGirder(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByRef CountPoint As Integer) As Integer Implements cBASConcBox2.CountSuperCutStressPointGirder
-        Dim _result As Integer = Me.ObjInner.CountSuperCutStressPointGirder(Name, CutIndex, GirderIndex, CountPoint)
-        Return _result
+        Return Me.ObjInner.CountSuperCutStressPointGirder(Name, CutIndex, GirderIndex, CountPoint)
     End Function
     ''' <summary>
     ''' Item is forwarded unchecked, and its value decides which name the inner call puts in
     ''' sname.
     ''' </summary>
     Private Function cBASConcBox2_GetSuperCutGirderNames(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByVal Item As Integer, ByRef sname As String) As Integer Implements cBASConcBox2.GetSuperCutGirderNames
-        Dim _result As Integer = Me.ObjInner.GetSuperCutGirderNames(Name, CutIndex, GirderIndex, Item, sname)
-        Return _result
+        Return Me.ObjInner.GetSuperCutGirderNames(Name, CutIndex, GirderIndex, Item, sname)
     End Function
     ''' <summary>
     ''' mat is in lower case here but sits in the same position as Mat in wBASConcBox. VB names
     ''' are not case-sensitive, so the forwarded call is the same.
     ''' </summary>
     Private Function cBASConcBox2_GetSuperCutGirderRebarLong(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByRef mat As String, ByRef RebarCount As Integer, ByRef RebarX As Double(), ByRef RebarY As Double(), ByRef DType As Integer(), ByRef RebarSize As String(), ByRef NumberBars As Integer()) As Integer Implements cBASConcBox2.GetSuperCutGirderRebarLong
-        Dim _result As Integer = Me.ObjInner.GetSuperCutGirderRebarLong(Name, CutIndex, GirderIndex, mat, RebarCount, RebarX, RebarY, DType, RebarSize, NumberBars)
-        Return _result
+        Return Me.ObjInner.GetSuperCutGirderRebarLong(Name, CutIndex, GirderIndex, mat, RebarCount, RebarX, RebarY, DType, RebarSize, NumberBars)
     End Function
     Private Function cBASConcBox2_GetSuperCutGirderRebarTransv(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByVal DistBefore As Double, ByVal DistAfter As Double, ByRef mat As String, ByRef RebarTransv As Double) As Integer Implements cBASConcBox2.GetSuperCutGirderRebarTransv
-        Dim _result As Integer = Me.ObjInner.GetSuperCutGirderRebarTransv(Name, CutIndex, GirderIndex, DistBefore, DistAfter, mat, RebarTransv)
-        Return _result
+        Return Me.ObjInner.GetSuperCutGirderRebarTransv(Name, CutIndex, GirderIndex, DistBefore, DistAfter, mat, RebarTransv)
     End Function
     Private Function cBASConcBox2_GetSuperCutGirderTendonNames(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByVal TendonIndex As Integer, ByRef BridgeTendon As String, ByRef TendonObj As String) As Integer Implements cBASConcBox2.GetSuperCutGirderTendonNames
-        Dim _result As Integer = Me.ObjInner.GetSuperCutGirderTendonNames(Name, CutIndex, GirderIndex, TendonIndex, BridgeTendon, TendonObj)
-        Return _result
+        Return Me.ObjInner.GetSuperCutGirderTendonNames(Name, CutIndex, GirderIndex, TendonIndex, BridgeTendon, TendonObj)
     End Function
     ''' <summary>
     ''' GirderIndex, TendonIndex and Item are all forwarded without validation, and Value is
     ''' written only by the inner call.
     ''' </summary>
     Private Function cBASConcBox2_GetSuperCutGirderTendonValues(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByVal TendonIndex As Integer, ByVal Item As Integer, ByRef Value As Double) As Integer Implements cBASConcBox2.GetSuperCutGirderTendonValues
-        Dim _result As Integer = Me.ObjInner.GetSuperCutGirderTendonValues(Name, CutIndex, GirderIndex, TendonIndex, Item, Value)
-        Return _result
+        Return Me.ObjInner.GetSuperCutGirderTendonValues(Name, CutIndex, GirderIndex, TendonIndex, Item, Value)
     End Function
     Private Function cBASConcBox2_GetSuperCutGirderValues(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByVal Item As Integer, ByRef Value As Double) As Integer Implements cBASConcBox2.GetSuperCutGirderValues
-        Dim _result As Integer = Me.ObjInner.GetSuperCutGirderValues(Name, CutIndex, GirderIndex, Item, Value)
-        Return _result
+        Return Me.ObjInner.GetSuperCutGirderValues(Name, CutIndex, GirderIndex, Item, Value)
     End Function
     Private Function cBASConcBox2_GetSuperCutSectionValues(ByVal Name As String, ByVal CutIndex As Integer, ByVal Item As Integer, ByRef Value As Double) As Integer Implements cBASConcBox2.GetSuperCutSectionValues
-        Dim _result As Integer = Me.ObjInner.GetSuperCutSectionValues(Name, CutIndex, Item, Value)
-        Return _result
+        Return Me.ObjInner.GetSuperCutSectionValues(Name, CutIndex, Item, Value)
     End Function
     Private Function cBASConcBox2_GetSuperCutStressPointGirder(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByVal PointIndex As Integer, ByRef x As Double, ByRef y As Double, ByRef MatProp As String, ByRef Location As Integer, ByRef Note As String) As Integer Implements cBASConcBox2.GetSuperCutStressPointGirder
-        Dim _result As Integer = Me.ObjInner.GetSuperCutStressPointGirder(Name, CutIndex, GirderIndex, PointIndex, x, y, MatProp, Location, Note)
-        Return _result
+        Return Me.ObjInner.GetSuperCutStressPointGirder(Name, CutIndex, GirderIndex, PointIndex, x, y, MatProp, Location, Note)
     End Function
     ''' <summary>
     ''' This is the same signature as wBASConcBox.GetSuperCutWebCoordsAtY and takes no girder
     ''' index, even though most members of this class do.
     ''' </summary>
     Private Function cBASConcBox2_GetSuperCutWebCoordsAtY(ByVal Name As String, ByVal CutIndex As Integer, ByVal y As Double, ByRef NumberWebs As Integer, ByRef WebIsCut As Boolean(), ByRef WebLeft As Double(), ByRef WebRight As Double()) As Integer Implements cBASConcBox2.GetSuperCutWebCoordsAtY
-        Dim _result As Integer = Me.ObjInner.GetSuperCutWebCoordsAtY(Name, CutIndex, y, NumberWebs, WebIsCut, WebLeft, WebRight)
-        Return _result
+        Return Me.ObjInner.GetSuperCutWebCoordsAtY(Name, CutIndex, y, NumberWebs, WebIsCut, WebLeft, WebRight)
     End Function
     Public Sub New(ByVal objInner As Object)
         MyBase.New(objInner)
@@ -222,16 +199,14 @@ Friend Class wBASConcBox2Result
     ''' the flags are set to. NumberResults is not checked against the array lengths here.
     ''' </summary>
     Private Function cBASConcBox2Result_BridgeSuperCutForcesGirder(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByVal ResultF1 As Boolean, ByVal ResultF2 As Boolean, ByVal ResultF3 As Boolean, ByVal ResultM1 As Boolean, ByVal ResultM2 As Boolean, ByVal ResultM3 As Boolean, ByVal ResponseType As Integer, ByRef NumberResults As Integer, ByRef LoadCase As String(), ByRef StepType As String(), ByRef StepNum As Double(), ByRef F1 As Double(), ByRef F2 As Double(), ByRef F3 As Double(), ByRef M1 As Double(), ByRef M2 As Double(), ByRef M3 As Double()) As Integer Implements cBASConcBox2Result.BridgeSuperCutForcesGirder
-        Dim _result As Integer = Me.ObjInner.BridgeSuperCutForcesGirder(Name, CutIndex, GirderIndex, ResultF1, ResultF2, ResultF3, ResultM1, ResultM2, ResultM3, ResponseType, NumberResults, LoadCase, StepType, StepNum, F1, F2, F3, M1, M2, M3)
-        Return _result
+        Return Me.ObjInner.BridgeSuperCutForcesGirder(Name, CutIndex, GirderIndex, ResultF1, ResultF2, ResultF3, ResultM1, ResultM2, ResultM3, ResponseType, NumberResults, LoadCase, StepType, StepNum, F1, F2, F3, M1, M2, M3)
     End Function
     ''' <summary>
     ''' StressAveraging is a Double passed through as given. PointIndex comes before the
     ''' outputs, and only one point is asked for per call.
     ''' </summary>
     Private Function cBASConcBox2Result_BridgeSuperCutLongitStressGirder(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByVal StressAveraging As Double, ByVal PointIndex As Integer, ByRef NumberResults As Integer, ByRef LoadCase As String(), ByRef StepType As String(), ByRef StepNum As Double(), ByRef Stress As Double()) As Integer Implements cBASConcBox2Result.BridgeSuperCutLongitStressGirder
-        Dim _result As Integer = Me.ObjInner.BridgeSuperCutLongitStressGirder(Name, CutIndex, GirderIndex, StressAveraging, PointIndex, NumberResults, LoadCase, StepType, StepNum, Stress)
-        Return _result
+        Return Me.ObjInner.BridgeSuperCutLongitStressGirder(Name, CutIndex, GirderIndex, StressAveraging, PointIndex, NumberResults, LoadCase, StepType, StepNum, Stress)
     End Function
     Public Sub New(ByVal objInner As Object)
         MyBase.New(objInner)
@@ -260,51 +235,42 @@ Friend Class wBASConcSlab
     ''' CountPoint is per cut. No girder or web split exists in this class.
     ''' </summary>
     Private Function cBASConcSlab_CountSuperCutStressPoint(ByVal Name As String, ByVal CutIndex As Integer, ByRef CountPoint As Integer) As Integer Implements cBASConcSlab.CountSuperCutStressPoint
-        Dim _result As Integer = Me.ObjInner.CountSuperCutStressPoint(Name, CutIndex, CountPoint)
-        Return _result
+        Return Me.ObjInner.CountSuperCutStressPoint(Name, CutIndex, CountPoint)
     End Function
     ''' <summary>
     ''' Despite the name, there is no girder index. The arguments are those of the box form
     ''' minus GirderIndex, forwarded in the same order.
     ''' </summary>
     Private Function cBASConcSlab_GetSuperCutGirderRebarLong(ByVal Name As String, ByVal CutIndex As Integer, ByRef Mat As String, ByRef RebarCount As Integer, ByRef RebarX As Double(), ByRef RebarY As Double(), ByRef DType As Integer(), ByRef RebarSize As String(), ByRef NumberBars As Integer()) As Integer Implements cBASConcSlab.GetSuperCutGirderRebarLong
-        Dim _result As Integer = Me.ObjInner.GetSuperCutGirderRebarLong(Name, CutIndex, Mat, RebarCount, RebarX, RebarY, DType, RebarSize, NumberBars)
-        Return _result
+        Return Me.ObjInner.GetSuperCutGirderRebarLong(Name, CutIndex, Mat, RebarCount, RebarX, RebarY, DType, RebarSize, NumberBars)
     End Function
     ''' <summary>
     ''' As in the box form, Mat and RebarTransV come back ByRef. Only the girder index is
     ''' absent.
     ''' </summary>
     Private Function cBASConcSlab_GetSuperCutGirderRebarTransv(ByVal Name As String, ByVal CutIndex As Integer, ByVal DistBefore As Double, ByVal DistAfter As Double, ByRef Mat As String, ByRef RebarTransV As Double) As Integer Implements cBASConcSlab.GetSuperCutGirderRebarTransv
-        Dim _result As Integer = Me.ObjInner.GetSuperCutGirderRebarTransv(Name, CutIndex, DistBefore, DistAfter, Mat, RebarTransV)
-        Return _result
+        Return Me.ObjInner.GetSuperCutGirderRebarTransv(Name, CutIndex, DistBefore, DistAfter, Mat, RebarTransV)
     End Function
     Private Function cBASConcSlab_GetSuperCutSectionPropsAtY(ByVal Name As String, ByVal CutIndex As Integer, ByVal Y As Double, ByVal AboveY As Boolean, ByRef YCG As Double, ByRef Area As Double, ByRef Inertia As Double) As Integer Implements cBASConcSlab.GetSuperCutSectionPropsAtY
-        Dim _result As Integer = Me.ObjInner.GetSuperCutSectionPropsAtY(Name, CutIndex, Y, AboveY, YCG, Area, Inertia)
-        Return _result
+        Return Me.ObjInner.GetSuperCutSectionPropsAtY(Name, CutIndex, Y, AboveY, YCG, Area, Inertia)
     End Function
     Private Function cBASConcSlab_GetSuperCutSectionValues(ByVal Name As String, ByVal CutIndex As Integer, ByVal Item As Integer, ByRef Value As Double) As Integer Implements cBASConcSlab.GetSuperCutSectionValues
-        Dim _result As Integer = Me.ObjInner.GetSuperCutSectionValues(Name, CutIndex, Item, Value)
-        Return _result
+        Return Me.ObjInner.GetSuperCutSectionValues(Name, CutIndex, Item, Value)
     End Function
     ''' <summary>
     ''' The same five outputs as wBASConcBox.GetSuperCutSlabCoordsAtX, forwarded the same way.
     ''' </summary>
     Private Function cBASConcSlab_GetSuperCutSlabCoordsAtX(ByVal Name As String, ByVal CutIndex As Integer, ByVal X As Double, ByRef Status As Integer, ByRef Y1 As Double, ByRef Y2 As Double, ByRef Y3 As Double, ByRef Y4 As Double) As Integer Implements cBASConcSlab.GetSuperCutSlabCoordsAtX
-        Dim _result As Integer = Me.ObjInner.GetSuperCutSlabCoordsAtX(Name, CutIndex, X, Status, Y1, Y2, Y3, Y4)
-        Return _result
+        Return Me.ObjInner.GetSuperCutSlabCoordsAtX(Name, CutIndex, X, Status, Y1, Y2, Y3, Y4)
     End Function
     Private Function cBASConcSlab_GetSuperCutStressPoint(ByVal Name As String, ByVal CutIndex As Integer, ByVal PointIndex As Integer, ByRef X As Double, ByRef Y As Double, ByRef MatProp As String, ByRef Location As Integer, ByRef Note As String) As Integer Implements cBASConcSlab.GetSuperCutStressPoint
-        Dim _result As Integer = Me.ObjInner.GetSuperCutStressPoint(Name, CutIndex, PointIndex, X, Y, MatProp, Location, Note)
-        Return _result
+        Return Me.ObjInner.GetSuperCutStressPoint(Name, CutIndex, PointIndex, X, Y, MatProp, Location, Note)
     End Function
     Private Function cBASConcSlab_GetSuperCutTendonNames(ByVal Name As String, ByVal CutIndex As Integer, ByVal TendonIndex As Integer, ByRef BridgeTendon As String, ByRef TendonObj As String) As Integer Implements cBASConcSlab.GetSuperCutTendonNames
-        Dim _result As Integer = Me.ObjInner.GetSuperCutTendonNames(Name, CutIndex, TendonIndex, BridgeTendon, TendonObj)
-        Return _result
+        Return Me.ObjInner.GetSuperCutTendonNames(Name, CutIndex, TendonIndex, BridgeTendon, TendonObj)
     End Function
     Private Function cBASConcSlab_GetSuperCutTendonValues(ByVal Name As String, ByVal CutIndex As Integer, ByVal TendonIndex As Integer, ByVal Item As Integer, ByRef Value As Double) As Integer Implements cBASConcSlab.GetSuperCutTendonValues
-        Dim _result As Integer = Me.ObjInner.GetSuperCutTendonValues(Name, CutIndex, TendonIndex, Item, Value)
-        Return _result
+        Return Me.ObjInner.GetSuperCutTendonValues(Name, CutIndex, TendonIndex, Item, Value)
     End Function
     Public Sub New(ByVal objInner As Object)
         MyBase.New(objInner)
@@ -335,8 +301,7 @@ Friend Class wBASConcSlabResult
     ''' and no StressAveraging argument.
     ''' </summary>
     Private Function cBASConcSlabResult_BridgeSuperCutLongitStress(ByVal Name As String, ByVal CutIndex As Integer, ByVal PointIndex As Integer, ByRef NumberResults As Integer, ByRef LoadCase As String(), ByRef StepType As String(), ByRef StepNum As Double(), ByRef Stress As Double()) As Integer Implements cBASConcSlabResult.BridgeSuperCutLongitStress
-        Dim _result As Integer = Me.ObjInner.BridgeSuperCutLongitStress(Name, CutIndex, PointIndex, NumberResults, LoadCase, StepType, StepNum, Stress)
-        Return _result
+        Return Me.ObjInner.BridgeSuperCutLongitStress(Name, CutIndex, PointIndex, NumberResults, LoadCase, StepType, StepNum, Stress)
     End Function
     Public Sub New(ByVal objInner As Object)
         MyBase.New(objInner)
@@ -360,51 +325,41 @@ Friend Class wBASConcSolid
     Inherits cWrapper(Of cBASConcSolid)
     Implements cBASConcSolid
     Private Function cBASConcSolid_CountSuperCutStressPointGirder(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByRef CountPoint As Integer) As Integer Implements cBASConcSolid.CountSuperCutStressPointGirder
-        Dim _result As Integer = Me.ObjInner.CountSuperCutStressPointGirder(Name, CutIndex, GirderIndex, CountPoint)
-        Return _result
+        Return Me.ObjInner.CountSuperCutStressPointGirder(Name, CutIndex, GirderIndex, CountPoint)
     End Function
     ''' <summary>
     ''' Item is forwarded unchecked. Only the inner call decides what sname receives.
     ''' </summary>
     Private Function cBASConcSolid_GetSuperCutGirderNames(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByVal Item As Integer, ByRef sname As String) As Integer Implements cBASConcSolid.GetSuperCutGirderNames
-        Dim _result As Integer = Me.ObjInner.GetSuperCutGirderNames(Name, CutIndex, GirderIndex, Item, sname)
-        Return _result
+        Return Me.ObjInner.GetSuperCutGirderNames(Name, CutIndex, GirderIndex, Item, sname)
     End Function
     Private Function cBASConcSolid_GetSuperCutGirderRebarLong(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByRef mat As String, ByRef RebarCount As Integer, ByRef RebarX As Double(), ByRef RebarY As Double(), ByRef DType As Integer(), ByRef RebarSize As String(), ByRef NumberBars As Integer()) As Integer Implements cBASConcSolid.GetSuperCutGirderRebarLong
-        Dim _result As Integer = Me.ObjInner.GetSuperCutGirderRebarLong(Name, CutIndex, GirderIndex, mat, RebarCount, RebarX, RebarY, DType, RebarSize, NumberBars)
-        Return _result
+        Return Me.ObjInner.GetSuperCutGirderRebarLong(Name, CutIndex, GirderIndex, mat, RebarCount, RebarX, RebarY, DType, RebarSize, NumberBars)
     End Function
     Private Function cBASConcSolid_GetSuperCutGirderRebarTransv(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByVal DistBefore As Double, ByVal DistAfter As Double, ByRef mat As String, ByRef RebarTransv As Double) As Integer Implements cBASConcSolid.GetSuperCutGirderRebarTransv
-        Dim _result As Integer = Me.ObjInner.GetSuperCutGirderRebarTransv(Name, CutIndex, GirderIndex, DistBefore, DistAfter, mat, RebarTransv)
-        Return _result
+        Return Me.ObjInner.GetSuperCutGirderRebarTransv(Name, CutIndex, GirderIndex, DistBefore, DistAfter, mat, RebarTransv)
     End Function
     Private Function cBASConcSolid_GetSuperCutGirderTendonNames(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByVal TendonIndex As Integer, ByRef BridgeTendon As String, ByRef TendonObj As String) As Integer Implements cBASConcSolid.GetSuperCutGirderTendonNames
-        Dim _result As Integer = Me.ObjInner.GetSuperCutGirderTendonNames(Name, CutIndex, GirderIndex, TendonIndex, BridgeTendon, TendonObj)
-        Return _result
+        Return Me.ObjInner.GetSuperCutGirderTendonNames(Name, CutIndex, GirderIndex, TendonIndex, BridgeTendon, TendonObj)
     End Function
     Private Function cBASConcSolid_GetSuperCutGirderTendonValues(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByVal TendonIndex As Integer, ByVal Item As Integer, ByRef Value As Double) As Integer Implements cBASConcSolid.GetSuperCutGirderTendonValues
-        Dim _result As Integer = Me.ObjInner.GetSuperCutGirderTendonValues(Name, CutIndex, GirderIndex, TendonIndex, Item, Value)
-        Return _result
+        Return Me.ObjInner.GetSuperCutGirderTendonValues(Name, CutIndex, GirderIndex, TendonIndex, Item, Value)
     End Function
     Private Function cBASConcSolid_GetSuperCutGirderValues(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByVal Item As Integer, ByRef Value As Double) As Integer Implements cBASConcSolid.GetSuperCutGirderValues
-        Dim _result As Integer = Me.ObjInner.GetSuperCutGirderValues(Name, CutIndex, GirderIndex, Item, Value)
-        Return _result
+        Return Me.ObjInner.GetSuperCutGirderValues(Name, CutIndex, GirderIndex, Item, Value)
     End Function
     Private Function cBASConcSolid_GetSuperCutSectionValues(ByVal Name As String, ByVal CutIndex As Integer, ByVal Item As Integer, ByRef Value As Double) As Integer Implements cBASConcSolid.GetSuperCutSectionValues
-        Dim _result As Integer = Me.ObjInner.GetSuperCutSectionValues(Name, CutIndex, Item, Value)
-        Return _result
+        Return Me.ObjInner.GetSuperCutSectionValues(Name, CutIndex, Item, Value)
     End Function
     Private Function cBASConcSolid_GetSuperCutStressPointGirder(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByVal PointIndex As Integer, ByRef x As Double, ByRef y As Double, ByRef MatProp As String, ByRef Location As Integer, ByRef Note As String) As Integer Implements cBASConcSolid.GetSuperCutStressPointGirder
-        Dim _result As Integer = Me.ObjInner.GetSuperCutStressPointGirder(Name, CutIndex, GirderIndex, PointIndex, x, y, MatProp, Location, Note)
-        Return _result
+        Return Me.ObjInner.GetSuperCutStressPointGirder(Name, CutIndex, GirderIndex, PointIndex, x, y, MatProp, Location, Note)
     End Function
     ''' <summary>
     ''' This takes no girder index, like the other GetSuperCutWebCoordsAtY forms, even though
     ''' the rest of this class is girder-indexed.
     ''' </summary>
     Private Function cBASConcSolid_GetSuperCutWebCoordsAtY(ByVal Name As String, ByVal CutIndex As Integer, ByVal y As Double, ByRef NumberWebs As Integer, ByRef WebIsCut As Boolean(), ByRef WebLeft As Double(), ByRef WebRight As Double()) As Integer Implements cBASConcSolid.GetSuperCutWebCoordsAtY
-        Dim _result As Integer = Me.ObjInner.GetSuperCutWebCoordsAtY(Name, CutIndex, y, NumberWebs, WebIsCut, WebLeft, WebRight)
-        Return _result
+        Return Me.ObjInner.GetSuperCutWebCoordsAtY(Name, CutIndex, y, NumberWebs, WebIsCut, WebLeft, WebRight)
     End Function
     Public Sub New(ByVal objInner As Object)
         MyBase.New(objInner)
@@ -432,12 +387,10 @@ Friend Class wBASConcSolidResult
     ''' array is passed ByRef regardless of the flags.
     ''' </summary>
     Private Function cBASConcSolidResult_BridgeSuperCutForcesGirder(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByVal ResultF1 As Boolean, ByVal ResultF2 As Boolean, ByVal ResultF3 As Boolean, ByVal ResultM1 As Boolean, ByVal ResultM2 As Boolean, ByVal ResultM3 As Boolean, ByVal ResponseType As Integer, ByRef NumberResults As Integer, ByRef LoadCase As String(), ByRef StepType As String(), ByRef StepNum As Double(), ByRef F1 As Double(), ByRef F2 As Double(), ByRef F3 As Double(), ByRef M1 As Double(), ByRef M2 As Double(), ByRef M3 As Double()) As Integer Implements cBASConcSolidResult.BridgeSuperCutForcesGirder
-        Dim _result As Integer = Me.ObjInner.BridgeSuperCutForcesGirder(Name, CutIndex, GirderIndex, ResultF1, ResultF2, ResultF3, ResultM1, ResultM2, ResultM3, ResponseType, NumberResults, LoadCase, StepType, StepNum, F1, F2, F3, M1, M2, M3)
-        Return _result
+        Return Me.ObjInner.BridgeSuperCutForcesGirder(Name, CutIndex, GirderIndex, ResultF1, ResultF2, ResultF3, ResultM1, ResultM2, ResultM3, ResponseType, NumberResults, LoadCase, StepType, StepNum, F1, F2, F3, M1, M2, M3)
     End Function
     Private Function cBASConcSolidResult_BridgeSuperCutLongitStressGirder(ByVal Name As String, ByVal CutIndex As Integer, ByVal GirderIndex As Integer, ByVal StressAveraging As Double, ByVal PointIndex As Integer, ByRef NumberResults As Integer, ByRef LoadCase As String(), ByRef StepType As String(), ByRef StepNum As Double(), ByRef Stress As Double()) As Integer Implements cBASConcSolidResult.BridgeSuperCutLongitStressGirder
-        Dim _result As Integer = Me.ObjInner.BridgeSuperCutLongitStressGirder(Name, CutIndex, GirderIndex, StressAveraging, PointIndex, NumberResults, LoadCase, StepType, StepNum, Stress)
-        Return _result
+        Return Me.ObjInner.BridgeSuperCutLongitStressGirder(Name, CutIndex, GirderIndex, StressAveraging, PointIndex, NumberResults, LoadCase, StepType, StepNum, Stress)
     End Function
     Public Sub New(ByVal objInner As Object)
         MyBase.New(objInner)
