@@ -17,8 +17,7 @@ Friend Class wBDRS_AASHTO_LRFD_2007
 	''' assigns it, so its value after a non-success status is whatever the inner call left there.
 	''' </summary>
 	Private Function GetCheckType(ByVal RequestName As String, ByRef CheckType As Integer) As Integer Implements cBDRS_AASHTO_LRFD_2007.GetCheckType
-		Dim ret As Integer = ObjInner.GetCheckType(RequestName, CheckType)
-		Return ret
+		Return ObjInner.GetCheckType(RequestName, CheckType)
 	End Function
 
 	''' <summary>
@@ -26,8 +25,7 @@ Friend Class wBDRS_AASHTO_LRFD_2007
 	''' by the inner object alone. Value is written only by the inner call.
 	''' </summary>
 	Private Function GetLiveLoadDistrib(ByVal RequestName As String, ByVal Item As Integer, ByRef Value As Double) As Integer Implements cBDRS_AASHTO_LRFD_2007.GetLiveLoadDistrib
-		Dim ret As Integer = ObjInner.GetLiveLoadDistrib(RequestName, Item, Value)
-		Return ret
+		Return ObjInner.GetLiveLoadDistrib(RequestName, Item, Value)
 	End Function
 
 	''' <summary>
@@ -35,8 +33,7 @@ Friend Class wBDRS_AASHTO_LRFD_2007
 	''' GetCheckType reads the inner object's state, not a copy held here.
 	''' </summary>
 	Private Function SetCheckType(ByVal RequestName As String, ByVal CheckType As Integer) As Integer Implements cBDRS_AASHTO_LRFD_2007.SetCheckType
-		Dim ret As Integer = ObjInner.SetCheckType(RequestName, CheckType)
-		Return ret
+		Return ObjInner.SetCheckType(RequestName, CheckType)
 	End Function
 
 	''' <summary>
@@ -44,8 +41,7 @@ Friend Class wBDRS_AASHTO_LRFD_2007
 	''' what Values are allowed is enforced, if at all, by the inner object.
 	''' </summary>
 	Private Function SetLiveLoadDistrib(ByVal RequestName As String, ByVal Item As Integer, ByVal Value As Double) As Integer Implements cBDRS_AASHTO_LRFD_2007.SetLiveLoadDistrib
-		Dim ret As Integer = ObjInner.SetLiveLoadDistrib(RequestName, Item, Value)
-		Return ret
+		Return ObjInner.SetLiveLoadDistrib(RequestName, Item, Value)
 	End Function
 
 	''' <summary>
