@@ -129,8 +129,7 @@ Public Class Helper
         Dim com_obj As String = ShellOut(fullPath)
         ' com_obj is a String, so the channel-name constructor of wOAPI is chosen rather than the
         ' Object one.
-        Dim ZenleLixObject = New wOAPI(com_obj)
-        Return ZenleLixObject
+        Return New wOAPI(com_obj)
     End Function
 
     Private Function IsCOM() As Boolean
@@ -229,10 +228,8 @@ Public Class Helper
         ' named after this assembly. Returns an empty string if none qualifies.
         For Each oapiPath In oapiPaths
 
-            Dim foundPath As String = oapiPath.Value
-
             If File.Exists(Path.Combine(Path.GetDirectoryName(oapiPath.Value), OAPI_BASE)) Then
-                Return foundPath
+                Return oapiPath.Value
             End If
         Next
 
