@@ -192,9 +192,8 @@ Imports System.Runtime.InteropServices
            ' assembly, and the highest such version wins.
            Dim strApiDLL As String = System.Reflection.Assembly.GetExecutingAssembly().GetName().Name & ".dll"
            For Each kvp In dicVerPath
-               Dim path As String = kvp.Value
                If System.IO.File.Exists(System.IO.Path.Combine(System.IO.Path.GetDirectoryName(kvp.Value), strApiDLL)) Then
-                   Return path
+                   Return kvp.Value
                End If
            Next
 
