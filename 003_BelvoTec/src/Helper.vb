@@ -460,12 +460,12 @@ Public Class Helper
     Private Shared Function GetCaseSensitivePath(ByVal filePath As String) As String
         Dim result As String = filePath
         Try
-            Dim name = Path.GetDirectoryName(filePath)
-            Dim ext = Path.GetFileName(filePath)
+            Dim directoryName = Path.GetDirectoryName(filePath)
+            Dim fileName = Path.GetFileName(filePath)
             ' The file name is used as the search pattern, so the match comes back with its
             ' on-disk casing. If anything fails or nothing matches, the input path is returned
             ' unchanged.
-            Dim other = Directory.GetFiles(name, ext).FirstOrDefault()
+            Dim other = Directory.GetFiles(directoryName, fileName).FirstOrDefault()
             If (Not String.IsNullOrWhiteSpace(other)) Then
                 result = other
             End If
