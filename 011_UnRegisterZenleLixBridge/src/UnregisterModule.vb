@@ -54,10 +54,10 @@ Module UnregisterModule
         If Is64BitOperatingSystem Then
             ' The label names the bitness opposite to this process: a 64-bit process prints "32",
             ' a 32-bit process prints "64".
-            Dim cur_bitsstr As String = If(Is64BitProcess, "32", "64")
+            Dim other_bitsstr As String = If(Is64BitProcess, "32", "64")
 
             For Each progid As String In progids_dotnet_64
-                Console.Write(" Unregistering {0} ({1}bit)... ", progid, cur_bitsstr)
+                Console.Write(" Unregistering {0} ({1}bit)... ", progid, other_bitsstr)
                 If UnregisterNET(progid, True) Then Console.WriteLine("Done!")
             Next
         End If
