@@ -392,19 +392,18 @@ Public Class TextureXShader
             Catch ex As Exception
             End Try
             Dim plan As Double
-            Const ppi As Double = 3.141592653589793
             Dim paa As Double = ellev
             plan = CalCulateAngle2(Position.X - Focus.X, Position.Y - Focus.Y)
             ellev = CalCulateAngle2(z, xy)
             paa = ellev
-            plan = plan + (Graphics.SpecularLightPlan * ppi / 180)
-            ellev = ellev + (Graphics.SpecularLightElevation * ppi / 180)
+            plan = plan + (Graphics.SpecularLightPlan * Math.PI / 180)
+            ellev = ellev + (Graphics.SpecularLightElevation * Math.PI / 180)
             ' If the offset pushes elevation to -pi or below, the offset is dropped and the
             ' negated camera elevation is used.
-            If ellev <= -ppi Then
-                ellev = -paa                ' There's some limit (ppi) because of the potential radius
+            If ellev <= -Math.PI Then
+                ellev = -paa                ' There's some limit (Math.PI) because of the potential radius
             End If
-            If ellev >= ppi Then
+            If ellev >= Math.PI Then
                 plan = plan
             End If
             ' Abs(Sin) keeps x and y on the side of the plan angle even when the elevation goes
@@ -445,17 +444,16 @@ Public Class TextureXShader
             Catch ex As Exception
             End Try
             Dim planAngle As Double
-            Const ppi As Double = 3.141592653589793
             Dim paa As Double = ellev
             planAngle = CalCulateAngle2(Position.X - Focus.X, Position.Y - Focus.Y)
             ellev = CalCulateAngle2(z, xy)
             paa = ellev
-            planAngle = planAngle + (Plan * ppi / 180)
-            ellev = ellev + (Elevation * ppi / 180)
-            If ellev <= -ppi Then
-                ellev = -paa                ' There's some limit (ppi) because of the potential radius
+            planAngle = planAngle + (Plan * Math.PI / 180)
+            ellev = ellev + (Elevation * Math.PI / 180)
+            If ellev <= -Math.PI Then
+                ellev = -paa                ' There's some limit (Math.PI) because of the potential radius
             End If
-            If ellev >= ppi Then
+            If ellev >= Math.PI Then
                 planAngle = planAngle
             End If
             outvec.X = Math.Abs(Math.Sin(ellev)) * Math.Cos(planAngle)
