@@ -236,7 +236,7 @@ Public Class TextureXShader
                                          ByVal camera As Vector4, ByVal focus As Vector4, ByVal isSelected As Boolean, ByVal FrontFaceBackFaceColorSame As Boolean) As Boolean
         Try
             Dim colorvector As Vector4
-            Dim InputAssemblerInfo As Vector4
+            Dim lightDarkness As Vector4
             Dim MaterialDiffuse As Vector4
 
             'Tranpose matrices for shader
@@ -269,7 +269,7 @@ Public Class TextureXShader
             ' These slots carry values other than their names suggest. lightDarkness gets
             ' ScreenNear in w and zeros elsewhere. MaterialDiffuse gets the texture size in xy and
             ' ScreenDepth in w, for example (2048, 2048, 0, ScreenDepth).
-            InputAssemblerInfo = New Vector4(0.0, 0.0, 0.0, Graphics.DXSystem.Configuration.ScreenNear)
+            lightDarkness = New Vector4(0.0, 0.0, 0.0, Graphics.DXSystem.Configuration.ScreenNear)
             MaterialDiffuse = New Vector4(textureDimX, textureDimY, 0.0, Graphics.DXSystem.Configuration.ScreenDepth)
 
             ' Clamping writes back into Graphics, so out-of-range settings are corrected for good.
@@ -299,7 +299,7 @@ Public Class TextureXShader
             ' are both 0.
             MatrixBuff.SpecularLightDirection = PerformSpecularLightRotation()
             MatrixBuff.DirectionalLightDirection = PerformLightRotationVector(Graphics.DirectionalLightPlan, Graphics.DirectionalLightElevation)
-            MatrixBuff.lightDarkness = InputAssemblerInfo
+            MatrixBuff.lightDarkness = lightDarkness
             MatrixBuff.MaterialDiffuse = MaterialDiffuse
 
             MappedResource.Write(Of MatrixBuffer)(MatrixBuff)
@@ -392,16 +392,16 @@ Public Class TextureXShader
             Catch ex As Exception
             End Try
             Dim plan As Double
-            Dim paa As Double = ellev
+            Dim cameraEllev As Double = ellev
             plan = CalCulateAngle2(Position.X - Focus.X, Position.Y - Focus.Y)
             ellev = CalCulateAngle2(z, xy)
-            paa = ellev
+            cameraEllev = ellev
             plan = plan + (Graphics.SpecularLightPlan * Math.PI / 180)
             ellev = ellev + (Graphics.SpecularLightElevation * Math.PI / 180)
             ' If the offset pushes elevation to -pi or below, the offset is dropped and the
             ' negated camera elevation is used.
             If ellev <= -Math.PI Then
-                ellev = -paa                ' There's some limit (Math.PI) because of the potential radius
+                ellev = -cameraEllev                ' There's some limit (Math.PI) because of the potential radius
             End If
             If ellev >= Math.PI Then
                 plan = plan
@@ -444,14 +444,14 @@ Public Class TextureXShader
             Catch ex As Exception
             End Try
             Dim planAngle As Double
-            Dim paa As Double = ellev
+            Dim cameraEllev As Double = ellev
             planAngle = CalCulateAngle2(Position.X - Focus.X, Position.Y - Focus.Y)
             ellev = CalCulateAngle2(z, xy)
-            paa = ellev
+            cameraEllev = ellev
             planAngle = planAngle + (Plan * Math.PI / 180)
             ellev = ellev + (Elevation * Math.PI / 180)
             If ellev <= -Math.PI Then
-                ellev = -paa                ' There's some limit (Math.PI) because of the potential radius
+                ellev = -cameraEllev                ' There's some limit (Math.PI) because of the potential radius
             End If
             If ellev >= Math.PI Then
                 planAngle = planAngle
@@ -536,14 +536,14 @@ Public Class TextureXShader
             ' comes from a file. In that case the file's vertex output must match the hull
             ' shader's input.
             Dim domainShaderByteCode As CompilationResult = ShaderBytecode.Compile(shaderresource, "DSMain", "ds_5_0")
-            Dim vertexHullCode As CompilationResult = ShaderBytecode.Compile(shaderresource, "HSMain", "hs_5_0")
+            Dim hullShaderByteCode As CompilationResult = ShaderBytecode.Compile(shaderresource, "HSMain", "hs_5_0")
 
 
             'Create the shader objects.
             VertexShader = New VertexShader(device, vertexShaderByteCode)
             PixelShader = New PixelShader(device, pixelShaderByteCode)
             DomainShader = New DomainShader(device, domainShaderByteCode)
-            HullShader = New HullShader(device, vertexHullCode)
+            HullShader = New HullShader(device, hullShaderByteCode)
 
             Dim inputElementDescs As InputElement() = New InputElement() {
                 New InputElement("POSITION", 0, Format.R32G32B32_Float, 0, 0, InputClassification.PerVertexData, 0),
@@ -562,7 +562,7 @@ Public Class TextureXShader
             vertexShaderByteCode.Dispose()
             pixelShaderByteCode.Dispose()
             domainShaderByteCode.Dispose()
-            vertexHullCode.Dispose()
+            hullShaderByteCode.Dispose()
 
             ' SizeInBytes must equal the size of the MatrixBuffer written in SetShaderParameters
             ' (336 bytes), because that single Write fills the whole buffer after WriteDiscard.
@@ -582,10 +582,10 @@ Public Class TextureXShader
                 ReDim Texture(0 To Max_Textures - 1)
                 ReDim TextureNP(0 To Max_Textures - 1)
 
-                Dim filename1 As Bitmap = My.Resources.brick_4_diff_4k
-                Dim filename1NP As Bitmap = My.Resources.brick_4_nor_dx_4k
-                filename1.Dispose()
-                filename1NP.Dispose()
+                Dim brickDiffuseBitmap As Bitmap = My.Resources.brick_4_diff_4k
+                Dim brickNormalBitmap As Bitmap = My.Resources.brick_4_nor_dx_4k
+                brickDiffuseBitmap.Dispose()
+                brickNormalBitmap.Dispose()
                 Me.Texture(0) = LoadTextureFromFile(device, context, My.Resources.brick_4_diff_4k)
                 Me.TextureNP(0) = LoadTextureFromFile(device, context, My.Resources.brick_4_nor_dx_4k)
                 Me.Texture(1) = LoadTextureFromFile(device, context, My.Resources.Stone_Texture_diff)
@@ -714,12 +714,12 @@ Public Class TextureXShader
         ' The bits are unlocked only after the Texture2D constructor has copied the initial data.
         sourceBitmap.UnlockBits(data)
 
-        Dim objectX = New ShaderResourceView(device, textureObject)
+        Dim textureView = New ShaderResourceView(device, textureObject)
         ' The view keeps its own reference to the resource, so the local texture can be released
         ' here.
         textureObject.Dispose()
 
-        Return objectX
+        Return textureView
     End Function
 
     ''' <summary>
@@ -752,10 +752,10 @@ Public Class TextureXShader
         Dim textureObject = New Texture2D(device, textureDescription, New DataRectangle() {dataRect})
         sourceBitmap.UnlockBits(data)
 
-        Dim objectX = New ShaderResourceView(device, textureObject)
+        Dim textureView = New ShaderResourceView(device, textureObject)
         textureObject.Dispose()
 
-        Return objectX
+        Return textureView
     End Function
 
     ''' <summary>
