@@ -340,9 +340,6 @@ Public Class ColorNormalShader
             settings = New Vector4(CSng(Graphics.UseBackFaceColor), CSng(Graphics.UseSpecularLight), CSng(Graphics.UseDirectionalLight), -1)
         End If
 
-        Dim lightDarkness As Vector4 = New Vector4(0, 0, 0, 0)
-        Dim MaterialDiffuse As Vector4 = New Vector4(0, 0, 0, 0)
-
         If Graphics.AmbientFactor < 0 Then
             Graphics.AmbientFactor = 0
         End If

@@ -346,9 +346,6 @@ Public Class TextureXShader
             settings = New Vector4(Graphics.UseBackFaceColor, Graphics.UseSpecularLight, Graphics.UseDirectionalLight, -1)
         End If
 
-        Dim test2 = New Vector4(0.0, 0.0, 0.0, 0.0)
-        Dim test3 = New Vector4(0.0, 0.0, 0.0, 0.0)
-
         If (Graphics.AmbientFactor < 0) Then Graphics.AmbientFactor = 0
         If (Graphics.AmbientFactor > 1) Then Graphics.AmbientFactor = 1
 
