@@ -172,15 +172,15 @@ Partial Class fTableRowDetails
         Dim dataTable As DataTable = m_DataSet.Tables(m_SelectedTableIndex)
 
         If dt.ExtendedProperties.ContainsKey("TableName") Then
-            dt.ExtendedProperties(CObj("TableName")) = CObj(dataTable.TableName)
+            dt.ExtendedProperties("TableName") = dataTable.TableName
         Else
-            dt.ExtendedProperties.Add(CObj("TableName"), CObj(dataTable.TableName))
+            dt.ExtendedProperties.Add("TableName", dataTable.TableName)
         End If
 
         If dt.ExtendedProperties.ContainsKey("RowNumber") Then
-            dt.ExtendedProperties(CObj("RowNumber")) = CObj(rowNumber)
+            dt.ExtendedProperties("RowNumber") = rowNumber
         Else
-            dt.ExtendedProperties.Add(CObj("RowNumber"), CObj(rowNumber))
+            dt.ExtendedProperties.Add("RowNumber", rowNumber)
         End If
 
         ' The single selected row is transposed: each source column becomes one output row of
@@ -188,14 +188,14 @@ Partial Class fTableRowDetails
         For j As Integer = 0 To dataTable.Columns.Count - 1
             Dim paramName As String
             If dataTable.Columns.Item(j).ExtendedProperties.ContainsKey("Description") Then
-                paramName = dataTable.Columns.Item(j).ExtendedProperties.Item(CObj("Description")).ToString()
+                paramName = dataTable.Columns.Item(j).ExtendedProperties.Item("Description").ToString()
             Else
                 paramName = ""
             End If
 
             Dim units As String
             If dataTable.Columns.Item(j).ExtendedProperties.ContainsKey("Units") Then
-                units = dataTable.Columns.Item(j).ExtendedProperties.Item(CObj("Units")).ToString()
+                units = dataTable.Columns.Item(j).ExtendedProperties.Item("Units").ToString()
             Else
                 units = ""
             End If
