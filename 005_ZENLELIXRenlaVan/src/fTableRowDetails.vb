@@ -273,18 +273,11 @@ Partial Class fTableRowDetails
 
 
     Private Function CreateExcelInstance() As Object
-        Dim oXL As Object
-
-        oXL = CreateObject("Excel.Application")
-        Return oXL
+        Return CreateObject("Excel.Application")
     End Function
 
     Private Function InitializeWorkbook(ByVal inApplication As Object) As Object
-        Dim oWb As Object
-
-        oWb = inApplication.Workbooks.Add()
-
-        Return oWb
+        Return inApplication.Workbooks.Add()
     End Function
 
     Private Function WriteExcelTable(ByVal inDataTable As DataTable, _
