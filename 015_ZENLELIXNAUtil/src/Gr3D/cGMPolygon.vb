@@ -85,7 +85,7 @@ Public Class cGMPolygon
         aArea.ParentID = Me.ParentID
         aArea.ParentType = Me.ParentType
 
-        Return CType(aArea, iGeomEntity3D)
+        Return aArea
     End Function
 
     Public Sub AssignColor(ByVal inClr As Integer) _
@@ -116,7 +116,7 @@ Public Class cGMPolygon
         Dim aEnts As New cGMEntities(0)
         Dim aTris() As cGMTriangle = Me.GetTriangles(inUseCW)
         For i As Integer = 1 To aTris.GetUpperBound(0)
-            aEnts.Add(CType(aTris(i), iGeomEntity3D))
+            aEnts.Add(aTris(i))
         Next
 
         Return aEnts

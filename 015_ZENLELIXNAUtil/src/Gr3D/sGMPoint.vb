@@ -83,7 +83,7 @@ Public Structure sGMPoint
     Public Function Clone() As iGeomEntity3D _
         Implements iGeomEntity3D.Clone
 
-        Return CType(Me, iGeomEntity3D)
+        Return Me
     End Function
     ''' <summary>
     ''' Assigns the input color to this point entity, and all of its child entities

@@ -13,7 +13,7 @@ Namespace Gr3D
 
 
             For i = 1 To num - 1
-                a = CType(i - 1, Double) * Me.Ang1 / ZENLELIX.NAUtil.Common.xApp.PI180
+                a = (i - 1) * Me.Ang1 / ZENLELIX.NAUtil.Common.xApp.PI180
                 Dim myRect As New sPlateRectangle(Me.H1, Me.W1, Me.T1, New sPoint3D(0, 0, 0), New sPoint3D(0, 0, 0), 0.0)
                 mycmp = myRect.GetLocalMesh(inMeshPref)
                 mycmp.Move(Me.H1 / 2, Me.R2, 0)
