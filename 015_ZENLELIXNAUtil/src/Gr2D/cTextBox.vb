@@ -1572,9 +1572,7 @@ NoGreekCharacter:
         rect = graphics.MeasureCharacterRanges(text, font, rect, format)(0).GetBounds(graphics)
 
         ' Rounds the right edge up by truncating Right + 1: 23.4 gives 24.
-        Dim aWidth As Integer = CInt(Fix(rect.Right + 1))
-
-        Return aWidth
+        Return CInt(Fix(rect.Right + 1))
     End Function
 
 End Class

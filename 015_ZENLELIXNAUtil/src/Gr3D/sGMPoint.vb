@@ -116,8 +116,7 @@ Public Structure sGMPoint
     ''' <remarks></remarks>
     Public Function DistanceFromPoint(ByVal inPt As sGMPoint) As Double
         ' This is straight-line distance. From (0,0,0) to (3,4,0) it is 5.
-        Dim aDist As Double = System.Math.Sqrt((Me.X - inPt.X) ^ 2 + (Me.Y - inPt.Y) ^ 2 + (Me.Z - inPt.Z) ^ 2)
-        Return aDist
+        Return System.Math.Sqrt((Me.X - inPt.X) ^ 2 + (Me.Y - inPt.Y) ^ 2 + (Me.Z - inPt.Z) ^ 2)
     End Function
 
     Public Sub AlignFromLineToOrigin(ByVal inRefLine As sLine3D) _

@@ -58,8 +58,7 @@ Namespace Gr3D
         Function GetGlobalMesh(ByVal inMeshPref As cMeshPreferences) As cGMEntities
             ' Returns the local mesh as is, because GetLocalMesh already places every part at Pt1
             ' or the insertion point.
-            Dim mycmp As cGMEntities = GetLocalMesh(inMeshPref)
-            Return mycmp
+            Return GetLocalMesh(inMeshPref)
         End Function
         Function GetLocalMesh(ByVal inMeshPref As cMeshPreferences) As cGMEntities
             Dim cmp As New cGMEntities(0)
