@@ -192,7 +192,7 @@ Imports System.Runtime.InteropServices
     Public Overrides Function WritePoint2D(ByVal inObj As Gr2D.sPoint2D) As Common.FunctionResponse
         Const functionNAme As String = "WritePoint2D"
         Dim ScaleX As Double = ScaleFactor
-        Dim ugh As Object
+        Dim pointObject As Object
         Try
             ' create point data array.
             Dim cirCen(2) As Double
@@ -201,10 +201,10 @@ Imports System.Runtime.InteropServices
             cirCen(1) = inObj.Y * ScaleX
             cirCen(2) = 0
             ' AutoCAD takes points as three doubles, so Z is always 0.
-            ugh = moSpace.AddPoint(cirCen)
-            ugh.Layer = inObj.DrawProps.Layer
+            pointObject = moSpace.AddPoint(cirCen)
+            pointObject.Layer = inObj.DrawProps.Layer
             ' Colour index 256 means ByLayer, so the entity takes its layer's colour.
-            ugh.TrueColor.ColorIndex = 256
+            pointObject.TrueColor.ColorIndex = 256
         Catch ex As Exception
         End Try
     End Function
@@ -586,7 +586,7 @@ Imports System.Runtime.InteropServices
 
     Public Overrides Function WriteArrowPointer(ByVal inPt1 As Gr2D.sPoint2D, ByVal inPt2 As Gr2D.sPoint2D, ByVal inPt3 As Gr2D.sPoint2D, ByVal inArrow As Gr2D.sArrowHead, ByVal inFmt As Gr2D.sDrawProperties) As Common.FunctionResponse
         Dim tmpLn As New Gr2D.cLine2D(inPt2, inPt3)
-        Dim ope As Double = tmpLn.AngleDeg()
+        Dim arrowAngle As Double = tmpLn.AngleDeg()
         Dim pLine As New Gr2D.cPolyLine2D(3)
         pLine.Points(1) = inPt1
         pLine.Points(2) = inPt2
@@ -596,10 +596,10 @@ Imports System.Runtime.InteropServices
 
         ' The head is drawn with isLeftSide True only for angles strictly between 170 and 190,
         ' or exactly 0 or 360.
-        If ope > 170 And ope < 190 Or ope = 360 Or ope = 0 Then
-            WriteArrowHead(inArrow, inPt3, True, ope, inFmt)
+        If arrowAngle > 170 And arrowAngle < 190 Or arrowAngle = 360 Or arrowAngle = 0 Then
+            WriteArrowHead(inArrow, inPt3, True, arrowAngle, inFmt)
         Else
-            WriteArrowHead(inArrow, inPt3, False, ope, inFmt)
+            WriteArrowHead(inArrow, inPt3, False, arrowAngle, inFmt)
         End If
 
     End Function

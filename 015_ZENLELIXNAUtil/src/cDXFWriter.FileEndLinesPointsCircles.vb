@@ -423,7 +423,7 @@ Partial Public Class cDXFWriter
         Dim xx1cor As Double
         Dim yy1cor As Double
         Dim zz1cor As Double
-        Dim JoisotropicHandle As Integer
+        Dim CircleHandle As Integer
 
         Dim knt_s As String
 
@@ -431,13 +431,13 @@ Partial Public Class cDXFWriter
         yy1cor = center.Y
         zz1cor = center.Z
 
-        JoisotropicHandle = Jhandle
+        CircleHandle = Jhandle
 
         PrintLine(f2n, "  0")
         PrintLine(f2n, "CIRCLE")
         'the handle is absolutely necessary
         PrintLine(f2n, "  5")
-        PrintLine(f2n, Hex(JoisotropicHandle))
+        PrintLine(f2n, Hex(CircleHandle))
         PrintLine(f2n, "100")
         PrintLine(f2n, "AcDbEntity")
 
