@@ -48,8 +48,8 @@ Public Class cTextArray
             For cline = 1 To NRows
                 Dim LineArray As String() = dataLine(cline).Split(",".ToCharArray())
 
-                Dim test As Integer = Math.Min(NCols, LineArray.GetUpperBound(0) + 1)
-                For i = 1 To test
+                Dim lineColCount As Integer = Math.Min(NCols, LineArray.GetUpperBound(0) + 1)
+                For i = 1 To lineColCount
                     If LineArray(i - 1) = "" Then LineArray(i - 1) = "0"
                     Data(cline, i) = LineArray(i - 1)
                 Next i

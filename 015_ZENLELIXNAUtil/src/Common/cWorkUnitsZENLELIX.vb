@@ -379,10 +379,10 @@ Namespace Common
             ' The value 1 is formatted with its unit and the text after the single space is kept,
             ' so "1 mm" gives "mm". Text with no space or with more than one space gives "". If
             ' the formatted text is Nothing, Split throws and the catch also returns "".
-            Dim xxx As String = cDisplayUnit.GetDisplayValue(1, inItemType, True)
+            Dim valueWithUnit As String = cDisplayUnit.GetDisplayValue(1, inItemType, True)
             Dim xArr() As String
             Try
-                xArr = xxx.Split(" ".ToCharArray)
+                xArr = valueWithUnit.Split(" ".ToCharArray)
                 If xArr.Count = 2 Then
                     Return xArr(1)
                 End If
@@ -393,10 +393,10 @@ Namespace Common
         End Function
         Public Overridable Function UnitLabel(ByVal inItemType As eDataTypes) As String
             ' The same split rule applies after the type is mapped through Get_eType.
-            Dim xxx As String = cDisplayUnit.GetDisplayValue(1, Get_eType(inItemType), True)
+            Dim valueWithUnit As String = cDisplayUnit.GetDisplayValue(1, Get_eType(inItemType), True)
             Dim xArr() As String
             Try
-                xArr = xxx.Split(" ".ToCharArray)
+                xArr = valueWithUnit.Split(" ".ToCharArray)
                 If xArr.Count = 2 Then
                     Return xArr(1)
                 End If
