@@ -26,7 +26,7 @@ Partial Public Class cDXFWriter
         Dim x4 As Single
         Dim y4 As Single
         Dim z4 As Single
-        Dim LLL As Integer
+        Dim FaceHandle As Integer
         Dim string1 As String
 
         ' Only indexes 1 to 4 are read. Index 0 is ignored, and each array needs an upper bound of
@@ -45,13 +45,13 @@ Partial Public Class cDXFWriter
         z4 = zz(4)
         ' Each entity takes the current Jhandle as its hex handle (group 5) and then advances it
         ' by one, so handles stay unique only while every entity writer follows this pattern.
-        LLL = Jhandle
+        FaceHandle = Jhandle
         ' Each value line follows its group code line, and the pairs must stay in this order for a
         ' DXF reader to parse the entity.
         PrintLine(f2n, "  0")
         PrintLine(f2n, "3DFACE")
         PrintLine(f2n, "  5")
-        PrintLine(f2n, Hex(LLL))
+        PrintLine(f2n, Hex(FaceHandle))
         PrintLine(f2n, "100")
         PrintLine(f2n, "AcDbEntity")
         PrintLine(f2n, "  8")
@@ -149,8 +149,8 @@ Partial Public Class cDXFWriter
             string1 = Right(Str(z4), Len(Str(z4)) - 1)
         End If
         PrintLine(f2n, string1)
-        LLL = LLL + 1
-        Jhandle = LLL
+        FaceHandle = FaceHandle + 1
+        Jhandle = FaceHandle
     End Function
 
     ''' <summary>
@@ -262,14 +262,14 @@ Partial Public Class cDXFWriter
         With inObj
             Dim myZENLELIXCol As Short = GetColorFromLayer(.DrawProps.Layer, .DrawProps.LineColor)
             Dim myTypeS As String = GetACADLineType(.DrawProps.LineStyle)
-            Dim myLayer_Renamed As String = .DrawProps.Layer
+            Dim myLayer As String = .DrawProps.Layer
             ' Entities without a layer go to "General".
-            If myLayer_Renamed = "" Then
-                myLayer_Renamed = "General"
+            If myLayer = "" Then
+                myLayer = "General"
             End If
 
             ' Coordinates are multiplied by ScaleFactor here, and z is always 0.
-            MakeZ52AddLine(myTempFileNo, CSng(.Pt1.X * myScaleF), CSng(.Pt1.Y * myScaleF), 0, CSng(.Pt2.X * myScaleF), CSng(.Pt2.Y * myScaleF), 0, myLayer_Renamed, myZENLELIXCol, myTypeS)
+            MakeZ52AddLine(myTempFileNo, CSng(.Pt1.X * myScaleF), CSng(.Pt1.Y * myScaleF), 0, CSng(.Pt2.X * myScaleF), CSng(.Pt2.Y * myScaleF), 0, myLayer, myZENLELIXCol, myTypeS)
         End With
     End Function
 
