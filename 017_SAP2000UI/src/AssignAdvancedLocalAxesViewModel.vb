@@ -15,10 +15,10 @@ Public Class AssignAdvancedLocalAxesViewModel
                   ByVal myLocalPlane2 As ePlane2,
                   ByVal myAxialVector As CSIMDIForm.SAP2000Form.TYVectorSpecification,
                   ByVal myPlaneVector As CSIMDIForm.SAP2000Form.TYVectorSpecification,
-                  Optional ByVal viewAction As eViewAction = CType(-1, eViewAction)
+                  Optional ByVal viewAction As eViewAction = eViewAction.NotSpecified
                  )
         ' -1 stands for "not given", because an optional enum parameter needs a constant default.
-        If viewAction = -1 Then viewAction = DefaultViewAction()
+        If viewAction = eViewAction.NotSpecified Then viewAction = DefaultViewAction()
         ' This dialog always runs as Add. Edit is folded into it, matching DefaultViewAction.
         If viewAction = eViewAction.Edit Then viewAction = eViewAction.Add
         _ActualViewAction = viewAction

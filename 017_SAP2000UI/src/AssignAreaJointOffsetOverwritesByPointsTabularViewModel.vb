@@ -365,7 +365,7 @@ Public Class AssignAreaJointOffsetOverwritesByPointsTabularViewModel
     ''' bound must then be at least 100.
     ''' </summary>
     Public Sub New(ByVal offset() As Double, _
-                   Optional ByVal viewAction As eViewAction = CType(-1, eViewAction))
+                   Optional ByVal viewAction As eViewAction = eViewAction.NotSpecified)
 
         'Initialize Me.Offset
         If offset Is Nothing Then
@@ -385,7 +385,7 @@ Public Class AssignAreaJointOffsetOverwritesByPointsTabularViewModel
 
         ' -1 marks an omitted argument, which is replaced by the default action. Properties is
         ' treated as Modify.
-        If viewAction = CType(-1, eViewAction) Then viewAction = DefaultViewAction()
+        If viewAction = eViewAction.NotSpecified Then viewAction = DefaultViewAction()
         If viewAction = eViewAction.Properties Then viewAction = eViewAction.Modify
         _ActualViewAction = viewAction
 

@@ -130,7 +130,7 @@ Public Class AssignAreaSpringsViewModel
     Private _LocalText As String
 
     Public Sub New()
-        Call MyBase.New(CType(-1, ZENLELIX.Core.UI.eViewAction))
+        Call MyBase.New(ZENLELIX.Core.UI.eViewAction.NotSpecified)
         DoNewActions()
     End Sub
 

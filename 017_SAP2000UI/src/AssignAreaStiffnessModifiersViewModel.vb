@@ -48,7 +48,7 @@ Public Class AssignAreaStiffnessModifiersViewModel
 #End Region
 
     Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
         DoNewActions()
     End Sub
     Sub New(ByVal viewAction As eViewAction)

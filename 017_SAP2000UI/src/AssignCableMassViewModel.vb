@@ -5,7 +5,7 @@ Public Class AssignCableMassViewModel
 	Inherits ViewModelBaseAssign
 
 	Public Sub New()
-		MyBase.New(CType(-1, eViewAction))
+		MyBase.New(eViewAction.NotSpecified)
 		DoNewActions()
 	End Sub
 

@@ -15,7 +15,7 @@ Public Class AssignCableMaterialOverwritesViewModel
 	End Enum
 
 	Public Sub New()
-		MyBase.New(CType(-1, eViewAction))
+		MyBase.New(eViewAction.NotSpecified)
 		DoNewActions()
 	End Sub
 

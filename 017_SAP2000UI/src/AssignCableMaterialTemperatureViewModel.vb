@@ -6,7 +6,7 @@ Public Class AssignCableMaterialTemperatureViewModel
 	Inherits ViewModelBaseAssign
 
 	Public Sub New()
-		MyBase.New(CType(-1, eViewAction))
+		MyBase.New(eViewAction.NotSpecified)
 		DoNewActions()
 	End Sub
 

@@ -48,7 +48,7 @@ Public Class AssignFramePDeltaForceViewModel
 
     Public Sub New()
 
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
         DoNewActions()
 
     End Sub

@@ -12,7 +12,7 @@ Public Class AssignJointMergeNumbersViewModel
     End Sub
 
     Public Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
         DoNewActions()
     End Sub
 

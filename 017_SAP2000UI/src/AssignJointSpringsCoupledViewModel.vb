@@ -73,12 +73,12 @@ Namespace SAP2000UI
         Public Sub New(ByRef parent As AssignJointSpringsViewModel,
                        ByRef springStiffness() As Double,
                        cSysType As AssignJointSpringsViewModel.eCSysType,
-                       Optional ByVal viewAction As eViewAction = CType(-1, eViewAction))
+                       Optional ByVal viewAction As eViewAction = eViewAction.NotSpecified)
 
             ' A value of -1 is the marker for "no view action passed", because an Optional
             ' parameter needs a constant default. It is replaced by DefaultViewAction, which is
             ' eAdd.
-            If CInt(viewAction) = -1 Then viewAction = DefaultViewAction()
+            If viewAction = eViewAction.NotSpecified Then viewAction = DefaultViewAction()
 
             ' A duplicate opens as a new entry, so later code only has to deal with Add, Update or
             ' View.

@@ -30,7 +30,7 @@ Public Class AssignJointSpringsViewModel
     End Enum
 
     Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
         DoNewActions()
     End Sub
 

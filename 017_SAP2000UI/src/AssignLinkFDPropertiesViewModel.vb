@@ -20,7 +20,7 @@ Public Class AssignLinkFDPropertiesViewModel
     Public Sub New()
 
         ' -1 has no named member in eViewAction, so it is cast from the integer.
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
 
         DoNewActions()
 

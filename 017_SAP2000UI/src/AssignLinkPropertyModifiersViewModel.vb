@@ -22,7 +22,7 @@ Public Class AssignLinkPropertyModifiersViewModel
 #Region "Public Interface"
 
     Public Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
         DoNewActions()
     End Sub
 

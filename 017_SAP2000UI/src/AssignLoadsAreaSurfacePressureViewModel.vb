@@ -32,7 +32,7 @@ Public Class AssignLoadsAreaSurfacePressureViewModel
     ' for the Main page for Area Object
     '
     Public Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
         Call DoNewActions()
     End Sub
 

@@ -30,7 +30,7 @@ Namespace SAP2000UI
         Private Shared SavedApplyOption As ViewModelBaseAssign.eApplyOption = ViewModelBaseAssign.eApplyOption.Replace
 
         Public Sub New()
-            MyBase.New(CType(-1, eViewAction)) 'Pass in a dummy setting.
+            MyBase.New(eViewAction.NotSpecified) 'Pass in a dummy setting.
 
             DoNewActions()
         End Sub

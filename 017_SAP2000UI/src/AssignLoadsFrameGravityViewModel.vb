@@ -30,7 +30,7 @@ Namespace SAP2000UI
 
 #Region " Constructors "
     Public Sub New()
-      MyBase.New(CType(-1, eViewAction))
+      MyBase.New(eViewAction.NotSpecified)
 
       DoNewActions()
     End Sub

@@ -17,7 +17,7 @@ Public Class AssignLoadsLinkGravityViewModel
     Protected Shared SavedApplyOption As eApplyOption = eApplyOption.Replace
 
     Public Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
         DoNewActions()
     End Sub
 

@@ -13,7 +13,7 @@ Namespace SAP2000UI
         Inherits ViewModelBaseAssign
 
         Public Sub New()
-            MyBase.New(CType(-1, eViewAction))
+            MyBase.New(eViewAction.NotSpecified)
         End Sub
 
         Public Sub New(viewAction As eViewAction)

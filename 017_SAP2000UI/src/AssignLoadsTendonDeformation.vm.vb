@@ -6,7 +6,7 @@ Namespace SAP2000UI
         Inherits AssignLoadsDeformationBaseViewModel
 
         Public Sub New()
-            MyBase.New(CType(-1, eViewAction))
+            MyBase.New(eViewAction.NotSpecified)
             DoNewActions()
         End Sub
 

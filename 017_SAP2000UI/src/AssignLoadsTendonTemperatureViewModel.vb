@@ -26,7 +26,7 @@ Public Class AssignLoadsTendonTemperatureViewModel
     'public interface
 
     Public Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
         DoNewActions()
     End Sub
 

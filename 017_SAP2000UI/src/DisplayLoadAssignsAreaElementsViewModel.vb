@@ -8,7 +8,7 @@ Public Class DisplayLoadAssignsAreaElementsViewModel
     Inherits ViewModelBaseDisplayElementLoadAssigns
 
     Public Sub New()
-        MyBase.New(CType(-1, eViewAction)) 'Pass -1 to NOT launch the view modally at the end of this constructor
+        MyBase.New(eViewAction.NotSpecified) 'Pass -1 to NOT launch the view modally at the end of this constructor
         DoNewActions()
     End Sub
 

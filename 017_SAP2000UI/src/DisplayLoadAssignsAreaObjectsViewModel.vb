@@ -128,7 +128,7 @@ Public Class DisplayLoadAssignsAreaObjectsViewModel
     Private _BottomText As String
 
     Public Sub New()
-        MyBase.New(CType(-1, ZENLELIX.Core.UI.eViewAction))
+        MyBase.New(ZENLELIX.Core.UI.eViewAction.NotSpecified)
         DoNewActions()
     End Sub
 

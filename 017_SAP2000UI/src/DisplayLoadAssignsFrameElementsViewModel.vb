@@ -7,7 +7,7 @@ Public Class DisplayLoadAssignsFrameElementsViewModel
 
 #Region "Constructors"
     Public Sub New()
-        MyBase.New(CType(-1, ZENLELIX.Core.UI.eViewAction))
+        MyBase.New(ZENLELIX.Core.UI.eViewAction.NotSpecified)
         DoNewActions()
     End Sub
     Public Sub New(ByVal viewAction As ZENLELIX.Core.UI.eViewAction)

@@ -18,7 +18,7 @@ Public Class DisplayLoadAssignsLinkObjectsViewModel
     ''' Both constructors run DoNewActions, so setup is the same whichever one is used.
     ''' </summary>
     Public Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
         DoNewActions()
     End Sub
 

@@ -99,7 +99,7 @@ Namespace SAP2000UI
     Private Shared SavedSelectedStrainComponentName As String = cEnumTypeConverter.GetEnumDescription(eSolidStrainComponent.Strain11, False)
 
     Public Sub New()
-      MyBase.New(CType(-1, eViewAction))
+      MyBase.New(eViewAction.NotSpecified)
       Me.DoNewActions()
     End Sub
 

@@ -63,7 +63,7 @@ Public Class DisplayLoadAssignsTendonElementsViewModel
 #Region " Constructor "
     Public Sub New()
         ' Passing -1 lets this form be built without a view action.
-        MyBase.New(-1) 'ViewAction is ignored on this form
+        MyBase.New(ZENLELIX.Core.UI.eViewAction.NotSpecified) 'ViewAction is ignored on this form
         DoNewActions()
     End Sub
     Public Sub New(ByVal viewAction As ZENLELIX.Core.UI.eViewAction)

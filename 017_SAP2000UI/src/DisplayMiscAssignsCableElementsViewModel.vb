@@ -51,7 +51,7 @@ Public Class DisplayMiscAssignsCableElementsViewModel
   Private Shared SavedAssignmentType As eAssignmentType = eAssignmentType.SectionProperties
 
   Public Sub New()
-    MyBase.New(CType(-1, eViewAction))
+    MyBase.New(eViewAction.NotSpecified)
     DoNewActions()
   End Sub
 

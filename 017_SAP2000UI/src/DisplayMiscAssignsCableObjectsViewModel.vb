@@ -104,7 +104,7 @@ Public Class DisplayMiscAssignsCableObjectsViewModel
 #End Region
 
     Public Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
         DoNewActions()
     End Sub
 

@@ -63,7 +63,7 @@ Namespace SAP2000UI
         Private _FrameObjectsExist As Boolean
 
         Public Sub New()
-            MyBase.New(CType(-1, eViewAction))
+            MyBase.New(eViewAction.NotSpecified)
             DoNewActions()
         End Sub
 

@@ -62,7 +62,7 @@ Namespace SAP2000UI
         Private _JointObjectsExist As Boolean
 
         Public Sub New()
-            MyBase.New(CType(-1, eViewAction))
+            MyBase.New(eViewAction.NotSpecified)
             DoNewActions()
         End Sub
 

@@ -10,7 +10,7 @@ Namespace SAP2000UI
 		Inherits ViewModelBaseDisplay
 
 		Public Sub New()
-			MyBase.New(CType(-1, ZENLELIX.Core.UI.eViewAction))
+			MyBase.New(ZENLELIX.Core.UI.eViewAction.NotSpecified)
 			Call DoNewActions()
 		End Sub
 

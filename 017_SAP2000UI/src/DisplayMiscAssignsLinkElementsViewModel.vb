@@ -42,7 +42,7 @@ Namespace SAP2000UI
 #Region "Public Constructors"
 
         Public Sub New()
-            MyBase.New(CType(-1, eViewAction))
+            MyBase.New(eViewAction.NotSpecified)
             DoNewActions()
         End Sub
 

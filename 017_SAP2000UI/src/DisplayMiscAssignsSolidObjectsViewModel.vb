@@ -63,7 +63,7 @@ Public Class DisplayMiscAssignsSolidObjectsViewModel : Inherits ViewModelBaseDis
 
 #Region "Constructors"
   Public Sub New()
-    MyBase.New(CType(-1, ZENLELIX.Core.UI.eViewAction))
+    MyBase.New(ZENLELIX.Core.UI.eViewAction.NotSpecified)
     DoNewActions()
   End Sub
 

@@ -50,7 +50,7 @@ Public Class DisplayMiscAssignsTendonObjectsViewModel : Inherits ViewModelBaseDi
 
 #Region "Constructors"
   Public Sub New()
-    MyBase.New(CType(-1, ZENLELIX.Core.UI.eViewAction))
+    MyBase.New(ZENLELIX.Core.UI.eViewAction.NotSpecified)
     DoNewActions()
   End Sub
 

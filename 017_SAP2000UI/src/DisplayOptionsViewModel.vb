@@ -131,7 +131,7 @@ Public Class DisplayOptionsViewModel
 #End Region
 
     Public Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
         DoNewActions()
     End Sub
 

@@ -119,7 +119,7 @@ Public Class DisplayShellStressesViewModel
     Private m_ContourUnitsType As eContourUnitsType = eContourUnitsType.StressOutput
 
     Public Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
         DoNewActions()
     End Sub
 

@@ -198,7 +198,7 @@ Public Class DisplaySolidStressesViewModel
     End Sub
 
     Public Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
         DoNewActions()
     End Sub
 

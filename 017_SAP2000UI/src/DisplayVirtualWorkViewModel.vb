@@ -6,7 +6,7 @@ Public Class DisplayVirtualWorkViewModel
     Inherits ViewModelBaseDisplay
 
     Public Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
         DoNewActions()
     End Sub
 

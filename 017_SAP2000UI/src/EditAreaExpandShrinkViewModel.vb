@@ -41,7 +41,7 @@ Namespace SAP2000UI
 
 #Region " Public Constructors "
         Public Sub New()
-            MyBase.New(CType(-1, ZENLELIX.Core.UI.eViewAction))
+            MyBase.New(ZENLELIX.Core.UI.eViewAction.NotSpecified)
             DoNewActions()
         End Sub
 

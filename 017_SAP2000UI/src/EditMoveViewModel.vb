@@ -18,7 +18,7 @@ Public Class EditMoveViewModel
 
 #Region "Constructor"
     Public Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
         DoNewActions()
     End Sub
 

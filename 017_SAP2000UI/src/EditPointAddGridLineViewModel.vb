@@ -100,7 +100,7 @@ Public Class EditPointAddGridLineViewModel
 
 #Region "Constructor"
     Public Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
         DoNewActions()
     End Sub
 

@@ -28,7 +28,7 @@ Namespace SAP2000UI
 
 #Region "constructors"
         Public Sub New()
-            MyBase.New(CType(-1, eViewAction))
+            MyBase.New(eViewAction.NotSpecified)
             DoNewActions()
         End Sub
         Public Sub New(ByVal viewAction As eViewAction)

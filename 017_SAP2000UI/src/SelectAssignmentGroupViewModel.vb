@@ -11,7 +11,7 @@ Namespace SAP2000UI
 
 #Region "Constructor"
         Public Sub New()
-            MyBase.New(CType(-1, eViewAction))
+            MyBase.New(eViewAction.NotSpecified)
             DoNewActions()
         End Sub
 

@@ -49,7 +49,7 @@ Public Class SelectAssignmentJointSupportViewModel
     Private _LocalText As String = "Joint Local"
 
     Public Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
         DoNewActions()
     End Sub
 

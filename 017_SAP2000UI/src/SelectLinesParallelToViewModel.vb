@@ -22,7 +22,7 @@ Public Class SelectLinesParallelToViewModel
     Public Sub New()
         ' Passes -1 as the view action; the other constructor takes it from the caller. Both run
         ' the same setup.
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
 
         DoNewActions()
     End Sub

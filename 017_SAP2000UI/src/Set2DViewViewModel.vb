@@ -119,7 +119,7 @@ Public Class Set2DViewViewModel
 
     Public Sub New()
 
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
 
         DoNewActions()
 

@@ -27,7 +27,7 @@ Public Class Set3DViewViewModel
     Private Shared SavedApertureAngle As Double = 60.0#
 
     Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
 
         DoNewActions()
 

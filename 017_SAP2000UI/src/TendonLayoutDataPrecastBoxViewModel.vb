@@ -62,7 +62,7 @@ Public Class TendonLayoutDataPrecastBoxViewModel
     ''' section.
     ''' </summary>
     Sub New(ByVal frameSection As SAP2000Form.SECTIONARRAY)
-        SetViewAction(CType(-1, eViewAction))
+        SetViewAction(eViewAction.NotSpecified)
         _OneFrameSection = frameSection
 
         _TendonSectionNameList = New List(Of String)
@@ -118,7 +118,7 @@ Public Class TendonLayoutDataPrecastBoxViewModel
     ''' editable.
     ''' </summary>
     Private Sub SetViewAction(ByVal viewAction As eViewAction)
-        If viewAction = CType(-1, eViewAction) Then viewAction = DefaultViewAction()
+        If viewAction = eViewAction.NotSpecified Then viewAction = DefaultViewAction()
         If viewAction = eViewAction.View Then viewAction = eViewAction.Modify
         _ActualViewAction = viewAction
     End Sub
@@ -1345,7 +1345,7 @@ Public Class TendonLayoutDataPrecastBoxViewModel
         myTendonLoad.Alive = True
         Dim tempList As FrameSectionTendonLoadsViewModel = Nothing
         Dim tempView As FrameSectionTendonLoadViewModel
-        tempView = New FrameSectionTendonLoadViewModel(tempList, myTendonLoad, CType(-1, eViewAction))
+        tempView = New FrameSectionTendonLoadViewModel(tempList, myTendonLoad, eViewAction.NotSpecified)
         Dim bCanceled As Boolean = tempView.ViewCancelled
         If Not bCanceled Then
             _TendonLoad = myTendonLoad.Clone

@@ -86,7 +86,7 @@ Public Class TendonLayoutDataViewModel
     ''' </summary>
     Sub New(ByVal frameSection As SAP2000Form.SECTIONARRAY)
 
-        SetViewAction(-1)
+        SetViewAction(eViewAction.NotSpecified)
 
         _OneFrameSection = frameSection
         Dim i As Integer
@@ -191,7 +191,7 @@ Public Class TendonLayoutDataViewModel
     Private Sub SetViewAction(ByVal viewAction As eViewAction)
         ' -1 selects the default action. ReadOnly is turned into Modify, so this dialog always
         ' opens editable.
-        If viewAction = -1 Then viewAction = DefaultViewAction()
+        If viewAction = eViewAction.NotSpecified Then viewAction = DefaultViewAction()
         If viewAction = eViewAction.ReadOnly Then viewAction = eViewAction.Modify
         _ActualViewAction = viewAction
     End Sub

@@ -13,7 +13,7 @@ Public MustInherit Class ViewModelBaseDisplayElementLoadAssigns : Inherits ViewM
 #Region " Constructors "
 
     Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
     End Sub
 
     Sub New(ByVal viewAction As eViewAction)

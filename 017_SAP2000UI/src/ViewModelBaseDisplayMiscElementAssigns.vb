@@ -12,7 +12,7 @@ Public MustInherit Class ViewModelBaseDisplayMiscElementAssigns : Inherits ViewM
 #Region " Constructors "
 
     Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
     End Sub
 
     Sub New(ByVal viewAction As eViewAction)

@@ -20,7 +20,7 @@ Public MustInherit Class ViewModelBaseDisplayObjectLoadAssigns : Inherits ViewMo
 #Region " Constructors "
 
     Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
         _LoadPatternNameList = New List(Of String)
     End Sub
 

@@ -54,7 +54,7 @@ Public Class DisplayMiscAssignsLinkObjectsViewModel
     ''' named member.
     ''' </summary>
     Public Sub New()
-        MyBase.New(CType(-1, eViewAction))
+        MyBase.New(eViewAction.NotSpecified)
         DoNewActions()
     End Sub
 
