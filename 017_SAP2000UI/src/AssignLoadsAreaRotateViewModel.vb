@@ -185,13 +185,13 @@ Public Class AssignLoadsAreaRotateViewModel
 
 	Public Overrides ReadOnly Property SAP2000HelpTopic() As eSAP2000HelpTopic
 		Get
-			Return CType(48, eSAP2000HelpTopic)
+			Return eSAP2000HelpTopic.Area_Loads_Rotate_Asolid_
 		End Get
 	End Property
 
 	Public Overrides ReadOnly Property ZENLELIXBridgeHelpTopic() As eZENLELIXBridgeHelpTopic
 		Get
-			Return CType(29, eZENLELIXBridgeHelpTopic)
+			Return eZENLELIXBridgeHelpTopic.Area_Loads_Rotate_Asolid_
 		End Get
 	End Property
 

@@ -107,7 +107,7 @@ Public Class AssignLoadsSolidGravityViewModel : Inherits AssignLoadsGravityBaseV
 
     Public Overrides ReadOnly Property SAP2000HelpTopic As eSAP2000HelpTopic
         Get
-            Return CType(640, eSAP2000HelpTopic)
+            Return eSAP2000HelpTopic.Solid_Loads_Gravity
         End Get
     End Property
 

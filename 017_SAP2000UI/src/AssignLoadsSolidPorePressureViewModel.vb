@@ -99,7 +99,7 @@ Public Class AssignLoadsSolidPorePressureViewModel : Inherits AssignLoadsPressur
 
     Public Overrides ReadOnly Property SAP2000HelpTopic As eSAP2000HelpTopic
         Get
-            Return CType(641, eSAP2000HelpTopic)
+            Return eSAP2000HelpTopic.Solid_Loads_Pore_Pressure
         End Get
     End Property
 

@@ -137,7 +137,7 @@ Public Class AssignLoadsSolidStrainViewModel : Inherits AssignLoadsStrainBaseVie
 
     Public Overrides ReadOnly Property SAP2000HelpTopic As eSAP2000HelpTopic
         Get
-            Return CType(643, eSAP2000HelpTopic)
+            Return eSAP2000HelpTopic.Solid_Loads_Strain
         End Get
     End Property
 

@@ -150,7 +150,7 @@ Public Class AssignLoadsSolidSurfacePressureViewModel : Inherits AssignLoadsPres
 
     Public Overrides ReadOnly Property SAP2000HelpTopic As eSAP2000HelpTopic
         Get
-            Return CType(644, eSAP2000HelpTopic)
+            Return eSAP2000HelpTopic.Solid_Loads_Surface_Pressure
         End Get
     End Property
 

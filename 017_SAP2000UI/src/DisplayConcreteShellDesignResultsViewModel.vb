@@ -1202,7 +1202,7 @@ Namespace SAP2000UI
 #Region " SAP Data Help "
         Public Overrides ReadOnly Property SAP2000HelpTopic() As eSAP2000HelpTopic
             Get
-                Return CType(607, eSAP2000HelpTopic)
+                Return eSAP2000HelpTopic.Show_Forces_Stresses_Shells
             End Get
         End Property
 #End Region
@@ -1210,7 +1210,7 @@ Namespace SAP2000UI
 #Region " ZENLELIX.Spreadsheet.Help "
         Public Overrides ReadOnly Property ZENLELIXBridgeHelpTopic() As eZENLELIXBridgeHelpTopic
             Get
-                Return CType(670, eZENLELIXBridgeHelpTopic)
+                Return eZENLELIXBridgeHelpTopic.Show_Shell_Force_Stress_Plots
             End Get
         End Property
 #End Region

@@ -196,13 +196,13 @@ Public Class DisplayLoadAssignsJointObjectsViewModel
 
     Public Overrides ReadOnly Property SAP2000HelpTopic() As eSAP2000HelpTopic
         Get
-            Return CType(615, eSAP2000HelpTopic)
+            Return eSAP2000HelpTopic.Show_Load_Assigns_Joints
         End Get
     End Property
 
     Public Overrides ReadOnly Property ZENLELIXBridgeHelpTopic() As eZENLELIXBridgeHelpTopic
         Get
-            Return CType(657, eZENLELIXBridgeHelpTopic)
+            Return eZENLELIXBridgeHelpTopic.Show_Load_Assigns_Joints
         End Get
     End Property
 

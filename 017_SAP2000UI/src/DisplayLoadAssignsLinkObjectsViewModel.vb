@@ -183,13 +183,13 @@ Public Class DisplayLoadAssignsLinkObjectsViewModel
 
     Public Overrides ReadOnly Property SAP2000HelpTopic() As eSAP2000HelpTopic
         Get
-            Return CType(616, eSAP2000HelpTopic)
+            Return eSAP2000HelpTopic.Show_Load_Assigns_Link
         End Get
     End Property
 
     Public Overrides ReadOnly Property ZENLELIXBridgeHelpTopic() As eZENLELIXBridgeHelpTopic
         Get
-            Return CType(658, eZENLELIXBridgeHelpTopic)
+            Return eZENLELIXBridgeHelpTopic.Show_Load_Assigns_Link
         End Get
     End Property
 

@@ -1402,13 +1402,13 @@ Public Class DisplayShellStressesViewModel
 
     Public Overrides ReadOnly Property SAP2000HelpTopic() As eSAP2000HelpTopic
         Get
-            Return CType(607, eSAP2000HelpTopic)
+            Return eSAP2000HelpTopic.Show_Forces_Stresses_Shells
         End Get
     End Property
 
     Public Overrides ReadOnly Property ZENLELIXBridgeHelpTopic() As eZENLELIXBridgeHelpTopic
         Get
-            Return CType(670, eZENLELIXBridgeHelpTopic)
+            Return eZENLELIXBridgeHelpTopic.Show_Shell_Force_Stress_Plots
         End Get
     End Property
 

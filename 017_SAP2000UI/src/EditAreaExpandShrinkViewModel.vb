@@ -227,13 +227,13 @@ Namespace SAP2000UI
 #Region " Help "
         Public Overrides ReadOnly Property SAP2000HelpTopic() As ZENLELIX.Core.UI.eSAP2000HelpTopic
             Get
-                Return CType(765, ZENLELIX.Core.UI.eSAP2000HelpTopic)
+                Return ZENLELIX.Core.UI.eSAP2000HelpTopic.Expand_Shrink_Areas
             End Get
         End Property
 
         Public Overrides ReadOnly Property ZENLELIXBridgeHelpTopic() As ZENLELIX.Core.UI.eZENLELIXBridgeHelpTopic
             Get
-                Return CType(273, ZENLELIX.Core.UI.eZENLELIXBridgeHelpTopic)
+                Return ZENLELIX.Core.UI.eZENLELIXBridgeHelpTopic.Expand_Shrink_Areas
             End Get
         End Property
 

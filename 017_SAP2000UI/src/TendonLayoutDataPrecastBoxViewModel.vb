@@ -351,13 +351,13 @@ Public Class TendonLayoutDataPrecastBoxViewModel
 
     Public Overrides ReadOnly Property SAP2000HelpTopic() As eSAP2000HelpTopic
         Get
-            Return CType(1852, eSAP2000HelpTopic)
+            Return eSAP2000HelpTopic.Tendon_Layout_Data_Form_Precast_Box
         End Get
     End Property
 
     Public Overrides ReadOnly Property ZENLELIXBridgeHelpTopic() As eZENLELIXBridgeHelpTopic
         Get
-            Return CType(1852, eZENLELIXBridgeHelpTopic)
+            Return eZENLELIXBridgeHelpTopic.Tendon_Layout_Data_Form_Precast_Box
         End Get
     End Property
 
