@@ -592,7 +592,7 @@ Public Class AssignJointPanelZonesViewModel
                 zoneData.type = 1
             Case ePanelZoneType.ElasticPropertiesFromColumnWithDoubler
                 zoneData.type = 2
-                zoneData.doubler = CType(SavedDoublerPlateThickness, Double)
+                zoneData.doubler = SavedDoublerPlateThickness
             Case ePanelZoneType.SpecifiedSpringProperties
                 zoneData.type = 3
                 zoneData.MajorConstant = SavedMajorSpringStiffness
@@ -603,7 +603,7 @@ Public Class AssignJointPanelZonesViewModel
                 ' The angle is written only for the link property type. The PanelZoneType setter
                 ' already forces from column for every other type.
                 If SavedLocalAxesType = eLocalAxesType.SpecifiedAngle Then
-                    zoneData.LocalAxisAngle = CType(SavedLocalAxesAngle, Double)
+                    zoneData.LocalAxisAngle = SavedLocalAxesAngle
                 End If
         End Select
         Select Case SavedConnectType

@@ -460,7 +460,7 @@ Public Class DisplayAsolidStressesViewModel
             SaveSharedData()
 
             ' With an empty or Nothing case name, the shared data is saved but no display is made.
-            If DisplayAsolidStressesViewModel.SavedSelectedCaseComboName IsNot Nothing AndAlso CBool(DisplayAsolidStressesViewModel.SavedSelectedCaseComboName <> "") Then
+            If DisplayAsolidStressesViewModel.SavedSelectedCaseComboName IsNot Nothing AndAlso DisplayAsolidStressesViewModel.SavedSelectedCaseComboName <> "" Then
                 Dim LoadCaseNumber, ComboNumber As Integer
                 ' The display call takes a Boolean here: True for phase angle, False for
                 ' magnitude.

@@ -1348,11 +1348,11 @@ Namespace SAP2000UI
                                         ' ConvertCaseStepNumberToX in
                                         ' ResetFormToCurrentWindowSettings performs the reverse
                                         ' conversion.
-                                        iMultiStepNumber = CallBackDefinitions.ConvertCaseXToStepNumber.Invoke(iCaseNumber, iStepType, CDbl(SavedTimeStep))
+                                        iMultiStepNumber = CallBackDefinitions.ConvertCaseXToStepNumber.Invoke(iCaseNumber, iStepType, SavedTimeStep)
                                     Case CSIMDIForm.cEnumerations.eLoadCaseType.eCaseType_Response_Spectrum
-                                        iMultiStepNumber = CallBackDefinitions.ConvertCaseXToStepNumber.Invoke(iCaseNumber, iStepType, CDbl(SavedFrequency))
+                                        iMultiStepNumber = CallBackDefinitions.ConvertCaseXToStepNumber.Invoke(iCaseNumber, iStepType, SavedFrequency)
                                     Case CSIMDIForm.cEnumerations.eLoadCaseType.eCaseType_PSDRandomVibration
-                                        iMultiStepNumber = CallBackDefinitions.ConvertCaseXToStepNumber.Invoke(iCaseNumber, iStepType, CDbl(SavedRMS))
+                                        iMultiStepNumber = CallBackDefinitions.ConvertCaseXToStepNumber.Invoke(iCaseNumber, iStepType, SavedRMS)
                                     Case Else
                                         ' Do Nothing
                                 End Select

@@ -878,11 +878,11 @@ Public Class DisplaySolidStressesViewModel
                         Case CSIMDIForm.cEnumerations.eLoadCaseType.LinearStaticCaseType, CSIMDIForm.cEnumerations.eLoadCaseType.NonLinearStaticCaseType, CSIMDIForm.cEnumerations.eLoadCaseType.SpectralResponseCaseType, CSIMDIForm.cEnumerations.eLoadCaseType.MovingLoadCaseType, CSIMDIForm.cEnumerations.eLoadCaseType.LinearMultiStepStaticCaseType, CSIMDIForm.cEnumerations.eLoadCaseType.StagedConstructionCaseType, CSIMDIForm.cEnumerations.eLoadCaseType.NonLinearMultiStepStaticCaseType
                             StepNumber = SavedStepNumber
                         Case CSIMDIForm.cEnumerations.eLoadCaseType.LinearModHistCaseType, CSIMDIForm.cEnumerations.eLoadCaseType.NonLinearModHistCaseType, CSIMDIForm.cEnumerations.eLoadCaseType.DirectHistoryCaseType, CSIMDIForm.cEnumerations.eLoadCaseType.NonLinearDirectHistoryCaseType
-                            StepNumber = CallBackDefinitions.ConvertCaseXToStepNumber(OACST, OACI, CDbl(SavedTimeStep))
+                            StepNumber = CallBackDefinitions.ConvertCaseXToStepNumber(OACST, OACI, SavedTimeStep)
                         Case CSIMDIForm.cEnumerations.eLoadCaseType.SteadyStateCaseType
-                            StepNumber = CallBackDefinitions.ConvertCaseXToStepNumber(OACST, OACI, CDbl(SavedFrequency))
+                            StepNumber = CallBackDefinitions.ConvertCaseXToStepNumber(OACST, OACI, SavedFrequency)
                         Case CSIMDIForm.cEnumerations.eLoadCaseType.PowerSpectralDensityCaseType
-                            StepNumber = CallBackDefinitions.ConvertCaseXToStepNumber(OACST, OACI, CDbl(SavedRMS))
+                            StepNumber = CallBackDefinitions.ConvertCaseXToStepNumber(OACST, OACI, SavedRMS)
                     End Select
                 Else
                     ' A non-multi-step combo keeps step 1.
@@ -1335,9 +1335,9 @@ Public Class DisplaySolidStressesViewModel
                 If OACST = 0 Then ' Is CaseType
                     ' Both branches give the same result. Only a name that resolves to a case or
                     ' combo can enable the group.
-                    Return CBool(IsMultivalued AndAlso CaseOrComboExists)
+                    Return IsMultivalued AndAlso CaseOrComboExists
                 Else
-                    Return CBool(IsMultivalued AndAlso CaseOrComboExists)
+                    Return IsMultivalued AndAlso CaseOrComboExists
                 End If
             Else
                 Return False
