@@ -980,7 +980,7 @@ Public Class AssignAdvancedLocalAxesViewModel
             ViewCancelled = False
             ' Without a view there is nothing to close. The vectors are still updated for the
             ' caller.
-            If _View IsNot Nothing Then CType(_View, System.Windows.Window).Close()
+            If _View IsNot Nothing Then _View.Close()
         End If
     End Sub
 

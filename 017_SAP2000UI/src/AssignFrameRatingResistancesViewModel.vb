@@ -258,7 +258,7 @@ Public Class AssignFrameRatingResistancesViewModel
         Apply(True)
         ViewCancelled = False
         If _View IsNot Nothing Then
-            CType(_View, System.Windows.Window).Close()
+            _View.Close()
         End If
     End Sub
 

@@ -608,7 +608,7 @@ Namespace SAP2000UI
             If _View IsNot Nothing Then
                 ' The view is assumed to be a WPF Window, and the cast throws if any other kind of
                 ' view is attached.
-                CType(_View, System.Windows.Window).Close()
+                _View.Close()
             End If
         End Sub
 

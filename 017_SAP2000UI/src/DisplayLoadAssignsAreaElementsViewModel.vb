@@ -69,7 +69,7 @@ Public Class DisplayLoadAssignsAreaElementsViewModel
         ' View can be Nothing; the direct call to FormActivated below still runs the refresh and
         ' the Apply/OK update once.
         If View IsNot Nothing Then
-            AddHandler CType(View, System.Windows.Window).Activated, AddressOf FormActivated
+            AddHandler View.Activated, AddressOf FormActivated
         End If
         FormActivated(Nothing, Nothing)
 

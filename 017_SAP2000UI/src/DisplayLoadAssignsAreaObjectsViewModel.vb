@@ -201,7 +201,7 @@ Public Class DisplayLoadAssignsAreaObjectsViewModel
         LoadAssignsChanged()
         If View IsNot Nothing Then
             ' The Activated hook needs a view, which is why CreateView runs before it.
-            AddHandler CType(View, System.Windows.Window).Activated, AddressOf FormActivated
+            AddHandler View.Activated, AddressOf FormActivated
         End If
         ' Called once directly so the state is filled even when no view was created. Later
         ' activations repeat it through the handler.

@@ -104,7 +104,7 @@ Public Class DisplayLoadAssignsCableElementsViewModel
 
         ' If no view was created, no Activated handler is attached and the call below is the only
         ' refresh.
-        If Me.View IsNot Nothing Then AddHandler CType(Me.View, System.Windows.Window).Activated, AddressOf FormActivated
+        If Me.View IsNot Nothing Then AddHandler Me.View.Activated, AddressOf FormActivated
         ' Called once directly so the existence flags and the Apply/OK state are set before the
         ' window is first activated.
         FormActivated(Nothing, Nothing)

@@ -470,7 +470,7 @@ Public Class DisplayLoadAssignsCableObjectsViewModel
         ' CreateView may leave View as Nothing. FormActivated is still called directly below, so
         ' the state is refreshed once either way.
         If Not View Is Nothing Then
-            AddHandler DirectCast(View, Window).Activated, AddressOf FormActivated
+            AddHandler View.Activated, AddressOf FormActivated
         End If
 
         FormActivated(Nothing, Nothing)

@@ -52,7 +52,7 @@ Public Class DisplayLoadAssignsJointElementsViewModel
         ' With no view there is no Activated handler, so only the direct FormActivated call below
         ' refreshes the state.
         If View IsNot Nothing Then
-            AddHandler CType(View, Window).Activated, AddressOf FormActivated
+            AddHandler View.Activated, AddressOf FormActivated
         End If
 
         ' Called once directly so that _ObjectsExist and the Apply and OK state are set before the

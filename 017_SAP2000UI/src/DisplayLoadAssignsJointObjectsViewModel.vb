@@ -56,7 +56,7 @@ Public Class DisplayLoadAssignsJointObjectsViewModel
         ' Without a view there is no Activated subscription, so the direct call below is the only
         ' activation refresh.
         If Not View Is Nothing Then
-            AddHandler DirectCast(View, System.Windows.Window).Activated, AddressOf FormActivated
+            AddHandler View.Activated, AddressOf FormActivated
         End If
         ' Called directly so the state is current before the first Activated event arrives.
         FormActivated(Nothing, Nothing)

@@ -48,7 +48,7 @@ Public Class DisplayLoadAssignsLinkElementsViewModel
         ' Without a view no Activated handler exists, and only the direct call below refreshes
         ' state.
         If View IsNot Nothing Then
-            AddHandler CType(View, Window).Activated, AddressOf FormActivated
+            AddHandler View.Activated, AddressOf FormActivated
         End If
 
         ' Sets _ObjectsExist and the Apply and OK state before the first activation.

@@ -139,7 +139,7 @@ Public Class DisplayLoadAssignsSolidElementsViewModel
         If Not (View Is Nothing) Then
             ' DirectCast throws if the view is not a WPF Window. The Activated handler is the only
             ' refresh when the user changes the load pattern, because no event is raised for that.
-            AddHandler DirectCast(View, System.Windows.Window).Activated, AddressOf Me.FormActivated
+            AddHandler View.Activated, AddressOf Me.FormActivated
         End If
 
         ' FormActivated repeats the three list updates and also sets _ObjectsExist and the Apply

@@ -145,7 +145,7 @@ Namespace SAP2000UI
       LoadAssignsChanged()
 
       If Me.View IsNot Nothing Then
-        AddHandler DirectCast(Me.View, System.Windows.Window).Activated, AddressOf Me.FormActivated
+        AddHandler Me.View.Activated, AddressOf Me.FormActivated
       End If
       ' This runs even when there is no view, so the objects-exist state and the Apply/OK state
       ' are set up without waiting for an Activated event.

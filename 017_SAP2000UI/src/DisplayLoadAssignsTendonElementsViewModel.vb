@@ -109,7 +109,7 @@ Public Class DisplayLoadAssignsTendonElementsViewModel
 
         If Not View Is Nothing Then
             ' The view must be a WPF Window, or this cast throws.
-            AddHandler CType(View, System.Windows.Window).Activated, AddressOf FormActivated
+            AddHandler View.Activated, AddressOf FormActivated
         End If
 
         ' Refreshes once now, since no Activated event arrives when there is no view.

@@ -47,7 +47,7 @@ Public Class DisplayLoadAssignsTendonObjectsViewModel
         LoadAssignsChanged()
         ' View can be Nothing, in which case no Activated handler is attached.
         If View IsNot Nothing Then
-            AddHandler CType(View, System.Windows.Window).Activated, AddressOf FormActivated
+            AddHandler View.Activated, AddressOf FormActivated
         End If
         ' Runs the activation refresh once at creation; the handler ignores its arguments.
         FormActivated(Nothing, Nothing)

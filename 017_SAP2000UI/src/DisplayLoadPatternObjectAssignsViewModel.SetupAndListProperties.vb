@@ -186,7 +186,7 @@ Partial Public Class DisplayLoadPatternObjectAssignsViewModel
         If View IsNot Nothing Then
             ' CType throws if View is not a Window. The Nothing check does not cover a View of
             ' another type.
-            AddHandler CType(View, System.Windows.Window).Activated, AddressOf FormActivated
+            AddHandler View.Activated, AddressOf FormActivated
         End If
 
         If myTabControl IsNot Nothing Then

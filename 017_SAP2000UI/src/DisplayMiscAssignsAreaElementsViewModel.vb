@@ -100,7 +100,7 @@ Namespace SAP2000UI
             ' The Activated hook refreshes everything each time the window regains focus, because
             ' the model may have changed while it was inactive.
             If View IsNot Nothing Then
-                AddHandler CType(View, System.Windows.Window).Activated, AddressOf FormActivated
+                AddHandler View.Activated, AddressOf FormActivated
             End If
 
             ' This runs once even when there is no view, so the area-exists flag and the commands

@@ -83,7 +83,7 @@ Public Class DisplayMiscAssignsCableElementsViewModel
     ' The Activated handler re-runs the existence checks each time the window is activated,
     ' because the model can change while the dialog is open.
     If Me.View IsNot Nothing Then
-      AddHandler CType(Me.View, System.Windows.Window).Activated, AddressOf FormActivated
+      AddHandler Me.View.Activated, AddressOf FormActivated
     End If
 
     ' Called directly so that CableObjectsExist and the command states are set even when there is

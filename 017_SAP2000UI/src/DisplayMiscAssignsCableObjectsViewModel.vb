@@ -136,7 +136,7 @@ Public Class DisplayMiscAssignsCableObjectsViewModel
         CableVehRespCompAssignsChanged()
 
         If View IsNot Nothing Then
-            AddHandler DirectCast(View, System.Windows.Window).Activated, AddressOf FormActivated
+            AddHandler View.Activated, AddressOf FormActivated
         End If
 
         ' Runs once directly so CableObjectsExist and the command states are filled in even when

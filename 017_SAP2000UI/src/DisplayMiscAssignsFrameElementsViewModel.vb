@@ -155,7 +155,7 @@ Namespace SAP2000UI
             ' With no view there is no Activated event, so the direct call below is then the only
             ' refresh of FrameObjectsExist and the commands.
             If Not Me.View Is Nothing Then
-                AddHandler CType(Me.View, System.Windows.Window).Activated, AddressOf FormActivated
+                AddHandler Me.View.Activated, AddressOf FormActivated
             End If
 
             ' Called once directly so the flags and command states are set before the window is

@@ -76,7 +76,7 @@ Namespace SAP2000UI
             _AssignmentType = SavedAssignmentType
             CreateView(ViewEnum.DisplayMiscAssignsFrameObjects, Nothing)
             If View IsNot Nothing Then
-                AddHandler DirectCast(View, System.Windows.Window).Activated, AddressOf FormActivated
+                AddHandler View.Activated, AddressOf FormActivated
             End If
             FormActivated(Nothing, Nothing)
         End Sub

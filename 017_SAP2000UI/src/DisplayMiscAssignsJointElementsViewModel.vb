@@ -77,7 +77,7 @@ Namespace SAP2000UI
             CreateView(ViewEnum.DisplayMiscAssignsJointElements, Nothing)
             AddHandler Events.JointConstraintsChanged, AddressOf JointConstraintsChanged
             If View IsNot Nothing Then
-                AddHandler DirectCast(View, System.Windows.Window).Activated, AddressOf FormActivated
+                AddHandler View.Activated, AddressOf FormActivated
             End If
             FormActivated(Nothing, Nothing)
         End Sub

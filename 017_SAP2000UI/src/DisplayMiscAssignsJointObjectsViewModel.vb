@@ -66,7 +66,7 @@ Namespace SAP2000UI
 
 			' The checks rerun on every activation, so changes made while the dialog sits behind
 			' the main window are picked up.
-			If Me.View IsNot Nothing Then AddHandler CType(Me.View, System.Windows.Window).Activated, New System.EventHandler(AddressOf FormActivated)
+			If Me.View IsNot Nothing Then AddHandler Me.View.Activated, New System.EventHandler(AddressOf FormActivated)
 			' Runs once now so JointObjectsExist and the commands are correct before the first
 			' activation, and also when there is no view to raise Activated.
 			Call FormActivated(Nothing, Nothing)

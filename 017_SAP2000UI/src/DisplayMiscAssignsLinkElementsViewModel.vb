@@ -436,7 +436,7 @@ Namespace SAP2000UI
             LinkSingleAndTwoJointAssignsChanged()
             LinkVehRespCompAssignsChanged()
             If View IsNot Nothing Then
-                AddHandler DirectCast(View, System.Windows.Window).Activated, AddressOf FormActivated
+                AddHandler View.Activated, AddressOf FormActivated
             End If
             ' Called directly so the flags and command state are computed once even when View is
             ' Nothing and no Activated event will ever arrive. When a window exists, each

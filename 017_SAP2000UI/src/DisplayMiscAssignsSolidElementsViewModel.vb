@@ -60,7 +60,7 @@ Namespace SAP2000UI
 			If Not View Is Nothing Then
 				' Activation re-reads the model, so edits made in other windows while this one was
 				' open are picked up when the user returns.
-				AddHandler DirectCast(View, System.Windows.Window).Activated, AddressOf FormActivated
+				AddHandler View.Activated, AddressOf FormActivated
 			End If
 
 			' Called directly so the object flag and command states are set before the first

@@ -105,7 +105,7 @@ Public Class DisplayMiscAssignsSolidObjectsViewModel : Inherits ViewModelBaseDis
 
     ' With no view, Activated never fires. The direct call below is then the only refresh.
     If View IsNot Nothing Then
-      AddHandler DirectCast(View, System.Windows.Window).Activated, AddressOf FormActivated
+      AddHandler View.Activated, AddressOf FormActivated
     End If
 
     ' Runs once now so SolidObjectsExist and the command states are set before the first

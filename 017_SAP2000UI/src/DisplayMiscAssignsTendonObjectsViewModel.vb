@@ -88,7 +88,7 @@ Public Class DisplayMiscAssignsTendonObjectsViewModel : Inherits ViewModelBaseDi
     ' Without a view there is no Activated event. The call below is then the only refresh of
     ' TendonObjectsExist.
     If View IsNot Nothing Then
-      AddHandler DirectCast(View, System.Windows.Window).Activated, AddressOf FormActivated
+      AddHandler View.Activated, AddressOf FormActivated
     End If
 
     FormActivated(Nothing, Nothing)

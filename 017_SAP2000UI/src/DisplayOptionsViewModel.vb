@@ -207,7 +207,7 @@ Public Class DisplayOptionsViewModel
         FrameReleaseAssignsChanged()
 
         If View IsNot Nothing Then
-            AddHandler CType(View, Window).Activated, AddressOf FormActivated
+            AddHandler View.Activated, AddressOf FormActivated
         End If
 
         FormActivated(Nothing, Nothing)

@@ -101,7 +101,7 @@ Public Class EditAreaDivideViewModel
         ' and the time before the first activation.
         CreateView(ViewEnum.EditAreaDivide, Nothing)
         If View IsNot Nothing Then
-            AddHandler DirectCast(View, Window).Activated, AddressOf FormActivated
+            AddHandler View.Activated, AddressOf FormActivated
         End If
         FormActivated(Nothing, Nothing)
     End Sub

@@ -60,7 +60,7 @@ Namespace SAP2000UI
             If View IsNot Nothing Then
                 ' Re-check the selection each time the window is activated, since it can change
                 ' while the dialog stays open.
-                AddHandler CType(View, System.Windows.Window).Activated, AddressOf FormActivated
+                AddHandler View.Activated, AddressOf FormActivated
             End If
             ' Run once directly so the flags and the Apply state are correct before any Activated
             ' event, and also when no view was created.

@@ -477,7 +477,7 @@ Namespace SAP2000UI
                     _OneLayoutLine.VertLayout(1).EndGrade = _InitialGrade.Value
                     ViewCancelled = False
                     If Not (_View Is Nothing) Then
-                        CType(_View, System.Windows.Window).Close()
+                        _View.Close()
                     End If
                 End If
             End If

@@ -464,7 +464,7 @@ Public Class SelectAssignmentJointSupportViewModel
         If _View Is Nothing OrElse ValidateView(_View) = True Then
             ViewCancelled = False
             If Not _View Is Nothing Then
-                CType(_View, System.Windows.Window).Close()
+                _View.Close()
             End If
         End If
     End Sub

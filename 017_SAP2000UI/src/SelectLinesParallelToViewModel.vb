@@ -698,7 +698,7 @@ Public Class SelectLinesParallelToViewModel
         ' stays as it was when validation fails, and the window stays open.
         If _View Is Nothing OrElse ValidateView(_View) Then
             ViewCancelled = False
-            If _View IsNot Nothing Then CType(_View, System.Windows.Window).Close()
+            If _View IsNot Nothing Then _View.Close()
         End If
     End Sub 'OK
 

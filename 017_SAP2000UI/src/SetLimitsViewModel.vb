@@ -269,7 +269,7 @@ Namespace SAP2000UI
             If Not View Is Nothing Then
                 ' Each activation refetches points and redraws, so the preview follows model
                 ' changes made while the dialog was inactive.
-                AddHandler DirectCast(View, Window).Activated, AddressOf FormActivated
+                AddHandler View.Activated, AddressOf FormActivated
             End If
 
             ' Blocks the draw inside FormActivated, because the limits are not loaded from the
@@ -374,7 +374,7 @@ Namespace SAP2000UI
                 SaveSharedData()
                 ViewCancelled = False
                 If _View IsNot Nothing Then
-                    DirectCast(_View, Window).Close()
+                    _View.Close()
                 End If
             End If
         End Sub

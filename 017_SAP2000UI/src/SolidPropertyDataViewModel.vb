@@ -204,7 +204,7 @@ Public Class SolidPropertyDataViewModel
     Me.ViewCancelled = False
 
     If (Not Me._View Is Nothing) Then
-      DirectCast(Me._View, System.Windows.Window).Close()
+      Me._View.Close()
     End If
 
   End Sub

@@ -1323,7 +1323,7 @@ Public Class TendonLayoutDataPrecastBoxViewModel
         End If
 
         If shouldClose AndAlso _View IsNot Nothing Then
-            CType(_View, System.Windows.Window).Close()
+            _View.Close()
         End If
     End Sub
 

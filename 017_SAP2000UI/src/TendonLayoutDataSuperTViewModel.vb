@@ -1369,7 +1369,7 @@ Lab3:
             _OneFrameSection.alive = True
             ViewCancelled = False
 
-            If _View IsNot Nothing Then DirectCast(_View, Window).Close()
+            If _View IsNot Nothing Then _View.Close()
         End If
     End Sub
 

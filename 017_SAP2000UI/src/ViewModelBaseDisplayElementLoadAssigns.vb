@@ -42,7 +42,7 @@ Public MustInherit Class ViewModelBaseDisplayElementLoadAssigns : Inherits ViewM
         Dim lAMReady As Boolean
         CallBackDefinitions.GetAnalysisModelReady(lAMReady)
         If lAMReady = False Then
-            CType(View, System.Windows.Window).Close()
+            View.Close()
         End If
     End Sub
 

@@ -85,7 +85,7 @@ Namespace SAP2000UI
         ViewCancelled = False
 
         ' The view must be a Window, or the cast throws.
-        If _View IsNot Nothing Then CType(_View, System.Windows.Window).Close()
+        If _View IsNot Nothing Then _View.Close()
       End If
     End Sub
 

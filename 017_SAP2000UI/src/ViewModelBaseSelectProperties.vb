@@ -141,7 +141,7 @@ Namespace SAP2000UI
       If _View Is Nothing OrElse ValidateView(_View) Then
         ViewCancelled = False
 
-        If _View IsNot Nothing Then CType(_View, System.Windows.Window).Close()
+        If _View IsNot Nothing Then _View.Close()
       End If
     End Sub
 

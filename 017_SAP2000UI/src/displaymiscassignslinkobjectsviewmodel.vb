@@ -86,7 +86,7 @@ Public Class DisplayMiscAssignsLinkObjectsViewModel
         ' With no view there is no Activated event, and the direct call below is the only refresh
         ' of LinkObjectsExist and the commands.
         If View IsNot Nothing Then
-            AddHandler CType(View, System.Windows.Window).Activated, New EventHandler(AddressOf FormActivated)
+            AddHandler View.Activated, New EventHandler(AddressOf FormActivated)
         End If
         ' Called directly so LinkObjectsExist and the command states are correct before the window
         ' is ever activated.
