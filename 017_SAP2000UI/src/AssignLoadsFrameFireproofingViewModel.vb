@@ -49,8 +49,6 @@ Public Class AssignLoadsFrameFireproofingViewModel
 
 #Region " Shared Data - Suggested by ZenleLixBridge "
 
-    ' Bug#55012
-
     Shared Sub New()
         'Set suggested defaults
         SavedFireproofingType = eFireproofingType.SprayedWithAutoPerimeter
