@@ -590,10 +590,6 @@ Public Class DisplayJointReactionsViewModel
             Return False
         End If
 
-        Dim Dummy As String
-        Dim t = GetType(DisplayJointReactionsViewModel)
-
-        Dummy = propertyName
         Return MyBase.SetTextBox(oneTextBox, propertyName)
     End Function
 #End Region 'Translation
