@@ -268,7 +268,6 @@ Public Class DisplayLoadAssignsTendonElementsViewModel
         SaveSharedData()
 
         Dim LoadPattIndex As Integer
-        Dim LoadPattName As String
         Dim LCSysIndex As Integer
         Dim LCSysName As String = ""
         Dim ItemType As Integer

@@ -817,7 +817,7 @@ Public Class TendonLayoutDataViewModel
     ''' Max and Min throw on an empty list.
     ''' </summary>
     Private Sub DrawBackgroundNow(ByRef backgroundCancas As Canvas)
-        Dim vertical, horizontal, scaling, maxX, minX, maxY, minY As Double
+        Dim vertical, horizontal, maxX, minX, maxY, minY As Double
         Dim thicknessOutline As Integer = 1
         Dim marginWidth As Integer = 10
         Dim pointThickness As Integer = 3
@@ -1801,10 +1801,8 @@ Public Class TendonLayoutDataViewModel
         Dim i As Integer
         Dim i1 As Integer
         Dim x21 As Double
-        Dim x As Double
         Dim x1 As Double
         Dim y21 As Double
-        Dim y As Double
         Dim y1 As Double
         Dim d2d21 As Double
         Dim dTol As Double
