@@ -947,9 +947,9 @@ Namespace SAP2000UI
         ''' on a real change.
         ''' </summary>
         Protected Overrides Sub CheckCurrentPWDataIsForForm()
-            Dim savedCurrentdataIsForForm As Boolean = CallBackDefinitions.IsCurrentDisplayDeformedShape()
-            If savedCurrentdataIsForForm <> _CurrentPWDataIsForForm Then
-                CurrentPWDataIsForForm = savedCurrentdataIsForForm
+            Dim isCurrentForForm As Boolean = CallBackDefinitions.IsCurrentDisplayDeformedShape()
+            If isCurrentForForm <> _CurrentPWDataIsForForm Then
+                CurrentPWDataIsForForm = isCurrentForForm
             End If
         End Sub
 

@@ -274,9 +274,9 @@ Public Class DisplayJointReactionsViewModel
     ''' change.
     ''' </summary>
     Protected Overrides Sub CheckCurrentPWDataIsForForm()
-        Dim tmp As Boolean = CallBackDefinitions.IsCurrentDisplayJointReactions()
-        If tmp <> _CurrentPWDataIsForForm Then
-            CurrentPWDataIsForForm = tmp
+        Dim isCurrentForForm As Boolean = CallBackDefinitions.IsCurrentDisplayJointReactions()
+        If isCurrentForForm <> _CurrentPWDataIsForForm Then
+            CurrentPWDataIsForForm = isCurrentForForm
         End If
     End Sub
 

@@ -434,11 +434,11 @@ Public Class DisplayLinkForcesViewModel
 
 
     Protected Overrides Sub CheckCurrentPWDataIsForForm()
-        Dim tempBoolean As Boolean = CallBackDefinitions.IsCurrentDisplayLinkForces()
+        Dim isCurrentForForm As Boolean = CallBackDefinitions.IsCurrentDisplayLinkForces()
         ' Assigns only on a real change, so the CurrentPWDataIsForForm setter and whatever it
         ' raises run once per change, not on every Apply.
-        If tempBoolean <> _CurrentPWDataIsForForm Then
-            CurrentPWDataIsForForm = tempBoolean
+        If isCurrentForForm <> _CurrentPWDataIsForForm Then
+            CurrentPWDataIsForForm = isCurrentForForm
         End If
     End Sub
 
