@@ -314,12 +314,12 @@ Public Class DisplayMemberRatingViewModel
         Call UpdateApply()
     End Sub
     Private Sub CheckCurrentPWDataIsForForm()
-        Dim sctualDataIsrRelevantForThisForm As Boolean = CallBackDefinitions.IsCurrentDisplayMemberRating()
+        Dim actualDataIsRelevantForThisForm As Boolean = CallBackDefinitions.IsCurrentDisplayMemberRating()
 
         ' The property is assigned only when the value differs, so unchanged checks raise no
         ' notifications.
-        If (sctualDataIsrRelevantForThisForm <> _CurrentPWDataIsForForm) Then
-            CurrentPWDataIsForForm = sctualDataIsrRelevantForThisForm
+        If (actualDataIsRelevantForThisForm <> _CurrentPWDataIsForForm) Then
+            CurrentPWDataIsForForm = actualDataIsRelevantForThisForm
         End If
 
     End Sub
