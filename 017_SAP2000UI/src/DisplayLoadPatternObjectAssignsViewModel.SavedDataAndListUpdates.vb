@@ -393,9 +393,9 @@ Partial Public Class DisplayLoadPatternObjectAssignsViewModel
         ' Tab changes raised while the form is loading are ignored, so the initial tab selection
         ' cannot overwrite the remembered LastTab.
         If _formLoading = False Then
-            Dim some As TabItem = TryCast(myTabControl.SelectedItem, TabItem)
-            If some IsNot Nothing Then
-                LastTab = some.Header.ToString
+            Dim selectedTab As TabItem = TryCast(myTabControl.SelectedItem, TabItem)
+            If selectedTab IsNot Nothing Then
+                LastTab = selectedTab.Header.ToString
             End If
         End If
 
