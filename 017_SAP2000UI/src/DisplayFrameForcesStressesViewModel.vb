@@ -310,8 +310,7 @@ Namespace SAP2000UI
         ''' </summary>
         Public Property DisplayTypeForceSelected() As Boolean
             Get
-                Dim ReturnValue As Boolean = (_DisplayType = eDisplayType.Force)
-                Return ReturnValue
+                Return (_DisplayType = eDisplayType.Force)
             End Get
             Set(ByVal value As Boolean)
                 Me._DisplayType = eDisplayType.Force
@@ -330,8 +329,7 @@ Namespace SAP2000UI
         ''' </summary>
         Public Property DisplayTypeStressSelected() As Boolean
             Get
-                Dim ReturnValue As Boolean = (_DisplayType = eDisplayType.Stress)
-                Return ReturnValue
+                Return (_DisplayType = eDisplayType.Stress)
             End Get
             Set(ByVal value As Boolean)
                 Me._DisplayType = eDisplayType.Stress
@@ -350,8 +348,7 @@ Namespace SAP2000UI
         ''' </summary>
         Public ReadOnly Property ComponentStressIsVisible() As Boolean
             Get
-                Dim ReturnValue As Boolean = (_DisplayType = eDisplayType.Stress) AndAlso (_PlotType = ePlotType.Diagram)
-                Return ReturnValue
+                Return (_DisplayType = eDisplayType.Stress) AndAlso (_PlotType = ePlotType.Diagram)
             End Get
         End Property
 
@@ -422,8 +419,7 @@ Namespace SAP2000UI
         ''' </summary>
         Public Property PlotTypeDiagramSelected() As Boolean
             Get
-                Dim ReturnValue As Boolean = (_PlotType = ePlotType.Diagram)
-                Return ReturnValue
+                Return (_PlotType = ePlotType.Diagram)
             End Get
             Set(ByVal value As Boolean)
                 Me._PlotType = ePlotType.Diagram
@@ -442,8 +438,7 @@ Namespace SAP2000UI
         ''' </summary>
         Public Property PlotTypeContourSelected() As Boolean
             Get
-                Dim ReturnValue As Boolean = (_PlotType = ePlotType.S11Contour)
-                Return ReturnValue
+                Return (_PlotType = ePlotType.S11Contour)
             End Get
             Set(ByVal value As Boolean)
                 Me._PlotType = ePlotType.S11Contour
@@ -500,15 +495,13 @@ Namespace SAP2000UI
         ''' </summary>
         Public ReadOnly Property ScalingTypeAutoSelected() As Boolean
             Get
-                Dim ReturnValue As Boolean = (_ScalingType = eScalingType.Auto)
-                Return ReturnValue
+                Return (_ScalingType = eScalingType.Auto)
             End Get
         End Property
 
         Public ReadOnly Property ScalingTypeUserSelected() As Boolean
             Get
-                Dim ReturnValue As Boolean = (_ScalingType = eScalingType.User)
-                Return ReturnValue
+                Return (_ScalingType = eScalingType.User)
             End Get
         End Property
 
@@ -550,15 +543,13 @@ Namespace SAP2000UI
 
         Public ReadOnly Property ContourRangeTypeAutoSelected() As Boolean
             Get
-                Dim ReturnValue As Boolean = (_ContourRangeType = eContourRangeType.Auto)
-                Return ReturnValue
+                Return (_ContourRangeType = eContourRangeType.Auto)
             End Get
         End Property
 
         Public ReadOnly Property ContourRangeTypeUserSelected() As Boolean
             Get
-                Dim ReturnValue As Boolean = (_ContourRangeType = eContourRangeType.User)
-                Return ReturnValue
+                Return (_ContourRangeType = eContourRangeType.User)
             End Get
         End Property
 

@@ -814,8 +814,7 @@ Namespace SAP2000UI
             End If
             ' Fix truncates toward zero, so the step rounds down and a few more points are drawn
             ' than the ratio alone implies.
-            Dim plottedNStep As Integer = CType(Fix(test), Integer)
-            Return plottedNStep
+            Return CType(Fix(test), Integer)
 
         End Function
 

@@ -1739,9 +1739,7 @@ finished2:
         ' We retrieve the indicated visual and zero or more of its ancestors
         Dim hit As HitTestResult = VisualTreeHelper.HitTest(myBackgroundCanvas, point)
 
-        Dim visual As Ellipse = TryCast(hit.VisualHit, Ellipse)
-
-        Return visual
+        Return TryCast(hit.VisualHit, Ellipse)
 
     End Function
 
