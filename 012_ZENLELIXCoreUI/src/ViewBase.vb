@@ -99,7 +99,7 @@ Public MustInherit Class ViewBase
 
     End Sub
     ''' <summary>
-    ''' SO #001054: User Interface\Measurement Unit Field, Text entered in should stay highlighted
+    ''' User Interface\Measurement Unit Field, Text entered in should stay highlighted
     '''     This function finds all the editable TextBoxes and makes them select their text
     '''     when they get the keyboard focus.
     ''' </summary>
@@ -122,7 +122,7 @@ Public MustInherit Class ViewBase
         End If
     End Sub
     ''' <summary>
-    ''' SO #001054: User Interface\Measurement Unit Field, Text entered in should stay highlighted
+    ''' User Interface\Measurement Unit Field, Text entered in should stay highlighted
     ''' </summary>
     ''' <param name="sender">The event source</param>
     ''' <param name="e">The event data</param>
@@ -141,7 +141,7 @@ Public MustInherit Class ViewBase
         End If
     End Sub
     ''' <summary>
-    ''' SO #001055: Edit Grid Screens, Data deletion from the table should be facilitated
+    ''' Edit Grid Screens, Data deletion from the table should be facilitated
     ''' </summary>
     ''' <param name="sender">The event source</param>
     ''' <param name="e">The event data</param>

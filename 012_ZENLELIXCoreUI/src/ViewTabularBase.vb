@@ -23,7 +23,7 @@ Public MustInherit Class ViewTabularBase
     End Sub
 
     ''' <summary>
-    ''' SO #001052: Edit Grid Screens, Value in the table/cell should stay highlighted
+    ''' Edit Grid Screens, Value in the table/cell should stay highlighted
     ''' </summary>
     ''' <param name="sender">The event source</param>
     ''' <param name="e">The event data</param>
