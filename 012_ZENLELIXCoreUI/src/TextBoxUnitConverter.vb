@@ -35,8 +35,8 @@ Public Class TextBoxUnitConverter
         Dim returnValue(1) As Object
         ' Slot 0 goes back to the number and slot 1 to the unit type; rejected input leaves
         ' slot 0 as the raw text.
-        returnValue(CInt(Math.Truncate(0))) = value
-        returnValue(CInt(Math.Truncate(1))) = _UnitType
+        returnValue(0) = value
+        returnValue(1) = _UnitType
         Dim InputString As String
 
         Try
