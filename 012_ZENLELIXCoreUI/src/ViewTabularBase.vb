@@ -80,7 +80,7 @@ Public MustInherit Class ViewTabularBase
     Protected Sub DataGridPreviewMouseLeftButtonDownEvent(ByVal sender As Object, ByVal e As RoutedEventArgs)
         ' The handler must be attached to a mouse button event; other argument types fail this
         ' cast.
-        Dim mouseEventArguments As MouseButtonEventArgs = CType(DirectCast(e, Object), MouseButtonEventArgs)
+        Dim mouseEventArguments As MouseButtonEventArgs = CType(e, MouseButtonEventArgs)
         Dim originalSource As DependencyObject = Nothing
         If mouseEventArguments IsNot Nothing Then
             originalSource = CType((mouseEventArguments.OriginalSource), DependencyObject)
