@@ -30,7 +30,7 @@ Public MustInherit Class ViewModelBase
     Protected _ActualViewAction As eViewAction
 
     'handle of the main window; it owns the views that have no owner view
-    Public Shared Property WindowsFormMDIMainFormPointer() As IntPtr = CType(0, IntPtr)
+    Public Shared Property WindowsFormMDIMainFormPointer() As IntPtr = IntPtr.Zero
 
     Public Sub New()
     End Sub
@@ -58,7 +58,7 @@ Public MustInherit Class ViewModelBase
         Else
             ' A zero handle means there is no main window. The view is then shown without an
             ' owner.
-            If WindowsFormMDIMainFormPointer <> CType(0, IntPtr) Then
+            If WindowsFormMDIMainFormPointer <> IntPtr.Zero Then
                 Dim helper As New WindowInteropHelper(_View)
                 'Set the owner of this view to be the main window
                 helper.Owner = WindowsFormMDIMainFormPointer
