@@ -17,7 +17,7 @@ Public Class AnyValueExceptZero_ValidationRule
             Return result
         End If
         ' Exact comparison, so a tiny nonzero value such as 1E-12 passes.
-        If numericValue = CDbl(0) Then
+        If numericValue = 0 Then
             result = New ValidationResult(False, "Value can not be zero")
         End If
 

@@ -15,7 +15,7 @@ Public Class GreaterThanOrEqualToZero_ValidationRule
             result = New ValidationResult(False, "Illegal value. Value must be numeric or numeric plus recognized units")
         End If
         ' Inclusive bound: 0 passes, unlike GreaterThanZero, which rejects it.
-        If numericValue < CDbl(0) Then
+        If numericValue < 0 Then
             result = New ValidationResult(False, "Value can not be negative")
         End If
 

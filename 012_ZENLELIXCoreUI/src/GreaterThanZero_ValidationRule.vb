@@ -16,7 +16,7 @@ Public Class GreaterThanZero_ValidationRule
             Return result
         End If
         ' Strict bound: zero is rejected, unlike GreaterThanOrEqualToZero.
-        If numericValue <= CDbl(0) Then
+        If numericValue <= 0 Then
             result = New ValidationResult(False, "Value can not be negative or zero")
         End If
 

@@ -15,7 +15,7 @@ Public Class LessThanOrEqualToZero_ValidationRule
             result = New ValidationResult(False, "Illegal value. Value must be numeric or numeric plus recognized units")
         End If
         ' Inclusive bound: 0 passes, so only values above zero are rejected.
-        If numericValue > CDbl(0) Then
+        If numericValue > 0 Then
             result = New ValidationResult(False, "Value can not be positive")
         End If
 
