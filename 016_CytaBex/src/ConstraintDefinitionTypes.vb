@@ -384,14 +384,14 @@ Namespace CytaBex
             Dim StepNum(), U1(), U2(), U3(), R1(), R2(), R3() As Double
             Dim ValueBuffer() As Double
 
-            Dim Sget2 As Integer
+            Dim StatusNo As Integer
             Dim ErrChk As Integer
             Dim ExtremeValue As Double?
 
             ' Results are requested per object, so Name must be a link object name.
-            Sget2 = plugin.sapModel.Results.LinkDeformation(Name, eItemTypeElm.ObjectElm, NumberResults, _
+            StatusNo = plugin.sapModel.Results.LinkDeformation(Name, eItemTypeElm.ObjectElm, NumberResults, _
                                           LinkObjectName, ElementName, LoadCase, StepType, StepNum, U1, U2, U3, R1, R2, R3)
-            If Sget2 <> 0 Then Throw New System.Exception("Unable to retrieve link deformation constraint values.")
+            If StatusNo <> 0 Then Throw New System.Exception("Unable to retrieve link deformation constraint values.")
 
             ' Grab the right component
             Select Case Component
@@ -559,14 +559,14 @@ Namespace CytaBex
             Dim StepNum(), P(), V2(), V3(), T(), M2(), M3() As Double
             Dim ValueBuffer() As Double
 
-            Dim Sget2 As Integer
+            Dim StatusNo As Integer
             Dim ErrChk As Integer
             Dim ExtremeValue As Double?
 
             ' Name must be a link object name, since results are requested per object.
-            Sget2 = plugin.sapModel.Results.LinkForce(Name, eItemTypeElm.ObjectElm, NumberResults, _
+            StatusNo = plugin.sapModel.Results.LinkForce(Name, eItemTypeElm.ObjectElm, NumberResults, _
                                           LinkObjectName, ElementName, PointElementName, LoadCase, StepType, StepNum, P, V2, V3, T, M2, M3)
-            If Sget2 <> 0 Then Throw New System.Exception("Unable to retrieve link force constraint values.")
+            If StatusNo <> 0 Then Throw New System.Exception("Unable to retrieve link force constraint values.")
 
             ' Grab the right component
             Select Case Component
@@ -733,14 +733,14 @@ Namespace CytaBex
             Dim stepNum(), P(), V2(), V3(), T(), M2(), M3() As Double
             Dim ValueBuffer() As Double
 
-            Dim cGetVal As Integer
+            Dim StatusNo As Integer
             Dim ErrChk As Integer
             Dim ExtremeValue As Double?
 
             ' Tendon results are read through FrameForce with Name as the object.
-            cGetVal = plugin.sapModel.Results.FrameForce(Name, eItemTypeElm.ObjectElm, numberResults, obj, objSta, elm, elmSta, loadcase, _
+            StatusNo = plugin.sapModel.Results.FrameForce(Name, eItemTypeElm.ObjectElm, numberResults, obj, objSta, elm, elmSta, loadcase, _
                                               stepType, stepNum, P, V2, V3, T, M2, M3)
-            If cGetVal <> 0 Then
+            If StatusNo <> 0 Then
                 Throw New System.Exception("Unable to retrieve tendon force constraint values.")
             End If
 
