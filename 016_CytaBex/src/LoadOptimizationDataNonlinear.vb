@@ -131,13 +131,13 @@ Namespace CytaBex
 
             Dim StatusNo As Integer
 
-            Dim Tmp0, Tmp3, loadSwitchTmp As Integer
+            Dim Tmp0, Tmp3, dispTypeTmp As Integer
 
             Dim Tmp1, Tmp2 As Integer
 
-            Dim loadSwitchToleranceTmp As Double
+            Dim displTmp As Double
 
-            Dim NLAppCase, timeStepTmp, endJayTmp As String
+            Dim NLAppCase, pointNameTmp, gDisplTmp As String
 
             ' first create the case with default values . . .
             plugin.sapModel.LoadCases.StaticNonlinear.SetCase(destinationLoadCase)
@@ -153,8 +153,8 @@ Namespace CytaBex
             StatusNo = plugin.sapModel.LoadCases.StaticNonlinear.GetInitialCase(sourceLoadCase, NLAppCase)
             StatusNo = plugin.sapModel.LoadCases.StaticNonlinear.SetInitialCase(destinationLoadCase, NLAppCase)
 
-            StatusNo = plugin.sapModel.LoadCases.StaticNonlinear.GetLoadApplication(sourceLoadCase, Tmp0, loadSwitchTmp, loadSwitchToleranceTmp, Tmp1, Tmp2, timeStepTmp, endJayTmp)
-            StatusNo = plugin.sapModel.LoadCases.StaticNonlinear.SetLoadApplication(destinationLoadCase, Tmp0, loadSwitchTmp, loadSwitchToleranceTmp, Tmp1, Tmp2, timeStepTmp, endJayTmp)
+            StatusNo = plugin.sapModel.LoadCases.StaticNonlinear.GetLoadApplication(sourceLoadCase, Tmp0, dispTypeTmp, displTmp, Tmp1, Tmp2, pointNameTmp, gDisplTmp)
+            StatusNo = plugin.sapModel.LoadCases.StaticNonlinear.SetLoadApplication(destinationLoadCase, Tmp0, dispTypeTmp, displTmp, Tmp1, Tmp2, pointNameTmp, gDisplTmp)
 
             Dim loadType(), loadName() As String
             Dim sf() As Double
