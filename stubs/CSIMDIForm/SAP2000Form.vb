@@ -21,8 +21,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As ANALYSISCASEARRAY
-            Dim copy As ANALYSISCASEARRAY = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -34,8 +33,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As CABLEPROPERTYARRAY
-            Dim copy As CABLEPROPERTYARRAY = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -49,8 +47,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As COMBOARRAY
-            Dim copy As COMBOARRAY = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -62,8 +59,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As CONSTRAINTARRAY
-            Dim copy As CONSTRAINTARRAY = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -97,8 +93,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As DesignRequestTYP
-            Dim copy As DesignRequestTYP = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -111,8 +106,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As GROUPARRAY
-            Dim copy As GROUPARRAY = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -125,8 +119,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As LOADPATTERNARRAY
-            Dim copy As LOADPATTERNARRAY = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -138,8 +131,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As NLLINKFDPROPARRAY
-            Dim copy As NLLINKFDPROPARRAY = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -151,8 +143,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As NLLINKPROPARRAY
-            Dim copy As NLLINKPROPARRAY = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -164,8 +155,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As PATTERNARRAY
-            Dim copy As PATTERNARRAY = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -289,8 +279,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As S_BridgeHorizLayout
-            Dim copy As S_BridgeHorizLayout = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -356,8 +345,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As S_BridgeLayoutPoint
-            Dim copy As S_BridgeLayoutPoint = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -369,8 +357,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As S_BridgeMiscParameters
-            Dim copy As S_BridgeMiscParameters = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -381,8 +368,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As S_BridgeVertLayout
-            Dim copy As S_BridgeVertLayout = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -418,8 +404,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As S_Hinge
-            Dim copy As S_Hinge = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -430,8 +415,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As S_HingeOverwrites
-            Dim copy As S_HingeOverwrites = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -444,8 +428,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As S_HingeProp
-            Dim copy As S_HingeProp = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -469,8 +452,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As S_LINEOBJECTS
-            Dim copy As S_LINEOBJECTS = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -556,8 +538,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As S_LoadPatternObjectAssignData
-            Dim copy As S_LoadPatternObjectAssignData = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -570,8 +551,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As S_Material
-            Dim copy As S_Material = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -584,8 +564,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As S_NLLINKOBJECTS
-            Dim copy As S_NLLINKOBJECTS = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -603,8 +582,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As S_POINTOBJECTS
-            Dim copy As S_POINTOBJECTS = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -625,8 +603,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As S_SOLIDOBJECTS
-            Dim copy As S_SOLIDOBJECTS = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -656,8 +633,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As S_ShellLayer
-            Dim copy As S_ShellLayer = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -849,8 +825,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As S_TendonLoad
-            Dim copy As S_TendonLoad = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -977,8 +952,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As S_WaveOverwrite
-            Dim copy As S_WaveOverwrite = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -990,8 +964,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As TENDONPROPERTYARRAY
-            Dim copy As TENDONPROPERTYARRAY = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -1020,8 +993,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As TYELEMTEMP
-            Dim copy As TYELEMTEMP = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -1039,8 +1011,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As TYFFireProofing
-            Dim copy As TYFFireProofing = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -1051,8 +1022,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As TYFMass
-            Dim copy As TYFMass = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -1091,8 +1061,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As TYPDFORCE
-            Dim copy As TYPDFORCE = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -1110,8 +1079,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As TYPanelZone
-            Dim copy As TYPanelZone = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -1122,8 +1090,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As TYSMass
-            Dim copy As TYSMass = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -1146,8 +1113,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As TYSSpring
-            Dim copy As TYSSpring = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -1195,8 +1161,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As TYSpring
-            Dim copy As TYSpring = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
@@ -1236,8 +1201,7 @@ Public Class SAP2000Form
         End Sub
 
         Public Function Clone() As TYVectorSpecification
-            Dim copy As TYVectorSpecification = Me
-            Return copy
+            Return Me
         End Function
     End Structure
 
