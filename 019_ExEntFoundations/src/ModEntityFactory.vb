@@ -115,8 +115,8 @@ Public Module ModEntityFactory
 
     Private Sub AddMaterials(ByVal inModel As BriviNor.Core.cSapModel, ByVal inSapModel As BelvoTec.cSapModel, ByVal inLfact As Double)
         For Each smat As cSAPMaterial In inModel.Materails
-            Dim ret2 As String = ""
-            inSapModel.PropMaterial.AddMaterial(ret2, smat.MatType, smat.Region, smat.Stndard, smat.Grade, smat.Name)
+            Dim matName As String = ""
+            inSapModel.PropMaterial.AddMaterial(matName, smat.MatType, smat.Region, smat.Stndard, smat.Grade, smat.Name)
         Next
     End Sub
     Private Sub AddLineObjects(ByVal inModel As BriviNor.Core.cSapModel, ByVal inSapModel As BelvoTec.cSapModel, ByVal inLfact As Double, Optional ByVal BFObj As cBridgeFoundation = Nothing)
@@ -126,18 +126,18 @@ Public Module ModEntityFactory
         Dim gXDim As New Double
         Dim gWall2 As New Double
         Dim gWall1 As New Double
-        Dim gWithPile As Integer = Nothing
-        Dim gRet As Integer = Nothing
+        Dim gNameSuffix As Integer = Nothing
+        Dim gColor As Integer = Nothing
         Dim gNotes As String = Nothing
         Dim gGUID As String = Nothing
-        Dim gCurSecMat As String = ""
+        Dim gFileName As String = ""
         Dim gCurSecType As eFrameSectionTypes
         Dim FramePropNames(0) As String
         Dim GivenNames As New Dictionary(Of String, String) ' each section's given name -> the name it is written under
         ' The name list is read once, before any section is added; each section made in the loop
         ' below is added to it.
         Call inSapModel.PropFrame.GetNameList(nFrmProps, FramePropNames, 0)
-        Dim gDimStr As String = ""
+        Dim gMatProp As String = ""
         Dim mergeTol As Double = 0
         SapModel.GetMergeTol(mergeTol)
         'Set Frame Props
@@ -157,18 +157,18 @@ Public Module ModEntityFactory
                 Select Case fprop.SectionType
                     Case eFrameSectionTypes.Concrete_Rectangular
                         gCurSecName = "FOUND_RECT"
-                        gWithPile = 0
+                        gNameSuffix = 0
                         ' Tries FOUND_RECT-1, FOUND_RECT-2 and so on until a name is free. If an
                         ' existing rectangle with the same name matches the material and both
                         ' dimensions within the merge tolerance, it is reused and no new section
                         ' is created.
                         Do
-                            gWithPile = gWithPile + 1
+                            gNameSuffix = gNameSuffix + 1
                             gExists = False
                             ' fprop.Name is overwritten with the candidate name. After the loop it
                             ' holds either the reused section's name or the first free one.
                             fprop.Name = gCurSecName & "-" & _
-                                      Format(gWithPile, "")
+                                      Format(gNameSuffix, "")
 
                             For nProp As Integer = 0 To nFrmProps - 1
                                 If StrComp(fprop.Name, Trim(FramePropNames(nProp)), _
@@ -176,11 +176,11 @@ Public Module ModEntityFactory
                                     gExists = True
                                     inSapModel.PropFrame.GetTypeOAPI(fprop.Name, gCurSecType)
                                     If gCurSecType = eFrameSectionTypes.Rectangular Then
-                                        inSapModel.PropFrame.GetRectangle(fprop.Name, gCurSecMat, gDimStr, gYDim, gXDim, gRet, gNotes, gGUID)
+                                        inSapModel.PropFrame.GetRectangle(fprop.Name, gFileName, gMatProp, gYDim, gXDim, gColor, gNotes, gGUID)
                                         ' The output compared to fprop.MatProp.Name is the
                                         ' section's material. A name clash with a section of
                                         ' another type or size skips to the next number instead.
-                                        If StrComp(gDimStr, fprop.MatProp.Name, _
+                                        If StrComp(gMatProp, fprop.MatProp.Name, _
                                            vbTextCompare) = 0 And
                                            Math.Abs(fprop.T3 - gYDim) <= mergeTol And
                                            Math.Abs(fprop.T2 - gXDim) <= mergeTol Then
@@ -194,12 +194,12 @@ Public Module ModEntityFactory
                         inSapModel.PropFrame.SetRectangle(fprop.Name, fprop.MatProp.Name, fprop.T3, fprop.T2)
                     Case eFrameSectionTypes.Concrete_Circle
                         gCurSecName = "FOUND_CIRC"
-                        gWithPile = 0
+                        gNameSuffix = 0
                         Do
-                            gWithPile = gWithPile + 1
+                            gNameSuffix = gNameSuffix + 1
                             gExists = False
                             fprop.Name = gCurSecName & "-" & _
-                                      Format(gWithPile, "")
+                                      Format(gNameSuffix, "")
 
                             For nProp As Integer = 0 To nFrmProps - 1
                                 If StrComp(fprop.Name, Trim(FramePropNames(nProp)), _
@@ -207,8 +207,8 @@ Public Module ModEntityFactory
                                     gExists = True
                                     inSapModel.PropFrame.GetTypeOAPI(fprop.Name, gCurSecType)
                                     If gCurSecType = eFrameSectionTypes.Circle Then
-                                        inSapModel.PropFrame.GetCircle(fprop.Name, gCurSecMat, gDimStr, gYDim, gRet, gNotes, gGUID)
-                                        If StrComp(gDimStr, fprop.MatProp.Name, _
+                                        inSapModel.PropFrame.GetCircle(fprop.Name, gFileName, gMatProp, gYDim, gColor, gNotes, gGUID)
+                                        If StrComp(gMatProp, fprop.MatProp.Name, _
                                            vbTextCompare) = 0 And
                                            Math.Abs(fprop.T3 - gYDim) <= mergeTol Then
                                             GoTo NextFrameProp
@@ -221,12 +221,12 @@ Public Module ModEntityFactory
                         inSapModel.PropFrame.SetCircle(fprop.Name, fprop.MatProp.Name, fprop.T3)
                     Case eFrameSectionTypes.Concrete_Pipe
                         gCurSecName = "FOUND_PIPE"
-                        gWithPile = 0
+                        gNameSuffix = 0
                         Do
-                            gWithPile = gWithPile + 1
+                            gNameSuffix = gNameSuffix + 1
                             gExists = False
                             fprop.Name = gCurSecName & "-" & _
-                                      Format(gWithPile, "")
+                                      Format(gNameSuffix, "")
 
                             For nProp As Integer = 0 To nFrmProps - 1
                                 If StrComp(fprop.Name, Trim(FramePropNames(nProp)), _
@@ -234,8 +234,8 @@ Public Module ModEntityFactory
                                     gExists = True
                                     inSapModel.PropFrame.GetTypeOAPI(fprop.Name, gCurSecType)
                                     If gCurSecType = eFrameSectionTypes.Pipe Then
-                                        inSapModel.PropFrame.GetPipe(fprop.Name, gCurSecMat, gDimStr, gYDim, gWall2, gRet, gNotes, gGUID)
-                                        If StrComp(gDimStr, fprop.MatProp.Name, _
+                                        inSapModel.PropFrame.GetPipe(fprop.Name, gFileName, gMatProp, gYDim, gWall2, gColor, gNotes, gGUID)
+                                        If StrComp(gMatProp, fprop.MatProp.Name, _
                                            vbTextCompare) = 0 And
                                            Math.Abs(fprop.T3 - gYDim) <= mergeTol And
                                            Math.Abs(fprop.WallT - gWall2) <= mergeTol Then
@@ -249,12 +249,12 @@ Public Module ModEntityFactory
                         inSapModel.PropFrame.SetPipe(fprop.Name, fprop.MatProp.Name, fprop.T3, fprop.WallT)
                     Case eFrameSectionTypes.Concrete_Rect_Tube
                         gCurSecName = "FOUND_TUBE"
-                        gWithPile = 0
+                        gNameSuffix = 0
                         Do
-                            gWithPile = gWithPile + 1
+                            gNameSuffix = gNameSuffix + 1
                             gExists = False
                             fprop.Name = gCurSecName & "-" & _
-                                      Format(gWithPile, "")
+                                      Format(gNameSuffix, "")
 
                             For nProp As Integer = 0 To nFrmProps - 1
                                 If StrComp(fprop.Name, Trim(FramePropNames(nProp)), _
@@ -262,10 +262,10 @@ Public Module ModEntityFactory
                                     gExists = True
                                     inSapModel.PropFrame.GetTypeOAPI(fprop.Name, gCurSecType)
                                     If gCurSecType = eFrameSectionTypes.Box Then
-                                        inSapModel.PropFrame.GetTube(fprop.Name, gCurSecMat, gDimStr, gYDim, gXDim, gWall1, gWall2, gRet, gNotes, gGUID)
+                                        inSapModel.PropFrame.GetTube(fprop.Name, gFileName, gMatProp, gYDim, gXDim, gWall1, gWall2, gColor, gNotes, gGUID)
                                         ' Both wall outputs are compared to WallT, because SetTube
                                         ' below always writes WallT for both walls.
-                                        If StrComp(gDimStr, fprop.MatProp.Name, _
+                                        If StrComp(gMatProp, fprop.MatProp.Name, _
                                            vbTextCompare) = 0 And
                                            Math.Abs(fprop.T3 - gYDim) <= mergeTol And
                                            Math.Abs(fprop.T2 - gXDim) <= mergeTol And
@@ -291,36 +291,36 @@ NextFrameProp:
         Next
         For nFrame As Integer = 0 To inModel.Frames.Count - 1
             Dim pName As String = String.Empty
-            Dim gGPoint As cSAPFrame = inModel.Frames(nFrame)
+            Dim gFrame As cSAPFrame = inModel.Frames(nFrame)
             ' Any exception while adding or configuring the frame is swallowed. If AddByCoord did
             ' not produce a name, pName stays empty and the springs, groups and insertion point
             ' below are skipped.
             Try
-                inSapModel.FrameObj.AddByCoord(gGPoint.Pt1.X * inLfact, gGPoint.Pt1.Y * inLfact, gGPoint.Pt1.Z * inLfact, _
-                                                gGPoint.Pt2.X * inLfact, gGPoint.Pt2.Y * inLfact, gGPoint.Pt2.Z * inLfact, _
-                                                 pName, gGPoint.FrameProp.Name)
+                inSapModel.FrameObj.AddByCoord(gFrame.Pt1.X * inLfact, gFrame.Pt1.Y * inLfact, gFrame.Pt1.Z * inLfact, _
+                                                gFrame.Pt2.X * inLfact, gFrame.Pt2.Y * inLfact, gFrame.Pt2.Z * inLfact, _
+                                                 pName, gFrame.FrameProp.Name)
 
                 If Not BFObj Is Nothing Then
                     If Not BFObj.BridgeObject Is Nothing And Not BFObj.BridgeObject = "" Then
-                        If gGPoint.FrameProp.MatUsage = eStandardMatUsage.Drilled_Co_Concrete Then
+                        If gFrame.FrameProp.MatUsage = eStandardMatUsage.Drilled_Co_Concrete Then
                             ' The last argument is the frame's index in inModel.Frames. Only the
                             ' three material usages handled here are flagged; other frames are
                             ' added but not linked to the bridge.
                             inSapModel.FrameObj.SetBridgeObjectFoundationFlag(pName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, SAP2000v20.eBridgeObjectFoundationPart.Column, nFrame)
-                        ElseIf gGPoint.FrameProp.MatUsage = eStandardMatUsage.Cofferdam Then
+                        ElseIf gFrame.FrameProp.MatUsage = eStandardMatUsage.Cofferdam Then
                             inSapModel.FrameObj.SetBridgeObjectFoundationFlag(pName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, SAP2000v20.eBridgeObjectFoundationPart.Cofferdam, nFrame)
-                        ElseIf gGPoint.FrameProp.MatUsage = eStandardMatUsage.Footing Then
+                        ElseIf gFrame.FrameProp.MatUsage = eStandardMatUsage.Footing Then
                             inSapModel.FrameObj.SetBridgeObjectFoundationFlag(pName, BFObj.BridgeObject, BFObj.SpanIndex, BFObj.FoundationIndex, SAP2000v20.eBridgeObjectFoundationPart.Footing, nFrame)
                         End If
                     End If
                 End If
                 inSapModel.FrameObj.SetAutoMesh(pName, True, True, True, 0, 0)
                 ' Auto offset is off, so the model's end offsets are used exactly as given.
-                inSapModel.FrameObj.SetEndLengthOffset(pName, False, gGPoint.Offseti, gGPoint.Offsetj, 0.5)
+                inSapModel.FrameObj.SetEndLengthOffset(pName, False, gFrame.Offseti, gFrame.Offsetj, 0.5)
                 ' Releases are set only when all four release arrays are present; otherwise the
                 ' frame keeps its defaults.
-                If Not gGPoint.II Is Nothing AndAlso Not gGPoint.JJ Is Nothing AndAlso Not gGPoint.StartValue Is Nothing AndAlso Not gGPoint.EndValue Is Nothing Then
-                    inSapModel.FrameObj.SetReleases(pName, gGPoint.II, gGPoint.JJ, gGPoint.StartValue, gGPoint.EndValue)
+                If Not gFrame.II Is Nothing AndAlso Not gFrame.JJ Is Nothing AndAlso Not gFrame.StartValue Is Nothing AndAlso Not gFrame.EndValue Is Nothing Then
+                    inSapModel.FrameObj.SetReleases(pName, gFrame.II, gFrame.JJ, gFrame.StartValue, gFrame.EndValue)
                 End If
             Catch ex As Exception
 
@@ -337,39 +337,39 @@ NextFrameProp:
                 Dim bAddItem As Boolean = True
                 Dim cSys As String = "Local"
 
-                inSapModel.FrameObj.SetLocalAxes(pName, gGPoint.XSAngle)
+                inSapModel.FrameObj.SetLocalAxes(pName, gFrame.XSAngle)
 
                 'Top of Pile Axial Springs
-                If gGPoint.KSpring > 0 Then
+                If gFrame.KSpring > 0 Then
                     ' Both axial calls use the same stiffness and local type 2. The second is
                     ' rotated by 90 degrees and passes False where the first passes True.
-                    inSapModel.FrameObj.SetSpring(pName, ipoint1, gGPoint.KSpring, ndof1, soil1, otype, method1, cOS, KOS, crack, bAddItem, cSys)
-                    inSapModel.FrameObj.SetSpring(pName, ipoint1, gGPoint.KSpring, ndof1, soil1, otype, method1, cOS + 90, KOS, crack, False, cSys)
+                    inSapModel.FrameObj.SetSpring(pName, ipoint1, gFrame.KSpring, ndof1, soil1, otype, method1, cOS, KOS, crack, bAddItem, cSys)
+                    inSapModel.FrameObj.SetSpring(pName, ipoint1, gFrame.KSpring, ndof1, soil1, otype, method1, cOS + 90, KOS, crack, False, cSys)
                 End If
 
                 'Top of Pile Lateral Springs
-                If gGPoint.ShearSpring > 0 Then
+                If gFrame.ShearSpring > 0 Then
                     ' otype is changed only here, so the lateral spring is the only one using
                     ' local type 1.
                     otype = 1
-                    inSapModel.FrameObj.SetSpring(pName, ipoint1, gGPoint.ShearSpring, ndof1, soil1, otype, method1, cOS, KOS, crack, False, cSys)
+                    inSapModel.FrameObj.SetSpring(pName, ipoint1, gFrame.ShearSpring, ndof1, soil1, otype, method1, cOS, KOS, crack, False, cSys)
                 End If
 
                 'Add Pile to Groups
-                If Not gGPoint.Groups Is Nothing Then
-                    If gGPoint.Groups.Count > 0 Then
-                        For g As Integer = 0 To gGPoint.Groups.Count - 1
-                            inSapModel.FrameObj.SetGroupAssign(pName, gGPoint.Groups(g))
+                If Not gFrame.Groups Is Nothing Then
+                    If gFrame.Groups.Count > 0 Then
+                        For g As Integer = 0 To gFrame.Groups.Count - 1
+                            inSapModel.FrameObj.SetGroupAssign(pName, gFrame.Groups(g))
                         Next
                     End If
                 End If
 
                 'Add Non-Pismatic Insertion Points
-                If gGPoint.FrameProp.NonPrismatic Then
-                    inSapModel.FrameObj.SetInsertionPoint(pName, gGPoint.FrameProp.CardinalPoint, False, True, gGPoint.FrameProp.Offset1, gGPoint.FrameProp.Offset2)
+                If gFrame.FrameProp.NonPrismatic Then
+                    inSapModel.FrameObj.SetInsertionPoint(pName, gFrame.FrameProp.CardinalPoint, False, True, gFrame.FrameProp.Offset1, gFrame.FrameProp.Offset2)
                 End If
             End If
-            gGPoint = Nothing
+            gFrame = Nothing
         Next
     End Sub
     Private Sub AddCableObjects(ByVal inModel As BriviNor.Core.cSapModel, ByVal inSapModel As BelvoTec.cSapModel, ByVal inLfact As Double, Optional ByVal BFObj As cBridgeFoundation = Nothing)
@@ -383,19 +383,19 @@ NextFrameProp:
 
         ' Cables are frame objects. Unlike frames, they get no bridge flag, springs or end
         ' settings, and exceptions here are not caught.
-        For Each gGPoint As cSAPCable In inModel.Cables
+        For Each gCable As cSAPCable In inModel.Cables
             Dim gName As String = String.Empty
-            inSapModel.FrameObj.AddByCoord(gGPoint.Pt1.X * inLfact, gGPoint.Pt1.Y * inLfact, gGPoint.Pt1.Z * inLfact, _
-                                            gGPoint.Pt2.X * inLfact, gGPoint.Pt2.Y * inLfact, gGPoint.Pt2.Z * inLfact, _
-                                             gName, gGPoint.CableProp.Name)
-            If Not gGPoint.Groups Is Nothing Then
-                If gGPoint.Groups.Count > 0 Then
-                    For g As Integer = 0 To gGPoint.Groups.Count - 1
-                        inSapModel.FrameObj.SetGroupAssign(gName, gGPoint.Groups(g))
+            inSapModel.FrameObj.AddByCoord(gCable.Pt1.X * inLfact, gCable.Pt1.Y * inLfact, gCable.Pt1.Z * inLfact, _
+                                            gCable.Pt2.X * inLfact, gCable.Pt2.Y * inLfact, gCable.Pt2.Z * inLfact, _
+                                             gName, gCable.CableProp.Name)
+            If Not gCable.Groups Is Nothing Then
+                If gCable.Groups.Count > 0 Then
+                    For g As Integer = 0 To gCable.Groups.Count - 1
+                        inSapModel.FrameObj.SetGroupAssign(gName, gCable.Groups(g))
                     Next
                 End If
             End If
-            gGPoint = Nothing
+            gCable = Nothing
         Next
     End Sub
     Private Sub AddAreaObjects(ByVal inModel As BriviNor.Core.cSapModel, ByVal inSapModel As BelvoTec.cSapModel, ByVal inLfact As Double, Optional ByVal BFObj As cBridgeFoundation = Nothing)
