@@ -377,8 +377,7 @@ NextFrameProp:
 
         'Set Props
         For Each cprop As cSAPCableProp In inModel.CableProps
-            Dim tmpMATERIAL As String = cprop.MatProp.Name
-            inSapModel.PropFrame.SetCircle(cprop.Name, tmpMATERIAL, cprop.T3)
+            inSapModel.PropFrame.SetCircle(cprop.Name, cprop.MatProp.Name, cprop.T3)
         Next
 
         ' Cables are frame objects. Unlike frames, they get no bridge flag, springs or end
