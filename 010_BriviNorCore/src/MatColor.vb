@@ -47,7 +47,7 @@ Public Class MatColor
         Dim enlargeShape As System.Windows.Forms.PictureBox = CType(sender, PictureBox)
 
 
-        Select Case CStr(enlargeShape.Name)
+        Select Case enlargeShape.Name
             Case pixColumns.Name
                 colorBox.Color = DisplayOptions.Columns
             Case pixFootings.Name
@@ -60,7 +60,7 @@ Public Class MatColor
         ' if Cancel is pressed afterwards.
         If colorBox.ShowDialog = Windows.Forms.DialogResult.OK Then
 
-            Select Case CStr(enlargeShape.Name)
+            Select Case enlargeShape.Name
                 Case pixColumns.Name
                     pixColumns.Image = GetButtonImage(colorBox.Color)
                     DisplayOptions.Columns = colorBox.Color
