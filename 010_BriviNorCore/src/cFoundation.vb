@@ -482,7 +482,7 @@ Imports BriviNor.Core.ePierFoundationTypes
         <TypeConverter(GetType(cEnumTypeConverter))>
         Public Property FootingType() As ePierFoundationTypes
             Get
-                Return DirectCast(Parent.FootingType, ePierFoundationTypes)
+                Return Parent.FootingType
             End Get
             Set(value As ePierFoundationTypes)
                 Parent.FootingType = value
@@ -502,7 +502,7 @@ Imports BriviNor.Core.ePierFoundationTypes
             Get
                 ' Grid name TotalLength maps to LengthLx. Renaming either needs the sorter
                 ' lambda updated to match.
-                Return CType(Parent.LengthLx, Double)
+                Return Parent.LengthLx
             End Get
             Set(value As Double)
                 Parent.LengthLx = value
@@ -521,7 +521,7 @@ Imports BriviNor.Core.ePierFoundationTypes
         Public Property TotalWidth() As Double
             Get
                 ' Grid name TotalWidth maps to LengthLy.
-                Return CType(Parent.LengthLy, Double)
+                Return Parent.LengthLy
             End Get
             Set(value As Double)
                 Parent.LengthLy = value
@@ -539,7 +539,7 @@ Imports BriviNor.Core.ePierFoundationTypes
         <TypeConverter(GetType(cGlobalConverter))>
         Public Property TotalThickness() As Double
             Get
-                Return CType(Parent.TotalThickness, Double)
+                Return Parent.TotalThickness
             End Get
             Set(value As Double)
                 Parent.TotalThickness = value
