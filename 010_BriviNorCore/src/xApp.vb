@@ -275,7 +275,7 @@ Partial Public Class xApp
     Public Shared Function DegToRad(ByVal inVal As Double) As Double
 
         ' 180 gives π.
-        Return inVal * CType(System.Math.PI / 180, Double)
+        Return inVal * (System.Math.PI / 180)
 
     End Function
 
