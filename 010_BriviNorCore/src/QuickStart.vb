@@ -122,9 +122,8 @@ Public Class QuickStart
     ''' <code>Dim a As Integer = MyBase.Clone()
     ''' Return New YourModelType(a)</code></example></remarks>
     Public Overrides Function Clone() As ZENLELIX.ZenvoTia.cModelBase
-        ' The cast selects the copy constructor overload, which copies through InitializeMeFrom
-        ' without calling base Initialize.
-        Return New QuickStart(CType(Me, QuickStart))
+        ' The copy constructor copies through InitializeMeFrom without calling base Initialize.
+        Return New QuickStart(Me)
     End Function
 
 #End Region
@@ -177,7 +176,7 @@ Public Class QuickStart
     Public Overloads Function SubPropertyObject() As cSubProperyObject
         ' The wrapper holds a reference to this instance, so grid edits change these fields at
         ' once, with no copy.
-        Return New cTabProperties(CType(Me, QuickStart), "Properties")
+        Return New cTabProperties(Me, "Properties")
     End Function
 #End Region
 
