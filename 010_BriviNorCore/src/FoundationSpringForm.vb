@@ -35,9 +35,9 @@ Public Class FoundationSpringForm
         HelpConnection.SetHelp(Me, HelpProvider1, 916, 730)
 
         ' Set units for translation and rotational stiffness
-        Dim force As cDisplayUnit.eType = CType(33, cDisplayUnit.eType)
+        Dim force As cDisplayUnit.eType = cDisplayUnit.eType.ForcePerLengthfpL
         Dim ForceUnit As String = xApp.UnitLabel(force)
-        ' The stiffness label shows the unit of display type 33, the same type used for every
+        ' The stiffness label shows the unit of force per length, the same type used for every
         ' conversion on this form.
         Label14.Text = "Stiffness, " & ForceUnit
 
@@ -65,7 +65,7 @@ Public Class FoundationSpringForm
 #Region "Process OK button"
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         ' Update spring data
-        Dim force As cDisplayUnit.eType = CType(33, cDisplayUnit.eType)
+        Dim force As cDisplayUnit.eType = cDisplayUnit.eType.ForcePerLengthfpL
         ' CDbl runs on every row, including hidden Free and Fixed rows, so each box must hold
         ' numeric text. ValueBy then discards the number for those rows. A box that CDbl cannot
         ' convert stops the method before any Spring field changes.
