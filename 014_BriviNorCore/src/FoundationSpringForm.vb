@@ -19,12 +19,12 @@ Public Class FoundationSpringForm
         Label14.Text = "Stiffness, " & uText
         ' Setting SelectedIndex raises SelectedIndexChanged, which resets a visible stiffness box
         ' to 0. The box text must be filled after the combos, or a loaded stiffness would be lost.
-        cmbU1.SelectedIndex = CInt(SelectedIndexBy(Spring.Dx))
-        cmbU2.SelectedIndex = CInt(SelectedIndexBy(Spring.Dy))
-        cmbU3.SelectedIndex = CInt(SelectedIndexBy(Spring.Dz))
-        cmbR1.SelectedIndex = CInt(SelectedIndexBy(Spring.Rx))
-        cmbR2.SelectedIndex = CInt(SelectedIndexBy(Spring.Ry))
-        cmbR3.SelectedIndex = CInt(SelectedIndexBy(Spring.Rz))
+        cmbU1.SelectedIndex = SelectedIndexBy(Spring.Dx)
+        cmbU2.SelectedIndex = SelectedIndexBy(Spring.Dy)
+        cmbU3.SelectedIndex = SelectedIndexBy(Spring.Dz)
+        cmbR1.SelectedIndex = SelectedIndexBy(Spring.Rx)
+        cmbR2.SelectedIndex = SelectedIndexBy(Spring.Ry)
+        cmbR3.SelectedIndex = SelectedIndexBy(Spring.Rz)
 
         ' A Fixed restraint's -1 is converted and shown here too, but its box is hidden.
         numU1.Text = xApp.FloatTxt(ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDBToDisplay(Spring.Dx, uType))
