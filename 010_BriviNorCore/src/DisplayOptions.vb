@@ -30,8 +30,7 @@ Public Class DisplayOptions
   ''' </summary>
   Public Function GetColorOf(ByVal inMatUsage As eStandardMatUsage, Optional alpha As Double = 1.0) As SharpDX.Color4
     Dim aColor As Drawing.Color = GetSystemColorOf(inMatUsage, alpha)
-    Dim sdxColor As SharpDX.Color4 = New SharpDX.Color4(CSng(aColor.R / 255), CSng(aColor.G / 255), CSng(aColor.B / 255), CSng(alpha))
-    Return sdxColor
+    Return New SharpDX.Color4(CSng(aColor.R / 255), CSng(aColor.G / 255), CSng(aColor.B / 255), CSng(alpha))
   End Function
 
   Public Function GetSystemColorOf(ByVal inMatUsage As eStandardMatUsage, Optional alpha As Double = 1.0) As Drawing.Color
