@@ -86,29 +86,29 @@ Public Class IsolatedFooting
         ' through to the defaults below.
         Dim DoneFlag As Boolean = True
         If inValue IsNot Nothing Then
-            Dim vbridge As IsolatedFooting
-            vbridge = TryCast(inValue, IsolatedFooting)
-            If vbridge IsNot Nothing Then
+            Dim sourceFooting As IsolatedFooting
+            sourceFooting = TryCast(inValue, IsolatedFooting)
+            If sourceFooting IsNot Nothing Then
                 DoneFlag = False ' has been done
                 ' do the copy here
-                ColumnHeight = vbridge.ColumnHeight
-                ColumnWidth = vbridge.ColumnWidth
-                ColumnDepth = vbridge.ColumnDepth
-                FootingMaterialGUID = vbridge.FootingMaterialGUID
-                FootingLx = vbridge.FootingLx
-                FootingLy = vbridge.FootingLy
-                FootingTh = vbridge.FootingTh
-                MaximumMeshSize = vbridge.MaximumMeshSize
-                SoilCover = vbridge.SoilCover
-                AverageKs = vbridge.AverageKs
-                NKZones = vbridge.NKZones
-                PileTipVertStiff = vbridge.PileTipVertStiff
+                ColumnHeight = sourceFooting.ColumnHeight
+                ColumnWidth = sourceFooting.ColumnWidth
+                ColumnDepth = sourceFooting.ColumnDepth
+                FootingMaterialGUID = sourceFooting.FootingMaterialGUID
+                FootingLx = sourceFooting.FootingLx
+                FootingLy = sourceFooting.FootingLy
+                FootingTh = sourceFooting.FootingTh
+                MaximumMeshSize = sourceFooting.MaximumMeshSize
+                SoilCover = sourceFooting.SoilCover
+                AverageKs = sourceFooting.AverageKs
+                NKZones = sourceFooting.NKZones
+                PileTipVertStiff = sourceFooting.PileTipVertStiff
 
-                ShearFactor = vbridge.ShearFactor
+                ShearFactor = sourceFooting.ShearFactor
                 ' When the source has no SoilData or Spring, the value already held here stays as
                 ' it is.
-                If vbridge.SoilData IsNot Nothing Then SoilData = vbridge.SoilData.Clone
-                If vbridge.Spring IsNot Nothing Then Spring = vbridge.Spring.Clone
+                If sourceFooting.SoilData IsNot Nothing Then SoilData = sourceFooting.SoilData.Clone
+                If sourceFooting.Spring IsNot Nothing Then Spring = sourceFooting.Spring.Clone
                 ' Rebuilt after every field is copied, because the column and footing take their
                 ' sizes from these fields.
                 CreateMainObjectsFromProperties()

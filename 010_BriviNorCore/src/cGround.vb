@@ -43,12 +43,12 @@ Public Class cGround
         MyBase.InitializeMeFrom(inValue)
         Dim doDef As Boolean = True
         If inValue IsNot Nothing Then
-            Dim visc As cGround = TryCast(inValue, cGround)
-            If visc IsNot Nothing Then
+            Dim sourceGround As cGround = TryCast(inValue, cGround)
+            If sourceGround IsNot Nothing Then
                 doDef = False
-                m_LengthLx = visc.m_LengthLx
-                m_LengthLy = visc.m_LengthLy
-                m_Thickness = visc.m_Thickness
+                m_LengthLx = sourceGround.m_LengthLx
+                m_LengthLy = sourceGround.m_LengthLy
+                m_Thickness = sourceGround.m_Thickness
             End If
         End If
         If doDef Then
