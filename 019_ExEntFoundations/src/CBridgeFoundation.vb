@@ -214,22 +214,22 @@ Public Class CBridgeFoundation
 
         'get the baseline data from the source entity.  Since this is a class we will typecast
         '   and then use its property...
-        Dim tempFriends As CBridgeFoundationProperty
+        Dim tempProperty As CBridgeFoundationProperty
         Dim tempModel As BriviNor.Core.BridgePierFrame
         Dim tempAngle As Double
-        Dim frameAngles As List(Of ZENLELIX.NAUtil.Gr2D.sPoint2D)
+        Dim connectionLocations As List(Of ZENLELIX.NAUtil.Gr2D.sPoint2D)
 
-        Dim tempZ1 As Double
-        Dim tempZ2 As Double
-        Dim tempZ3 As Double
+        Dim tempX As Double
+        Dim tempY As Double
+        Dim tempZ As Double
 
 
         If Me.MyProperty IsNot Nothing Then
             'before doing anything else, let's see if our source object can be converted into something we understand...
-            tempFriends = TryCast(Me.MyProperty, CBridgeFoundationProperty)
-            If tempFriends IsNot Nothing Then
+            tempProperty = TryCast(Me.MyProperty, CBridgeFoundationProperty)
+            If tempProperty IsNot Nothing Then
                 'great, so do your stuff here...
-                tempModel = SharedEntityFactory.From(tempFriends)
+                tempModel = SharedEntityFactory.From(tempProperty)
 
                 'BEFORE WE GET CARRIED AWAY, LETS WORK WITH THIS MODEL'S REFERENCED ITEMS NEEDED FOR 
                 '   TRANSFORMATIONS (CONNECTIONS) TO ENSURE THEY ARE LEFT INTACT...
@@ -243,19 +243,19 @@ Public Class CBridgeFoundation
                 '   Angle rotates those items like all the other generated geometry.
 
                 If Me.ConnectionPoints IsNot Nothing Then
-                    frameAngles = New List(Of ZENLELIX.NAUtil.Gr2D.sPoint2D)
+                    connectionLocations = New List(Of ZENLELIX.NAUtil.Gr2D.sPoint2D)
                     ' Each connection point's current global X, Y and Z are read from the active
                     ' model, and the temporary variables are reused for every point.
                     For Each pointName As String In Me.ConnectionPoints
                         'grab the current point location data...
-                        ModEntityFactory.SapModel.PointObj.GetCoordCartesian(pointName, tempZ1, tempZ2, tempZ3, "Global")
+                        ModEntityFactory.SapModel.PointObj.GetCoordCartesian(pointName, tempX, tempY, tempZ, "Global")
                         'set the absolute location to be used as the connection points in the
                         '   SuperStructure's UpdateWithConnectionPoints() method...
-                        frameAngles.Add(New ZENLELIX.NAUtil.Gr2D.sPoint2D(tempZ1, tempZ2, tempZ3))
+                        connectionLocations.Add(New ZENLELIX.NAUtil.Gr2D.sPoint2D(tempX, tempY, tempZ))
                     Next
                     ' Only the X and Y of the insertion point are passed here, and only when
                     ' ConnectionPoints is set.
-                    tempModel.UpdateWithConnectionPoints(frameAngles, New ZENLELIX.NAUtil.Gr2D.sPoint2D(Me.InsertionPointX, Me.InsertionPointY))
+                    tempModel.UpdateWithConnectionPoints(connectionLocations, New ZENLELIX.NAUtil.Gr2D.sPoint2D(Me.InsertionPointX, Me.InsertionPointY))
                 End If
 
                 'once we have merged in all the shared structure and model connectivity data preserving existing 
