@@ -16,7 +16,7 @@ Public Class cBridgePier
     ''' <summary>
     ''' Must stay inside the version range that ReadSelf accepts.
     ''' </summary>
-    Private Const s_ClassVersion As Integer = 1 'Class version
+    Private Const s_ClassVersion As Integer = 2 'Class version
     Protected m_TotalHeight As Double
     Protected m_PierType As BridgePierType
     Public HasTransom As Boolean
@@ -205,18 +205,27 @@ Public Class cBridgePier
             Throw New cException(cException.eType.xDataException)
         Else
             With stream
-                ' The read order (start, version, base data, end) must match the order
-                ' WriteSelf writes in.
+                ' The read order (start, version, pier data, base data, end) must match the
+                ' order WriteSelf writes in.
                 .ReadStart()
                 Dim I As Integer
                 .Read("s_ClassVersion", I)
-                ' Only class version 1 is accepted; any other stored version throws
-                ' xBadFileRead.
-                If (I <= 0 OrElse 1 < I) Then
+                ' Class versions 1 (no pier data) and 2 are accepted; any other stored version
+                ' throws xBadFileRead.
+                If (I <= 0 OrElse s_ClassVersion < I) Then
                     Throw New cException(cException.eType.xBadFileRead)
                 End If
 
-                If (I <= 1) Then
+                If (I >= 2) Then
+                    .Read("TotalHeight", m_TotalHeight)
+                    .Read("PierType", m_PierType)
+                    .Read("HasTransom", HasTransom)
+                    .Read("TransomWidth", TransomWidth)
+                    .Read("TransomDepth", TransomDepth)
+                    .Read("TransomLength", TransomLength)
+                End If
+
+                If (I <= 2) Then
                     MyBase.ReadSelf(stream)
                 Else
                     Throw New cException(cException.eType.xBadFileRead)
@@ -235,6 +244,12 @@ Public Class cBridgePier
             ' The version goes before the base data because ReadSelf checks it first.
             stream.Write("s_ClassVersion", cBridgePier.s_ClassVersion)
             With stream
+                .Write("TotalHeight", m_TotalHeight)
+                .Write("PierType", m_PierType)
+                .Write("HasTransom", HasTransom)
+                .Write("TransomWidth", TransomWidth)
+                .Write("TransomDepth", TransomDepth)
+                .Write("TransomLength", TransomLength)
                 MyBase.WriteSelf(stream)
                 .WriteEnd()
             End With

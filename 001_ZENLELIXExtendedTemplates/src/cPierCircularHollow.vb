@@ -172,7 +172,7 @@ Partial Public Class cPierCircularHollow
   End Property
 
   'StandardCode is for ReadSelf and Write Self
-  Private Const s_ClassVersion As Integer = 1
+  Private Const s_ClassVersion As Integer = 2
 
   Protected Overrides Sub ReadSelf(stream As IStreamRead)
     If (stream Is Nothing) Then Throw New cException(cException.eType.eArguementNothing)
@@ -187,8 +187,13 @@ Partial Public Class cPierCircularHollow
       If iVer <= 0 OrElse iVer > s_ClassVersion Then Throw New cException(cException.eType.eInvalidStreamData)
 
 
-      ' Must mirror WriteSelf: start marker, version, base data, end marker.
-      If iVer <= 1 Then
+      ' Must mirror WriteSelf: start marker, version, thicknesses (from version 2), base data,
+      ' end marker.
+      If iVer >= 2 Then
+        .Read("ThicknessBot", m_ThicknessBot)
+        .Read("ThicknessTop", m_ThicknessTop)
+      End If
+      If iVer <= 2 Then
         Call MyBase.ReadSelf(stream)
       Else
         Throw New cException(cException.eType.eInvalidStreamData)
@@ -200,9 +205,11 @@ Partial Public Class cPierCircularHollow
   Protected Overrides Sub WriteSelf(stream As IStreamWrite)
     If (stream Is Nothing) Then Throw New cException(cException.eType.eArguementNothing)
     With stream
-      ' The order here must match ReadSelf exactly: start, version, base data, end.
+      ' The order here must match ReadSelf exactly: start, version, thicknesses, base data, end.
       .WriteStart(Me.GetType.ToString())
       .Write("s_ClassVersion", s_ClassVersion)
+      .Write("ThicknessBot", m_ThicknessBot)
+      .Write("ThicknessTop", m_ThicknessTop)
       Call MyBase.WriteSelf(stream)
       .WriteEnd()
     End With

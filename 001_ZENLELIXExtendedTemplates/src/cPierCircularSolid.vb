@@ -13,7 +13,7 @@ Public Class cPierCircularSolid
     ''' Raise this value whenever the stream layout changes, because ReadSelf rejects any
     ''' version above it.
     ''' </summary>
-    Private Const s_ClassVersion As Integer = 1
+    Private Const s_ClassVersion As Integer = 2
 
     Protected m_XSDiaBot As Double
     Protected m_XSDiaTop As Double
@@ -144,7 +144,11 @@ Public Class cPierCircularSolid
         ' This rejects zero, negative and newer-than-known versions.
         If ver <= 0 OrElse ver > s_ClassVersion Then Throw New cException(cCommonException.eType.eStreamIncompatibleVersion)
         ' Each version up to s_ClassVersion needs its own branch here.
-        If ver <= 1 Then
+        If ver >= 2 Then
+            s.Read("XSDiaBot", m_XSDiaBot)
+            s.Read("XSDiaTop", m_XSDiaTop)
+        End If
+        If ver <= 2 Then
             MyBase.ReadSelf(stream)
         Else
             Throw New cException(cCommonException.eType.eStreamIncompatibleVersion)
@@ -158,6 +162,8 @@ Public Class cPierCircularSolid
         stream.WriteStart(Me.GetType().ToString)
         stream.Write("s_ClassVersion", s_ClassVersion)
         With stream
+            .Write("XSDiaBot", m_XSDiaBot)
+            .Write("XSDiaTop", m_XSDiaTop)
             MyBase.WriteSelf(stream)
             .WriteEnd()
         End With

@@ -14,7 +14,7 @@ Imports ZENLELIX.NAUtil
    ''' Version written with every object; ReadSelf rejects zero, negatives and anything above
    ''' this value, so raise it whenever the stream layout changes and add a matching Case there.
    ''' </summary>
-   Const s_ClassVersion As Integer = 1
+   Const s_ClassVersion As Integer = 2
    '
    ' Data
    '
@@ -258,6 +258,10 @@ Imports ZENLELIX.NAUtil
                   ' Version 1 reads only the base data inside this object's start/end block, in
                   ' the same order that WriteSelf writes it.
                   MyBase.ReadSelf(stream)
+               Case 2
+                  .Read("ThicknessBot", m_ThicknessBot)
+                  .Read("ThicknessTop", m_ThicknessTop)
+                  MyBase.ReadSelf(stream)
                Case Else
                   Throw New ZenvoTia.cException(cException.eType.eVersionNotSupported)
             End Select
@@ -278,14 +282,17 @@ Imports ZENLELIX.NAUtil
          Throw New ZenvoTia.cException(cException.eType.eNullArgument)
       End If
 
-      ' The block starts with the runtime type name, followed by the version and then the base
-      ' data. ReadSelf reads in this same order, so the two methods must change together.
+      ' The block starts with the runtime type name, followed by the version, the thicknesses
+      ' and then the base data. ReadSelf reads in this same order, so the two methods must
+      ' change together.
       stream.WriteStart(Me.GetType().ToString)
 
       stream.Write("s_ClassVersion", s_ClassVersion)
 
       ' Output my data
       With stream
+         .Write("ThicknessBot", m_ThicknessBot)
+         .Write("ThicknessTop", m_ThicknessTop)
          MyBase.WriteSelf(stream)
 
          .WriteEnd()

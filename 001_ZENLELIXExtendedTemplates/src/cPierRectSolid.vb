@@ -9,7 +9,7 @@ Public Class cPierRectSolid
     ''' This is written into every saved pier. Raising it needs a matching branch in ReadSelf, or
     ''' files written by this build cannot be read back.
     ''' </summary>
-    Const s_ClassVersion As Integer = 1
+    Const s_ClassVersion As Integer = 2
     Protected m_XSWidthBot As Double    'total width along local axis2 - at the bottom part of the pier
     Protected m_XSDepthBot As Double    'total depth along local axis3 - at the bottom part of the pier
     Protected m_XSWidthTop As Double    'total width along local axis2 - at the top part of the pier
@@ -169,9 +169,14 @@ Public Class cPierRectSolid
                 Throw New ZenvoTia.cException(ZenvoTia.cException.eType.eFile_Version_Error)
             End If
 
-            ' Version 1 holds only the base class data. The four sizes are not stored by this
-            ' class.
-            If fileversion <= 1 Then
+            ' Version 1 holds only the base class data; version 2 stores the four sizes first.
+            If fileversion >= 2 Then
+                .Read("XSWidthBot", m_XSWidthBot)
+                .Read("XSDepthBot", m_XSDepthBot)
+                .Read("XSWidthTop", m_XSWidthTop)
+                .Read("XSDepthTop", m_XSDepthTop)
+            End If
+            If fileversion <= 2 Then
                 MyBase.ReadSelf(stream) 'if the fileversion=1, then read self from the file
             Else
                 Throw New ZenvoTia.cException(ZenvoTia.cException.eType.eFile_Version_Error)
@@ -183,10 +188,14 @@ Public Class cPierRectSolid
     Protected Overrides Sub WriteSelf(ByVal stream As ZenvoTia.IStreamWrite)
         If stream Is Nothing Then Throw New ZenvoTia.cException(ZenvoTia.cException.eType.eArgumentNull_Error)
         With stream
-            ' The order here is type tag, version, then base data. ReadSelf reads them back in the
-            ' same order, so the two methods must change together.
+            ' The order here is type tag, version, the four sizes, then base data. ReadSelf reads
+            ' them back in the same order, so the two methods must change together.
             stream.WriteStart(Me.GetType.ToString)
             stream.Write("s_ClassVersion", s_ClassVersion)
+            .Write("XSWidthBot", m_XSWidthBot)
+            .Write("XSDepthBot", m_XSDepthBot)
+            .Write("XSWidthTop", m_XSWidthTop)
+            .Write("XSDepthTop", m_XSDepthTop)
             MyBase.WriteSelf(stream)
             .WriteEnd()
         End With
