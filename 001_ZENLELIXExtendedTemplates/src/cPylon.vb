@@ -12,7 +12,7 @@ Public Class cPylon
   ''' ReadSelf accepts stream versions 1 through this value, so raise it whenever the written
   ''' layout changes.
   ''' </summary>
-  Private Const s_ClassVersion As Integer = 1
+  Private Const s_ClassVersion As Integer = 2
 
   'Model Data
   Protected m_HeightHA As Double
@@ -165,8 +165,9 @@ Public Class cPylon
 #End Region
 
   ''' <summary>
-  ''' The stream must hold a start block, then the class version, then the base-class data, then
-  ''' an end block. WriteSelf writes them in the same order.
+  ''' The stream must hold a start block, then the class version, the heights and type (from
+  ''' version 2), then the base-class data, then an end block. WriteSelf writes them in the same
+  ''' order.
   ''' </summary>
   Protected Overrides Sub ReadSelf(ByVal Stream As IStreamRead)
 
@@ -187,8 +188,17 @@ Public Class cPylon
         Throw New cException(cException.eType.eVersionOutOfDateError)
       End If
 
+      ' Version 2 stores the heights and the type before the base class data
+      If n_ClassVersion >= 2 Then
+        .Read("HeightHA", m_HeightHA)
+        .Read("HeightHB", m_HeightHB)
+        .Read("HeightH1", m_HeightH1)
+        .Read("HeightH2", m_HeightH2)
+        .Read("PylonType", m_PylonType)
+      End If
+
       ' Base class
-      If n_ClassVersion <= 1 Then
+      If n_ClassVersion <= 2 Then
         MyBase.ReadSelf(Stream)
       Else
         Throw New cException(cException.eType.eVersionOutOfDateError)
@@ -211,8 +221,13 @@ Public Class cPylon
     Stream.Write("s_ClassVersion", s_ClassVersion)
 
     With Stream
-      ' The base data must come after the version so that ReadSelf reads them back in the same
-      ' order.
+      ' The heights, the type and then the base data must come after the version so that
+      ' ReadSelf reads them back in the same order.
+      .Write("HeightHA", m_HeightHA)
+      .Write("HeightHB", m_HeightHB)
+      .Write("HeightH1", m_HeightH1)
+      .Write("HeightH2", m_HeightH2)
+      .Write("PylonType", m_PylonType)
       MyBase.WriteSelf(Stream)
 
       '' End with the standard End Blocker

@@ -17,13 +17,13 @@ Public Class cPylonAFrame
     ''' WriteSelf writes this value and ReadSelf rejects anything outside 1 to this value.
     ''' Raising it needs a matching branch in ReadSelf.
     ''' </summary>
-    Private Const s_ClassVersion As Integer = 1 'version for formatting purposes
+    Private Const s_ClassVersion As Integer = 2 'version for formatting purposes
 
     ''' <summary>
     ''' These dimensions are in the database length unit. A new field must be added to the long
     ''' constructor, InitializeMeFrom and InitializeDefaultValues, or clones and new objects
-    ''' will lose it. WriteSelf and ReadSelf of this class stream only the version and the base
-    ''' data.
+    ''' will lose it. WriteSelf and ReadSelf of this class stream the version, these dimensions
+    ''' and the base data, so a new field must be added there too.
     ''' </summary>
     Private m_WidthBot As Double
     Private m_XSWidthBot As Double
@@ -367,8 +367,9 @@ Public Class cPylonAFrame
 
 #Region "Read Write"
     ''' <summary>
-    ''' The read order must mirror WriteSelf: start, version, base data, end. Version 0 or
-    ''' below, or above s_ClassVersion, is rejected before any base data is read.
+    ''' The read order must mirror WriteSelf: start, version, dimensions (from version 2), base
+    ''' data, end. Version 0 or below, or above s_ClassVersion, is rejected before any base data
+    ''' is read.
     ''' </summary>
     Protected Overrides Sub ReadSelf(ByVal stream As IStreamRead)
         ' Like any first method, make sure that the stream is valid
@@ -386,7 +387,21 @@ Public Class cPylonAFrame
         ' Check if the read version is ok by Out Of Bound version test
         If version <= 0 OrElse version > s_ClassVersion Then
             Throw New cException(cException.eType.eStreamReadWriteFormatError)
-        ElseIf version <= 1 Then
+        ElseIf version <= 2 Then
+            If version >= 2 Then
+                stream.Read("WidthBot", m_WidthBot)
+                stream.Read("XSWidthBot", m_XSWidthBot)
+                stream.Read("XSDepthBot", m_XSDepthBot)
+                stream.Read("XSWidthTop", m_XSWidthTop)
+                stream.Read("XSDepthTop", m_XSDepthTop)
+                stream.Read("XSWidthBotUpper", m_XSWidthBotUpper)
+                stream.Read("XSDepthBotUpper", m_XSDepthBotUpper)
+                stream.Read("XSWidthTopUpper", m_XSWidthTopUpper)
+                stream.Read("XSDepthTopUpper", m_XSDepthTopUpper)
+                stream.Read("BeamBotHeight", m_BeamBotHeight)
+                stream.Read("BeamBotWidth", m_BeamBotWidth)
+                stream.Read("BeamBotDepth", m_BeamBotDepth)
+            End If
             MyBase.ReadSelf(stream)
         Else
             Throw New cException(cException.eType.eStreamReadWriteFormatError)
@@ -413,6 +428,18 @@ Public Class cPylonAFrame
         stream.Write("s_ClassVersion", s_ClassVersion)
 
         ' Write self's properties
+        stream.Write("WidthBot", m_WidthBot)
+        stream.Write("XSWidthBot", m_XSWidthBot)
+        stream.Write("XSDepthBot", m_XSDepthBot)
+        stream.Write("XSWidthTop", m_XSWidthTop)
+        stream.Write("XSDepthTop", m_XSDepthTop)
+        stream.Write("XSWidthBotUpper", m_XSWidthBotUpper)
+        stream.Write("XSDepthBotUpper", m_XSDepthBotUpper)
+        stream.Write("XSWidthTopUpper", m_XSWidthTopUpper)
+        stream.Write("XSDepthTopUpper", m_XSDepthTopUpper)
+        stream.Write("BeamBotHeight", m_BeamBotHeight)
+        stream.Write("BeamBotWidth", m_BeamBotWidth)
+        stream.Write("BeamBotDepth", m_BeamBotDepth)
         MyBase.WriteSelf(stream)
 
         ' Write self data and end writing

@@ -50,4 +50,15 @@ Public Class StoredComponentTests
             Assert.Equal(Frames(p), Frames(Reloaded(p)))
         Next
     End Sub
+
+    <Fact>
+    Public Sub PylonsKeepTheirFrames()
+        OpenTemplate()
+        For Each pylon As cPylon In {New cPylonAFrame, New cPylonHFrame, New cPylonDiamondFrame, New cPylonSingle}
+            ' a pylon of the bridge stands on two foundations, which its leg setters move
+            pylon.Foundation = New List(Of cFoundation) From {Nothing, Nothing}
+            Edited(pylon).HeightAboveDeck = 120
+            Assert.Equal(Frames(pylon), Frames(Reloaded(pylon)))
+        Next
+    End Sub
 End Class
