@@ -19,7 +19,7 @@ Public Class cPylonDiamondFrame
     ''' This number is written with every save, and ReadSelf rejects anything higher. Raising it
     ''' needs a matching branch in ReadSelf.
     ''' </summary>
-    Private Const s_ClassVersion As Integer = 1
+    Private Const s_ClassVersion As Integer = 2
 
 #Region " Properties "
 
@@ -502,8 +502,8 @@ Public Class cPylonDiamondFrame
 #Region " File I/O "
 
     ''' <summary>
-    ''' The reading order mirrors WriteSelf: start, version, base data, end. Only version 1 is
-    ''' accepted. Zero, negative and newer versions throw before any base data is read.
+    ''' The reading order mirrors WriteSelf: start, version, dimensions (from version 2), base
+    ''' data, end. Only versions 1 and 2 are accepted. Zero, negative and newer versions throw before any base data is read.
     ''' </summary>
     Protected Overrides Sub ReadSelf(ByVal stream As IStreamRead)
         If stream Is Nothing Then Throw New cException(cException.eType.NullPointer)
@@ -516,7 +516,26 @@ Public Class cPylonDiamondFrame
 
             If vVersion <= 0 OrElse vVersion > s_ClassVersion Then
                 Throw New cException(cException.eType.InvalidVersion)
-            ElseIf vVersion <= 1 Then
+            ElseIf vVersion <= 2 Then
+                If vVersion >= 2 Then
+                    .Read("WidthBot", m_WidthBot)
+                    .Read("WidthMid", m_WidthMid)
+                    .Read("XSWidthBot1", m_XSWidthBot1)
+                    .Read("XSDepthBot1", m_XSDepthBot1)
+                    .Read("XSWidthBot2", m_XSWidthBot2)
+                    .Read("XSDepthBot2", m_XSDepthBot2)
+                    .Read("XSWidthMid1", m_XSWidthMid1)
+                    .Read("XSDepthMid1", m_XSDepthMid1)
+                    .Read("XSWidthMid2", m_XSWidthMid2)
+                    .Read("XSDepthMid2", m_XSDepthMid2)
+                    .Read("XSWidthTop1", m_XSWidthTop1)
+                    .Read("XSDepthTop1", m_XSDepthTop1)
+                    .Read("XSWidthTop2", m_XSWidthTop2)
+                    .Read("XSDepthTop2", m_XSDepthTop2)
+                    .Read("BeamBotHeight", m_BeamBotHeight)
+                    .Read("BeamBotWidth", m_BeamBotWidth)
+                    .Read("BeamBotDepth", m_BeamBotDepth)
+                End If
                 MyBase.ReadSelf(stream)
             Else
                 Throw New cException(cException.eType.InvalidVersion)
@@ -537,6 +556,23 @@ Public Class cPylonDiamondFrame
             ' the actual object's class.
             .WriteStart(MyBase.GetType.ToString())
             .Write("s_ClassVersion", s_ClassVersion)
+            .Write("WidthBot", m_WidthBot)
+            .Write("WidthMid", m_WidthMid)
+            .Write("XSWidthBot1", m_XSWidthBot1)
+            .Write("XSDepthBot1", m_XSDepthBot1)
+            .Write("XSWidthBot2", m_XSWidthBot2)
+            .Write("XSDepthBot2", m_XSDepthBot2)
+            .Write("XSWidthMid1", m_XSWidthMid1)
+            .Write("XSDepthMid1", m_XSDepthMid1)
+            .Write("XSWidthMid2", m_XSWidthMid2)
+            .Write("XSDepthMid2", m_XSDepthMid2)
+            .Write("XSWidthTop1", m_XSWidthTop1)
+            .Write("XSDepthTop1", m_XSDepthTop1)
+            .Write("XSWidthTop2", m_XSWidthTop2)
+            .Write("XSDepthTop2", m_XSDepthTop2)
+            .Write("BeamBotHeight", m_BeamBotHeight)
+            .Write("BeamBotWidth", m_BeamBotWidth)
+            .Write("BeamBotDepth", m_BeamBotDepth)
 
             MyBase.WriteSelf(stream)
             .WriteEnd()

@@ -19,7 +19,7 @@ Public Class cPylonHFrame
   ''' Written first by WriteSelf. ReadSelf rejects any stored version above this value, so raising
   ''' it needs a matching read branch.
   ''' </summary>
-  Private Const s_ClassVersion As Integer = 1
+  Private Const s_ClassVersion As Integer = 2
 
   Private m_WidthBot As Double
   Private m_WidthTop As Double
@@ -334,7 +334,8 @@ Public Class cPylonHFrame
 #Region "IO"
 
   Protected Overrides Sub ReadSelf(ByVal stream As ZenvoTia.IStreamRead)
-    ' The read order must mirror WriteSelf: start tag, version, then the base data.
+    ' The read order must mirror WriteSelf: start tag, version, the dimensions (from version 2),
+    ' then the base data.
     If stream Is Nothing Then Throw New cException(cException.eType.InvalidArguments)
     With stream
       .ReadStart()
@@ -343,7 +344,19 @@ Public Class cPylonHFrame
       ' Only versions 1 to s_ClassVersion are accepted. Zero, negative or newer versions are
       ' treated as a corrupt file.
       If l_Version <= 0 OrElse l_Version > s_ClassVersion Then Throw New cException(cException.eType.CorruptFile)
-      If l_Version <= 1 Then
+      If l_Version >= 2 Then
+        .Read("WidthBot", m_WidthBot)
+        .Read("WidthTop", m_WidthTop)
+        .Read("XSWidthBot", m_XSWidthBot)
+        .Read("XSDepthBot", m_XSDepthBot)
+        .Read("XSWidthTop", m_XSWidthTop)
+        .Read("XSDepthTop", m_XSDepthTop)
+        .Read("BeamBotWidth", m_BeamBotWidth)
+        .Read("BeamBotDepth", m_BeamBotDepth)
+        .Read("BeamTopWidth", m_BeamTopWidth)
+        .Read("BeamTopDepth", m_BeamTopDepth)
+      End If
+      If l_Version <= 2 Then
         MyBase.ReadSelf(stream)
       Else
         Throw New cException(cException.eType.CorruptFile)
@@ -357,6 +370,16 @@ Public Class cPylonHFrame
     ' The element is tagged with the runtime type name, so a subclass writes its own name here.
     stream.WriteStart(Me.GetType.ToString)
     stream.Write("s_ClassVersion", s_ClassVersion)
+    stream.Write("WidthBot", m_WidthBot)
+    stream.Write("WidthTop", m_WidthTop)
+    stream.Write("XSWidthBot", m_XSWidthBot)
+    stream.Write("XSDepthBot", m_XSDepthBot)
+    stream.Write("XSWidthTop", m_XSWidthTop)
+    stream.Write("XSDepthTop", m_XSDepthTop)
+    stream.Write("BeamBotWidth", m_BeamBotWidth)
+    stream.Write("BeamBotDepth", m_BeamBotDepth)
+    stream.Write("BeamTopWidth", m_BeamTopWidth)
+    stream.Write("BeamTopDepth", m_BeamTopDepth)
     MyBase.WriteSelf(stream)
     stream.WriteEnd()
   End Sub

@@ -12,9 +12,9 @@ Public Class cPylonSingle
 
     ''' <summary>
     ''' Raise this only together with a new read branch in ReadSelf; until then any file above
-    ''' version 1 is rejected.
+    ''' this version is rejected.
     ''' </summary>
-    Private Const s_ClassVersion As Integer = 1
+    Private Const s_ClassVersion As Integer = 2
 
     ''' <summary>Lower part: width in global X direction for all bottom cross-sections.</summary>
     Private m_XSWidthBot As Double
@@ -231,11 +231,19 @@ Public Class cPylonSingle
             If lClassVersion < 1 OrElse lClassVersion > s_ClassVersion Then
                 Throw New ZenvoTia.cException(ZenvoTia.cException.eType.eNewerFileVersionFound)
             End If
-            ' Only version 1 is accepted, and the remaining data is read by cPylon. A new version
-            ' needs its own branch here as well as a higher s_ClassVersion.
-            If lClassVersion > 1 Then
+            ' Version 2 stores the six sizes first; the remaining data is read by cPylon. A new
+            ' version needs its own branch here as well as a higher s_ClassVersion.
+            If lClassVersion > 2 Then
                 Throw New ZenvoTia.cException(ZenvoTia.cException.eType.eNewerFileVersionFound)
             Else
+                If lClassVersion >= 2 Then
+                    .Read("XSWidthBot", m_XSWidthBot)
+                    .Read("XSDepthBot", m_XSDepthBot)
+                    .Read("XSUpperWidthBot", m_XSUpperWidthBot)
+                    .Read("XSUpperDepthBot", m_XSUpperDepthBot)
+                    .Read("XSUpperWidthTop", m_XSUpperWidthTop)
+                    .Read("XSUpperDepthTop", m_XSUpperDepthTop)
+                End If
                 MyBase.ReadSelf(stream)         'Newest version read by cPylon base class.
             End If
             .ReadEnd()
@@ -252,6 +260,12 @@ Public Class cPylonSingle
         ' order; both sides must change together.
         stream.Write("s_ClassVersion", s_ClassVersion)
         With stream
+            .Write("XSWidthBot", m_XSWidthBot)
+            .Write("XSDepthBot", m_XSDepthBot)
+            .Write("XSUpperWidthBot", m_XSUpperWidthBot)
+            .Write("XSUpperDepthBot", m_XSUpperDepthBot)
+            .Write("XSUpperWidthTop", m_XSUpperWidthTop)
+            .Write("XSUpperDepthTop", m_XSUpperDepthTop)
             MyBase.WriteSelf(stream)        'Let the base class deal with its data.
             .WriteEnd()
         End With
