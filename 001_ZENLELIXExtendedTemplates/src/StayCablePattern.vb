@@ -9,7 +9,7 @@ Imports LorbeTor
 <cClassID("cb2a3d6e-5af6-4693-865b-e9847afeb584")>
 Public Class cStayCablePattern
     Inherits cBridgeComponent
-    Private Const s_ClassVersion As Integer = 1
+    Private Const s_ClassVersion As Integer = 2
     Private m_PatternType As StayCablePatternTypes
     Private m_NCables As Integer
     Private m_Diameters As cGeneralDoubleArray
@@ -274,7 +274,25 @@ Public Class cStayCablePattern
             ' whenever WriteSelf changes what it writes, and add a read branch for it.
             If ClassVersion <= 0 OrElse ClassVersion > s_ClassVersion Then _
                 Throw New cException(cException.eType.InvalidVersion)
-            If ClassVersion <= 1 Then
+            If ClassVersion >= 2 Then
+                .Read("PatternType", m_PatternType)
+                .Read("NCables", m_NCables)
+                Dim diameters() As Double = Nothing
+                .Read("Diameters", diameters)
+                If diameters Is Nothing Then
+                    m_Diameters = Nothing
+                Else
+                    m_Diameters = New cGeneralDoubleArray(0)
+                    m_Diameters.Data = diameters
+                    .Read("StartIndex", m_Diameters.StartIndex)
+                    .Read("EndIndex", m_Diameters.EndIndex)
+                End If
+                .Read("StartVDist", m_StartVDist)
+                .Read("EndVDist", m_EndVDist)
+                .Read("StartHDist", m_StartHDist)
+                .Read("EndHDist", m_EndHDist)
+            End If
+            If ClassVersion <= 2 Then
                 MyBase.ReadSelf(stream)
             Else
                 Throw New cException(cException.eType.InvalidVersion)
@@ -288,10 +306,21 @@ Public Class cStayCablePattern
         If stream Is Nothing Then _
             Throw New cException(cException.eType.NullArgument)
         With stream
-            ' Only the version and the base data are written here. The pattern fields
-            ' themselves are not part of this block.
+            ' The version, the pattern fields and then the base data. The cable lines and
+            ' paths are not written: the bridge sets them again from its deck and pylons.
             .WriteStart(Me.GetType.ToString())
             .Write("s_ClassVersion", s_ClassVersion)
+            .Write("PatternType", m_PatternType)
+            .Write("NCables", m_NCables)
+            .Write("Diameters", If(m_Diameters Is Nothing, Nothing, m_Diameters.Data))
+            If m_Diameters IsNot Nothing Then
+                .Write("StartIndex", m_Diameters.StartIndex)
+                .Write("EndIndex", m_Diameters.EndIndex)
+            End If
+            .Write("StartVDist", m_StartVDist)
+            .Write("EndVDist", m_EndVDist)
+            .Write("StartHDist", m_StartHDist)
+            .Write("EndHDist", m_EndHDist)
             MyBase.WriteSelf(stream)
             .WriteEnd()
         End With
