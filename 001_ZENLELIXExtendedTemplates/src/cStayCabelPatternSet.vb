@@ -17,7 +17,7 @@ Public Class cStayCablePatternSet
   ''' ReadSelf accepts stored versions from 1 up to this value. Raise it when the stored layout
   ''' changes, and add a read branch for the new version.
   ''' </summary>
-  Const s_ClassVersion As Integer = 1
+  Const s_ClassVersion As Integer = 2
 
 #Region " Dependent on Version"
 
@@ -213,7 +213,15 @@ Public Class cStayCablePatternSet
       ' Rejects zero, negative and any version newer than this build writes.
       If ipClassVersion <= 0 OrElse ipClassVersion > s_ClassVersion Then Throw New cException(cException.eType.VersionNotSupported)
 
-      If ipClassVersion <= 1 Then
+      If ipClassVersion >= 2 Then
+        .Read("PatternType", m_PatternType)
+        .Read("Material", m_Material)
+        .Read("DefDiameter", m_DefDiameter)
+        .Read("DefSet", m_DefSet)
+        .Read("BackSpanSet", m_BackSpanSet)
+        .Read("MainSpanSet", m_MainSpanSet)
+      End If
+      If ipClassVersion <= 2 Then
         MyBase.ReadSelf(stream)
       Else
         Throw New cException(cException.eType.VersionNotSupported)
@@ -234,6 +242,12 @@ Public Class cStayCablePatternSet
     stream.Write("s_ClassVersion", s_ClassVersion)
 
     With stream
+      .Write("PatternType", m_PatternType)
+      .Write("Material", m_Material)
+      .Write("DefDiameter", m_DefDiameter)
+      .Write("DefSet", m_DefSet)
+      .Write("BackSpanSet", m_BackSpanSet)
+      .Write("MainSpanSet", m_MainSpanSet)
       MyBase.WriteSelf(stream)
 
       .WriteEnd()
