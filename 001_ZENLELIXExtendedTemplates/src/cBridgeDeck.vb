@@ -20,7 +20,7 @@ Public Class cBridgeDeck
     ''' When this is raised, add a matching branch in ReadSelf and update the literal version
     ''' written in WriteSelf.
     ''' </summary>
-    Private Const s_ClassVersion As Integer = 1
+    Private Const s_ClassVersion As Integer = 2
 
     Protected m_Width As Double
     Protected m_Depth As Double
@@ -634,7 +634,7 @@ Public Class cBridgeDeck
             Throw New cException(ZENLELIX.ZenvoTia.cException.eType.ArgumentInvalid)
         End If
 
-        ' The read order (start, version, base data, end) must mirror WriteSelf.
+        ' The read order (start, version, deck data, base data, end) must mirror WriteSelf.
         With stream
             .ReadStart()
 
@@ -646,8 +646,29 @@ Public Class cBridgeDeck
                 Throw New cException(ZENLELIX.ZenvoTia.cException.eType.ReadIncompatibleVersion)
             End If
 
+            If FileClassVer >= 2 Then
+                .Read("Width", m_Width)
+                .Read("Depth", m_Depth)
+                .Read("LeftCabOffset", m_LeftCabOffset)
+                .Read("RightCabOffset", m_RightCabOffset)
+                .Read("Dims", m_Dims)
+                Dim nPts As Integer
+                .Read("CLPathCount", nPts)
+                m_CLPath = New sPoints3D(nPts)
+                For i As Integer = 1 To nPts
+                    Dim x, y, z As Double
+                    .Read("X", x) : .Read("Y", y) : .Read("Z", z)
+                    m_CLPath.Points(i) = New sPoint3D(x, y, z)
+                Next
+                .Read("StartStays", m_StartStays)
+                .Read("EndStays", m_EndStays)
+                .Read("Material", m_Material)
+                .Read("DeckType", m_DeckType)
+                .Read("Elevation", m_Elevation)
+            End If
+
             ' read data that was written by each class in the heirarchy from this one down
-            If FileClassVer <= 1 Then
+            If FileClassVer <= 2 Then
                 MyBase.ReadSelf(stream)
             Else
                 ' newer version than we understand... fail
@@ -671,8 +692,22 @@ Public Class cBridgeDeck
         ' The start tag uses the runtime type name, so a derived class writes its own name.
         stream.WriteStart(Me.GetType.ToString)
         ' This literal must not exceed s_ClassVersion, or ReadSelf rejects the files written here.
-        stream.Write("s_ClassVersion", 1)
+        stream.Write("s_ClassVersion", 2)
         With stream
+            .Write("Width", m_Width)
+            .Write("Depth", m_Depth)
+            .Write("LeftCabOffset", m_LeftCabOffset)
+            .Write("RightCabOffset", m_RightCabOffset)
+            .Write("Dims", m_Dims)
+            .Write("CLPathCount", m_CLPath.Count)
+            For i As Integer = 1 To m_CLPath.Count
+                .Write("X", m_CLPath.Points(i).X) : .Write("Y", m_CLPath.Points(i).Y) : .Write("Z", m_CLPath.Points(i).Z)
+            Next
+            .Write("StartStays", m_StartStays)
+            .Write("EndStays", m_EndStays)
+            .Write("Material", m_Material)
+            .Write("DeckType", m_DeckType)
+            .Write("Elevation", m_Elevation)
             MyBase.WriteSelf(stream)
             .WriteEnd()
         End With

@@ -13,7 +13,7 @@ Public Class cGirderSlabDeck : Inherits cBridgeDeck
     ''' Version written by WriteSelf and checked by ReadSelf. Raise it when the stored layout
     ''' changes; ReadSelf rejects any file with a higher number.
     ''' </summary>
-    Private Const s_ClassVersion = 1
+    Private Const s_ClassVersion = 2
 
     ''' <summary>
     ''' Builds a fully initialized deck with the default values for the current unit system.
@@ -256,8 +256,8 @@ Public Class cGirderSlabDeck : Inherits cBridgeDeck
     Private m_TransBeamXS As cFrameSection
 
     ''' <summary>
-    ''' Reads the version and then the base class data, the same order WriteSelf writes them.
-    ''' This class stores nothing of its own beyond the version.
+    ''' Reads the version, this class's own data (from version 2) and then the base class data,
+    ''' the same order WriteSelf writes them.
     ''' </summary>
     Protected Overrides Sub ReadSelf(stream As IStreamRead)
         If stream Is Nothing Then Throw New cException(cException.eType.NullError)
@@ -276,7 +276,19 @@ Public Class cGirderSlabDeck : Inherits cBridgeDeck
 
         ' Every accepted version so far has the same layout. A new version needs its own
         ' branch here before the Else.
-        If (dataVersion <= 1) Then
+        If (dataVersion >= 2) Then
+            TheStream.Read("TopThickness", m_TopThickness)
+            TheStream.Read("GirderFromEdge", m_GirderFromEdge)
+            TheStream.Read("GirderWidth", m_GirderWidth)
+            TheStream.Read("AddGirterAtCLine", m_AddGirterAtCLine)
+            TheStream.Read("AddTransBeams", m_AddTransBeams)
+            TheStream.Read("TransBeamWidth", m_TransBeamWidth)
+            TheStream.Read("TransBeamDepth", m_TransBeamDepth)
+            TheStream.Read("NTrasBeamBetweenCables", m_NTrasBeamBetweenCables)
+            TheStream.Read("MesForGirder", m_MesForGirder)
+            TheStream.Read("MesForTransBeam", m_MesForTransBeam)
+        End If
+        If (dataVersion <= 2) Then
             MyBase.ReadSelf(stream)
         Else
             Throw New cException(cException.eType.Corrupted)
@@ -285,7 +297,7 @@ Public Class cGirderSlabDeck : Inherits cBridgeDeck
     End Sub
 
     ''' <summary>
-    ''' Writes the type name, then the version, then the base data. ReadSelf depends on this
+    ''' Writes the type name, then the version, its own data, then the base data. ReadSelf depends on this
     ''' exact order.
     ''' </summary>
     Protected Overrides Sub WriteSelf(stream As IStreamWrite)
@@ -299,6 +311,16 @@ Public Class cGirderSlabDeck : Inherits cBridgeDeck
 
         'Write out the data using the lowest class and working our way up.
         Dim WriteObj As IStreamWrite = stream
+        WriteObj.Write("TopThickness", m_TopThickness)
+        WriteObj.Write("GirderFromEdge", m_GirderFromEdge)
+        WriteObj.Write("GirderWidth", m_GirderWidth)
+        WriteObj.Write("AddGirterAtCLine", m_AddGirterAtCLine)
+        WriteObj.Write("AddTransBeams", m_AddTransBeams)
+        WriteObj.Write("TransBeamWidth", m_TransBeamWidth)
+        WriteObj.Write("TransBeamDepth", m_TransBeamDepth)
+        WriteObj.Write("NTrasBeamBetweenCables", m_NTrasBeamBetweenCables)
+        WriteObj.Write("MesForGirder", m_MesForGirder)
+        WriteObj.Write("MesForTransBeam", m_MesForTransBeam)
         MyBase.WriteSelf(stream)
 
         'Close out the writting

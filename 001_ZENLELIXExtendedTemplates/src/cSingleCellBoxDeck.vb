@@ -13,7 +13,7 @@ Imports System.Drawing.Design
 <cClassIDAttribute("ad6bdf1c-4de7-4a77-8012-30e3b2c96d61")>
 Public Class cSingleCellBoxDeck
     Inherits cBridgeDeck
-    Private Const s_ClassVersion As Integer = 1
+    Private Const s_ClassVersion As Integer = 2
 
     Private m_WebFromEdge As Double
     Private m_GirderSlope As Double
@@ -251,7 +251,21 @@ Public Class cSingleCellBoxDeck
                 Throw New cException(cException.eType.InvalidStreamVersion)
             End If
 
-            If iVersion <= 1 Then
+            If iVersion >= 2 Then
+                .Read("WebFromEdge", m_WebFromEdge)
+                .Read("GirderSlope", m_GirderSlope)
+                .Read("TopThickness1", m_TopThickness1)
+                .Read("TopThickness2", m_TopThickness2)
+                .Read("GirderWidth", m_GirderWidth)
+                .Read("BotThickness", m_BotThickness)
+                .Read("AddGirterAtCLine", m_AddGirterAtCLine)
+                .Read("TopThickL", m_TopThickL)
+                .Read("BotThickL", m_BotThickL)
+                .Read("TopThickness0", m_TopThickness0)
+                .Read("TopThickness3", m_TopThickness3)
+                .Read("BotThikness2", m_BotThikness2)
+            End If
+            If iVersion <= 2 Then
                 MyBase.ReadSelf(stream)
             Else
                 Throw New cException(cException.eType.InvalidStreamVersion)
@@ -272,6 +286,18 @@ Public Class cSingleCellBoxDeck
         stream.Write("s_ClassVersion", s_ClassVersion)
 
         With stream
+            .Write("WebFromEdge", m_WebFromEdge)
+            .Write("GirderSlope", m_GirderSlope)
+            .Write("TopThickness1", m_TopThickness1)
+            .Write("TopThickness2", m_TopThickness2)
+            .Write("GirderWidth", m_GirderWidth)
+            .Write("BotThickness", m_BotThickness)
+            .Write("AddGirterAtCLine", m_AddGirterAtCLine)
+            .Write("TopThickL", m_TopThickL)
+            .Write("BotThickL", m_BotThickL)
+            .Write("TopThickness0", m_TopThickness0)
+            .Write("TopThickness3", m_TopThickness3)
+            .Write("BotThikness2", m_BotThikness2)
             MyBase.WriteSelf(stream)
 
             .WriteEnd()

@@ -41,6 +41,13 @@ Public Class StoredComponentTests
         f.Close()
     End Sub
 
+    Private Shared Function DefaultBridge() As cCableStayedBridgeTwoTowrs
+        OpenTemplate()
+        Dim bridge As New cCableStayedBridgeTwoTowrs
+        bridge.InitializeDefaultTemplate()
+        Return bridge
+    End Function
+
     <Fact>
     Public Sub PiersKeepTheirSizesAndFrames()
         OpenTemplate()
@@ -59,6 +66,26 @@ Public Class StoredComponentTests
             pylon.Foundation = New List(Of cFoundation) From {Nothing, Nothing}
             Edited(pylon).HeightAboveDeck = 120
             Assert.Equal(Frames(pylon), Frames(Reloaded(pylon)))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub DecksAndCableSetKeepTheirDataAndFrames()
+        Dim bridge = DefaultBridge()
+        Dim cables = bridge.CableSetPier1
+        cables.MainSpanSet.NCables = 7
+        cables.Material = "Cable"
+        Dim backSet = Reloaded(cables)
+        Assert.Equal(7, backSet.MainSpanSet.NCables)
+        Assert.Equal(cables.MainSpanSet.Diameters.Data, backSet.MainSpanSet.Diameters.Data)
+        Assert.Equal(cables.MainSpanSet.EndDistX, backSet.MainSpanSet.EndDistX)
+        Assert.Equal("Cable", backSet.Material)
+        For Each deck As cBridgeDeck In {Edited(bridge.Deck), Edited(New cSingleCellBoxDeck With {.CLPath = bridge.Deck.CLPath})}
+            ' the stays' anchor lines come from the bridge's pylons, which a lone deck does not hold
+            deck.StartStays = New cStayCablePatternSet
+            deck.EndStays = New cStayCablePatternSet
+            deck.Width *= 1.25
+            Assert.Equal(Frames(deck), Frames(Reloaded(deck)))
         Next
     End Sub
 End Class
