@@ -16,7 +16,7 @@ Public Class cConnectionPipePipe1
     ''' Format version written by WriteSelf. ReadSelf rejects any stored version above this, so
     ''' raising it also means extending the version branch in ReadSelf.
     ''' </summary>
-    Const s_ClassVersion = 1
+    Const s_ClassVersion = 2
 
 #Region " Main Members "
     Private m_MainDia As Double
@@ -245,10 +245,15 @@ Public Class cConnectionPipePipe1
             ' Zero, negative and newer versions are all rejected before anything else is read.
             If ObjectVersion <= 0 OrElse ObjectVersion > s_ClassVersion Then Throw New cException(cException.eType.WrongVersion)
 
-            ' Version 1 holds only base class data after the version. A later version needs
-            ' its own branch here.
-            If ObjectVersion <= 1 Then
+            ' Version 1 holds only base class data after the version; version 2 adds the
+            ' geometry fields after it. A later version needs its own branch here.
+            If ObjectVersion <= 2 Then
                 MyBase.ReadSelf(stream)
+                If ObjectVersion >= 2 Then
+                    .Read("MainDia", m_MainDia) : .Read("MainLen1", m_MainLen1) : .Read("MainLen2", m_MainLen2)
+                    .Read("MainThickness", m_MainThickness) : .Read("BranchDia", m_BranchDia)
+                    .Read("BranchThickness", m_BranchThickness) : .Read("BranchLen", m_BranchLen) : .Read("Angle", m_Angle)
+                End If
             Else
                 Throw New cException(cException.eType.WrongVersion)
             End If
@@ -267,9 +272,12 @@ Public Class cConnectionPipePipe1
         stream.Write("s_ClassVersion", s_ClassVersion)
 
         With stream
-            ' Base data comes after the version number. ReadSelf reads them in that same
-            ' order.
+            ' Base data comes after the version number, then the geometry fields. ReadSelf
+            ' reads them in that same order.
             MyBase.WriteSelf(stream)
+            .Write("MainDia", m_MainDia) : .Write("MainLen1", m_MainLen1) : .Write("MainLen2", m_MainLen2)
+            .Write("MainThickness", m_MainThickness) : .Write("BranchDia", m_BranchDia)
+            .Write("BranchThickness", m_BranchThickness) : .Write("BranchLen", m_BranchLen) : .Write("Angle", m_Angle)
             .WriteEnd()
         End With
     End Sub
