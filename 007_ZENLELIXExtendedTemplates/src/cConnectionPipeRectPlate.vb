@@ -13,7 +13,7 @@ Public Class cConnectionPipeRectPlate
   ''' This number is written into every stream. ReadSelf rejects any stream with a larger number, so
   ''' raise it only together with a new case in ReadSelf.
   ''' </summary>
-  Private Const s_ClassVersion As Integer = 1
+  Private Const s_ClassVersion As Integer = 2
 
   Public Sub New()
     Me.New(True)
@@ -221,10 +221,15 @@ Public Class cConnectionPipeRectPlate
       If (ver <= 0) OrElse (ver > s_ClassVersion) Then
         Throw New cException(cException.eType.VersionError)
       End If
-      ' Keep the existing cases when a version is added so older streams still load.
+      ' Keep the existing cases when a version is added so older streams still load. Version 2
+      ' adds the plate and pipe fields after the base data.
       Select Case ver
         Case 1
           MyBase.ReadSelf(stream)
+        Case 2
+          MyBase.ReadSelf(stream)
+          .Read("PlateWidth", m_PlateWidth) : .Read("PlateHeight", m_PlateHeight) : .Read("PlateThickness", m_PlateThickness)
+          .Read("PipeDia", m_PipeDia) : .Read("PipeLen", m_PipeLen) : .Read("PipeThickness", m_PipeThickness) : .Read("Angle", m_Angle)
         Case Else
           Throw New cException(cException.eType.VersionError)
       End Select
@@ -235,12 +240,14 @@ Public Class cConnectionPipeRectPlate
     If stream Is Nothing Then
       Throw New cException(cException.eType.NullStreamError)
     End If
-    ' The write order is type name, version, then base data. It must match the read order in
-    ' ReadSelf.
+    ' The write order is type name, version, base data, then the plate and pipe fields. It must
+    ' match the read order in ReadSelf.
     stream.WriteStart(Me.GetType.ToString)
     stream.Write("s_ClassVersion", s_ClassVersion)
     With stream
       MyBase.WriteSelf(stream)
+      .Write("PlateWidth", m_PlateWidth) : .Write("PlateHeight", m_PlateHeight) : .Write("PlateThickness", m_PlateThickness)
+      .Write("PipeDia", m_PipeDia) : .Write("PipeLen", m_PipeLen) : .Write("PipeThickness", m_PipeThickness) : .Write("Angle", m_Angle)
       .WriteEnd()
     End With
   End Sub

@@ -24,5 +24,7 @@ Public Class StoredPipingTests
     Public Sub EditedDimensionsSurviveSaveAndReload()
         KeepsEdits(New cConnectionPipePipe1, "MainDia", 20.0, "MainLen1", 30.0, "MainLen2", 28.0, "MainThickness", 0.6,
                    "BranchDia", 10.0, "BranchThickness", 0.5, "BranchLen", 12.0, "Angle", 60.0)
+        KeepsEdits(New cConnectionPipeRectPlate, "PlateWidth", 40.0, "PlateHeight", 30.0, "PlateThickness", 2.0,
+                   "PipeLen", 30.0, "PipeThickness", 0.5)
     End Sub
 End Class
