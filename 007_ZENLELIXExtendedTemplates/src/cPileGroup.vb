@@ -127,7 +127,7 @@ Imports ZENLELIX.ZenvoTia
                 m_PileSpacingY = v.m_PileSpacingY
                 m_AverageKs = v.m_AverageKs
                 m_NKZones = v.m_NKZones
-                m_SoilData = v.m_SoilData
+                m_SoilData = v.m_SoilData.Clone
             End If
         End If
 
