@@ -23,7 +23,7 @@ Public Class cBridgeDeck
     ''' <summary>
     ''' Written by WriteSelf and checked by ReadSelf. Raise it when the stream layout changes.
     ''' </summary>
-    Private Const s_ClassVersion As Integer = 1
+    Private Const s_ClassVersion As Integer = 2
 
 #End Region
 
@@ -261,9 +261,23 @@ Public Class cBridgeDeck
             ' Versions above s_ClassVersion are already rejected above, so this branch covers
             ' every accepted version. When s_ClassVersion is raised, a branch for the new version
             ' is needed here, or streams written with it will throw VersionError.
-            If (ClassVersion <= 1) Then
+            If (ClassVersion <= 2) Then
 
                 MyBase.ReadSelf(stream)
+                ' Version 2 adds the deck's own fields after the base data.
+                If ClassVersion >= 2 Then
+                    .Read("Width", m_Width) : .Read("Depth", m_Depth)
+                    .Read("LeftCabOffset", m_LeftCabOffset) : .Read("RightCabOffset", m_RightCabOffset)
+                    .Read("Dims", m_Dims)
+                    Dim nPts As Integer
+                    .Read("CLPathCount", nPts)
+                    m_CLPath = New sPoints3D(nPts)
+                    For ipt As Integer = 1 To nPts
+                        .Read("X", m_CLPath.Points(ipt).X) : .Read("Y", m_CLPath.Points(ipt).Y) : .Read("Z", m_CLPath.Points(ipt).Z)
+                    Next
+                    .Read("StartStays", m_StartStays) : .Read("EndStays", m_EndStays)
+                    .Read("Material", m_Material) : .Read("DeckType", m_DeckType)
+                End If
 
             Else
                 Throw New cException(cException.eType.VersionError)
@@ -274,9 +288,9 @@ Public Class cBridgeDeck
     End Sub
 
     ''' <summary>
-    ''' Writes the start tag, the version, the base data and the end tag, and ReadSelf reads them
-    ''' back in the same order. The deck's own fields (width, depth, offsets, dims, path, stays,
-    ''' material, deck type) are not part of this stream.
+    ''' Writes the start tag, the version, the base data, the deck's own fields (width, depth,
+    ''' offsets, dims, path points, stays, material, deck type) and the end tag, and ReadSelf
+    ''' reads them back in the same order.
     ''' </summary>
     Protected Overrides Sub WriteSelf(ByVal stream As IStreamWrite)
         If stream Is Nothing Then
@@ -289,6 +303,15 @@ Public Class cBridgeDeck
 
         With stream
             MyBase.WriteSelf(stream)
+            .Write("Width", m_Width) : .Write("Depth", m_Depth)
+            .Write("LeftCabOffset", m_LeftCabOffset) : .Write("RightCabOffset", m_RightCabOffset)
+            .Write("Dims", m_Dims)
+            .Write("CLPathCount", m_CLPath.Count)
+            For ipt As Integer = 1 To m_CLPath.Count
+                .Write("X", m_CLPath.Points(ipt).X) : .Write("Y", m_CLPath.Points(ipt).Y) : .Write("Z", m_CLPath.Points(ipt).Z)
+            Next
+            .Write("StartStays", m_StartStays) : .Write("EndStays", m_EndStays)
+            .Write("Material", m_Material) : .Write("DeckType", m_DeckType)
             .WriteEnd()
         End With
 
