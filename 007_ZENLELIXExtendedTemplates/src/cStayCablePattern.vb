@@ -7,7 +7,7 @@ Public Class cStayCablePattern
     Inherits cBridgeComponent
 
 #Region " Class Variables "
-    Const s_ClassVersion As Integer = 1
+    Const s_ClassVersion As Integer = 2
 
     Private m_PatternType As StayCablePatternTypes
     Private m_NCables As Integer
@@ -230,9 +230,18 @@ Public Class cStayCablePattern
             If i_ClassVersion <= 0 OrElse i_ClassVersion > s_ClassVersion Then
                 Throw New cException(cException.eType.IncompatibleClassVersion)
             End If
-            If i_ClassVersion <= 1 Then
-                ' Reading must mirror WriteSelf: the version first, then the base data.
+            If i_ClassVersion <= 2 Then
+                ' Reading must mirror WriteSelf: the version first, then the base data, then (from
+                ' version 2) the pattern's own input fields.
                 MyBase.ReadSelf(stream)
+                If i_ClassVersion >= 2 Then
+                    .Read("PatternType", m_PatternType) : .Read("NCables", m_NCables)
+                    m_Diameters = New cGeneralDoubleArray(0)
+                    .Read("Diameters", m_Diameters.Data) : .Read("DiametersStart", m_Diameters.StartIndex) : .Read("DiametersEnd", m_Diameters.EndIndex)
+                    .Read("StartVDist", m_StartVDist) : .Read("EndVDist", m_EndVDist)
+                    .Read("StartHDist", m_StartHDist) : .Read("EndHDist", m_EndHDist)
+                    .Read("Location", m_Location)
+                End If
             Else
                 Throw New cException(cException.eType.IncompatibleClassVersion)
             End If
@@ -251,6 +260,11 @@ Public Class cStayCablePattern
 
         With stream
             MyBase.WriteSelf(stream)
+            .Write("PatternType", m_PatternType) : .Write("NCables", m_NCables)
+            .Write("Diameters", m_Diameters.Data) : .Write("DiametersStart", m_Diameters.StartIndex) : .Write("DiametersEnd", m_Diameters.EndIndex)
+            .Write("StartVDist", m_StartVDist) : .Write("EndVDist", m_EndVDist)
+            .Write("StartHDist", m_StartHDist) : .Write("EndHDist", m_EndHDist)
+            .Write("Location", m_Location)
 
             'end the property
             .WriteEnd()
