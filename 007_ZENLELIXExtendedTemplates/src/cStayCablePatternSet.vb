@@ -6,7 +6,7 @@ Imports ZENLELIX.NAUtil.Gr3D
 Public Class cStayCablePatternSet
   Inherits cBridgeComponent
 
-  Private Const s_ClassVersion As Integer = 1
+  Private Const s_ClassVersion As Integer = 2
   Private m_PatternType As StayCablePatternTypes
   Private m_Material As String
   Private m_DefDiameter As Double
@@ -151,7 +151,8 @@ Public Class cStayCablePatternSet
 
 
   ''' <summary>
-  ''' Reading must mirror WriteSelf exactly: start, class version, base data, end.
+  ''' Reading must mirror WriteSelf exactly: start, class version, base data, own fields (from
+  ''' version 2), end.
   ''' </summary>
   Protected Overrides Sub ReadSelf(stream As IStreamRead)
 
@@ -168,8 +169,12 @@ Public Class cStayCablePatternSet
 
       Select Case ClassVersion
         Case 1
+          MyBase.ReadSelf(stream)
+        Case 2
           ' This is the most recent version
           MyBase.ReadSelf(stream)
+          .Read("PatternType", m_PatternType) : .Read("Material", m_Material) : .Read("DefDiameter", m_DefDiameter)
+          .Read("DefSet", m_DefSet) : .Read("BackSpanSet", m_BackSpanSet) : .Read("MainSpanSet", m_MainSpanSet)
         Case Else
           Throw New cException(cException.eType.UnknownVersionRead)
       End Select
@@ -180,8 +185,8 @@ Public Class cStayCablePatternSet
   End Sub
 
   ''' <summary>
-  ''' Only the class version and base data are written; pattern type, material, default diameter
-  ''' and the three patterns are not stored by this version.
+  ''' The class version, the base data, then the pattern type, material, default diameter and the
+  ''' three patterns are written.
   ''' </summary>
   Protected Overrides Sub WriteSelf(stream As IStreamWrite)
 
@@ -193,6 +198,8 @@ Public Class cStayCablePatternSet
 
     With stream
       MyBase.WriteSelf(stream)
+      .Write("PatternType", m_PatternType) : .Write("Material", m_Material) : .Write("DefDiameter", m_DefDiameter)
+      .Write("DefSet", m_DefSet) : .Write("BackSpanSet", m_BackSpanSet) : .Write("MainSpanSet", m_MainSpanSet)
       .WriteEnd()
     End With
 
