@@ -18,7 +18,7 @@ Public Class cConnectionPipeCirclePlate
     ''' WriteSelf writes this before the base data. ReadSelf rejects any stored version below 1 or
     ''' above this, so raising it needs a matching read branch.
     ''' </summary>
-    Private Const s_ClassVersion As Integer = 1 ' File Version
+    Private Const s_ClassVersion As Integer = 2 ' File Version
 
     Public Class PropertyNameSorter
         Inherits cPropertyNameSorterBase
@@ -215,7 +215,7 @@ Public Class cConnectionPipeCirclePlate
     End Property
 
     ''' <summary>
-    ''' Reads in the order WriteSelf writes: start tag, version, base data, end tag.
+    ''' Reads in the order WriteSelf writes: start tag, version, base data, own fields, end tag.
     ''' </summary>
     Protected Overrides Sub ReadSelf(ByVal stream As IStreamRead)
         If stream Is Nothing Then Throw New cException(cException.eType.IsNothing)
@@ -229,8 +229,12 @@ Public Class cConnectionPipeCirclePlate
             If classVersion <= 0 OrElse classVersion > s_ClassVersion Then
                 Throw New cException(cException.eType.InvalidFormat)
             Else
-                If classVersion <= 1 Then
+                If classVersion <= 2 Then
                     MyBase.ReadSelf(stream)
+                    If classVersion >= 2 Then
+                        .Read("PlateRadius", m_PlateRadius) : .Read("PlateThickness", m_PlateThickness) : .Read("PipeDia", m_PipeDia) : .Read("PipeLen", m_PipeLen)
+                        .Read("PipeThickness", m_PipeThickness) : .Read("Angle", m_Angle)
+                    End If
                 Else
                     Throw New cException(cException.eType.InvalidFormat)
                 End If
@@ -247,6 +251,8 @@ Public Class cConnectionPipeCirclePlate
             .Write("s_ClassVersion", s_ClassVersion)
 
             MyBase.WriteSelf(stream)
+            .Write("PlateRadius", m_PlateRadius) : .Write("PlateThickness", m_PlateThickness) : .Write("PipeDia", m_PipeDia) : .Write("PipeLen", m_PipeLen)
+            .Write("PipeThickness", m_PipeThickness) : .Write("Angle", m_Angle)
 
             .WriteEnd()
         End With

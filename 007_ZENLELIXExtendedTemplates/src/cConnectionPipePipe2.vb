@@ -11,7 +11,7 @@ Imports ZENLELIX.ZenvoTia
 Public Class cConnectionPipePipe2
   Inherits cTemplateComponent
 
-  Private Const s_ClassVersion As Integer = 1
+  Private Const s_ClassVersion As Integer = 2
 
   ''' <summary>
   ''' Diameters are full diameters and thicknesses are wall thicknesses. The mesh call halves the
@@ -334,7 +334,7 @@ Public Class cConnectionPipePipe2
 #Region "  Stream Out Overrides"
 
   ''' <summary>
-  ''' The read order must mirror WriteSelf: start, version, base data, end.
+  ''' The read order must mirror WriteSelf: start, version, base data, own fields, end.
   ''' </summary>
   Protected Overrides Sub ReadSelf(stream As ZenvoTia.IStreamRead)
     If stream Is Nothing Then
@@ -356,6 +356,11 @@ Public Class cConnectionPipePipe2
     Select Case Version
       Case Is <= s_ClassVersion
         MyBase.ReadSelf(stream)
+        If Version >= 2 Then
+          str.Read("MainDia", m_MainDia) : str.Read("MainLen1", m_MainLen1) : str.Read("MainLen2", m_MainLen2) : str.Read("MainThickness", m_MainThickness)
+          str.Read("BranchDia", m_BranchDia) : str.Read("BranchThickness", m_BranchThickness) : str.Read("Branch1Len", m_Branch1Len) : str.Read("Branch2Len", m_Branch2Len)
+          str.Read("Angle", m_Angle) : str.Read("Angle1", m_Angle1) : str.Read("Angle2", m_Angle2)
+        End If
       Case Else
         Throw New cException(cException.eType.VersionNotSupported)
     End Select
@@ -365,8 +370,8 @@ Public Class cConnectionPipePipe2
   End Sub
 
   ''' <summary>
-  ''' Only the type name, the class version and the base data are written. The base handles
-  ''' everything else.
+  ''' The type name, the class version, the base data and then this component's own fields are
+  ''' written.
   ''' </summary>
   Protected Overrides Sub WriteSelf(stream As ZenvoTia.IStreamWrite)
     If stream Is Nothing Then
@@ -378,6 +383,9 @@ Public Class cConnectionPipePipe2
 
     With stream
       MyBase.WriteSelf(stream)
+      .Write("MainDia", m_MainDia) : .Write("MainLen1", m_MainLen1) : .Write("MainLen2", m_MainLen2) : .Write("MainThickness", m_MainThickness)
+      .Write("BranchDia", m_BranchDia) : .Write("BranchThickness", m_BranchThickness) : .Write("Branch1Len", m_Branch1Len) : .Write("Branch2Len", m_Branch2Len)
+      .Write("Angle", m_Angle) : .Write("Angle1", m_Angle1) : .Write("Angle2", m_Angle2)
     End With
     stream.WriteEnd()
 

@@ -94,7 +94,7 @@ Public Class cConnectionPipeTube2
     ''' This is written into every stream and checked on read. Raising it requires a matching Case
     ''' in ReadSelf.
     ''' </summary>
-    Private Const s_ClassVersion As Integer = 1
+    Private Const s_ClassVersion As Integer = 2
     Public Sub New()
         Me.New(True)
     End Sub
@@ -341,8 +341,13 @@ Public Class cConnectionPipeTube2
 
 
             Select Case aClassVersion
-                Case 1
+                Case 1, 2
                     MyBase.ReadSelf(stream)
+                    If aClassVersion >= 2 Then
+                        .Read("MainDia", m_MainDia) : .Read("MainLen1", m_MainLen1) : .Read("MainLen2", m_MainLen2) : .Read("MainThickness", m_MainThickness)
+                        .Read("BranchA", m_BranchA) : .Read("BranchB", m_BranchB) : .Read("BranchThickness", m_BranchThickness) : .Read("Branch1Len", m_Branch1Len)
+                        .Read("Branch2Len", m_Branch2Len) : .Read("Angle", m_Angle) : .Read("Angle1", m_Angle1) : .Read("Angle2", m_Angle2)
+                    End If
                 Case Else
                     Throw New cException(cException.eType.UnsupportedFileVersion)
             End Select
@@ -352,11 +357,14 @@ Public Class cConnectionPipeTube2
 
     Protected Overrides Sub WriteSelf(ByVal stream As IStreamWrite)
         If stream Is Nothing Then Throw New cException(cException.eType.ArgumentNull)
-        ' The write order must mirror ReadSelf: start, version, base data, end.
+        ' The write order must mirror ReadSelf: start, version, base data, own fields, end.
         stream.WriteStart(Me.GetType.ToString)
         stream.Write("s_ClassVersion", s_ClassVersion)
         With stream
             MyBase.WriteSelf(stream)
+            .Write("MainDia", m_MainDia) : .Write("MainLen1", m_MainLen1) : .Write("MainLen2", m_MainLen2) : .Write("MainThickness", m_MainThickness)
+            .Write("BranchA", m_BranchA) : .Write("BranchB", m_BranchB) : .Write("BranchThickness", m_BranchThickness) : .Write("Branch1Len", m_Branch1Len)
+            .Write("Branch2Len", m_Branch2Len) : .Write("Angle", m_Angle) : .Write("Angle1", m_Angle1) : .Write("Angle2", m_Angle2)
             .WriteEnd()
         End With
     End Sub

@@ -13,7 +13,7 @@ Public Class cConnectionTubeTube : Inherits cTemplateComponent
   ''' Written with every save. ReadSelf rejects any stored version above this, so raise it only
   ''' along with a matching read branch.
   ''' </summary>
-  Private Const s_ClassVersion As Integer = 1
+  Private Const s_ClassVersion As Integer = 2
 
   Public Sub New()
     Me.New(True)
@@ -232,8 +232,8 @@ Public Class cConnectionTubeTube : Inherits cTemplateComponent
   Private m_Angle As Double
 
   ''' <summary>
-  ''' The read order must mirror WriteSelf: start, version, base data, end. This class stores no
-  ''' fields of its own beyond the version number.
+  ''' The read order must mirror WriteSelf: start, version, base data, own fields (from version
+  ''' 2), end.
   ''' </summary>
   Protected Overrides Sub ReadSelf(ByVal stream As IStreamRead)
     If stream Is Nothing Then Throw New cException(cException.eType.InvalidArguments)
@@ -245,8 +245,13 @@ Public Class cConnectionTubeTube : Inherits cTemplateComponent
       ' any base data is read.
       If ClassVersion <= 0 OrElse ClassVersion > s_ClassVersion Then Throw New cException(cException.eType.InvalidVersion)
 
-      If (ClassVersion <= 1) Then
+      If (ClassVersion <= 2) Then
         MyBase.ReadSelf(stream)
+        If ClassVersion >= 2 Then
+          .Read("MainA", m_MainA) : .Read("MainB", m_MainB) : .Read("MainLen1", m_MainLen1) : .Read("MainLen2", m_MainLen2)
+          .Read("MainThickness", m_MainThickness) : .Read("BranchA", m_BranchA) : .Read("BranchB", m_BranchB) : .Read("BranchThickness", m_BranchThickness)
+          .Read("Branch1Len", m_Branch1Len) : .Read("Angle", m_Angle)
+        End If
       Else
         Throw New cException(cException.eType.InvalidVersion)
       End If
@@ -261,6 +266,9 @@ Public Class cConnectionTubeTube : Inherits cTemplateComponent
     stream.Write("s_ClassVersion", s_ClassVersion)
     With stream
       MyBase.WriteSelf(stream)
+      .Write("MainA", m_MainA) : .Write("MainB", m_MainB) : .Write("MainLen1", m_MainLen1) : .Write("MainLen2", m_MainLen2)
+      .Write("MainThickness", m_MainThickness) : .Write("BranchA", m_BranchA) : .Write("BranchB", m_BranchB) : .Write("BranchThickness", m_BranchThickness)
+      .Write("Branch1Len", m_Branch1Len) : .Write("Angle", m_Angle)
       .WriteEnd()
     End With
   End Sub

@@ -10,7 +10,7 @@ Imports System.Linq.Expressions
 <TypeConverter(GetType(cPipeBentSharply.PropertyNameSorter))>
 <cClassID("8b50c630-b84f-42b2-9110-eb0e3c6ad7e9")>
 Public Class cPipeBentSharply : Inherits cTemplateComponent
-    Private Const s_ClassVersion As Integer = 1
+    Private Const s_ClassVersion As Integer = 2
     Private m_Diameter As Double
     Private m_Length1 As Double
     Private m_Length2 As Double
@@ -243,14 +243,18 @@ Public Class cPipeBentSharply : Inherits cTemplateComponent
             Dim ClassVersion As Integer
 
             ' The version is read before the base data, the same order WriteSelf uses. Only
-            ' version 1 is accepted, and anything else throws CanNotRead.
+            ' versions 1 and 2 are accepted, and anything else throws CanNotRead.
             .Read(NameOf(s_ClassVersion), ClassVersion)
-            If ClassVersion <= 0 OrElse ClassVersion > 1 Then
+            If ClassVersion <= 0 OrElse ClassVersion > s_ClassVersion Then
                 Throw New cException(cException.eType.CanNotRead)
             End If
             Select Case (ClassVersion)
-                Case 1
+                Case 1, 2
                     MyBase.ReadSelf(stream)
+                    If ClassVersion >= 2 Then
+                        .Read("Diameter", m_Diameter) : .Read("Length1", m_Length1) : .Read("Length2", m_Length2) : .Read("Thickness", m_Thickness)
+                        .Read("Angle", m_Angle)
+                    End If
                 Case Else
                     Throw New cException(cException.eType.CanNotRead)
             End Select
@@ -266,6 +270,8 @@ Public Class cPipeBentSharply : Inherits cTemplateComponent
         stream.Write(NameOf(s_ClassVersion), s_ClassVersion)
         With stream
             MyBase.WriteSelf(stream)
+            .Write("Diameter", m_Diameter) : .Write("Length1", m_Length1) : .Write("Length2", m_Length2) : .Write("Thickness", m_Thickness)
+            .Write("Angle", m_Angle)
             .WriteEnd()
         End With
     End Sub

@@ -32,7 +32,7 @@ Public Class cPipeSingleUBend
     End Sub
     '= PERSISTENCE =========================================================
 
-    Private Const s_ClassVersion As Integer = 1
+    Private Const s_ClassVersion As Integer = 2
 
     '= PROPERTIES ==========================================================
 
@@ -169,15 +169,19 @@ Public Class cPipeSingleUBend
         If stream Is Nothing Then Throw New cException(cException.eType.ArgumentNullException)
         With stream
             Dim version As Integer
-            ' Reads must follow the exact order WriteSelf writes: start, version, base data, end.
+            ' Reads must follow the exact order WriteSelf writes: start, version, base data, fields, end.
             .ReadStart()
             .Read("s_ClassVersion", version)
-            ' Only version 1 is accepted; zero, negative or newer versions throw
+            ' Only versions 1 and 2 are accepted; zero, negative or newer versions throw
             ' UnexpectedVersion. Raising s_ClassVersion needs a matching branch here.
             If version <= 0 OrElse version > s_ClassVersion Then
                 Throw New cException(cException.eType.UnexpectedVersion)
-            ElseIf version <= 1 Then
+            ElseIf version <= 2 Then
                 MyBase.ReadSelf(stream)
+                If version >= 2 Then
+                    .Read("Diameter", m_Diameter) : .Read("Length1", m_Length1) : .Read("Length2", m_Length2) : .Read("Thickness", m_Thickness)
+                    .Read("Radius", m_Radius)
+                End If
 
             Else
                 Throw New cException(cException.eType.UnexpectedVersion)
@@ -191,9 +195,11 @@ Public Class cPipeSingleUBend
         With stream
             .WriteStart(Me.GetType.ToString())
             .Write("s_ClassVersion", s_ClassVersion)
-            ' Only the version and base-class data are written here, and ReadSelf reads back the
-            ' same sequence.
+            ' The version, the base-class data and the pipe's own fields are written here, and
+            ' ReadSelf reads back the same sequence.
             MyBase.WriteSelf(stream)
+            .Write("Diameter", m_Diameter) : .Write("Length1", m_Length1) : .Write("Length2", m_Length2) : .Write("Thickness", m_Thickness)
+            .Write("Radius", m_Radius)
             .WriteEnd()
         End With
     End Sub

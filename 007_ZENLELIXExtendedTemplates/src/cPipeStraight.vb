@@ -16,7 +16,7 @@ Imports ZENLELIX.NAUtil.Gr3D
     ''' <summary>
     ''' Written into every saved part. ReadSelf refuses files carrying a higher number.
     ''' </summary>
-    Const s_ClassVersion = 1
+    Const s_ClassVersion = 2
 
     Sub New()
         Me.New(True)
@@ -130,10 +130,13 @@ Imports ZENLELIX.NAUtil.Gr3D
             If (ClassVersion <= 0) OrElse (ClassVersion > s_ClassVersion) Then Throw New cException(cError.mcEINVALIDARGUMENTS)
 
             'Check version number for compatibility
-            If (ClassVersion <= 1) Then
-                ' Reads must mirror WriteSelf: the class version first, then the base data, inside
-                ' one Start/End pair.
+            If (ClassVersion <= 2) Then
+                ' Reads must mirror WriteSelf: the class version first, then the base data and (from
+                ' version 2) the pipe's fields, inside one Start/End pair.
                 MyBase.ReadSelf(stream)
+                If ClassVersion >= 2 Then
+                    .Read("Diameter", m_Diameter) : .Read("Length", m_Length) : .Read("Thickness", m_Thickness)
+                End If
                 'other as introduced in version 1
             Else
                 Throw New cException(cError.mcEINVALIDARGUMENTS)
@@ -146,13 +149,14 @@ Imports ZENLELIX.NAUtil.Gr3D
     Protected Overrides Sub WriteSelf(stream As IStreamWrite)
         If (stream Is Nothing) Then Throw New cException(cError.mcEBADARGUMENTS)
 
-        ' Stream layout is type name, class version, then base data. Changing the order or adding
+        ' Stream layout is type name, class version, base data, then fields. Changing the order or adding
         ' fields needs s_ClassVersion raised and a matching branch in ReadSelf.
         stream.WriteStart(Me.GetType().ToString())
         stream.Write("s_ClassVersion", s_ClassVersion)
 
         With stream
             MyBase.WriteSelf(stream)
+            .Write("Diameter", m_Diameter) : .Write("Length", m_Length) : .Write("Thickness", m_Thickness)
             .WriteEnd()
         End With
     End Sub

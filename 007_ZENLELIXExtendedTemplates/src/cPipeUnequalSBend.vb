@@ -13,7 +13,7 @@ Imports ZENLELIX.ZenvoTia.cPropertyNameHelper
 Public Class cPipeUnequalSBend
 	Inherits ZENLELIX.ExtendedTemplates.cTemplateComponent
 #Region " LOCAL CONSTANTS AND VARIABLES "
-	Private Const s_ClassVersion As Integer = 1
+	Private Const s_ClassVersion As Integer = 2
 	Private m_Diameter As Double
 	Private m_Length1 As Double
 	Private m_Length2 As Double
@@ -174,9 +174,13 @@ Public Class cPipeUnequalSBend
 				.Read("s_ClassVersion", localClassVersion)
 				If localClassVersion <= 0 OrElse localClassVersion > s_ClassVersion Then _
 					Throw New cException(cException.eType.BadFileContents)
-				If localClassVersion <= 1 Then
-					' Only base class data follows the version tag in this layout.
+				If localClassVersion <= 2 Then
+					' Base class data follows the version tag, then (from version 2) the pipe's own fields.
 					MyBase.ReadSelf(stream)
+					If localClassVersion >= 2 Then
+						.Read("Diameter", m_Diameter) : .Read("Length1", m_Length1) : .Read("Length2", m_Length2) : .Read("Thickness", m_Thickness)
+						.Read("Radius", m_Radius)
+					End If
 				Else
 					Throw New cException(cException.eType.BadFileContents)
 				End If
@@ -190,12 +194,14 @@ Public Class cPipeUnequalSBend
 
 	Protected Overrides Sub WriteSelf(ByVal stream As ZenvoTia.IStreamWrite)
 		If stream IsNot Nothing Then
-			' The write order is type name, version, base data, then end. ReadSelf expects
+			' The write order is type name, version, base data, fields, then end. ReadSelf expects
 			' exactly this sequence.
 			stream.WriteStart(Me.GetType.ToString)
 			stream.Write("s_ClassVersion", s_ClassVersion)
 			With stream
 				MyBase.WriteSelf(stream)
+				.Write("Diameter", m_Diameter) : .Write("Length1", m_Length1) : .Write("Length2", m_Length2) : .Write("Thickness", m_Thickness)
+				.Write("Radius", m_Radius)
 				.WriteEnd()
 			End With
 		Else

@@ -10,7 +10,7 @@ Public Class cPlateCircle
     Inherits cTemplateComponent
 
 #Region "Constructors"
-    Private Const s_ClassVersion As Integer = 1
+    Private Const s_ClassVersion As Integer = 2
     Private m_Radius As Double
     Private m_Thickness As Double
     Public Sub New()
@@ -90,13 +90,16 @@ Public Class cPlateCircle
             .ReadStart()
             Dim ClassVersion As Integer
             .Read("s_ClassVersion", ClassVersion)
-            ' Only version 1 is accepted. Zero, negative or newer versions throw BadFileFormat
+            ' Only versions 1 and 2 are accepted. Zero, negative or newer versions throw BadFileFormat
             ' before any base data is read.
-            If ClassVersion <= 0 OrElse ClassVersion > 1 Then
+            If ClassVersion <= 0 OrElse ClassVersion > s_ClassVersion Then
                 Throw New cException(cException.eType.BadFileFormat)
             End If
-            If ClassVersion <= 1 Then
+            If ClassVersion <= 2 Then
                 MyBase.ReadSelf(stream)
+                If ClassVersion >= 2 Then
+                    .Read("Radius", m_Radius) : .Read("Thickness", m_Thickness)
+                End If
             Else 'Invalid class type
                 Throw New cException(cException.eType.BadFileFormat)
             End If
@@ -105,7 +108,7 @@ Public Class cPlateCircle
     End Sub
     ''' <summary>
     ''' Write order must mirror ReadSelf: a type-named start marker, then the class version,
-    ''' then the base data.
+    ''' then the base data, then the radius and thickness.
     ''' </summary>
     Protected Overrides Sub WriteSelf(stream As IStreamWrite)
         If stream Is Nothing Then Throw New cException(cException.eType.NothingObject)
@@ -113,6 +116,7 @@ Public Class cPlateCircle
         stream.Write("s_ClassVersion", s_ClassVersion)
         With stream
             MyBase.WriteSelf(stream)
+            .Write("Radius", m_Radius) : .Write("Thickness", m_Thickness)
         End With
         stream.WriteEnd()
     End Sub

@@ -174,7 +174,7 @@ Public Class cPlateRectangle
   ''' <summary>
   ''' V1: Initial version
   ''' </summary>
-  Private Const s_ClassVersion As Integer = 1
+  Private Const s_ClassVersion As Integer = 2
   ''' <summary>
   ''' Reads Me from a stream file.
   ''' </summary>
@@ -189,10 +189,15 @@ Public Class cPlateRectangle
       ' Only versions 1 up to s_ClassVersion are accepted, so a stream written by a newer class
       ' version fails here instead of being misread.
       If ivClassVersion <= 0 OrElse ivClassVersion > cPlateRectangle.s_ClassVersion Then Throw New cException(cException.eType.StreamReadVersionFail)
-      ' Every version up to 1 carries only the base class data after the version number.
+      ' Every version carries the base class data after the version number; version 2 adds the
+      ' plate's own fields after it.
       Select Case ivClassVersion
-        Case Is <= 1
+        Case Is <= 2
           MyBase.ReadSelf(stream)
+          If ivClassVersion >= 2 Then
+            .Read("Width", m_Width) : .Read("Height", m_Height) : .Read("Thickness", m_Thickness) : .Read("MaxMeshSizeW", m_MaxMeshSizeW)
+            .Read("MaxMeshSizeH", m_MaxMeshSizeH)
+          End If
         Case Else
           Throw New cException(cException.eType.StreamReadVersionFail)
       End Select
@@ -206,12 +211,14 @@ Public Class cPlateRectangle
   Protected Overrides Sub WriteSelf(stream As IStreamWrite)
     ' A missing stream throws before anything is written.
     If stream Is Nothing Then Throw New cException(cException.eType.StreamInvalid)
-    ' The write order is start, version, base data, end. ReadSelf reads in the same order, so
+    ' The write order is start, version, base data, fields, end. ReadSelf reads in the same order, so
     ' any new field must be added to both at the same point and s_ClassVersion raised.
     stream.WriteStart(Me.GetType.ToString)
     stream.Write(NameOf(s_ClassVersion), cPlateRectangle.s_ClassVersion)
     With stream
       MyBase.WriteSelf(stream)
+      .Write("Width", m_Width) : .Write("Height", m_Height) : .Write("Thickness", m_Thickness) : .Write("MaxMeshSizeW", m_MaxMeshSizeW)
+      .Write("MaxMeshSizeH", m_MaxMeshSizeH)
       .WriteEnd()
     End With 'stream
   End Sub

@@ -17,7 +17,7 @@ Public Class cPlateRectangleHoleRectangle : Inherits cTemplateComponent
     ''' Raise this when the stream layout changes, and keep ReadSelf able to read every older
     ''' version.
     ''' </summary>
-    Private Const s_ClassVersion As Integer = 1
+    Private Const s_ClassVersion As Integer = 2
     Private m_Width As Double
     Private m_Height As Double
     Private m_HoleWidth As Double
@@ -199,8 +199,12 @@ Public Class cPlateRectangleHoleRectangle : Inherits cTemplateComponent
             If classVersionRead <= 0 OrElse classVersionRead > s_ClassVersion Then Throw New cException(cException.eType.SerializeReadVersionWrong)
 
             If classVersionRead <= s_ClassVersion Then
-                ' The read order must match WriteSelf exactly: start, version, base data, end.
+                ' The read order must match WriteSelf exactly: start, version, base data, fields, end.
                 MyBase.ReadSelf(stream)
+                If classVersionRead >= 2 Then
+                    .Read("Width", m_Width) : .Read("Height", m_Height) : .Read("HoleWidth", m_HoleWidth) : .Read("HoleHeight", m_HoleHeight)
+                    .Read("Thickness", m_Thickness) : .Read("MaxMeshSizeW", m_MaxMeshSizeW) : .Read("MaxMeshSizeH", m_MaxMeshSizeH)
+                End If
             Else
                 Throw New cException(cException.eType.SerializeReadVersionWrong)
             End If
@@ -211,13 +215,15 @@ Public Class cPlateRectangleHoleRectangle : Inherits cTemplateComponent
     Protected Overrides Sub WriteSelf(ByVal stream As ZENLELIX.ZenvoTia.IStreamWrite)
         If stream Is Nothing Then Throw New ZENLELIX.ZenvoTia.cException(ZENLELIX.ZenvoTia.cException.eType.NullArgument)
 
-        ' The type name is written as the start tag, then the version, then the base data.
+        ' The type name is written as the start tag, then the version, base data and fields.
         ' ReadSelf expects this same order.
         stream.WriteStart(Me.GetType.ToString)
         stream.Write("s_ClassVersion", s_ClassVersion)
 
         With stream
             MyBase.WriteSelf(stream)
+            .Write("Width", m_Width) : .Write("Height", m_Height) : .Write("HoleWidth", m_HoleWidth) : .Write("HoleHeight", m_HoleHeight)
+            .Write("Thickness", m_Thickness) : .Write("MaxMeshSizeW", m_MaxMeshSizeW) : .Write("MaxMeshSizeH", m_MaxMeshSizeH)
 
             .WriteEnd()
         End With

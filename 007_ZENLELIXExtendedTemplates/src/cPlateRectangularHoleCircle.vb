@@ -11,7 +11,7 @@ Public Class cPlateRectangleHoleCircle
 
 #Region " Shared Region "
 
-	Private Const s_ClassVersion As Integer = 1
+	Private Const s_ClassVersion As Integer = 2
 
 #End Region
 
@@ -186,11 +186,15 @@ Public Class cPlateRectangleHoleCircle
 				Throw New cException(cException.eType.UnknownVersion)
 			End If
 
-			If In_ClassVersion <= 1 Then
-				' Only the version number and the base-class data are read here, in the same
-				' order WriteSelf writes them; a change on one side needs the same change on
-				' the other.
+			If In_ClassVersion <= 2 Then
+				' The version number, the base-class data and (from version 2) the plate's own
+				' fields are read here, in the same order WriteSelf writes them; a change on one
+				' side needs the same change on the other.
 				MyBase.ReadSelf(stream)
+				If In_ClassVersion >= 2 Then
+					.Read("Radius", m_Radius) : .Read("Width", m_Width) : .Read("Height", m_Height) : .Read("Thickness", m_Thickness)
+					.Read("MaxMeshSizeW", m_MaxMeshSizeW) : .Read("MaxMeshSizeH", m_MaxMeshSizeH)
+				End If
 			Else
 				Throw New cException(cException.eType.UnknownVersion)
 			End If
@@ -206,6 +210,8 @@ Public Class cPlateRectangleHoleCircle
 
 		With stream
 			MyBase.WriteSelf(stream)
+			.Write("Radius", m_Radius) : .Write("Width", m_Width) : .Write("Height", m_Height) : .Write("Thickness", m_Thickness)
+			.Write("MaxMeshSizeW", m_MaxMeshSizeW) : .Write("MaxMeshSizeH", m_MaxMeshSizeH)
 			.WriteEnd()
 		End With
 	End Sub

@@ -4,7 +4,7 @@ Imports ZENLELIX.ZenvoTia
 <TypeConverter(GetType(cPlateCircleHoleCircle.PropertyNameSorter))> <cClassID("bfeffde5-544a-4463-9054-d742771474d3")>
 Public Class cPlateCircleHoleCircle : Inherits ZENLELIX.ExtendedTemplates.cTemplateComponent
 
-    Const s_ClassVersion As Integer = 1
+    Const s_ClassVersion As Integer = 2
     Private m_Radius As Double
     Private m_Wall As Double
     Private m_Thickness As Double
@@ -151,11 +151,14 @@ Public Class cPlateCircleHoleCircle : Inherits ZENLELIX.ExtendedTemplates.cTempl
             ' unknown layout fails instead of being misread.
             If ClassVersion <= 0 OrElse ClassVersion > s_ClassVersion Then   'Data not supported.
                 Throw New ZENLELIX.ZenvoTia.cException(ZENLELIX.ZenvoTia.cException.eType.StreamReadWriteError)
-            ElseIf (ClassVersion <= 1) Then
+            ElseIf (ClassVersion <= 2) Then
 
                 ' Reading has to follow the order WriteSelf uses: start marker, version, base
-                ' data, end marker.
+                ' data, fields (from version 2), end marker.
                 MyBase.ReadSelf(stream)
+                If ClassVersion >= 2 Then
+                    .Read("Radius", m_Radius) : .Read("Wall", m_Wall) : .Read("Thickness", m_Thickness)
+                End If
 
             Else
 
@@ -174,7 +177,7 @@ Public Class cPlateCircleHoleCircle : Inherits ZENLELIX.ExtendedTemplates.cTempl
             Throw New ZENLELIX.ZenvoTia.cException(ZENLELIX.ZenvoTia.cException.eType.ArgumentNullError)
         End If
 
-        ' ReadSelf expects this exact order: start marker, version, base data, end marker.
+        ' ReadSelf expects this exact order: start marker, version, base data, fields, end marker.
         ' Changing it here means changing ReadSelf and raising s_ClassVersion.
         stream.WriteStart(Me.GetType.ToString)
 
@@ -183,6 +186,7 @@ Public Class cPlateCircleHoleCircle : Inherits ZENLELIX.ExtendedTemplates.cTempl
 
         With stream
             MyBase.WriteSelf(stream)
+            .Write("Radius", m_Radius) : .Write("Wall", m_Wall) : .Write("Thickness", m_Thickness)
             .WriteEnd()
         End With
     End Sub
@@ -477,7 +481,7 @@ End Class
 <TypeConverter(GetType(cPlateCircleHoleRectangle.PropertyNameSorter))> <cClassID("9792bb60-e308-4a8d-920e-75cc22c45b6b")>
 Public Class cPlateCircleHoleRectangle : Inherits ZENLELIX.ExtendedTemplates.cTemplateComponent
 
-    Const s_ClassVersion As Integer = 1
+    Const s_ClassVersion As Integer = 2
     Private m_Width As Double
     Private m_Height As Double
     Private m_Radius As Double
@@ -630,10 +634,13 @@ Public Class cPlateCircleHoleRectangle : Inherits ZENLELIX.ExtendedTemplates.cTe
             ' unknown layout fails instead of being misread.
             If ClassVersion <= 0 OrElse ClassVersion > s_ClassVersion Then   'Data not supported.
                 Throw New ZENLELIX.ZenvoTia.cException(ZENLELIX.ZenvoTia.cException.eType.StreamReadWriteError)
-            ElseIf (ClassVersion <= 1) Then
-                '1st version
+            ElseIf (ClassVersion <= 2) Then
+                '1st and 2nd versions
 
                 MyBase.ReadSelf(stream)
+                If ClassVersion >= 2 Then
+                    .Read("Width", m_Width) : .Read("Height", m_Height) : .Read("Radius", m_Radius) : .Read("Thickness", m_Thickness)
+                End If
 
             Else
 
@@ -652,7 +659,7 @@ Public Class cPlateCircleHoleRectangle : Inherits ZENLELIX.ExtendedTemplates.cTe
             Throw New ZENLELIX.ZenvoTia.cException(ZENLELIX.ZenvoTia.cException.eType.ArgumentNullError)
         End If
 
-        ' ReadSelf expects this exact order: start marker, version, base data, end marker.
+        ' ReadSelf expects this exact order: start marker, version, base data, fields, end marker.
         ' Changing it here means changing ReadSelf and raising s_ClassVersion.
         stream.WriteStart(Me.GetType.ToString)
 
@@ -661,6 +668,7 @@ Public Class cPlateCircleHoleRectangle : Inherits ZENLELIX.ExtendedTemplates.cTe
 
         With stream
             MyBase.WriteSelf(stream)
+            .Write("Width", m_Width) : .Write("Height", m_Height) : .Write("Radius", m_Radius) : .Write("Thickness", m_Thickness)
             .WriteEnd()
         End With
     End Sub

@@ -223,7 +223,7 @@ Public Class cTransitionPipePipe
 #Region "Streaming Overloads and Support"
 
     'New in V1.0.1
-    Private Shadows Const s_ClassVersion As Integer = 1
+    Private Shadows Const s_ClassVersion As Integer = 2
 
     'This is new in V1.0.2! (Complete new style)
     'Replace inherited ReadSelf/WriteSelf in your class to stream DATA from your class
@@ -238,12 +238,16 @@ Public Class cTransitionPipePipe
             ' The version is read straight after ReadStart and before the base data, mirroring
             ' WriteSelf. Changing the order on either side breaks reading of existing streams.
             .Read("s_ClassVersion", MyClassVersion)
-            ' A version of 0, a negative version or one above s_ClassVersion (currently 1) is
+            ' A version of 0, a negative version or one above s_ClassVersion (currently 2) is
             ' rejected, so a stream written by a newer class version is refused rather than partly
             ' read.
             If MyClassVersion <= 0 OrElse MyClassVersion > s_ClassVersion Then Throw New cException(cException.eType.VersionNotSupported)
-            If MyClassVersion <= 1 Then
+            If MyClassVersion <= 2 Then
                 MyBase.ReadSelf(stream) 'The inherited base class must be read first!      
+                If MyClassVersion >= 2 Then
+                    .Read("Pipe1Dia", m_Pipe1Dia) : .Read("Pipe1Len", m_Pipe1Len) : .Read("Pipe2Dia", m_Pipe2Dia) : .Read("Pipe2Len", m_Pipe2Len)
+                    .Read("JointLen", m_JointLen) : .Read("Thickness", m_Thickness)
+                End If
             Else
                 Throw New cException(cException.eType.VersionNotSupported)
             End If
@@ -254,16 +258,18 @@ Public Class cTransitionPipePipe
     Protected Overrides Sub WriteSelf(ByVal stream As ZENLELIX.ZenvoTia.IStreamWrite)
         'Make sure Stream is instantiated
         If stream Is Nothing Then Throw New cException(cException.eType.StreamNotInstantiated)
-        ' The block opened here must be closed by WriteEnd after the version and base data,
+        ' The block opened here must be closed by WriteEnd after the version, base data and fields,
         ' matching the ReadStart and ReadEnd pair in ReadSelf.
         stream.WriteStart(Me.GetType.ToString)
-        'We always write the latest version (currently 1).
+        'We always write the latest version (currently 2).
         stream.Write("s_ClassVersion", s_ClassVersion)
         'The inherited base class must be written first, so the base
         'class (Base) properties are known when this new class's properties are set.
         'This allows validation or reading the current state. 
         With stream
             MyBase.WriteSelf(stream)
+            .Write("Pipe1Dia", m_Pipe1Dia) : .Write("Pipe1Len", m_Pipe1Len) : .Write("Pipe2Dia", m_Pipe2Dia) : .Write("Pipe2Len", m_Pipe2Len)
+            .Write("JointLen", m_JointLen) : .Write("Thickness", m_Thickness)
             .WriteEnd()
         End With
     End Sub

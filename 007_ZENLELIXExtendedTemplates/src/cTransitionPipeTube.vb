@@ -12,7 +12,7 @@ Public Class cTransitionPipeTube
     ''' ReadSelf accepts only versions up to this value. Raising it needs a matching branch there so
     ''' that older data still loads.
     ''' </summary>
-    Private Const s_ClassVersion As Integer = 1
+    Private Const s_ClassVersion As Integer = 2
 
     Private m_TubeA As Double
     Private m_TubeB As Double
@@ -189,16 +189,20 @@ Public Class cTransitionPipeTube
 
             Dim InVersion As Integer
 
-            ' The key and position must match WriteSelf: start, then version, then base data, then
-            ' end.
+            ' The key and position must match WriteSelf: start, then version, then base data and
+            ' fields, then end.
             .Read("s_ClassVersion", InVersion)
 
             ' Only versions 1 up to s_ClassVersion are readable. A stored version of 0, a negative
             ' version or a newer version throws a Version exception before any base data is read.
             If InVersion <= 0 OrElse InVersion > s_ClassVersion Then
                 Throw New ZENLELIX.ZenvoTia.cException(ZENLELIX.ZenvoTia.cException.eType.Version) '-------------------------------->> Exception, Improper version.
-            ElseIf InVersion <= 1 Then
+            ElseIf InVersion <= 2 Then
                 MyBase.ReadSelf(stream)
+                If InVersion >= 2 Then
+                    .Read("TubeA", m_TubeA) : .Read("TubeB", m_TubeB) : .Read("PipeDia", m_PipeDia) : .Read("TubeLen", m_TubeLen)
+                    .Read("JointLen", m_JointLen) : .Read("PipeLen", m_PipeLen) : .Read("Thickness", m_Thickness)
+                End If
             Else
                 Throw New ZENLELIX.ZenvoTia.cException(ZENLELIX.ZenvoTia.cException.eType.Version) '-------------------------------->> Exception, Improper version.
             End If
@@ -224,6 +228,8 @@ Public Class cTransitionPipeTube
         With stream
 
             MyBase.WriteSelf(stream)
+            .Write("TubeA", m_TubeA) : .Write("TubeB", m_TubeB) : .Write("PipeDia", m_PipeDia) : .Write("TubeLen", m_TubeLen)
+            .Write("JointLen", m_JointLen) : .Write("PipeLen", m_PipeLen) : .Write("Thickness", m_Thickness)
 
             .WriteEnd()
 

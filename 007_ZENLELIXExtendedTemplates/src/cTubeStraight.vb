@@ -17,7 +17,7 @@ Public Class cTubeStraight
   ''' Raise this when the saved layout changes, and add a matching branch in ReadSelf. Until then
   ''' any higher version fails to load.
   ''' </summary>
-  Private Const s_ClassVersion As Integer = 1   ' The version of this class
+  Private Const s_ClassVersion As Integer = 2   ' The version of this class
 #End Region
 
 #Region "Initialization/Termination"
@@ -626,15 +626,18 @@ Public Class cTubeStraight
     With stream
       .ReadStart()
       Dim Version As Integer = 0
-      ' The key must match the one WriteSelf uses. The read order (start, version, base data, end)
+      ' The key must match the one WriteSelf uses. The read order (start, version, base data, fields, end)
       ' must mirror WriteSelf.
       .Read("s_ClassVersion", Version)
       ' Versions of zero or less, and versions newer than this build writes, are rejected before
       ' any data is read.
       If Version <= 0 OrElse Version > s_ClassVersion Then Throw New ZenvoTia.cException(ZenvoTia.cException.eType.BadVersion)
 
-      If Version <= 1 Then
+      If Version <= 2 Then
         MyBase.ReadSelf(stream)
+        If Version >= 2 Then
+          .Read("DimA", m_DimA) : .Read("DimB", m_DimB) : .Read("Length", m_Length) : .Read("Thickness", m_Thickness)
+        End If
       Else
         ' This is reached only once s_ClassVersion is raised without adding a branch for the new
         ' version.
@@ -654,6 +657,7 @@ Public Class cTubeStraight
       .Write("s_ClassVersion", s_ClassVersion)
 
       MyBase.WriteSelf(stream)
+      .Write("DimA", m_DimA) : .Write("DimB", m_DimB) : .Write("Length", m_Length) : .Write("Thickness", m_Thickness)
 
       .WriteEnd()
     End With

@@ -26,5 +26,22 @@ Public Class StoredPipingTests
                    "BranchDia", 10.0, "BranchThickness", 0.5, "BranchLen", 12.0, "Angle", 60.0)
         KeepsEdits(New cConnectionPipeRectPlate, "PlateWidth", 40.0, "PlateHeight", 30.0, "PlateThickness", 2.0,
                    "PipeLen", 30.0, "PipeThickness", 0.5)
+        KeepsEdits(New cConnectionPipeCirclePlate, "PipeLen", 30.0, "PlateThickness", 2.0)
+        KeepsEdits(New cConnectionPipePipe2, "MainLen1", 30.0, "Branch1Len", 12.0, "Branch2Len", 14.0)
+        KeepsEdits(New cConnectionPipeTube2, "MainLen1", 30.0, "Branch1Len", 12.0, "Branch2Len", 14.0)
+        KeepsEdits(New cConnectionTubeTube, "MainLen1", 30.0, "Branch1Len", 12.0)
+        KeepsEdits(New cPipeBentSharply, "Length1", 30.0, "Angle", -60.0)
+        KeepsEdits(New cPipeSingleUBend, "Length1", 30.0, "Length2", 28.0)
+        KeepsEdits(New cPipeStraight, "Length", 50.0, "Thickness", 0.6)
+        KeepsEdits(New cPipeUnequalSBend, "Length1", 30.0, "Length2", 28.0)
+        KeepsEdits(New cPlateCircle, "Radius", 20.0, "Thickness", 2.0)
+        KeepsEdits(New cPlateRectangle, "Width", 50.0, "Height", 40.0)
+        KeepsEdits(New cPlateRectangleHoleRectangle, "Width", 50.0, "Height", 40.0)
+        KeepsEdits(New cPlateRectangleHoleCircle, "Width", 50.0, "Height", 40.0)
+        KeepsEdits(New cPlateCircleHoleCircle, "Thickness", 2.0)
+        KeepsEdits(New cPlateCircleHoleRectangle, "Width", 12.0, "Thickness", 2.0)
+        KeepsEdits(New cTransitionPipePipe, "Pipe1Len", 30.0, "Pipe2Len", 28.0)
+        KeepsEdits(New cTransitionPipeTube, "TubeLen", 30.0, "PipeLen", 28.0)
+        KeepsEdits(New cTubeStraight, "Length", 50.0)
     End Sub
 End Class
