@@ -9,7 +9,7 @@ Imports System.Math
 Public Class cSingleCellBoxDeck
   Inherits cBridgeDeck
 
-  Private Const s_ClassVersion As Integer = 1
+  Private Const s_ClassVersion As Integer = 2
 
   Private m_WebFromEdge As Double
   Private m_GirderSlope As Double
@@ -183,11 +183,15 @@ Public Class cSingleCellBoxDeck
       ' EFutureVersion before any base data is read.
       If lClassVersion <= 0 OrElse lClassVersion > s_ClassVersion Then Throw New cException(cModelBase.EFutureVersion)
 
-      ' Every accepted version reads only the base deck data, in the same order WriteSelf writes
-      ' it.
+      ' Every accepted version reads the base deck data, then (from version 2) the box section
+      ' fields, in the same order WriteSelf writes them.
       Select Case lClassVersion
         Case Is <= s_ClassVersion
           MyBase.ReadSelf(stream)
+          If lClassVersion >= 2 Then
+            .Read("WebFromEdge", m_WebFromEdge) : .Read("GirderSlope", m_GirderSlope) : .Read("TopThickness1", m_TopThickness1) : .Read("TopThickness2", m_TopThickness2)
+            .Read("GirderWidth", m_GirderWidth) : .Read("BotThickness", m_BotThickness)
+          End If
         Case Else
           Throw New cException(cModelBase.EFutureVersion)
       End Select
@@ -205,6 +209,8 @@ Public Class cSingleCellBoxDeck
 
     With stream
       MyBase.WriteSelf(stream)
+      .Write("WebFromEdge", m_WebFromEdge) : .Write("GirderSlope", m_GirderSlope) : .Write("TopThickness1", m_TopThickness1) : .Write("TopThickness2", m_TopThickness2)
+      .Write("GirderWidth", m_GirderWidth) : .Write("BotThickness", m_BotThickness)
       .WriteEnd()
     End With
 
