@@ -12,7 +12,7 @@ Inherits cBridgeComponent
    ''' Written with every save and used as the upper bound when loading. A file with a higher
    ''' version is rejected, so raising this needs a matching read branch for version 1 data.
    ''' </summary>
-   Const s_ClassVersion As Integer = 1
+   Const s_ClassVersion As Integer = 2
 
    '------------------------------------------------------------
    ' Define Variables
@@ -173,8 +173,12 @@ Inherits cBridgeComponent
          ' Accepts only versions 1 to s_ClassVersion; zero, negative or newer versions throw
          ' before any base data is read.
          If lVersion <= 0 OrElse lVersion > s_ClassVersion Then Throw New ZENLELIX.ZenvoTia.cException(cException.eType.ReadingFromStream)
-         If lVersion <= 1 Then
+         If lVersion <= 2 Then
             MyBase.ReadSelf(stream)
+            If lVersion >= 2 Then
+               .Read("Material", m_Material) : .Read("FootingType", m_FootingType) : .Read("TotalLength", m_TotalLength) : .Read("TotalWidth", m_TotalWidth)
+               .Read("TotalThickness", m_TotalThickness)
+            End If
          Else
             Throw New ZENLELIX.ZenvoTia.cException(cException.eType.ReadingFromStream)
          End If
@@ -191,9 +195,12 @@ Inherits cBridgeComponent
          .Write("s_ClassVersion", s_ClassVersion)
 
          With stream
-            ' Base data sits between this class's start and end markers, after the version.
+            ' Base data and then the footing's fields sit between this class's start and end
+            ' markers, after the version.
             ' ReadSelf must read in the same order.
             MyBase.WriteSelf(stream)
+            .Write("Material", m_Material) : .Write("FootingType", m_FootingType) : .Write("TotalLength", m_TotalLength) : .Write("TotalWidth", m_TotalWidth)
+            .Write("TotalThickness", m_TotalThickness)
          End With
          .WriteEnd()
       End With

@@ -12,10 +12,10 @@ Imports ZENLELIX.ZenvoTia
                             Public Class cPileGroup
     Inherits cFoundation
     ''' <summary>
-    ''' WriteSelf writes this and ReadSelf checks it, accepting only 1. Raising it needs a
+    ''' WriteSelf writes this and ReadSelf checks it, accepting 1 and 2. Raising it needs a
     ''' matching read branch.
     ''' </summary>
-    Const s_ClassVersion As Integer = 1
+    Const s_ClassVersion As Integer = 2
     ' variables for pier, similar to bridge
     Private m_PileDia As Double
     Private m_PileLength As Double
@@ -253,15 +253,27 @@ Imports ZENLELIX.ZenvoTia
         With stream
             .ReadStart()
             Dim thisVersion As Integer
-            ' The read order must mirror WriteSelf: version first, then the base data.
+            ' The read order must mirror WriteSelf: version first, then the base data, then (from
+            ' version 2) the pile fields and soil layers.
             .Read("s_ClassVersion", thisVersion)
-            ' Any version other than 1 throws FileVersion before further data is read.
-            If thisVersion <= 0 OrElse 1 < thisVersion Then
+            ' Any version other than 1 or 2 throws FileVersion before further data is read.
+            If thisVersion <= 0 OrElse s_ClassVersion < thisVersion Then
                 Throw New cException(cException.eType.FileVersion)
             End If
-            If thisVersion <= 1 Then
+            If thisVersion <= 2 Then
 
                 Call MyBase.ReadSelf(stream)
+                If thisVersion >= 2 Then
+                    .Read("PileDia", m_PileDia) : .Read("PileLength", m_PileLength) : .Read("NPilesX", m_NPilesX) : .Read("NPilesY", m_NPilesY)
+                    .Read("PileSpacingX", m_PileSpacingX) : .Read("PileSpacingY", m_PileSpacingY) : .Read("AverageKs", m_AverageKs) : .Read("NKZones", m_NKZones)
+                    Dim nLayers As Integer
+                    .Read("SoilLayers", nLayers)
+                    m_SoilData = New cSoilDataForK(nLayers, 0.0, 0.0)
+                    .Read("UseAsDefult", m_SoilData.UseAsDefult)
+                    For k As Integer = 0 To nLayers - 1
+                        .Read("Thickness", m_SoilData.Layers(k).Thickness) : .Read("KVal", m_SoilData.Layers(k).KVal)
+                    Next
+                End If
 
             Else
 
@@ -280,6 +292,12 @@ Imports ZENLELIX.ZenvoTia
         stream.Write("s_ClassVersion", s_ClassVersion)
         With stream
             Call MyBase.WriteSelf(stream)
+            .Write("PileDia", m_PileDia) : .Write("PileLength", m_PileLength) : .Write("NPilesX", m_NPilesX) : .Write("NPilesY", m_NPilesY)
+            .Write("PileSpacingX", m_PileSpacingX) : .Write("PileSpacingY", m_PileSpacingY) : .Write("AverageKs", m_AverageKs) : .Write("NKZones", m_NKZones)
+            .Write("SoilLayers", m_SoilData.Layers.Count) : .Write("UseAsDefult", m_SoilData.UseAsDefult)
+            For k As Integer = 0 To m_SoilData.Layers.Count - 1
+                .Write("Thickness", m_SoilData.Layers(k).Thickness) : .Write("KVal", m_SoilData.Layers(k).KVal)
+            Next
             .WriteEnd()
         End With
     End Sub
