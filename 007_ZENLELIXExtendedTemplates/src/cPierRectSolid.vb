@@ -13,7 +13,7 @@ Public Class cPierRectSolid
     ''' <summary>
     ''' ReadSelf accepts stream versions 1 through this value and rejects any other version.
     ''' </summary>
-    Private Const s_ClassVersion As Integer = 1
+    Private Const s_ClassVersion As Integer = 2
     Private m_XSWidthBot As Double
     Private m_XSDepthBot As Double
     Private m_XSWidthTop As Double
@@ -131,7 +131,7 @@ Public Class cPierRectSolid
     End Property
 
     ''' <summary>
-    ''' The read order must mirror WriteSelf: start tag, version, base data, end tag.
+    ''' The read order must mirror WriteSelf: start tag, version, base data, own fields, end tag.
     ''' </summary>
     Protected Overrides Sub ReadSelf(ByVal stream As IStreamRead)
         If (stream Is Nothing) Then Throw New cException(cException.eType.NullArg)
@@ -144,8 +144,11 @@ Public Class cPierRectSolid
             If ((iVersion <= 0) OrElse (iVersion > s_ClassVersion)) Then Throw New cException(cException.eType.WrongVersion)
             ' Each accepted version gets its own branch, so older streams keep loading after
             ' s_ClassVersion is raised.
-            If (iVersion <= 1) Then
+            If (iVersion <= 2) Then
                 MyBase.ReadSelf(stream)
+                If iVersion >= 2 Then
+                    .Read("XSWidthBot", m_XSWidthBot) : .Read("XSDepthBot", m_XSDepthBot) : .Read("XSWidthTop", m_XSWidthTop) : .Read("XSDepthTop", m_XSDepthTop)
+                End If
             Else
                 Throw New cException(cException.eType.WrongVersion)
             End If
@@ -162,6 +165,7 @@ Public Class cPierRectSolid
         stream.Write("s_ClassVersion", s_ClassVersion)
         With stream
             MyBase.WriteSelf(stream)
+            .Write("XSWidthBot", m_XSWidthBot) : .Write("XSDepthBot", m_XSDepthBot) : .Write("XSWidthTop", m_XSWidthTop) : .Write("XSDepthTop", m_XSDepthTop)
             .WriteEnd()
         End With
     End Sub

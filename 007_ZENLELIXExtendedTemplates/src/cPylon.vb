@@ -13,7 +13,7 @@ Public Class cPylon
     ''' <summary>
     ''' ReadSelf accepts stream versions 1 through this value and rejects any other version.
     ''' </summary>
-    Private Const s_ClassVersion As Integer = 1
+    Private Const s_ClassVersion As Integer = 2
     ''' <summary>
     ''' These fields are Protected so that derived types can set them directly.
     ''' </summary>
@@ -101,7 +101,7 @@ Public Class cPylon
     End Property
 
     ''' <summary>
-    ''' The read order must mirror WriteSelf: start tag, version, base data, end tag.
+    ''' The read order must mirror WriteSelf: start tag, version, base data, own fields, end tag.
     ''' </summary>
     Protected Overrides Sub ReadSelf(ByVal stream As IStreamRead)
         If (stream Is Nothing) Then Throw New cException(cException.eType.NullArg)
@@ -112,8 +112,11 @@ Public Class cPylon
             ' A version of zero or less, or one newer than s_ClassVersion, is rejected before any
             ' base data is read.
             If ((iVersion <= 0) OrElse (iVersion > s_ClassVersion)) Then Throw New cException(cException.eType.WrongVersion)
-            If (iVersion <= 1) Then
+            If (iVersion <= 2) Then
                 MyBase.ReadSelf(stream)
+                If iVersion >= 2 Then
+                    .Read("Material", m_Material) : .Read("TotalHeight", m_TotalHeight) : .Read("PylonType", m_PylonType)
+                End If
             Else
                 Throw New cException(cException.eType.WrongVersion)
             End If
@@ -130,6 +133,7 @@ Public Class cPylon
         stream.Write("s_ClassVersion", s_ClassVersion)
         With stream
             MyBase.WriteSelf(stream)
+            .Write("Material", m_Material) : .Write("TotalHeight", m_TotalHeight) : .Write("PylonType", m_PylonType)
             .WriteEnd()
         End With
     End Sub
