@@ -219,6 +219,19 @@ Public Class BridgeTemplateTests
         Assert.Same(copy.CableSetPier1, copy.Deck.StartStays)
     End Sub
 
+    ''' <summary>Test model 7 (listed as Model 5) gives both A-frame pylons legs 600 in deep at the bottom and the top (50 ft here).</summary>
+    <Fact>
+    Public Sub TestModel7SetsTheTopLegDepthOfItsPylons()
+        Open(NewHost()).Close()
+        Dim bridge As New cCableStayedBridgeTwoTowrs With {.ActiveModel = eTestModels.Model7}
+        bridge.InitializeModel()
+        bridge.InitializeDefaultTemplate()
+        bridge.UpdateTestModels()
+        For Each p In {bridge.Pylon1, bridge.Pylon2}.Cast(Of cPylonAFrame)
+            Assert.Equal(50.0, p.XSDepthTop, 6)
+        Next
+    End Sub
+
     ''' <summary>A deck made without a centreline meshes to nothing instead of failing.</summary>
     <Fact>
     Public Sub DeckWithoutCentrelineMeshesToNothing()
