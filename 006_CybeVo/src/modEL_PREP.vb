@@ -59,7 +59,7 @@ Module modRESTORE
                     End If
                 Next sz
 
-            ElseIf (Left(New String(nodes(sy).name), 2) <> "$" And Left(New String(nodes(sy).name), 2) <> "#" And Left(New String(nodes(sy).name), 2) <> "~") Then
+            ElseIf (Mid(New String(nodes(sy).name), 2, 1) <> "$" And Mid(New String(nodes(sy).name), 2, 1) <> "#" And Mid(New String(nodes(sy).name), 2, 1) <> "~") Then
                 If Left(New String(nodes(sy).name), 1) = "P" Then
                     upper3 = num_points
                     For sz = 1 To upper3
