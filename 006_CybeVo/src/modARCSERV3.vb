@@ -33,9 +33,11 @@ break:
                     Continue For
                 End If
                 ' Ratio of radius to node distance: radius 2 at distance 2.5 gives 0.8. A node
-                ' exactly on the center gives an infinite ratio and is not moved.
+                ' inside the circle is pushed out onto it, and refused when the ratio is above
+                ' 1.5 (a node exactly on the center gives an infinite ratio). A node outside
+                ' stays where it is.
                 temp = entities(i).radius / Hypot((nodes(ic).y - points(entities(i).ip_center).y), (nodes(ic).x - points(entities(i).ip_center).x))
-                If (temp < 1.0# - 10 * Math.Sqrt(DBL_EPSILON)) Then
+                If (Math.Abs(temp - 1.0#) > 10 * Math.Sqrt(DBL_EPSILON)) Then
                     MessegeF1(MsgS)
                     If Left((entities(i).original_name), 1) = "C" Then
                         MessegeF1(MsgS)
