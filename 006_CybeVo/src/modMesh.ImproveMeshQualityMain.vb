@@ -543,7 +543,7 @@ NextI1:
             FillEdge(InLinesRecord, InLinesRecordPointer, TotalPtsInLine, i, i2)
 
             If TotalPtsInLine > 1 Then
-                For k = 1 To TotalPtsInLine - 1
+                For k = 1 To TotalPtsInLine
                     AddLinetoLineArrays(NumberLines, InLines, Points, InLinesRecordPointer(k),
                                   InLinesRecordPointer(k + 1), SameLineCheck)
                 Next k
