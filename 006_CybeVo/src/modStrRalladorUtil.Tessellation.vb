@@ -622,6 +622,24 @@ Partial Module modStrRalladorUtil
                     End If
                 End If
             Next i
+            ' The closing edge from a last point inside the quarter back to a first point outside
+            ' it crosses an axis too. The slot after the crossing is kept for the origin below.
+            Dim xu As Double = LimitedXPts(Count1).X, yu As Double = LimitedXPts(Count1).Y
+            If xu > 0 AndAlso yu > 0 AndAlso (inArea.Points(1).X < 0 OrElse inArea.Points(1).Y < 0) AndAlso
+                    (inArea.Points(1).X >= 0 OrElse inArea.Points(1).Y >= 0) Then
+                Count1 = Count1 + 1
+                If Count1 + 1 > UBound(LimitedXPts) Then
+                    ReDim Preserve LimitedXPts(Count1 + 1)
+                End If
+                LimitedXPts(Count1) = inArea.Points(1).Clone()
+                If inArea.Points(1).Y >= 0 Then
+                    LimitedXPts(Count1).X = 0
+                    LimitedXPts(Count1).Y = yu + (inArea.Points(1).Y - yu) / (inArea.Points(1).X - xu) * (-xu)
+                Else
+                    LimitedXPts(Count1).Y = 0
+                    LimitedXPts(Count1).X = xu + (inArea.Points(1).X - xu) / (inArea.Points(1).Y - yu) * (-yu)
+                End If
+            End If
             If Count1 > 1 Then
                 Dim iStartX As Integer = 0
                 For i As Integer = 1 To Count1
