@@ -106,7 +106,7 @@ Public Class cPileGroup
                 m_PileSpacingY = TestVar.m_PileSpacingY
                 m_AverageKs = TestVar.m_AverageKs
                 m_NKZones = TestVar.m_NKZones
-                m_SoilData = TestVar.m_SoilData
+                m_SoilData = If(TestVar.m_SoilData Is Nothing, Nothing, TestVar.m_SoilData.Clone)
                 m_ShearFactor = TestVar.m_ShearFactor
             End If
         End If

@@ -206,7 +206,7 @@ Public Class BridgeTemplateTests
         f.Close()
     End Sub
 
-    ''' <summary>Component details edits a clone of the bridge: edits to the clone (Cancel) leave the bridge as it was, and the clone's deck follows the clone's cable sets.</summary>
+    ''' <summary>Component details edits a clone of the bridge: edits to the clone (Cancel), also to a pile group's soil zones, leave the bridge as it was, and the clone's deck follows the clone's cable sets.</summary>
     <Fact>
     Public Sub EditingACloneLeavesTheBridgeAsItWas()
         Open(NewHost()).Close()
@@ -217,6 +217,10 @@ Public Class BridgeTemplateTests
         copy.Deck.CLPath.Points(1).X = x + 5
         Assert.Equal(x, bridge.Deck.CLPath.Points(1).X)
         Assert.Same(copy.CableSetPier1, copy.Deck.StartStays)
+        Dim pile = DirectCast(bridge.PylonFtngs1(0), cPileGroup)
+        Dim th = pile.SoilData.Layers(0).Thickness
+        DirectCast(copy.PylonFtngs1(0), cPileGroup).SoilData.Layers(0).Thickness = th + 1
+        Assert.Equal(th, pile.SoilData.Layers(0).Thickness)
     End Sub
 
     ''' <summary>Test model 7 (listed as Model 5) gives both A-frame pylons legs 600 in deep at the bottom and the top (50 ft here).</summary>
