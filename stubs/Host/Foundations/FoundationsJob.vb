@@ -50,11 +50,12 @@ Public Class FoundationEditorDriver
         m_Timer.Start()
     End Sub
 
-    ''' <summary>Acts on the top dialog (the last form shown) once it can take a click.</summary>
+    ''' <summary>Acts on the top dialog (the last form shown) once it can take a click, from the tick after it first shows: a user
+    ''' sees it drawn (a property grid has read each shown row, which fills a template's default material) before pressing OK.</summary>
     Private Sub OnTick(sender As Object, e As EventArgs)
         Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible)
         If f Is Nothing Then Return
-        If m_Done.Add(f) Then Seen.Add(f.GetType().Name)
+        If m_Done.Add(f) Then Seen.Add(f.GetType().Name) : Return
         If m_Template Is Nothing Then Return
         Dim list = TryCast(f.Controls.Find("lstTemplates", True).FirstOrDefault, ListView)
         If list IsNot Nothing Then
