@@ -356,6 +356,11 @@ Public Class IsolatedFooting
             .WriteValueLine("FootingTh", FootingTh, inTab + inStream.Tab)
             .WriteValueLine("AverageKs", AverageKs, inTab + inStream.Tab)
             .WriteValueLine("NKZones", NKZones, inTab + inStream.Tab)
+            .WriteValueLine("FootingMaterialGUID", FootingMaterialGUID, inTab + inStream.Tab)
+            .WriteValueLine("MaximumMeshSize", MaximumMeshSize, inTab + inStream.Tab)
+            .WriteValueLine("SoilCover", SoilCover, inTab + inStream.Tab)
+            If Spring IsNot Nothing Then .WriteValueLine("Spring", Spring.AsString, inTab + inStream.Tab)
+            If SoilData IsNot Nothing AndAlso SoilData.Layers IsNot Nothing Then .WriteValueLine("Layers", String.Join("|", SoilData.Layers.Select(Function(k) String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1},{2}", k.KVal, k.Thickness, k.ShearFactor))), inTab + inStream.Tab)
 
             .WriteNodeEnd(inTag, inTab)
         End With
@@ -368,6 +373,7 @@ Public Class IsolatedFooting
 
         ' read next line from file,try to find the class version info
         Dim ClassVersionInStream As Integer = 0
+        Dim SoilLayers As List(Of cSoilKVal) = Nothing
         ' When the first line is not ClassVersion, the version stays 0 and the check below throws.
         inStream.ReadNextLine()
         If inStream.TagText = "ClassVersion" Then ClassVersionInStream = inStream.ValInteger ' load the integer for the version.
@@ -401,10 +407,31 @@ Public Class IsolatedFooting
                     Case "NKZones"
                         NKZones = inStream.ValInteger
 
+                    Case "FootingMaterialGUID"
+                        FootingMaterialGUID = inStream.ValString
+
+                    Case "MaximumMeshSize"
+                        MaximumMeshSize = inStream.ValDouble
+
+                    Case "SoilCover"
+                        SoilCover = inStream.ValDouble
+
+                    Case "Spring"
+                        Spring = New FoundationSpring
+                        Spring.UpdateFrom(inStream.ValString)
+
+                    Case "Layers"
+                        SoilLayers = New List(Of cSoilKVal)
+                        For Each L As Double() In inStream.ValString.Split("|"c).Select(Function(t) Array.ConvertAll(t.Split(","c), Function(v) Double.Parse(v, Globalization.CultureInfo.InvariantCulture)))
+                            SoilLayers.Add(New cSoilKVal(L(1), L(0), L(2)))
+                        Next
+
                     ' Soil layers are recomputed from the loaded thickness, cover, Ks and zone
-                    ' count, and then the objects are rebuilt in that order.
+                    ' count, the saved layers (if any) replace them, and then the objects are
+                    ' rebuilt in that order.
                     Case inEndTag ' at the end of the material object
                         UpdateSoilData()
+                        If SoilLayers IsNot Nothing Then SoilData.Layers = SoilLayers
                         CreateMainObjectsFromProperties()
                         Exit While
 

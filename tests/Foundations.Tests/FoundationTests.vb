@@ -210,6 +210,36 @@ Public Class FoundationTests
         Next
     End Sub
 
+    ''' <summary>A template given every value of its property, written and read back: its property's saved text.</summary>
+    <Theory>
+    <InlineData(GetType(IsolatedFooting))>
+    Public Sub TemplateReadsBackWhatItWrites(ByVal templateType As Type)
+        AppHandler.InitializeApplication()
+        Dim given As New BridgeFoundationProperty With {.FootingMaterialGUID = "F-GUID", .PileMaterialGUID = "P-GUID", .FootingLeftCantilever = 1.25, .FootingRightCantilever = 1.75,
+            .FootingLx = 5.5, .FootingLy = 4.5, .FootingTh = 1.2, .MaximumMeshSize = 0.6, .OverhangX = 0.8, .OverhangY = 0.9, .PileDiameter = 0.7, .PileLength = 18.0,
+            .NPilesX = 3, .NPilesY = 4, .PileSpacingX = 2.5, .PileSpacingY = 3.5, .PileBatterAngleX = 8.0, .PileBatterAngleY = 6.0, .PileBaseDiameter = 1.4,
+            .PileBaseLength = 2.0, .PileWallThickness = 0.2, .ShaftIsHollow = True, .Spring = New FoundationSpring(1, 2, 3, 4, 5, 6), .SoilCover = 2.25, .AverageKs = 5000.0,
+            .NKZones = 2, .SoilData = New cSoilDataForK With {.Layers = New List(Of cSoilKVal) From {New cSoilKVal(1.5, 4000.0, 0.2), New cSoilKVal(3.0, 7000.0, 0.3)}}}
+        Dim template = DirectCast(Activator.CreateInstance(templateType), BridgePierFrame)
+        template.FromBridgeFoundationProperty(given)
+        Dim mem As New IO.MemoryStream
+        Dim out As New cXMLStream(mem, OpenMode.Output)
+        template.AddToXMLStream(out, "Template", "")
+        out.WriterFlush()
+        Dim back = DirectCast(Activator.CreateInstance(templateType), BridgePierFrame)
+        Dim input As New cXMLStream(New IO.MemoryStream(mem.ToArray), OpenMode.Input)
+        input.ReadNextLine() : input.ReadNextLine() ' the model's reader takes the header and the start tag
+        back.ExtractFromXMLStream(input, "/Template")
+        Dim saved = Function(p As BridgeFoundationProperty)
+                        Dim m As New IO.MemoryStream
+                        Dim s As New cXMLStream(m, OpenMode.Output)
+                        p.Save(s, "")
+                        s.WriterFlush()
+                        Return Text.Encoding.UTF8.GetString(m.ToArray)
+                    End Function
+        Assert.Equal(saved(template.ToBridgeFoundationProperty), saved(back.ToBridgeFoundationProperty))
+    End Sub
+
     <Fact>
     Public Sub EditorShowsCategoriesWithoutTheirSortSuffix()
         AppHandler.InitializeApplication()
