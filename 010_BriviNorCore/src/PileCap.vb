@@ -78,6 +78,15 @@ Public Class PileCap
 
       .WriteValueLine("NKZones", CDbl(NKZones), inTab + inStream.Tab)
 
+      .WriteValueLine("FootingMaterialGUID", FootingMaterialGUID, inTab + inStream.Tab)
+      .WriteValueLine("PileMaterialGUID", PileMaterialGUID, inTab + inStream.Tab)
+      .WriteValueLine("OverhangX", OverhangX, inTab + inStream.Tab)
+      .WriteValueLine("OverhangY", OverhangY, inTab + inStream.Tab)
+      .WriteValueLine("MaximumMeshSize", MaximumMeshSize, inTab + inStream.Tab)
+      .WriteValueLine("SoilCover", SoilCover, inTab + inStream.Tab)
+      If Spring IsNot Nothing Then .WriteValueLine("Spring", Spring.AsString, inTab + inStream.Tab)
+      If SoilData IsNot Nothing AndAlso SoilData.Layers IsNot Nothing Then .WriteValueLine("Layers", String.Join("|", SoilData.Layers.Select(Function(k) String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1},{2}", k.KVal, k.Thickness, k.ShearFactor))), inTab + inStream.Tab)
+
     End With
 
     inStream.WriteNodeEnd(inTag, inTab)
@@ -89,6 +98,7 @@ Public Class PileCap
 
     ' Tags that are not listed are skipped. If the stream ends before inEndTag, the loop exits
     ' without rebuilding SoilData or the analysis objects.
+    Dim SoilLayers As List(Of cSoilKVal) = Nothing
     Do While inStream.EOF = False
       inStream.ReadNextLine()
 
@@ -112,11 +122,25 @@ Public Class PileCap
 
         Case "NKZones" : NKZones = inStream.ValInteger
 
-        ' SoilData is never read from the stream. It is rebuilt here from AverageKs, NKZones and
-        ' PileLength, so per-zone values are not restored from a file.
+        Case "FootingMaterialGUID" : FootingMaterialGUID = inStream.ValString
+        Case "PileMaterialGUID" : PileMaterialGUID = inStream.ValString
+        Case "OverhangX" : OverhangX = inStream.ValDouble
+        Case "OverhangY" : OverhangY = inStream.ValDouble
+        Case "MaximumMeshSize" : MaximumMeshSize = inStream.ValDouble
+        Case "SoilCover" : SoilCover = inStream.ValDouble
+        Case "Spring" : Spring = New FoundationSpring : Spring.UpdateFrom(inStream.ValString)
+        Case "Layers"
+          SoilLayers = New List(Of cSoilKVal)
+          For Each L As Double() In inStream.ValString.Split("|"c).Select(Function(t) Array.ConvertAll(t.Split(","c), Function(v) Double.Parse(v, Globalization.CultureInfo.InvariantCulture)))
+            SoilLayers.Add(New cSoilKVal(L(1), L(0), L(2)))
+          Next
+
+        ' SoilData is rebuilt here from AverageKs, NKZones and PileLength; the saved per-zone
+        ' values, when the stream holds them, then replace its layers.
         Case inEndTag
           'update other variables
           UpdateSoilData()
+          If SoilLayers IsNot Nothing Then SoilData.Layers = SoilLayers
           ' This must follow UpdateSoilData because the new PileGroup receives the SoilData
           ' reference that is current at this point.
           CreateMainObjectsFromProperties()

@@ -213,6 +213,7 @@ Public Class FoundationTests
     ''' <summary>A template given every value of its property, written and read back: its property's saved text.</summary>
     <Theory>
     <InlineData(GetType(IsolatedFooting))>
+    <InlineData(GetType(PileCap))>
     Public Sub TemplateReadsBackWhatItWrites(ByVal templateType As Type)
         AppHandler.InitializeApplication()
         Dim given As New BridgeFoundationProperty With {.FootingMaterialGUID = "F-GUID", .PileMaterialGUID = "P-GUID", .FootingLeftCantilever = 1.25, .FootingRightCantilever = 1.75,
