@@ -49,9 +49,10 @@ Public Class CombinedFooting
 
 #Region "Serialization Stuff"
     ''' <summary>
-    ''' Writes only the name, Ly, the cantilevers, thickness, Ks and zone count. Material, mesh
-    ''' size, soil cover, columns and connection points are not written. Tag names must match
-    ''' ExtractFromXMLStream; the cantilevers use FootingLeft and FootingRight, not the field names.
+    ''' Writes the name, Ly, the cantilevers, thickness, Ks, zone count, material, mesh size, soil
+    ''' cover, spring and soil layers. Columns and connection points are not written. Tag names must
+    ''' match ExtractFromXMLStream; the cantilevers use FootingLeft and FootingRight, not the field
+    ''' names.
     ''' </summary>
     Public Overrides Sub AddToXMLStream(ByVal inStream As BriviNor.Core.cXMLStream, ByVal inTag As String, ByVal inTab As String)
 
@@ -70,6 +71,11 @@ Public Class CombinedFooting
             .WriteValueLine("AverageKs", Me.AverageKs, inTab & inStream.Tab)
             ' Written as a Double and read back with ValInteger.
             .WriteValueLine("NKZones", CDbl(Me.NKZones), inTab & inStream.Tab)
+            .WriteValueLine("FootingMaterialGUID", Me.FootingMaterialGUID, inTab & inStream.Tab)
+            .WriteValueLine("MaximumMeshSize", Me.MaximumMeshSize, inTab & inStream.Tab)
+            .WriteValueLine("SoilCover", Me.SoilCover, inTab & inStream.Tab)
+            If Me.Spring IsNot Nothing Then .WriteValueLine("Spring", Me.Spring.AsString, inTab & inStream.Tab)
+            If Me.SoilData IsNot Nothing AndAlso Me.SoilData.Layers IsNot Nothing Then .WriteValueLine("Layers", String.Join("|", Me.SoilData.Layers.Select(Function(k) String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1},{2}", k.KVal, k.Thickness, k.ShearFactor))), inTab & inStream.Tab)
         End With
 
         inStream.WriteNodeEnd(inTag, inTab)
@@ -85,6 +91,7 @@ Public Class CombinedFooting
         If inStream Is Nothing Then Throw New ZENLELIX.ZenvoTia.cException(ZenvoTia.cException.eType.ARGUMENT_IS_NOTHING)
 
         Dim classVersion As Integer = 0
+        Dim SoilLayers As List(Of cSoilKVal) = Nothing
 
         inStream.ReadNextLine()
         If inStream.TagText = "ClassVersion" Then
@@ -111,12 +118,28 @@ Public Class CombinedFooting
                         Me.AverageKs = inStream.ValDouble
                     Case "NKZones"
                         Me.NKZones = inStream.ValInteger
+                    Case "FootingMaterialGUID"
+                        Me.FootingMaterialGUID = inStream.ValString
+                    Case "MaximumMeshSize"
+                        Me.MaximumMeshSize = inStream.ValDouble
+                    Case "SoilCover"
+                        Me.SoilCover = inStream.ValDouble
+                    Case "Spring"
+                        Me.Spring = New FoundationSpring
+                        Me.Spring.UpdateFrom(inStream.ValString)
+                    Case "Layers"
+                        SoilLayers = New List(Of cSoilKVal)
+                        For Each L As Double() In inStream.ValString.Split("|"c).Select(Function(t) Array.ConvertAll(t.Split(","c), Function(v) Double.Parse(v, Globalization.CultureInfo.InvariantCulture)))
+                            SoilLayers.Add(New cSoilKVal(L(1), L(0), L(2)))
+                        Next
                     ' Soil data and main objects are rebuilt only on reaching inEndTag. If the
                     ' stream ends first, the values read so far stay set but nothing is rebuilt.
                     Case inEndTag
-                        ' Runs here so it sees the loaded thickness, Ks and zone count. SoilCover
-                        ' and ShearFactor are not in the stream and keep their current values.
+                        ' Runs here so it sees the loaded thickness, soil cover, Ks and zone
+                        ' count; the saved layers, if any, then replace its layers. ShearFactor is
+                        ' not in the stream and keeps its current value.
                         Me.UpdateSoilData()
+                        If SoilLayers IsNot Nothing Then Me.SoilData.Layers = SoilLayers
                         Me.CreateMainObjectsFromProperties()
                         Exit Sub
                 End Select

@@ -214,6 +214,7 @@ Public Class FoundationTests
     <Theory>
     <InlineData(GetType(IsolatedFooting))>
     <InlineData(GetType(PileCap))>
+    <InlineData(GetType(CombinedFooting))>
     Public Sub TemplateReadsBackWhatItWrites(ByVal templateType As Type)
         AppHandler.InitializeApplication()
         Dim given As New BridgeFoundationProperty With {.FootingMaterialGUID = "F-GUID", .PileMaterialGUID = "P-GUID", .FootingLeftCantilever = 1.25, .FootingRightCantilever = 1.75,
