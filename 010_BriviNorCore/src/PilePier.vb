@@ -51,9 +51,16 @@ Public Class PilePier
             .WriteValueLine("AverageKs", Me.AverageKs, inTab & inStream.Tab)
             .WriteValueLine("NKZones", Me.NKZones, inTab & inStream.Tab)
             ' The "ShearFactor" tag carries ShearSpringFactor, not the ShearFactor field.
-            ' Material, pile counts, spacings, soil cover and spring are not written, so on load
-            ' they keep whatever the object already held.
             .WriteValueLine("ShearFactor", Me.ShearSpringFactor, inTab & inStream.Tab)
+            .WriteValueLine("PileMaterialGUID", Me.PileMaterialGUID, inTab & inStream.Tab)
+            .WriteValueLine("NPilesX", Me.NPilesX, inTab & inStream.Tab)
+            .WriteValueLine("NPilesY", Me.NPilesY, inTab & inStream.Tab)
+            .WriteValueLine("PileSpacingX", Me.PileSpacingX, inTab & inStream.Tab)
+            .WriteValueLine("PileSpacingY", Me.PileSpacingY, inTab & inStream.Tab)
+            .WriteValueLine("PileLengthAboveSoil", Me.PileLengthAboveSoil, inTab & inStream.Tab)
+            .WriteValueLine("SoilCover", Me.SoilCover, inTab & inStream.Tab)
+            If Me.Spring IsNot Nothing Then .WriteValueLine("Spring", Me.Spring.AsString, inTab & inStream.Tab)
+            If Me.SoilData IsNot Nothing AndAlso Me.SoilData.Layers IsNot Nothing Then .WriteValueLine("Layers", String.Join("|", Me.SoilData.Layers.Select(Function(k) String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1},{2}", k.KVal, k.Thickness, k.ShearFactor))), inTab & inStream.Tab)
 
             ' End tag
             .WriteNodeEnd(inTag, inTab)
@@ -67,6 +74,7 @@ Public Class PilePier
 
         'Check class version
         Dim Version As Integer = 0
+        Dim SoilLayers As List(Of cSoilKVal) = Nothing
         ' Only this single line is checked for the version. Any other tag here leaves Version at
         ' 0, and the load is rejected below.
         inStream.ReadNextLine()
@@ -105,11 +113,35 @@ Public Class PilePier
                         Me.NKZones = inStream.ValInteger
                     Case "ShearFactor"
                         Me.ShearSpringFactor = inStream.ValDouble
-                    ' SoilData is regenerated from the loaded PileLength, AverageKs and NKZones
-                    ' before the pile group is built, because the group takes SoilData as an
-                    ' input. Any earlier SoilData is replaced.
+                    Case "PileMaterialGUID"
+                        Me.PileMaterialGUID = inStream.ValString
+                    Case "NPilesX"
+                        Me.NPilesX = inStream.ValInteger
+                    Case "NPilesY"
+                        Me.NPilesY = inStream.ValInteger
+                    Case "PileSpacingX"
+                        Me.PileSpacingX = inStream.ValDouble
+                    Case "PileSpacingY"
+                        Me.PileSpacingY = inStream.ValDouble
+                    Case "PileLengthAboveSoil"
+                        Me.PileLengthAboveSoil = inStream.ValDouble
+                    Case "SoilCover"
+                        Me.SoilCover = inStream.ValDouble
+                    Case "Spring"
+                        Me.Spring = New FoundationSpring
+                        Me.Spring.UpdateFrom(inStream.ValString)
+                    Case "Layers"
+                        SoilLayers = New List(Of cSoilKVal)
+                        For Each L As Double() In inStream.ValString.Split("|"c).Select(Function(t) Array.ConvertAll(t.Split(","c), Function(v) Double.Parse(v, Globalization.CultureInfo.InvariantCulture)))
+                            SoilLayers.Add(New cSoilKVal(L(1), L(0), L(2)))
+                        Next
+                    ' SoilData is regenerated from the loaded PileLength, SoilCover, AverageKs and
+                    ' NKZones, and the saved layers, if any, replace its layers, before the pile
+                    ' group is built, because the group takes SoilData as an input. Any earlier
+                    ' SoilData is replaced.
                     Case inEndTag
                         UpdateSoilData()
+                        If SoilLayers IsNot Nothing Then Me.SoilData.Layers = SoilLayers
                         CreateMainObjectsFromProperties()
                         Exit Sub
                     ' Unknown tags are ignored, so extra lines in the file do not stop the load.
