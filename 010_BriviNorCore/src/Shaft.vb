@@ -44,8 +44,7 @@ Public Class Shaft
             ' one line looking for it.
             Call .WriteValueLine("ClassVersion", 1.0, inTab & inStream.Tab)
             Call .WriteValueLine("Name", Name, inTab & inStream.Tab)
-            ' Only the values written here are read back. Material, spring, soil cover, pile
-            ' counts and spacing keep whatever the instance already held when the file is loaded.
+            ' Only the values written here are read back.
             Call .WriteValueLine("PileDiameter", PileDiameter, inTab & inStream.Tab)
             Call .WriteValueLine("PileLength", PileLength, inTab & inStream.Tab)
             Call .WriteValueLine("PileBaseDiameter", PileBaseDiameter, inTab & inStream.Tab)
@@ -57,6 +56,15 @@ Public Class Shaft
             ' The "ShearFactor" tag stores ShearSpringFactor, not the ShearFactor field.
             ' UpdateSoilData reads the ShearFactor field.
             Call .WriteValueLine("ShearFactor", ShearSpringFactor, inTab & inStream.Tab)
+            Call .WriteValueLine("PileMaterialGUID", PileMaterialGUID, inTab & inStream.Tab)
+            Call .WriteValueLine("NPilesX", NPilesX, inTab & inStream.Tab)
+            Call .WriteValueLine("NPilesY", NPilesY, inTab & inStream.Tab)
+            Call .WriteValueLine("PileSpacingX", PileSpacingX, inTab & inStream.Tab)
+            Call .WriteValueLine("PileSpacingY", PileSpacingY, inTab & inStream.Tab)
+            Call .WriteValueLine("PileLengthAboveSoil", PileLengthAboveSoil, inTab & inStream.Tab)
+            Call .WriteValueLine("SoilCover", SoilCover, inTab & inStream.Tab)
+            If Spring IsNot Nothing Then Call .WriteValueLine("Spring", Spring.AsString, inTab & inStream.Tab)
+            If SoilData IsNot Nothing AndAlso SoilData.Layers IsNot Nothing Then Call .WriteValueLine("Layers", String.Join("|", SoilData.Layers.Select(Function(k) String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1},{2}", k.KVal, k.Thickness, k.ShearFactor))), inTab & inStream.Tab)
             Call .WriteNodeEnd(inTag, inTab)
         End With
     End Sub
@@ -66,6 +74,7 @@ Public Class Shaft
 
 
         Dim mVersion As Integer = 0
+        Dim SoilLayers As List(Of cSoilKVal) = Nothing
         Call inStream.ReadNextLine()
         ' If the first line is not ClassVersion, mVersion stays 0 and the next check throws.
         If inStream.TagText = "ClassVersion" Then mVersion = inStream.ValInteger
@@ -99,11 +108,35 @@ Public Class Shaft
                         NKZones = inStream.ValInteger
                     Case "ShearFactor"
                         ShearSpringFactor = inStream.ValDouble
-                    ' Soil data is rebuilt from AverageKs and NKZones before the foundation is
-                    ' built, because the pier takes SoilData as an argument. If the stream hits
-                    ' EOF before the end tag, neither step runs.
+                    Case "PileMaterialGUID"
+                        PileMaterialGUID = inStream.ValString
+                    Case "NPilesX"
+                        NPilesX = inStream.ValInteger
+                    Case "NPilesY"
+                        NPilesY = inStream.ValInteger
+                    Case "PileSpacingX"
+                        PileSpacingX = inStream.ValDouble
+                    Case "PileSpacingY"
+                        PileSpacingY = inStream.ValDouble
+                    Case "PileLengthAboveSoil"
+                        PileLengthAboveSoil = inStream.ValDouble
+                    Case "SoilCover"
+                        SoilCover = inStream.ValDouble
+                    Case "Spring"
+                        Spring = New FoundationSpring
+                        Call Spring.UpdateFrom(inStream.ValString)
+                    Case "Layers"
+                        SoilLayers = New List(Of cSoilKVal)
+                        For Each L As Double() In inStream.ValString.Split("|"c).Select(Function(t) Array.ConvertAll(t.Split(","c), Function(v) Double.Parse(v, Globalization.CultureInfo.InvariantCulture)))
+                            SoilLayers.Add(New cSoilKVal(L(1), L(0), L(2)))
+                        Next
+                    ' Soil data is rebuilt from AverageKs and NKZones, and the saved layers, if
+                    ' any, replace its layers, before the foundation is built, because the pier
+                    ' takes SoilData as an argument. If the stream hits EOF before the end tag,
+                    ' neither step runs.
                     Case inEndTag
                         Call UpdateSoilData()
+                        If SoilLayers IsNot Nothing Then SoilData.Layers = SoilLayers
                         Call CreateMainObjectsFromProperties()
                         Exit Sub
 

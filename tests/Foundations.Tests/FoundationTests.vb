@@ -216,6 +216,7 @@ Public Class FoundationTests
     <InlineData(GetType(PileCap))>
     <InlineData(GetType(CombinedFooting))>
     <InlineData(GetType(PilePier))>
+    <InlineData(GetType(Shaft))>
     Public Sub TemplateReadsBackWhatItWrites(ByVal templateType As Type)
         AppHandler.InitializeApplication()
         Dim given As New BridgeFoundationProperty With {.FootingMaterialGUID = "F-GUID", .PileMaterialGUID = "P-GUID", .FootingLeftCantilever = 1.25, .FootingRightCantilever = 1.75,
