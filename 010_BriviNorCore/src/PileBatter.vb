@@ -68,6 +68,16 @@ Public Class PileBatter
 			.WriteValueLine("AverageKs", AverageKs, inTab + inStream.Tab)
 			.WriteValueLine("NKZones", NKZones, inTab + inStream.Tab)
 			.WriteValueLine("ShearFactor", ShearSpringFactor, inTab + inStream.Tab)
+			.WriteValueLine("FootingMaterialGUID", FootingMaterialGUID, inTab + inStream.Tab)
+			.WriteValueLine("PileMaterialGUID", PileMaterialGUID, inTab + inStream.Tab)
+			.WriteValueLine("OverhangX", OverhangX, inTab + inStream.Tab)
+			.WriteValueLine("OverhangY", OverhangY, inTab + inStream.Tab)
+			.WriteValueLine("MaximumMeshSize", MaximumMeshSize, inTab + inStream.Tab)
+			.WriteValueLine("PileBatterAngleX", PileBatterAngleX, inTab + inStream.Tab)
+			.WriteValueLine("PileBatterAngleY", PileBatterAngleY, inTab + inStream.Tab)
+			.WriteValueLine("SoilCover", SoilCover, inTab + inStream.Tab)
+			If Spring IsNot Nothing Then .WriteValueLine("Spring", Spring.AsString, inTab + inStream.Tab)
+			If SoilData IsNot Nothing AndAlso SoilData.Layers IsNot Nothing Then .WriteValueLine("Layers", String.Join("|", SoilData.Layers.Select(Function(k) String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1},{2}", k.KVal, k.Thickness, k.ShearFactor))), inTab + inStream.Tab)
 		End With
 		inStream.WriteNodeEnd(inTag, inTab)
 
@@ -77,6 +87,7 @@ Public Class PileBatter
 		If (inStream Is Nothing) Then Throw New cException(cException.eType.ParameterIsNull)
 
 		Dim ClassVersionIn As Integer = 0
+		Dim SoilLayers As List(Of cSoilKVal) = Nothing
 
 		'Read ClassVersion.
 		inStream.ReadNextLine()
@@ -112,12 +123,27 @@ Public Class PileBatter
 					' The "ShearFactor" tag carries ShearSpringFactor in both this method and
 					' AddToXMLStream, so the two must change together.
 					Case "ShearFactor" : ShearSpringFactor = inStream.ValDouble
+					Case "FootingMaterialGUID" : FootingMaterialGUID = inStream.ValString
+					Case "PileMaterialGUID" : PileMaterialGUID = inStream.ValString
+					Case "OverhangX" : OverhangX = inStream.ValDouble
+					Case "OverhangY" : OverhangY = inStream.ValDouble
+					Case "MaximumMeshSize" : MaximumMeshSize = inStream.ValDouble
+					Case "PileBatterAngleX" : PileBatterAngleX = inStream.ValDouble
+					Case "PileBatterAngleY" : PileBatterAngleY = inStream.ValDouble
+					Case "SoilCover" : SoilCover = inStream.ValDouble
+					Case "Spring" : Spring = New FoundationSpring : Spring.UpdateFrom(inStream.ValString)
+					Case "Layers"
+						SoilLayers = New List(Of cSoilKVal)
+						For Each L As Double() In inStream.ValString.Split("|"c).Select(Function(t) Array.ConvertAll(t.Split(","c), Function(v) Double.Parse(v, Globalization.CultureInfo.InvariantCulture)))
+							SoilLayers.Add(New cSoilKVal(L(1), L(0), L(2)))
+						Next
 
 					' Reaching the end tag is the only way this sub rebuilds the soil data and
 					' model objects. If the stream ends first, the loop stops and the objects keep
 					' their previous state.
 					Case inEndTag
 						UpdateSoilData()
+						If SoilLayers IsNot Nothing Then SoilData.Layers = SoilLayers
 						CreateMainObjectsFromProperties()
 						Exit Sub
 					Case Else

@@ -217,6 +217,7 @@ Public Class FoundationTests
     <InlineData(GetType(CombinedFooting))>
     <InlineData(GetType(PilePier))>
     <InlineData(GetType(Shaft))>
+    <InlineData(GetType(PileBatter))>
     Public Sub TemplateReadsBackWhatItWrites(ByVal templateType As Type)
         AppHandler.InitializeApplication()
         Dim given As New BridgeFoundationProperty With {.FootingMaterialGUID = "F-GUID", .PileMaterialGUID = "P-GUID", .FootingLeftCantilever = 1.25, .FootingRightCantilever = 1.75,
