@@ -16,10 +16,10 @@ Imports BriviNor.Core.ePierFoundationTypes
     Inherits cBridgeComponent
 
     ''' <summary>
-    ''' Written by WriteSelf. ReadSelf rejects any other stored value, so raising this needs a
+    ''' Written by WriteSelf. ReadSelf rejects any higher stored value, so raising this needs a
     ''' matching read branch.
     ''' </summary>
-    Private Const s_ClassVersion As Integer = 1
+    Private Const s_ClassVersion As Integer = 2
 
     ''' <summary>
     ''' Fully initializes, including the base Initialize call.
@@ -230,19 +230,23 @@ Imports BriviNor.Core.ePierFoundationTypes
         If stream Is Nothing Then Throw New cException(cException.eType.StreamObjectNotValid)
         With stream
 
-            ' The order start, version, base data, end must mirror WriteSelf exactly, or later
-            ' reads go out of step.
+            ' The order start, version, base data, footing fields, end must mirror WriteSelf
+            ' exactly, or later reads go out of step.
             .ReadStart()
 
             Dim MyClassVersion As Integer
             .Read("s_ClassVersion", MyClassVersion)
-            ' Only version 1 is accepted; zero, negative and newer versions throw.
-            If MyClassVersion <= 0 OrElse MyClassVersion > 1 Then
+            ' Only versions 1 and 2 are accepted; zero, negative and newer versions throw.
+            If MyClassVersion <= 0 OrElse MyClassVersion > s_ClassVersion Then
                 Throw New cException(cException.eType.ReadVersionNotValid)
             End If
 
-            If (MyClassVersion <= 1) Then
+            If (MyClassVersion <= 2) Then
                 MyBase.ReadSelf(stream)
+                If MyClassVersion >= 2 Then
+                    .Read("FootingType", m_FootingType) : .Read("SoilKsVert", m_SoilKsVert) : .Read("SoilKsHor", m_SoilKsHor)
+                    .Read("LengthLx", m_LengthLx) : .Read("LengthLy", m_LengthLy) : .Read("Thickness", m_Thickness)
+                End If
             Else
                 Throw New cException(cException.eType.ReadVersionNotValid)
             End If
@@ -267,6 +271,8 @@ Imports BriviNor.Core.ePierFoundationTypes
 
         With stream
             MyBase.WriteSelf(stream)
+            .Write("FootingType", m_FootingType) : .Write("SoilKsVert", m_SoilKsVert) : .Write("SoilKsHor", m_SoilKsHor)
+            .Write("LengthLx", m_LengthLx) : .Write("LengthLy", m_LengthLy) : .Write("Thickness", m_Thickness)
 
             .WriteEnd()
 
