@@ -262,9 +262,10 @@ Public Class cPileGroup
     ''' <summary>
     ''' Raise this and add a matching read branch whenever the written layout changes.
     ''' </summary>
-    Private Const s_ClassVersion As Integer = 1
+    Private Const s_ClassVersion As Integer = 2
     ''' <summary>
-    ''' Reading must mirror WriteSelf: start, version tag, base data, end.
+    ''' Reading must mirror WriteSelf: start, version tag, base data, (from version 2) the pile
+    ''' fields and soil layers, end.
     ''' </summary>
     Protected Overrides Sub ReadSelf(ByVal stream As IStreamRead)
         If stream Is Nothing Then
@@ -278,8 +279,19 @@ Public Class cPileGroup
             If Version <= 0 Or Version > s_ClassVersion Then
                 Throw New cException(cException.eType.VersionNotSupported)
             End If
-            If Version <= 1 Then
+            If Version <= 2 Then
                 MyBase.ReadSelf(stream)
+                If Version >= 2 Then
+                    .Read("PileDia", m_PileDia) : .Read("PileLength", m_PileLength) : .Read("NPilesX", m_NPilesX) : .Read("NPilesY", m_NPilesY)
+                    .Read("PileSpacingX", m_PileSpacingX) : .Read("PileSpacingY", m_PileSpacingY) : .Read("AverageKs", m_AverageKs) : .Read("NKZones", m_NKZones)
+                    Dim nLayers As Integer
+                    .Read("SoilLayers", nLayers)
+                    m_SoilData = New cSoilDataForK(nLayers, m_PileLength / nLayers, m_AverageKs, m_ShearFactor)
+                    .Read("UseAsDefult", m_SoilData.UseAsDefult)
+                    For k As Integer = 0 To nLayers - 1
+                        .Read("Thickness", m_SoilData.Layers(k).Thickness) : .Read("KVal", m_SoilData.Layers(k).KVal) : .Read("ShearFactor", m_SoilData.Layers(k).ShearFactor)
+                    Next
+                End If
             Else
                 Throw New cException(cException.eType.VersionNotSupported)
             End If
@@ -290,11 +302,18 @@ Public Class cPileGroup
         If stream Is Nothing Then
             Throw New cException(cException.eType.NullReference)
         End If
-        ' Only the type name, the version tag and the base data go into the stream.
+        ' The type name, the version tag, the base data and then the pile fields and soil layers
+        ' go into the stream.
         stream.WriteStart(Me.GetType.ToString)
         stream.Write("s_ClassVersion", s_ClassVersion)
         With stream
             MyBase.WriteSelf(stream)
+            .Write("PileDia", m_PileDia) : .Write("PileLength", m_PileLength) : .Write("NPilesX", m_NPilesX) : .Write("NPilesY", m_NPilesY)
+            .Write("PileSpacingX", m_PileSpacingX) : .Write("PileSpacingY", m_PileSpacingY) : .Write("AverageKs", m_AverageKs) : .Write("NKZones", m_NKZones)
+            .Write("SoilLayers", m_SoilData.Layers.Count) : .Write("UseAsDefult", m_SoilData.UseAsDefult)
+            For k As Integer = 0 To m_SoilData.Layers.Count - 1
+                .Write("Thickness", m_SoilData.Layers(k).Thickness) : .Write("KVal", m_SoilData.Layers(k).KVal) : .Write("ShearFactor", m_SoilData.Layers(k).ShearFactor)
+            Next
             .WriteEnd()
         End With
     End Sub
