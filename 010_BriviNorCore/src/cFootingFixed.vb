@@ -30,7 +30,7 @@ Public Class cFootingFixed
     ''' WriteSelf writes this number and ReadSelf rejects anything larger. Raise it only
     ''' together with a matching read branch.
     ''' </summary>
-    Private Const s_ClassVersion As Integer = 1
+    Private Const s_ClassVersion As Integer = 2
 
     'New Class members:
     Protected m_QuickData As ePipeSuppDOFQuickTypes
@@ -327,13 +327,19 @@ Public Class cFootingFixed
         reader.Read("s_ClassVersion", tmpVer)
         If tmpVer <= 0 OrElse tmpVer > s_ClassVersion Then Throw New cException(cException.eType.BadFileFormat)
 
-        ' While s_ClassVersion is 1, the Else branch cannot be reached. When the version is
-        ' raised, add a branch here for the new layout before the base read.
-        If tmpVer <= 1 Then
-            ' Only the class version and the base data are read. m_QuickData and m_Dir1 to
-            ' m_Dir6 are not part of the stream, so after a load they keep the values set when
-            ' the object was constructed.
+        ' While s_ClassVersion is 2, the Else branch cannot be reached. When the version is
+        ' raised, add a branch here for the new layout.
+        If tmpVer <= 2 Then
+            ' Version 1 holds only the base data, so m_QuickData and m_Dir1 to m_Dir6 keep the
+            ' values set when the object was constructed. Version 2 adds them after the base data.
             MyBase.ReadSelf(stream)
+            If tmpVer >= 2 Then
+                reader.Read("QuickData", m_QuickData)
+                For Each lDir As cGenSupportDOF In {m_Dir1, m_Dir2, m_Dir3, m_Dir4, m_Dir5, m_Dir6}
+                    reader.Read("QuickData", lDir.QuickData) : reader.Read("FrictionCoeff", lDir.FrictionCoeff) : reader.Read("Gap", lDir.Gap)
+                    reader.Read("StiffnessType", lDir.StiffnessType) : reader.Read("Stiffness", lDir.Stiffness) : reader.Read("Damping", lDir.Damping)
+                Next
+            End If
         Else
             Throw New cException(cException.eType.BadFileFormat)
         End If
@@ -351,13 +357,18 @@ Public Class cFootingFixed
 
         If stream Is Nothing Then Throw New cException(cException.eType.NullArgument)
         ' The type name opens the block and the version follows it. ReadSelf expects exactly
-        ' this order: start, version, base data, end.
+        ' this order: start, version, base data, quick type and the six directions, end.
         Call stream.WriteStart(Me.GetType.ToString)
 
         Call stream.Write("s_ClassVersion", s_ClassVersion)
 
         Dim writer As IStreamWrite = stream
         MyBase.WriteSelf(stream)
+        writer.Write("QuickData", m_QuickData)
+        For Each lDir As cGenSupportDOF In {m_Dir1, m_Dir2, m_Dir3, m_Dir4, m_Dir5, m_Dir6}
+            writer.Write("QuickData", lDir.QuickData) : writer.Write("FrictionCoeff", lDir.FrictionCoeff) : writer.Write("Gap", lDir.Gap)
+            writer.Write("StiffnessType", lDir.StiffnessType) : writer.Write("Stiffness", lDir.Stiffness) : writer.Write("Damping", lDir.Damping)
+        Next
         writer.WriteEnd()
 
     End Sub
