@@ -25,8 +25,9 @@ Public Class cFooting
 #Region " Footing Class Versioning Information "
 
     '   Version  1   Initial Revision
+    '   Version  2   Soil springs VKs and HKs after the base data
 
-    Private Const s_ClassVersion As Integer = 1
+    Private Const s_ClassVersion As Integer = 2
 
 #End Region
 
@@ -222,8 +223,12 @@ Public Class cFooting
             If lClassVersion <= 0 OrElse lClassVersion > s_ClassVersion Then _
                 Throw New cException(cException.eType.eSerialization)
 
-            If lClassVersion <= 1 Then
+            If lClassVersion <= 2 Then
                 MyBase.ReadSelf(stream)
+                If lClassVersion >= 2 Then
+                    .Read("VKs", m_VKs)
+                    .Read("HKs", m_HKs)
+                End If
             Else
                 Throw New cException(cException.eType.eSerialization)
             End If
@@ -246,6 +251,8 @@ Public Class cFooting
 
         With stream
             MyBase.WriteSelf(stream)
+            .Write("VKs", m_VKs)
+            .Write("HKs", m_HKs)
             .WriteEnd()
         End With
 

@@ -70,6 +70,22 @@ Public Class StoredComponentTests
     End Sub
 
     <Fact>
+    Public Sub FoundationsKeepTheirDataAndFrames()
+        OpenTemplate()
+        Dim footing = Edited(New cFooting With {.LengthLx = 30, .TotalThickness = 4})
+        Dim fixedFooting As New cFootingFixed
+        fixedFooting.Dir3.QuickData = ePipeSuppDOFQuickTypes.Free
+        Dim pile = Edited(New cPileGroup With {.NPilesX = 3, .TotalThickness = 7})
+        pile.SoilData.Layers(0).KVal = 7
+        Assert.Equal(footing.HKs, Reloaded(footing).HKs)
+        Assert.Equal(ePipeSuppDOFQuickTypes.Free, Reloaded(fixedFooting).Dir3.QuickData)
+        Assert.Equal(7.0, Reloaded(pile).SoilData.Layers(0).KVal)
+        For Each f As cFoundation In {footing, pile}
+            Assert.Equal(Frames(f), Frames(Reloaded(f)))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub DecksAndCableSetKeepTheirDataAndFrames()
         Dim bridge = DefaultBridge()
         Dim cables = bridge.CableSetPier1
