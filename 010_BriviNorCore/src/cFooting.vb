@@ -658,10 +658,10 @@ Public Class cFooting
         TypeConverter(GetType(cGlobalConverter))>
         Public Property StiffnessKsVert As Double
             Get
-                Return Parent.SoilKsVert
+                Return Parent.VKs
             End Get
             Set(value As Double)
-                Parent.SoilKsVert = value
+                Parent.VKs = value
             End Set
         End Property
         Private Function ShouldSerializeStiffnessKsVert() As Boolean
@@ -674,10 +674,10 @@ Public Class cFooting
         TypeConverter(GetType(cGlobalConverter))>
         Public Property StiffnessKsHor As Double
             Get
-                Return Parent.SoilKsHor
+                Return Parent.HKs
             End Get
             Set(value As Double)
-                Parent.SoilKsHor = value
+                Parent.HKs = value
             End Set
         End Property
         Private Function ShouldSerializeStiffnessKsHor() As Boolean
