@@ -6,11 +6,11 @@ Public Class DrawingTests
         Dim cs As New cColorScaleSet(1)
         Dim n As Integer = cs.Count
         cs.SetScaleRange(0, n)
-        ' Band i starts at i - 1: a value takes the first colour whose start lies above it.
+        ' Band i starts at i - 1: a value takes the colour of the band it lies in.
         Assert.Equal(cs.GetColor(1), cs.GetColor(-5.0))
         Assert.Equal(cs.GetColor(n), cs.GetColor(n + 5.0))
-        Assert.Equal(cs.GetColor(3), cs.GetColor(1.5))
-        Assert.Equal(3, cs.GetColorIndex(1.5))
+        Assert.Equal(cs.GetColor(2), cs.GetColor(1.5))
+        Assert.Equal({1, 2, n - 1}, {cs.GetColorIndex(0.5), cs.GetColorIndex(1.5), cs.GetColorIndex(n - 1.5)})
         ' An unknown reference ID is grey, an index outside the scale is empty.
         Assert.Equal(Color.LightGray, cs.GetColor("nowhere"))
         Assert.Equal(Color.Empty, cs.GetColor(n + 1))

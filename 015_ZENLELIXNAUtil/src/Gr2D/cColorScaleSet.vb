@@ -243,15 +243,16 @@ GotIt:
     Dim myC As System.Drawing.Color
 
     Nc = Count()
-    ' Needs at least one colour. A value inside the range takes the first colour whose reference
-    ' value is above it. For example, with 0, 2, 4, 6, 8 the value 3 gives the third colour.
+    ' Needs at least one colour. A value inside the range takes the colour of the band it lies in,
+    ' the one before the first reference value above it. For example, with 0, 2, 4, 6, 8 the value
+    ' 3 gives the second colour.
     If inValue <= myColors(1).RefVal Then
       myC = myColors(1).GetColor()
     ElseIf inValue >= myColors(Nc).RefVal Then
       myC = myColors(Nc).GetColor()
     Else
-      For i = 1 To Nc
-        If myColors(i).RefVal > inValue Then
+      For i = 1 To Nc - 1
+        If myColors(i + 1).RefVal > inValue Then
           myC = myColors(i).GetColor()
           Exit For
         End If
@@ -271,8 +272,8 @@ GotIt:
     ElseIf inValue >= myColors(Nc).RefVal Then
       cI = Nc
     Else
-      For i = 1 To Nc
-        If myColors(i).RefVal > inValue Then
+      For i = 1 To Nc - 1
+        If myColors(i + 1).RefVal > inValue Then
           cI = i
           Exit For
         End If
