@@ -49,7 +49,8 @@ Partial Public Class cDXFWriter
         PrintLine(f2n, "  0")		
         PrintLine(f2n, "VPORT")
         PrintLine(f2n, "  5")
-        PrintLine(f2n, "5A") 
+        ' Below 4C, where the linetype and then the layer handles start, so no layer takes it.
+        PrintLine(f2n, "29") 
         'handl auf Table-Record (BDH Daten) 
         PrintLine(f2n, "100")
         PrintLine(f2n, "AcDbSymbolTableRecord")

@@ -6,9 +6,10 @@ Public Class DXFExportTests
     Private Shared ReadOnly BeamProps As New sDrawProperties(Color.Red) With {.Layer = "Beams"}
 
     ''' <summary>Writes a drawing through inWrite and returns its group code / value pairs.</summary>
-    Friend Shared Function WriteDrawing(ByVal inWrite As Action(Of cDXFWriter)) As List(Of KeyValuePair(Of Integer, String))
+    Friend Shared Function WriteDrawing(ByVal inWrite As Action(Of cDXFWriter), Optional ByVal inMoreLayers As Integer = 0) As List(Of KeyValuePair(Of Integer, String))
         Dim f As String = Path.Combine(Path.GetTempPath, "nautil_" & Guid.NewGuid.ToString("N") & ".dxf")
-        Dim w As New cDXFWriter(f, {"", "Beams"}, {"", "5"})
+        Dim more = Enumerable.Range(1, inMoreLayers)
+        Dim w As New cDXFWriter(f, {"", "Beams"}.Concat(more.Select(Function(i) "L" & i)).ToArray, {"", "5"}.Concat(more.Select(Function(i) "1")).ToArray)
         Assert.Equal(FunctionResponse.OK, w.Initialize())
         inWrite(w)
         Assert.Equal(FunctionResponse.OK, w.FinalizeWrite())
@@ -73,6 +74,13 @@ Public Class DXFExportTests
         Dim dimBlock As String = Code(ents.First(Function(e) e(0).Value = "DIMENSION"), 2)
         Assert.Contains(pairs, Function(p) p.Key = 2 AndAlso p.Value = dimBlock)
         ' Handles must be unique across the file.
+        Dim hList = pairs.Where(Function(p) p.Key = 5).Select(Function(p) p.Value).ToList
+        Assert.Equal(hList.Count, hList.Distinct.Count)
+    End Sub
+
+    <Fact>
+    Public Sub TwelveLayersKeepEveryHandleUnique()
+        Dim pairs = WriteDrawing(Sub(w) w.WriteLine2D(New cLine2D(0, 0, 10, 0) With {.DrawProps = BeamProps}), 11)
         Dim hList = pairs.Where(Function(p) p.Key = 5).Select(Function(p) p.Value).ToList
         Assert.Equal(hList.Count, hList.Distinct.Count)
     End Sub
