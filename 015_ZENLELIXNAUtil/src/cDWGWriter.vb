@@ -567,7 +567,7 @@ Imports System.Runtime.InteropServices
             ' Polygon heads are drawn as well as any lines, and only when points were added
             ' after index 0.
             If UBound(polyOb.Points) > 0 Then
-                Dim tmpP = New Gr2D.cPolygon2D(polyOb.Points)
+                Dim tmpP = New Gr2D.cPolygon2D With {.Points = polyOb}
                 tmpP.DrawProps = inFmt
                 tmpP.Rotate(-inAngle)
                 tmpP.Move(InPoint.X, InPoint.Y)

@@ -428,7 +428,7 @@ Partial Public Class cDXFWriter
         ' pts starts with upper bound 0, so a polygon is written only when Square, Triangle or
         ' TriangleShort has filled points 1 to 4.
         If UBound(pts.Points) > 0 Then
-            Dim mypop As New cPolygon2D(pts.Points)
+            Dim mypop As New cPolygon2D With {.Points = pts}
             mypop.DrawProps = inFmt
             mypop.Rotate(-inAngle)
             mypop.Move(InPoint.X, InPoint.Y)

@@ -17,6 +17,7 @@ Public Class DWGExportTests
         Dim dimLn As New cDimLine2D(New sPoint2D(2, 1), New sPoint2D(2, 11), New sPoint2D(5, 6), "10") With {.DrawProps = dp}
         w.WriteDimLine2D(dimLn)
         w.WriteArrowPointer(New sPoint2D(0, 0), New sPoint2D(1, 1), New sPoint2D(2, 1), New sArrowHead(eArrowHeadTypes.Simple), dp)
+        w.WriteArrowPointer(New sPoint2D(0, 0), New sPoint2D(1, 1), New sPoint2D(2, 1), New sArrowHead(eArrowHeadTypes.Square), dp)
         w.FinalizeWrite()
         Dim lines() As String = File.ReadAllLines(f)
         File.Delete(f)
@@ -26,6 +27,8 @@ Public Class DWGExportTests
         ' The writer gives the circle no layer, so it stays on the CAD program's layer 0.
         Assert.Contains("CIRCLE 0 256 ByLayer 5 5 0 2", lines)
         Assert.Contains("POLYLINE Beams 256 ByLayer 0 0 0 4 0 0 4 3 0 Closed", lines)
+        ' The square head has its four corners alone.
+        Assert.Contains("POLYLINE Beams 256 ByLayer 1.95 0.95 0 1.95 1.05 0 2.05 1.05 0 2.05 0.95 0 Closed", lines)
         Assert.Contains(lines, Function(l) l.StartsWith("DIMALIGNED Beams 256 ByLayer 0 2 0 10 2 0 10 0 0 TextHeight=0.06") AndAlso l.EndsWith(" ""10"""))
         ' The caller's dimension stays where it was, and the arrow head's lines take the pointer's layer.
         Assert.Equal({2.0, 1.0, 5.0, 6.0}, {dimLn.Pt1.X, dimLn.Pt1.Y, dimLn.Pt3.X, dimLn.Pt3.Y}.Select(Function(v) Math.Round(v, 9)))

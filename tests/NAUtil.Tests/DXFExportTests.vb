@@ -86,6 +86,12 @@ Public Class DXFExportTests
     End Sub
 
     <Fact>
+    Public Sub SquareHeadIsItsFourCorners()
+        Dim ents = Entities(WriteDrawing(Sub(w) w.WriteArrowPointer(New sPoint2D(0, 0), New sPoint2D(1, 1), New sPoint2D(2, 1), New sArrowHead(eArrowHeadTypes.Square), BeamProps)))
+        Assert.Equal("4", Code(ents.Last(Function(e) e(0).Value = "LWPOLYLINE"), 90))
+    End Sub
+
+    <Fact>
     Public Sub UnknownLayerTakesColourTwoAndEmptyPolygonWritesNoVertex()
         Dim pairs = WriteDrawing(Sub(w)
                                      w.WriteLine2D(New cLine2D(0, 0, 1, 1) With {.DrawProps = New sDrawProperties(Color.Blue) With {.Layer = "Nowhere"}})
