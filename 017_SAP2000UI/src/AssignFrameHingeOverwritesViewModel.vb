@@ -344,7 +344,7 @@ Public Class AssignFrameHingeOverwritesViewModel
                 SetTextBoxDouble(oneTextBox, propertyName, objCSIMDI_S_HingeOverwrites, cReflectionHelper.GetPropertyName(Function(obj As CSIMDIForm.SAP2000Form.S_HingeOverwrites) obj.AutoSubdivideRelLength), SavedRelativeLength, _RelativeLength)
                 Return True
             Case "LimitingNegativeStiffnessRatio"
-                SetTextBoxDouble(oneTextBox, propertyName, objCSIMDI_S_HingeOverwrites, cReflectionHelper.GetPropertyName(Function(obj As CSIMDIForm.SAP2000Form.S_HingeOverwrites) obj.AutoSubdivideRelLength), SavedLimitingNegativeStiffnessRatio, _LimitingNegativeStiffnessRatio)
+                SetTextBoxDouble(oneTextBox, propertyName, objCSIMDI_S_HingeOverwrites, cReflectionHelper.GetPropertyName(Function(obj As CSIMDIForm.SAP2000Form.S_HingeOverwrites) obj.LimitingNegativeStiffnessRatio), SavedLimitingNegativeStiffnessRatio, _LimitingNegativeStiffnessRatio)
                 Return True
         End Select
         Return False

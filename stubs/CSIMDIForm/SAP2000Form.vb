@@ -410,6 +410,7 @@ Public Class SAP2000Form
 
     Public Structure S_HingeOverwrites
         Public AutoSubdivideRelLength As Double
+        Public LimitingNegativeStiffnessRatio As Double
 
         Public Sub Initialize()
         End Sub
