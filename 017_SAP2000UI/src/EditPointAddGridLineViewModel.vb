@@ -134,6 +134,12 @@ Public Class EditPointAddGridLineViewModel
 
     End Sub
 
+    Public Overrides Sub RemoveEventHandlers()
+        MyBase.RemoveEventHandlers()
+        RemoveHandler ZENLELIX.Core.UI.ViewModelBase.PresentCoordSystemChanged, AddressOf PresentCoordSystemWasChanged
+        RemoveHandler Events.CoordSystemsChanged, AddressOf CoordSystemsChanged
+    End Sub
+
 #End Region 'Constructor
 
 #Region "IDisposable Support"
