@@ -89,6 +89,11 @@ Public MustInherit Class ViewModelBaseDisplay
 
     Protected MustOverride Sub UnitsWereChanged()
 
+    Public Overrides Sub RemoveEventHandlers()
+        MyBase.RemoveEventHandlers()
+        RemoveHandler ViewModelBase.UnitsChanged, AddressOf UnitsWereChanged
+    End Sub
+
     Protected Overrides Sub ShowViewValidationErrorMessage()
         Validation.ShowValidationErrorMessageForTextBoxOKAndApply()
     End Sub
