@@ -205,6 +205,11 @@ Public Class Set2DViewViewModel
 
     End Sub
 
+    Public Overrides Sub RemoveEventHandlers()
+        MyBase.RemoveEventHandlers()
+        RemoveHandler PresentCoordSystemChanged, AddressOf PresentCoordSystemWasChanged
+    End Sub
+
 #End Region
 
 

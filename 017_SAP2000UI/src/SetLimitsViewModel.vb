@@ -298,6 +298,11 @@ Namespace SAP2000UI
             End If
 
         End Sub
+
+        Public Overrides Sub RemoveEventHandlers()
+            MyBase.RemoveEventHandlers()
+            RemoveHandler PresentCoordSystemChanged, AddressOf PresentCoordSystemWasChanged
+        End Sub
         Public Class ApplyCommandDelegate
             Inherits DelegateCommand
             Public Sub New(action As System.Action)
