@@ -36,10 +36,11 @@ Public Class FoundationSpringForm
 
         ' Set units for translation and rotational stiffness
         Dim force As cDisplayUnit.eType = cDisplayUnit.eType.ForcePerLengthfpL
+        Dim moment As cDisplayUnit.eType = cDisplayUnit.eType.PartialStiffness__der_Angle
         Dim ForceUnit As String = xApp.UnitLabel(force)
-        ' The stiffness label shows the unit of force per length, the same type used for every
-        ' conversion on this form.
-        Label14.Text = "Stiffness, " & ForceUnit
+        ' The stiffness label shows the unit of force per length for the translations and of
+        ' moment per radian for the rotations, the types used for their conversions on this form.
+        Label14.Text = "Stiffness, " & ForceUnit & vbCrLf & "or " & xApp.UnitLabel(moment) & "/rad"
 
         ' Set restraint combo boxes and text boxes to initial value
         cmbU1.SelectedIndex = SelectedIndexBy(Spring.Dx)
@@ -55,9 +56,9 @@ Public Class FoundationSpringForm
         numU1.Text = xApp.FloatTxt(xApp.WorkUnits.ConvertFromDBToDisplay(Spring.Dx, force))
         numU2.Text = xApp.FloatTxt(xApp.WorkUnits.ConvertFromDBToDisplay(Spring.Dy, force))
         numU3.Text = xApp.FloatTxt(xApp.WorkUnits.ConvertFromDBToDisplay(Spring.Dz, force))
-        numR1.Text = xApp.FloatTxt(xApp.WorkUnits.ConvertFromDBToDisplay(Spring.Rx, force))
-        numR2.Text = xApp.FloatTxt(xApp.WorkUnits.ConvertFromDBToDisplay(Spring.Ry, force))
-        numR3.Text = xApp.FloatTxt(xApp.WorkUnits.ConvertFromDBToDisplay(Spring.Rz, force))
+        numR1.Text = xApp.FloatTxt(xApp.WorkUnits.ConvertFromDBToDisplay(Spring.Rx, moment))
+        numR2.Text = xApp.FloatTxt(xApp.WorkUnits.ConvertFromDBToDisplay(Spring.Ry, moment))
+        numR3.Text = xApp.FloatTxt(xApp.WorkUnits.ConvertFromDBToDisplay(Spring.Rz, moment))
 
     End Sub
 #End Region
@@ -66,6 +67,7 @@ Public Class FoundationSpringForm
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         ' Update spring data
         Dim force As cDisplayUnit.eType = cDisplayUnit.eType.ForcePerLengthfpL
+        Dim moment As cDisplayUnit.eType = cDisplayUnit.eType.PartialStiffness__der_Angle
         ' CDbl runs on every row, including hidden Free and Fixed rows, so each box must hold
         ' numeric text. ValueBy then discards the number for those rows. A box that CDbl cannot
         ' convert stops the method before any Spring field changes.
@@ -74,9 +76,9 @@ Public Class FoundationSpringForm
             dx = ValueBy(cmbU1.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numU1.Text), force))
             dy = ValueBy(cmbU2.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numU2.Text), force))
             dz = ValueBy(cmbU3.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numU3.Text), force))
-            rx = ValueBy(cmbR1.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR1.Text), force))
-            ry = ValueBy(cmbR2.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR2.Text), force))
-            rz = ValueBy(cmbR3.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR3.Text), force))
+            rx = ValueBy(cmbR1.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR1.Text), moment))
+            ry = ValueBy(cmbR2.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR2.Text), moment))
+            rz = ValueBy(cmbR3.SelectedIndex, xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR3.Text), moment))
         Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
             System.Windows.Forms.MessageBox.Show(Me, "Enter a numeric stiffness value.", Me.Text)
             Exit Sub

@@ -14,9 +14,10 @@ Public Class FoundationSpringForm
         HelpConnection.SetHelp(Me, HelpProvider1, 916, 730)
 
         Dim uType As ZenvoTia.cDisplayUnit.eType = ZenvoTia.cDisplayUnit.eType.Stiffness
+        Dim rType As ZenvoTia.cDisplayUnit.eType = ZenvoTia.cDisplayUnit.eType.PartialStiffness__der_Angle
         Dim uText As String = ZENLELIX.NAUtil.Common.xApp.UnitLabel(uType)
 
-        Label14.Text = "Stiffness, " & uText
+        Label14.Text = "Stiffness, " & uText & vbCrLf & "or " & ZENLELIX.NAUtil.Common.xApp.UnitLabel(rType) & "/rad"
         ' Setting SelectedIndex raises SelectedIndexChanged, which resets a visible stiffness box
         ' to 0. The box text must be filled after the combos, or a loaded stiffness would be lost.
         cmbU1.SelectedIndex = SelectedIndexBy(Spring.Dx)
@@ -30,15 +31,16 @@ Public Class FoundationSpringForm
         numU1.Text = xApp.FloatTxt(ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDBToDisplay(Spring.Dx, uType))
         numU2.Text = xApp.FloatTxt(ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDBToDisplay(Spring.Dy, uType))
         numU3.Text = xApp.FloatTxt(ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDBToDisplay(Spring.Dz, uType))
-        numR1.Text = xApp.FloatTxt(ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDBToDisplay(Spring.Rx, uType))
-        numR2.Text = xApp.FloatTxt(ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDBToDisplay(Spring.Ry, uType))
-        numR3.Text = xApp.FloatTxt(ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDBToDisplay(Spring.Rz, uType))
+        numR1.Text = xApp.FloatTxt(ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDBToDisplay(Spring.Rx, rType))
+        numR2.Text = xApp.FloatTxt(ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDBToDisplay(Spring.Ry, rType))
+        numR3.Text = xApp.FloatTxt(ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDBToDisplay(Spring.Rz, rType))
 
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
 
         Dim uType As ZenvoTia.cDisplayUnit.eType = ZenvoTia.cDisplayUnit.eType.Stiffness
+        Dim rType As ZenvoTia.cDisplayUnit.eType = ZenvoTia.cDisplayUnit.eType.PartialStiffness__der_Angle
 
         ' All six boxes are parsed even when hidden, and their values are used only for Partial
         ' Fixity. Each assignment parses its own box, so any box whose text CDbl cannot convert
@@ -48,9 +50,9 @@ Public Class FoundationSpringForm
             dx = ValueBy(cmbU1.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numU1.Text), uType))
             dy = ValueBy(cmbU2.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numU2.Text), uType))
             dz = ValueBy(cmbU3.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numU3.Text), uType))
-            rx = ValueBy(cmbR1.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR1.Text), uType))
-            ry = ValueBy(cmbR2.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR2.Text), uType))
-            rz = ValueBy(cmbR3.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR3.Text), uType))
+            rx = ValueBy(cmbR1.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR1.Text), rType))
+            ry = ValueBy(cmbR2.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR2.Text), rType))
+            rz = ValueBy(cmbR3.SelectedIndex, ZENLELIX.NAUtil.Common.xApp.WorkUnits.ConvertFromDisplayToDB(CDbl(numR3.Text), rType))
         Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
             System.Windows.Forms.MessageBox.Show(Me, "Enter a numeric stiffness value.", Me.Text)
             Exit Sub

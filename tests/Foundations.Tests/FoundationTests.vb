@@ -272,4 +272,28 @@ Public Class FoundationTests
         Assert.Equal(eEntityType.BridgeBentProperty, w.EntityType)
     End Sub
 
+    ''' <summary>A rotational spring is shown and taken back in moment per radian, not force per length.</summary>
+    <Fact>
+    Public Sub SpringFormConvertsRotationalStiffnessAsMomentPerRadian()
+        AppHandler.InitializeApplication()
+        Dim units = ZENLELIX.NAUtil.Common.xApp.PresentUnits
+        ZENLELIX.NAUtil.Common.xApp.PresentUnits = New cUnits(cUnits.eLength.mm, cUnits.eForce.kN, cUnits.eTemperature.C)
+        ZENLELIX.NAUtil.Common.xApp.WorkUnits.CalculateUnitsFactors()
+        Try
+            Using form As New FoundationSpringForm With {.Spring = New FoundationSpring(-1, -1, 1000, 2, 0, 0)}
+                form.Show()
+                Assert.Equal(xApp.FloatTxt(1), form.Controls.Find("numU3", True)(0).Text)
+                Assert.Equal(xApp.FloatTxt(2000), form.Controls.Find("numR1", True)(0).Text)
+                Assert.EndsWith("kN-mm/rad", form.Controls.Find("Label14", True)(0).Text)
+                form.Controls.Find("numR1", True)(0).Text = "3000"
+                DirectCast(form.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                Assert.Equal(3.0, form.Spring.Rx, 9)
+                Assert.Equal(1000.0, form.Spring.Dz, 9)
+            End Using
+        Finally
+            ZENLELIX.NAUtil.Common.xApp.PresentUnits = units
+            ZENLELIX.NAUtil.Common.xApp.WorkUnits.CalculateUnitsFactors()
+        End Try
+    End Sub
+
 End Class
