@@ -70,7 +70,7 @@ Public Module ModEntityFactory
             If SapModel.PointObj.Count() = 0 Then
                 SapModel.InitializeNewModel(units)
             End If
-            SapModel = SapModel
+            ModEntityFactory.SapModel = SapModel
             Return True
         Catch ex As Exception
             Return False
