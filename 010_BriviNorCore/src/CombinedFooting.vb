@@ -75,7 +75,7 @@ Public Class CombinedFooting
             .WriteValueLine("MaximumMeshSize", Me.MaximumMeshSize, inTab & inStream.Tab)
             .WriteValueLine("SoilCover", Me.SoilCover, inTab & inStream.Tab)
             If Me.Spring IsNot Nothing Then .WriteValueLine("Spring", Me.Spring.AsString, inTab & inStream.Tab)
-            If Me.SoilData IsNot Nothing AndAlso Me.SoilData.Layers IsNot Nothing Then .WriteValueLine("Layers", String.Join("|", Me.SoilData.Layers.Select(Function(k) String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1},{2}", k.KVal, k.Thickness, k.ShearFactor))), inTab & inStream.Tab)
+            If Me.SoilData IsNot Nothing AndAlso Me.SoilData.Layers IsNot Nothing Then .WriteValueLine("Layers", Me.SoilData.LayersText(), inTab & inStream.Tab)
         End With
 
         inStream.WriteNodeEnd(inTag, inTab)
@@ -127,11 +127,7 @@ Public Class CombinedFooting
                     Case "Spring"
                         Me.Spring = New FoundationSpring
                         Me.Spring.UpdateFrom(inStream.ValString)
-                    Case "Layers"
-                        SoilLayers = New List(Of cSoilKVal)
-                        For Each L As Double() In inStream.ValString.Split("|"c).Select(Function(t) Array.ConvertAll(t.Split(","c), Function(v) Double.Parse(v, Globalization.CultureInfo.InvariantCulture)))
-                            SoilLayers.Add(New cSoilKVal(L(1), L(0), L(2)))
-                        Next
+                    Case "Layers" : SoilLayers = cSoilDataForK.LayersFrom(inStream.ValString)
                     ' Soil data and main objects are rebuilt only on reaching inEndTag. If the
                     ' stream ends first, the values read so far stay set but nothing is rebuilt.
                     Case inEndTag

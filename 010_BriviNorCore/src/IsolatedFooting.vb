@@ -360,7 +360,7 @@ Public Class IsolatedFooting
             .WriteValueLine("MaximumMeshSize", MaximumMeshSize, inTab + inStream.Tab)
             .WriteValueLine("SoilCover", SoilCover, inTab + inStream.Tab)
             If Spring IsNot Nothing Then .WriteValueLine("Spring", Spring.AsString, inTab + inStream.Tab)
-            If SoilData IsNot Nothing AndAlso SoilData.Layers IsNot Nothing Then .WriteValueLine("Layers", String.Join("|", SoilData.Layers.Select(Function(k) String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1},{2}", k.KVal, k.Thickness, k.ShearFactor))), inTab + inStream.Tab)
+            If SoilData IsNot Nothing AndAlso SoilData.Layers IsNot Nothing Then .WriteValueLine("Layers", SoilData.LayersText(), inTab + inStream.Tab)
 
             .WriteNodeEnd(inTag, inTab)
         End With
@@ -420,11 +420,7 @@ Public Class IsolatedFooting
                         Spring = New FoundationSpring
                         Spring.UpdateFrom(inStream.ValString)
 
-                    Case "Layers"
-                        SoilLayers = New List(Of cSoilKVal)
-                        For Each L As Double() In inStream.ValString.Split("|"c).Select(Function(t) Array.ConvertAll(t.Split(","c), Function(v) Double.Parse(v, Globalization.CultureInfo.InvariantCulture)))
-                            SoilLayers.Add(New cSoilKVal(L(1), L(0), L(2)))
-                        Next
+                    Case "Layers" : SoilLayers = cSoilDataForK.LayersFrom(inStream.ValString)
 
                     ' Soil layers are recomputed from the loaded thickness, cover, Ks and zone
                     ' count, the saved layers (if any) replace them, and then the objects are

@@ -77,7 +77,7 @@ Public Class PileBatter
 			.WriteValueLine("PileBatterAngleY", PileBatterAngleY, inTab + inStream.Tab)
 			.WriteValueLine("SoilCover", SoilCover, inTab + inStream.Tab)
 			If Spring IsNot Nothing Then .WriteValueLine("Spring", Spring.AsString, inTab + inStream.Tab)
-			If SoilData IsNot Nothing AndAlso SoilData.Layers IsNot Nothing Then .WriteValueLine("Layers", String.Join("|", SoilData.Layers.Select(Function(k) String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1},{2}", k.KVal, k.Thickness, k.ShearFactor))), inTab + inStream.Tab)
+			If SoilData IsNot Nothing AndAlso SoilData.Layers IsNot Nothing Then .WriteValueLine("Layers", SoilData.LayersText(), inTab + inStream.Tab)
 		End With
 		inStream.WriteNodeEnd(inTag, inTab)
 
@@ -132,11 +132,7 @@ Public Class PileBatter
 					Case "PileBatterAngleY" : PileBatterAngleY = inStream.ValDouble
 					Case "SoilCover" : SoilCover = inStream.ValDouble
 					Case "Spring" : Spring = New FoundationSpring : Spring.UpdateFrom(inStream.ValString)
-					Case "Layers"
-						SoilLayers = New List(Of cSoilKVal)
-						For Each L As Double() In inStream.ValString.Split("|"c).Select(Function(t) Array.ConvertAll(t.Split(","c), Function(v) Double.Parse(v, Globalization.CultureInfo.InvariantCulture)))
-							SoilLayers.Add(New cSoilKVal(L(1), L(0), L(2)))
-						Next
+					Case "Layers" : SoilLayers = cSoilDataForK.LayersFrom(inStream.ValString)
 
 					' Reaching the end tag is the only way this sub rebuilds the soil data and
 					' model objects. If the stream ends first, the loop stops and the objects keep

@@ -85,7 +85,7 @@ Public Class PileCap
       .WriteValueLine("MaximumMeshSize", MaximumMeshSize, inTab + inStream.Tab)
       .WriteValueLine("SoilCover", SoilCover, inTab + inStream.Tab)
       If Spring IsNot Nothing Then .WriteValueLine("Spring", Spring.AsString, inTab + inStream.Tab)
-      If SoilData IsNot Nothing AndAlso SoilData.Layers IsNot Nothing Then .WriteValueLine("Layers", String.Join("|", SoilData.Layers.Select(Function(k) String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1},{2}", k.KVal, k.Thickness, k.ShearFactor))), inTab + inStream.Tab)
+      If SoilData IsNot Nothing AndAlso SoilData.Layers IsNot Nothing Then .WriteValueLine("Layers", SoilData.LayersText(), inTab + inStream.Tab)
 
     End With
 
@@ -129,11 +129,7 @@ Public Class PileCap
         Case "MaximumMeshSize" : MaximumMeshSize = inStream.ValDouble
         Case "SoilCover" : SoilCover = inStream.ValDouble
         Case "Spring" : Spring = New FoundationSpring : Spring.UpdateFrom(inStream.ValString)
-        Case "Layers"
-          SoilLayers = New List(Of cSoilKVal)
-          For Each L As Double() In inStream.ValString.Split("|"c).Select(Function(t) Array.ConvertAll(t.Split(","c), Function(v) Double.Parse(v, Globalization.CultureInfo.InvariantCulture)))
-            SoilLayers.Add(New cSoilKVal(L(1), L(0), L(2)))
-          Next
+        Case "Layers" : SoilLayers = cSoilDataForK.LayersFrom(inStream.ValString)
 
         ' SoilData is rebuilt here from AverageKs, NKZones and PileLength; the saved per-zone
         ' values, when the stream holds them, then replace its layers.

@@ -60,7 +60,7 @@ Public Class PilePier
             .WriteValueLine("PileLengthAboveSoil", Me.PileLengthAboveSoil, inTab & inStream.Tab)
             .WriteValueLine("SoilCover", Me.SoilCover, inTab & inStream.Tab)
             If Me.Spring IsNot Nothing Then .WriteValueLine("Spring", Me.Spring.AsString, inTab & inStream.Tab)
-            If Me.SoilData IsNot Nothing AndAlso Me.SoilData.Layers IsNot Nothing Then .WriteValueLine("Layers", String.Join("|", Me.SoilData.Layers.Select(Function(k) String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1},{2}", k.KVal, k.Thickness, k.ShearFactor))), inTab & inStream.Tab)
+            If Me.SoilData IsNot Nothing AndAlso Me.SoilData.Layers IsNot Nothing Then .WriteValueLine("Layers", Me.SoilData.LayersText(), inTab & inStream.Tab)
 
             ' End tag
             .WriteNodeEnd(inTag, inTab)
@@ -130,11 +130,7 @@ Public Class PilePier
                     Case "Spring"
                         Me.Spring = New FoundationSpring
                         Me.Spring.UpdateFrom(inStream.ValString)
-                    Case "Layers"
-                        SoilLayers = New List(Of cSoilKVal)
-                        For Each L As Double() In inStream.ValString.Split("|"c).Select(Function(t) Array.ConvertAll(t.Split(","c), Function(v) Double.Parse(v, Globalization.CultureInfo.InvariantCulture)))
-                            SoilLayers.Add(New cSoilKVal(L(1), L(0), L(2)))
-                        Next
+                    Case "Layers" : SoilLayers = cSoilDataForK.LayersFrom(inStream.ValString)
                     ' SoilData is regenerated from the loaded PileLength, SoilCover, AverageKs and
                     ' NKZones, and the saved layers, if any, replace its layers, before the pile
                     ' group is built, because the group takes SoilData as an input. Any earlier

@@ -64,7 +64,7 @@ Public Class Shaft
             Call .WriteValueLine("PileLengthAboveSoil", PileLengthAboveSoil, inTab & inStream.Tab)
             Call .WriteValueLine("SoilCover", SoilCover, inTab & inStream.Tab)
             If Spring IsNot Nothing Then Call .WriteValueLine("Spring", Spring.AsString, inTab & inStream.Tab)
-            If SoilData IsNot Nothing AndAlso SoilData.Layers IsNot Nothing Then Call .WriteValueLine("Layers", String.Join("|", SoilData.Layers.Select(Function(k) String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1},{2}", k.KVal, k.Thickness, k.ShearFactor))), inTab & inStream.Tab)
+            If SoilData IsNot Nothing AndAlso SoilData.Layers IsNot Nothing Then Call .WriteValueLine("Layers", SoilData.LayersText(), inTab & inStream.Tab)
             Call .WriteNodeEnd(inTag, inTab)
         End With
     End Sub
@@ -125,11 +125,7 @@ Public Class Shaft
                     Case "Spring"
                         Spring = New FoundationSpring
                         Call Spring.UpdateFrom(inStream.ValString)
-                    Case "Layers"
-                        SoilLayers = New List(Of cSoilKVal)
-                        For Each L As Double() In inStream.ValString.Split("|"c).Select(Function(t) Array.ConvertAll(t.Split(","c), Function(v) Double.Parse(v, Globalization.CultureInfo.InvariantCulture)))
-                            SoilLayers.Add(New cSoilKVal(L(1), L(0), L(2)))
-                        Next
+                    Case "Layers" : SoilLayers = cSoilDataForK.LayersFrom(inStream.ValString)
                     ' Soil data is rebuilt from AverageKs and NKZones, and the saved layers, if
                     ' any, replace its layers, before the foundation is built, because the pier
                     ' takes SoilData as an argument. If the stream hits EOF before the end tag,

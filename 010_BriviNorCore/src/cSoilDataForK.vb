@@ -87,6 +87,15 @@ Public Class cSoilDataForK
         Next i
         Layers = lLayers
     End Sub
+    ''' <summary>The layers as "KVal,Thickness,ShearFactor|...", as the templates' XML streams keep them.</summary>
+    Public Function LayersText() As String
+        Return String.Join("|", Layers.Select(Function(k) String.Format(Globalization.CultureInfo.InvariantCulture, "{0},{1},{2}", k.KVal, k.Thickness, k.ShearFactor)))
+    End Function
+
+    ''' <summary>The layers that LayersText wrote.</summary>
+    Public Shared Function LayersFrom(ByVal inText As String) As List(Of cSoilKVal)
+        Return inText.Split("|"c).Select(Function(t) Array.ConvertAll(t.Split(","c), Function(v) Double.Parse(v, Globalization.CultureInfo.InvariantCulture))).Select(Function(L) New cSoilKVal(L(1), L(0), L(2))).ToList()
+    End Function
 End Class
 Public Class cSoilKVal
     Public KVal As Double
