@@ -1,6 +1,10 @@
 Imports Xunit
 Imports ZENLELIX.ZenvoTia
 
+' Under Mono the test host now and then died of a native SIGSEGV while the test classes ran side by
+' side, so the tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 <Collection("units")>
 Public Class UnitTests
     Implements IDisposable
