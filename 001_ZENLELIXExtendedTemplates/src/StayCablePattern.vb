@@ -63,8 +63,9 @@ Public Class cStayCablePattern
             If value IsNot Nothing Then
                 doInit = False
                 ' m_HPaths is an array, so the copy and its source share the same path array.
-                ' m_Location, SpanLength and HeightAboveDeck are not copied here.
+                ' SpanLength and HeightAboveDeck are not copied here.
                 m_PatternType = value.m_PatternType
+                m_Location = value.m_Location
                 m_NCables = value.m_NCables
                 If value.m_Diameters IsNot Nothing Then
                     m_Diameters = New cGeneralDoubleArray(0)

@@ -57,9 +57,9 @@ Public Class cPylon
           m_PylonType = oType.m_PylonType
           m_HeightH1 = oType.m_HeightH1
           m_HeightH2 = oType.m_HeightH2
-          ' The copy shares the same Foundation list as the source, so items added or removed
-          ' through one pylon show up in the other.
-          Foundation = oType.Foundation
+          ' The copy gets its own Foundation list, so items added or removed through one pylon
+          ' do not show up in the other.
+          Foundation = If(oType.Foundation Is Nothing, Nothing, New List(Of cFoundation)(oType.Foundation))
           MainCable = oType.MainCable
           BackCable = oType.BackCable
         End With
@@ -76,29 +76,29 @@ Public Class cPylon
   End Sub
 
   ''' <summary>
-  ''' Sets only m_HeightHA, scaled to the database length unit. Centimeters gives 4008 and inches
-  ''' gives 4008 / 12 = 334. Feet gives 100, meters 100 * 100 = 10000, and millimeters 100 * 1000
-  ''' = 100000. Any other unit leaves m_HeightHA unchanged.
+  ''' Sets only m_HeightHA, scaled to the database length unit. Inches gives 4008 and feet
+  ''' gives 4008 / 12 = 334. Meters gives 100, centimeters 100 * 100 = 10000, and millimeters
+  ''' 100 * 1000 = 100000. Any other unit leaves m_HeightHA unchanged.
   ''' </summary>
   Private Sub InitializeDefaultValues()
     Dim DataFactor As Double = 1
     Select Case ZENLELIX.NAUtil.Common.xApp.WorkUnits.DBLengthUnit
-      Case Is = NAUtil.Common.eLengthUnitType.Centimeters, NAUtil.Common.eLengthUnitType.Inches
-        ' Inches and centimeters share one Case, so the unit is checked again here to pick the
+      Case Is = NAUtil.Common.eLengthUnitType.Feet, NAUtil.Common.eLengthUnitType.Inches
+        ' Inches and feet share one Case, so the unit is checked again here to pick the
         ' factor.
-        If ZENLELIX.NAUtil.Common.xApp.WorkUnits.DBLengthUnit = NAUtil.Common.eLengthUnitType.Inches Then
+        If ZENLELIX.NAUtil.Common.xApp.WorkUnits.DBLengthUnit = NAUtil.Common.eLengthUnitType.Feet Then
           DataFactor = 1 / 12.0
         Else
           DataFactor = 1
         End If
         m_HeightHA = 4008 * DataFactor
 
-      Case Is = NAUtil.Common.eLengthUnitType.Feet, NAUtil.Common.eLengthUnitType.Meters, NAUtil.Common.eLengthUnitType.Millimeters
-        ' Feet, meters and millimeters share one Case; the unit is tested again to choose the
-        ' factor.
-        If ZENLELIX.NAUtil.Common.xApp.WorkUnits.DBLengthUnit = NAUtil.Common.eLengthUnitType.Feet Then
+      Case Is = NAUtil.Common.eLengthUnitType.Centimeters, NAUtil.Common.eLengthUnitType.Meters, NAUtil.Common.eLengthUnitType.Millimeters
+        ' Centimeters, meters and millimeters share one Case; the unit is tested again to choose
+        ' the factor.
+        If ZENLELIX.NAUtil.Common.xApp.WorkUnits.DBLengthUnit = NAUtil.Common.eLengthUnitType.Meters Then
           DataFactor = 1
-        ElseIf ZENLELIX.NAUtil.Common.xApp.WorkUnits.DBLengthUnit = NAUtil.Common.eLengthUnitType.Meters Then
+        ElseIf ZENLELIX.NAUtil.Common.xApp.WorkUnits.DBLengthUnit = NAUtil.Common.eLengthUnitType.Centimeters Then
           DataFactor = 100
         Else
           DataFactor = 1000

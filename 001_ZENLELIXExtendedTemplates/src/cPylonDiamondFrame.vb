@@ -777,10 +777,10 @@ Public Class cPylonDiamondFrame
         vPts.Add(New cSAPPoint(0, +m_WidthMid / 2, m_HeightH1))
         vPts.Add(New cSAPPoint(0, 0, m_HeightH2))
         vPts.Add(New cSAPPoint(0, 0, m_HeightHA + m_HeightHB))
-        ' Points 6 and 7 repeat the coordinates of 2 and 3 as separate point objects. The
-        ' cross beam connects these, so in this model it sits at H1.
-        vPts.Add(New cSAPPoint(0, -m_WidthMid / 2, m_HeightH1))
-        vPts.Add(New cSAPPoint(0, +m_WidthMid / 2, m_HeightH1))
+        ' Points 6 and 7 are the cross beam ends on the lower legs at the beam height H3, as
+        ' in the mesh.
+        vPts.Add(New cSAPPoint(0, -(m_WidthBot + (m_WidthMid - m_WidthBot) / m_HeightH1 * m_BeamBotHeight) / 2, m_BeamBotHeight))
+        vPts.Add(New cSAPPoint(0, +(m_WidthBot + (m_WidthMid - m_WidthBot) / m_HeightH1 * m_BeamBotHeight) / 2, m_BeamBotHeight))
         Dim vBmBotPt1 As Integer = 6
         Dim vBmBotPt2 As Integer = 7
         Dim vNum As Integer = 2

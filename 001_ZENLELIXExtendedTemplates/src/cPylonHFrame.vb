@@ -136,7 +136,7 @@ Public Class cPylonHFrame
         m_BeamBotWidth = 42.0 * l_ConvF
         m_BeamBotDepth = 60.0 * l_ConvF
 
-        m_HeightH2 = 84.0 * l_ConvF
+        m_HeightH2 = 3204.0 * l_ConvF
         m_BeamTopWidth = 42.0 * l_ConvF
         m_BeamTopDepth = 60.0 * l_ConvF
 

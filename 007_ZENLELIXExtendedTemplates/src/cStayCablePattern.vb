@@ -73,6 +73,7 @@ Public Class cStayCablePattern
                 i_DoDefaults = False
 
                 m_PatternType = v.m_PatternType
+                m_Location = v.m_Location
                 m_NCables = v.m_NCables
                 ' Diameters are copied into a new array; VLines and HPaths are taken as the same
                 ' references from the source, not rebuilt here.

@@ -6,9 +6,9 @@ Imports ZENLELIX.ExtendedTemplates
 ' process and units; OK writes the template's model into the (stand-in) program through the API.
 Public Class BridgeTemplateTests
 
-    Private Shared Function NewHost() As HostApp
+    Private Shared Function NewHost(Optional ByVal units As String = "kip_ft_F") As HostApp
         Dim file = IO.Path.GetTempFileName()
-        IO.File.WriteAllText(file, "UNITS kip_ft_F" & vbLf)
+        IO.File.WriteAllText(file, "UNITS " & units & vbLf)
         Return HostApp.Start(file)
     End Function
 
@@ -64,7 +64,8 @@ Public Class BridgeTemplateTests
         Assert.Equal(516, app.Model.Frames.Count)
         Assert.Equal(80, TemplateData.Of(app.Model).Cables.Count)
         Assert.Equal(1474, FoundationData.Of(app.Model).Areas.Count)
-        Assert.Equal(2345, app.Model.Joints.Count)
+        ' each diamond pylon's cross beam ends at its beam height, below the legs' knee joints
+        Assert.Equal(2349, app.Model.Joints.Count)
         ' spans 500 + 1000 + 500 ft, with the approach piers' footings reaching past both ends
         Assert.Equal(2033.34, LengthX(app.Model), 2)
     End Sub
@@ -234,6 +235,41 @@ Public Class BridgeTemplateTests
         For Each p In {bridge.Pylon1, bridge.Pylon2}.Cast(Of cPylonAFrame)
             Assert.Equal(50.0, p.XSDepthTop, 6)
         Next
+    End Sub
+
+    ''' <summary>A cloned pylon has a foundation list of its own, and a cloned cable pattern stays on its side.</summary>
+    <Fact>
+    Public Sub ClonedPylonAndPatternAreTheirOwn()
+        Open(NewHost()).Close()
+        Dim pylon As New cPylon
+        DirectCast(pylon.Clone, cPylon).Foundation.Add(New cFootingFixed)
+        Assert.Empty(pylon.Foundation)
+        Dim pattern As New cStayCablePattern With {.Location = eLeftRight.Right}
+        Assert.Equal(eLeftRight.Right, DirectCast(pattern.Clone, cStayCablePattern).Location)
+    End Sub
+
+    ''' <summary>New pylons take one height in every length unit: 100 m (4008 in, 334 ft) above the deck; an H-frame's upper beam at 3204 in (80 m), above its lower one.</summary>
+    <Fact>
+    Public Sub NewPylonHeightsAgreeAcrossUnits()
+        Open(NewHost("kN_m_C")).Close()
+        Assert.Equal(100.0, New cPylon().HeightAboveDeck, 6)
+        Open(NewHost()).Close()
+        Assert.Equal(334.0, New cPylon().HeightAboveDeck, 6)
+        Assert.Equal(267.0, New cPylonHFrame().BeamTopHeight, 6)
+    End Sub
+
+    ''' <summary>The diamond pylon's analysis cross beam lies at the beam height H3 that the drawing uses, on the lower legs.</summary>
+    <Fact>
+    Public Sub DiamondCrossBeamLiesAtItsBeamHeight()
+        Dim f = Open(NewHost())
+        Dim pylon = DirectCast(Bridge(f).Pylon1, cPylonDiamondFrame)
+        pylon.BeamBotHeight = pylon.BotHeight / 2
+        Dim model As New cSapModel With {.FrameProps = New cSAPFrameProps}
+        model.AddStandardMaterials()
+        Dim beam = pylon.GetFrameObjects(New sSAPMeshOptions, model).Cast(Of cSAPFrame).Last
+        Assert.Equal(pylon.Z0 + pylon.BotHeight / 2, beam.Pt1.Z, 6)
+        Assert.Equal((pylon.WidthBot + pylon.WidthMid) / 2, Math.Abs(beam.Pt2.Y - beam.Pt1.Y), 6)
+        f.Close()
     End Sub
 
     ''' <summary>A deck made without a centreline meshes to nothing instead of failing.</summary>
