@@ -589,9 +589,12 @@ Friend Sub DivideLinesPointBased(ByRef NumberLines As Integer, ByRef InLines() A
                         End If
                     Next K
                 End If 'If pt0 <> pt1 And pt0 <> pt2
-                ' Nothing checks for a triangle already stored. A triangle whose three edges are
-                ' all in the list is added once from each edge, with its vertices in a different
-                ' order each time.
+                ' A triangle whose three edges are all in the list is found from each edge, so one
+                ' already stored is not added again.
+                For K = 1 To TotalTriangles
+                    Dim Stored() As Integer = {Triangles(1, K), Triangles(2, K), Triangles(3, K)}
+                    If Stored.Contains(pt1) AndAlso Stored.Contains(pt2) AndAlso Stored.Contains(pt0) Then bGoodTriangle = False
+                Next K
                 If bGoodTriangle Then
                     TotalTriangles = TotalTriangles + 1
                     If TotalTriangles > MaxLines Then
