@@ -140,11 +140,11 @@ Public Class cPipeBentSharply : Inherits cTemplateComponent
         End Get
         Set(ByVal Value As Double)
             ' The new diameter must exceed twice the thickness, and both legs must be longer than
-            ' the base length for the current angle. If either check fails the value is dropped
-            ' and the old one kept.
+            ' the base length for the current angle and the new diameter. If either check fails
+            ' the value is dropped and the old one kept.
             If (Value > 2 * m_Thickness) Then
                 Dim NewLength As Double
-                NewLength = BaseLengthForAngleAndDia(m_Angle)
+                NewLength = BaseLengthForAngleAndDia(m_Angle, Value)
                 If (m_Length1 > NewLength And m_Length2 > NewLength) Then
                     m_Diameter = Value
                 End If
@@ -159,7 +159,7 @@ Public Class cPipeBentSharply : Inherits cTemplateComponent
         End Get
         Set(ByVal Value As Double)
             Dim NewLength As Double
-            NewLength = BaseLengthForAngleAndDia(m_Angle)
+            NewLength = BaseLengthForAngleAndDia(m_Angle, m_Diameter)
             ' The value is dropped unless it is strictly longer than the base length for the
             ' current angle and diameter.
             If (Value > NewLength) Then
@@ -175,7 +175,7 @@ Public Class cPipeBentSharply : Inherits cTemplateComponent
         End Get
         Set(ByVal Value As Double)
             Dim NewLength As Double
-            NewLength = BaseLengthForAngleAndDia(m_Angle)
+            NewLength = BaseLengthForAngleAndDia(m_Angle, m_Diameter)
             If (Value > NewLength) Then
                 m_Length2 = Value
             End If
@@ -206,7 +206,7 @@ Public Class cPipeBentSharply : Inherits cTemplateComponent
             ' the base length for the new angle. The sign only selects the bend direction.
             If (Math.Abs(Value) <= 160.0) Then
                 Dim NewLength As Double
-                NewLength = BaseLengthForAngleAndDia(Value)
+                NewLength = BaseLengthForAngleAndDia(Value, m_Diameter)
                 If (m_Length1 > NewLength And m_Length2 > NewLength) Then
                     m_Angle = Value
                 End If
@@ -214,22 +214,22 @@ Public Class cPipeBentSharply : Inherits cTemplateComponent
         End Set
     End Property
     ''' <summary>
-    ''' Gives the shortest leg length that still holds the mitre cut for a bend angle at the current
+    ''' Gives the shortest leg length that still holds the mitre cut for a bend angle at the given
     ''' diameter. Up to 90 degrees it is D/2*sin(angle): D=12 and 45 degrees give 6*0.707=4.24. From
     ''' 90 to 160 degrees it is D/2/tan((180-angle)/2): at 120 degrees 6/tan(30)=10.39, and at 160
     ''' degrees 6/tan(10)=34.0. Both branches give 6 at 90 degrees, so the limit is continuous. Any
     ''' angle outside 160 degrees returns 0.
     ''' </summary>
-    Private Function BaseLengthForAngleAndDia(inAng As Double) As Double
+    Private Function BaseLengthForAngleAndDia(inAng As Double, inDia As Double) As Double
         Dim retVal = 0.0
         If (Math.Abs(inAng) > 90.0 And Math.Abs(inAng) <= 160.0) Then
             Dim MinVal As Double
             MinVal = xApp.DegToRad((180.0R - Math.Abs(inAng)) / 2.0R)
-            retVal = m_Diameter * 0.5 / Math.Tan(MinVal)
+            retVal = inDia * 0.5 / Math.Tan(MinVal)
         ElseIf (Math.Abs(inAng) <= 90.0) Then
             Dim MasVal As Double
             MasVal = xApp.DegToRad(Math.Abs(inAng))
-            retVal = m_Diameter * 0.5 * Math.Sin(MasVal)
+            retVal = inDia * 0.5 * Math.Sin(MasVal)
         End If
 
         Return retVal

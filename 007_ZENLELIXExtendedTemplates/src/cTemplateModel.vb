@@ -179,7 +179,7 @@ Public Class cTemplateModel
 
 
 	''' <summary>
-	''' Builds areas from every component's area entities, then assigns sections, then finds
+	''' Builds areas from every Alive component's area entities, then assigns sections, then finds
 	''' end-to-end constraints.
 	''' </summary>
 	Public Function GetSAPModel() As cSapModel
@@ -187,7 +187,7 @@ Public Class cTemplateModel
 
 		For i As Integer = 0 To Components.Count - 1
 			Dim xGM As cGMEntities = Components(i).GetGeometricMesh
-			If Not xGM Is Nothing Then
+			If Not xGM Is Nothing AndAlso CType(Components(i), ZENLELIX.ZenvoTia.cModelNamed).Alive = True Then
 				Dim xSub As cGMEntities = xGM.GetEntities(eGeomEntityTypes.AreaEntity)
 
 				' The order is mirror, scale, rotate about X then Y then Z, then move. The

@@ -572,6 +572,7 @@ Public Class fPipingMain
 	Private Sub StartRenderedView (Optional ByVal inRenewDx As Boolean = False)
 		Dim nS(0) As String
 		If (sys Is Nothing) OrElse inRenewDx Then
+			If Not sys Is Nothing Then sys.Shutdown()
 			sys = New ZenvoTia.DX11.System.System
 
 			If InitializeSystem(sys) Then

@@ -117,6 +117,28 @@ Public Class PipingTemplateTests
         Next
     End Sub
 
+    ''' <summary>A sharp bend refuses a diameter whose mitre its legs cannot hold: at 45 degrees a diameter of 100 needs legs over 35.4, and leg 2 is 24.</summary>
+    <Fact>
+    Public Sub BentPipeRefusesADiameterItsLegsCannotHold()
+        Dim app As HostApp = Nothing
+        Dim f = Open(app)
+        Dim bend = DirectCast(Add(f, eComponentCategories.Pipes, eComponentPipes.PipeBentSharply, New Dictionary(Of String, Object) From {{"Diameter", 100.0}}), cPipeBentSharply)
+        Assert.Equal(12.0, bend.Diameter)
+        f.Close()
+    End Sub
+
+    ''' <summary>A component that is not Alive is left out of the written model, its shells as well as its constraints.</summary>
+    <Fact>
+    Public Sub ComponentNotAliveIsNotWritten()
+        Dim app As HostApp = Nothing
+        Dim f = Open(app)
+        Add(f, eComponentCategories.Pipes, eComponentPipes.PipeStraight).Alive = False
+        Dim pipe = Add(f, eComponentCategories.Pipes, eComponentPipes.PipeStraight)
+        PressOK(f)
+
+        Assert.Equal(Polygons(pipe), FoundationData.Of(app.Model).Areas.Count)
+    End Sub
+
     <Fact>
     Public Sub TubeShellsAreWrittenInSteel()
         Dim app As HostApp = Nothing
