@@ -64,6 +64,9 @@ Public Class cFooting
                    inY0 As Double,
                    inZ0 As Double)
         Me.Name = inName
+        m_X0 = inX0
+        m_Y0 = inY0
+        m_Z0 = inZ0
         FootingType = ePierFoundationTypes.Footing
     End Sub
 

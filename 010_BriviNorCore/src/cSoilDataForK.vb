@@ -62,6 +62,7 @@ Public Class cSoilDataForK
     Public Function Clone() As cSoilDataForK
         Dim mySoiL As New cSoilDataForK()
         mySoiL.UseAsDefult = Me.UseAsDefult
+        mySoiL.SoilProperties = New QuickStart(Me.SoilProperties)
         mySoiL.Layers = New List(Of cSoilKVal)
         If Me.Layers IsNot Nothing Then
             For i As Integer = 0 To Me.Layers.Count - 1

@@ -100,11 +100,11 @@ Public Class cSubProperyObject : Inherits ZENLELIX.NAUtil.Common.cBaseObject
 							'Need to convert to internal units
 							Dim xTest As Double = xApp.WorkUnits.ConvertFromDisplayToDB(inValue, xUnitAttrib.CurrentUnitsType)
 							Select Case xUnitAttrib.MinimumValueCheck
-								Case cUnitAttribute.eCheckMin.MustBeGt
+								Case cUnitAttribute.eCheckMin.MustBeGtOrEq
 									If xTest < xUnitAttrib.MinimumValue Then
 										xValue = xApp.WorkUnits.ConvertFromDBToDisplay(xUnitAttrib.MinimumValue, xUnitAttrib.CurrentUnitsType)
 									End If
-								Case cUnitAttribute.eCheckMin.MustBeGtOrEq
+								Case cUnitAttribute.eCheckMin.MustBeGt
 									If xTest <= xUnitAttrib.MinimumValue Then
 										' At or below a zero minimum the result is a flat 1, not
 										' converted, so -5 becomes 1. Otherwise it becomes minimum

@@ -245,6 +245,31 @@ Public Class FoundationTests
         Assert.Equal(saved(template.ToBridgeFoundationProperty), saved(back.ToBridgeFoundationProperty))
     End Sub
 
+    ''' <summary>A copy of soil data keeps the quick-start settings that it was made from.</summary>
+    <Fact>
+    Public Sub SoilDataCopyKeepsItsQuickStartSettings()
+        AppHandler.InitializeApplication()
+        Dim copy = New cSoilDataForK(4, 2.5, 5000.0, 0.2).Clone
+        Assert.Equal(4, copy.SoilProperties.NoLayers)
+        Assert.Equal(10.0, copy.SoilProperties.TotalDepth, 9)
+    End Sub
+
+    Private Class Bounded : Inherits cSubProperyObject
+        <cUnit(cDisplayUnit.eType.NoUnit, MinimumValueCheck:=cUnitAttribute.eCheckMin.MustBeGt, MinimumValue:=2)>
+        Public Property Above As Double
+        <cUnit(cDisplayUnit.eType.NoUnit, MinimumValueCheck:=cUnitAttribute.eCheckMin.MustBeGtOrEq, MinimumValue:=2)>
+        Public Property AtLeast As Double
+    End Class
+
+    ''' <summary>A value at the minimum is raised where it must be greater and kept where it may be equal.</summary>
+    <Fact>
+    Public Sub ValueAtTheMinimumIsCheckedByItsOwnRule()
+        AppHandler.InitializeApplication()
+        Dim b As New Bounded
+        Assert.Equal(3.0, b.GetValidatedDoubleValue("Above", 2.0), 9)
+        Assert.Equal(2.0, b.GetValidatedDoubleValue("AtLeast", 2.0), 9)
+    End Sub
+
     <Fact>
     Public Sub EditorShowsCategoriesWithoutTheirSortSuffix()
         AppHandler.InitializeApplication()
