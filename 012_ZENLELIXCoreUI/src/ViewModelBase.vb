@@ -311,15 +311,16 @@ Public MustInherit Class ViewModelBase
     End Function
 
     Public Shared Function GetColorFromInteger(ByVal myInteger As Integer) As System.Windows.Media.Color
-        ' BitConverter follows the machine byte order, little-endian on Windows. For example,
-        ' &HFF102030 gives A=&HFF, R=&H10, G=&H20, B=&H30.
+        ' The integer is the OLE form &H00BBGGRR that GetIntegerFromColor stores. BitConverter
+        ' follows the machine byte order, little-endian on Windows. For example, &H302010 gives
+        ' R=&H10, G=&H20, B=&H30, opaque.
         Dim colorBytes As Byte() = BitConverter.GetBytes(myInteger)
-        Return System.Windows.Media.Color.FromArgb(colorBytes(3), colorBytes(2), colorBytes(1), colorBytes(0))
+        Return System.Windows.Media.Color.FromRgb(colorBytes(0), colorBytes(1), colorBytes(2))
     End Function
 
     Public Shared Function GetIntegerFromColor(ByVal myColor As System.Windows.Media.Color) As Integer
         ' ToOle returns the OLE form &H00BBGGRR and drops alpha. R=&H10, G=&H20, B=&H30 gives
-        ' &H302010, which GetColorFromInteger reads back as a different color.
+        ' &H302010, which GetColorFromInteger reads back as the same color.
         Return System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.FromArgb(myColor.A, myColor.R, myColor.G, myColor.B))
     End Function
 #End Region

@@ -197,6 +197,7 @@ Public Class Events
         TendonTensionCompressionLimitAssignsChanged = 151
         TendonMaterialTemperatureAssignsChanged = 152
         TendonVehicleResponseComponentOverwritesAssignsChanged = 153
+        TendonPropertyModifierAssignsChanged = 154
         AreaStiffnessModifierAssignsChanged = 161
         AreaMaterialOverwriteAssignsChanged = 162
         AreaSpringAssignsChanged = 163
@@ -402,6 +403,8 @@ Public Class Events
             Case eEvent.CableVehicleResponseComponentOverwritesAssignsChanged
                 RaiseEvent CableVehicleResponseComponentOverwritesAssignsChanged()
 
+            Case eEvent.TendonPropertyModifierAssignsChanged
+                RaiseEvent TendonPropertyModifierAssignsChanged()
             Case eEvent.TendonTensionCompressionLimitAssignsChanged
                 RaiseEvent TendonTensionCompressionLimitAssignsChanged()
             Case eEvent.TendonMaterialTemperatureAssignsChanged

@@ -31,4 +31,12 @@ Public Class ConverterTests
         Assert.Equal(Visibility.Hidden, New BooleanToVisibilityWhenFalseConverter().Convert(True, GetType(Visibility), Nothing, CultureInfo.InvariantCulture))
     End Sub
 
+    <Fact>
+    Public Sub StoredColourReadsBackTheSame()
+        ' The program keeps a colour as the OLE integer &H00BBGGRR.
+        Dim c As Media.Color = Media.Color.FromRgb(&H10, &H20, &H30)
+        Assert.Equal(&H302010, ViewModelBase.GetIntegerFromColor(c))
+        Assert.Equal(c, ViewModelBase.GetColorFromInteger(&H302010))
+    End Sub
+
 End Class

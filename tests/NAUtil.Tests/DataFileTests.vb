@@ -95,4 +95,23 @@ Public Class DataFileTests
         File.Delete(f)
     End Sub
 
+    <Fact>
+    Public Sub ViewSwitchesRoundTripThroughXMLrw()
+        Dim f As String = TempFile(".xml")
+        Dim w As New cXMLrw.WriteXML(f)
+        w.WriteStart("Visible")
+        Dim shown As New cViewItemsShowHide With {.FrameObject = False, .FrameSection = True}
+        shown.WriteTo(w)
+        w.WriteEnd()
+        w.Close()
+        Dim r As New cXMLrw.ReadXML(f)
+        Dim back As New cViewItemsShowHide
+        r.ReadStart("Visible")
+        back.ReadFrom(r)
+        r.ReadEnd()
+        r.Close()
+        File.Delete(f)
+        Assert.Equal({False, True}, {back.FrameObject, back.FrameSection})
+    End Sub
+
 End Class

@@ -93,4 +93,36 @@ Public Class DrawingTests
         Assert.Equal(New Double() {0, 0}, {co.TextOffset.X, co.TextOffset.Y})
     End Sub
 
+    ''' <summary>Records the values that the drawing formats for its labels.</summary>
+    Private Class RecordingUnits
+        Inherits cWorkUnitsZENLELIX
+        Public ReadOnly Values As New List(Of Double)
+        Public Overrides Function FormatValue(ByVal inVal As Double, ByVal inItemType As eDataTypes) As String
+            Values.Add(inVal)
+            Return MyBase.FormatValue(inVal, inItemType)
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub SelectedSectionLineDrawsItsHandlesInEachSizingMode()
+        Dim units As New RecordingUnits, saved = xApp.WorkUnits
+        xApp.WorkUnits = units
+        Try
+            Using bmp As New Bitmap(200, 200), g As Graphics = Graphics.FromImage(bmp)
+                Dim v As New cGraphicViewerGDI With {.ProjectedBounds = New sBounds2D(0, 0, 10, 10), .DeviceWidth = 200, .DeviceHeight = 200}
+                Dim sl As New cGRSymSectionLine("A", "M1", New sPoint2D(1, 2), New sPoint2D(5, 4)) With {.Selected = True}
+                ' AlongY has one handle, at the midpoint.
+                sl.SizingDirection = SizingDirectionTypes.AlongY
+                sl.Draw2D(g, v)
+                Assert.Equal(New Double() {3, 3}, {sl.SizingHandles(0).X, sl.SizingHandles(0).Y})
+                ' AlongXY labels each end handle with its own coordinates.
+                sl.SizingDirection = SizingDirectionTypes.AlongXY
+                sl.Draw2D(g, v)
+                Assert.Equal(New Double() {1, 2, 5, 4}, units.Values.ToArray)
+            End Using
+        Finally
+            xApp.WorkUnits = saved
+        End Try
+    End Sub
+
 End Class

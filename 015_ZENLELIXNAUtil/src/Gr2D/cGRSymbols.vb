@@ -154,11 +154,14 @@ Namespace Gr2D
           Dim i As Integer
           For i = 0 To SizingHandles.Count - 1
             pt = SizingHandles.Item(i).GetPoint
-            pt.Y += xApp.SizingHandleSize
             sz = "X=" & xApp.FormatValue(pt.X * myScaleFact, eDataTypes.Length)
             sz = sz & ", Y=" & xApp.FormatValue(pt.Y * myScaleFact, eDataTypes.Length)
+            pt.Y += xApp.SizingHandleSize
             inViewer.DrawTextAtPoint(inPaper, sz, szTextProps, pt, True, sizeDrawProps)
           Next
+
+        Case Common.SizingDirectionTypes.AlongY
+          SizingHandles.Item(0).SetPosition(myLin.GetMidPoint.X, myLin.GetMidPoint.Y)
 
         Case Else
           With myLin

@@ -750,6 +750,7 @@ Public Class cViewItemsShowHide
         stream.Read("ObjectType", ObjectType)
 
         ' The frame text switches here are the same ones that WriteTo writes.
+        stream.Read("FrameObject", FrameObject)
         stream.Read("FrameMaterial", FrameMaterial)
         stream.Read("FrameSection", FrameSection)
 
@@ -850,6 +851,7 @@ Public Class cViewItemsShowHide
         stream.Write("SoilSpingPerArea", SoilSpingPerArea)
         stream.Write("ObjectType", ObjectType)
 
+        stream.Write("FrameObject", FrameObject)
         stream.Write("FrameMaterial", FrameMaterial)
         stream.Write("FrameSection", FrameSection)
 
