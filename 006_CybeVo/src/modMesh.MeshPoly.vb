@@ -292,7 +292,7 @@ Partial Module modMesh
                 End If
             End If
             If Not MLine(pl(i)).RightDone Then
-                If LineNotEdge(px, PY, np, pl(i), False) OrElse LineNotEdge(px2, PY2, np2, pl(i), True) Then
+                If LineNotEdge(px, PY, np, pl(i), False) OrElse LineNotEdge(px2, PY2, np2, pl(i), False) Then
                     linelist(1) = -pl(i)
                     pointlist(1) = MLine(pl(i)).point(2)
                     pointlist(2) = MLine(pl(i)).point(1)

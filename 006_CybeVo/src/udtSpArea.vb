@@ -643,6 +643,8 @@ skip:
             Dim dx As Double = x2 - x1
             Dim dy As Double = y2 - y1
             Dim L12 As Double = Math.Sqrt(dx * dx + dy * dy)
+            ' A point repeated by the next one is left out, and the next point looks past it.
+            If L12 = 0 Then Continue For
             ' An edge shorter than a positive offset collapses to one point: its midpoint moved by
             ' value to the left of the edge direction. The next vertex is then skipped. Example:
             ' (0,0) to (1,0) with value 2 gives (0.5, 2).
@@ -656,6 +658,9 @@ skip:
             Else
                 Dim i1m As Integer = i - 1
                 If i1m = 0 Then i1m = TotalPoints
+                Do While i1m <> i And Points(i1m).X = x1 And Points(i1m).Y = y1
+                    i1m = If(i1m = 1, TotalPoints, i1m - 1)
+                Loop
                 Dim i2p As Integer = i + 1
                 If i2p > TotalPoints Then i2p = 1
                 Dim x1m As Double = Points(i1m).X
