@@ -821,9 +821,9 @@ Public Class cCableDiametersEditor
             diamEditor.Dispose()
             Return value
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+            Return value
         End Try
-        ' Any exception in the editor is swallowed, and Nothing is returned.
         Return Nothing
     End Function
 End Class

@@ -82,6 +82,8 @@ Public Class cCableDiametersEditor
             lArrDlg.Dispose()
             Return value
         Catch ex As Exception
+            MsgBox(ex.Message)
+            Return value
         End Try
         Return Nothing
     End Function

@@ -378,6 +378,8 @@ Public Class fPipingMain
 				myDispSet.ViewSetting.SetView3D(cModelViewSetting.eViewProjectionTypes.Perspective)
 				UpdateModelAndView(False)
 				Call ToolReset_Click(Nothing, Nothing)
+				m_ComponentBackup = Nothing
+				UpdateEditButtons()
 			End If
 		End If
 	End Sub
@@ -440,7 +442,7 @@ Public Class fPipingMain
 				Call tB.Scale(1.0 / xApp.CordFactor, 1.0 / xApp.CordFactor, 1.0 / xApp.CordFactor)
 				myDispSet.ViewSetting.SetView(tB)
 				myDispSet.ViewSetting.SetView3D(cModelViewSetting.eViewProjectionTypes.Perspective)
-				UpdateModelAndView(False)
+				UpdateModelAndView(True)
 				m_ComponentBackup = Nothing
 				UpdateEditButtons()
 			End If

@@ -139,6 +139,38 @@ Public Class PipingTemplateTests
         Assert.Equal(Polygons(pipe), FoundationData.Of(app.Model).Areas.Count)
     End Sub
 
+    ''' <summary>A copy added while the preview shows is taken into it: a copy ten times as long stretches the preview's floor.</summary>
+    <Fact>
+    Public Sub AddedCopyIsShownInThePreview()
+        Dim app As HostApp = Nothing
+        Dim f = Open(app)
+        Add(f, eComponentCategories.Pipes, eComponentPipes.PipeStraight)
+        Dim floorEnd = Function() DirectCast(GetType(fPipingMain).GetField("sys", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f), ZENLELIX.ZenvoTia.DX11.System.System).Graphics.Scene.Single(Function(i) i.Kind = "Floor").Vertices.Cast(Of ZENLELIX.ZenvoTia.DX11.Graphics.Model.ModelFormat).Max(Function(v) v.x)
+        Dim before = floorEnd()
+        Using ConfirmDialog("Add Copy of Component", New Dictionary(Of String, Object) From {{"Length", 240.0}})
+            Ctl(Of Button)(f, "btnAddCopy").PerformClick()
+        End Using
+        Assert.True(floorEnd() > before)
+        f.Close()
+    End Sub
+
+    ''' <summary>A component modified after a delete keeps its change: Undo Delete no longer brings back the list from before the delete.</summary>
+    <Fact>
+    Public Sub ModifyAfterDeleteIsKeptByUndo()
+        Dim app As HostApp = Nothing
+        Dim f = Open(app)
+        Add(f, eComponentCategories.Pipes, eComponentPipes.PipeStraight)
+        Add(f, eComponentCategories.Pipes, eComponentPipes.PipeStraight)
+        Ctl(Of Button)(f, "btnDelete").PerformClick()
+        Using ConfirmDialog("Modify Component", New Dictionary(Of String, Object) From {{"Name", "Renamed"}})
+            Ctl(Of Button)(f, "btnModify").PerformClick()
+        End Using
+        Ctl(Of Button)(f, "btnUndo").PerformClick()
+        Dim list = Ctl(Of ListBox)(f, "lstMain")
+        Assert.Equal({"Renamed"}, list.Items.Cast(Of Object).Select(Function(c) list.GetItemText(c)))
+        f.Close()
+    End Sub
+
     <Fact>
     Public Sub TubeShellsAreWrittenInSteel()
         Dim app As HostApp = Nothing
