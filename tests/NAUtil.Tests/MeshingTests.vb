@@ -116,4 +116,15 @@ Public Class MeshingTests
         Assert.Equal({1000.0, 1000.0, 1000.0, 1000.0, 1000.0}, {rigid.Pt2.Z, spring.Pt2.Z, constant.Pt2.Z, snubber.Pt2.Z, can.Pt2.Z})
     End Sub
 
+    <Fact>
+    Public Sub ElevationViewsTakeThePlanesAxes()
+        ' A face standing in the XZ plane, and a point, seen in elevation.
+        Dim m As New cGeomModel("Wall")
+        m.Entities.Add(New cGMPolygon(New sPoint3D(0, 0, 0), New sPoint3D(4, 0, 0), New sPoint3D(4, 0, 3), New sPoint3D(0, 0, 3)))
+        Dim pt As sPoint2D = m.ToView2D(ViewPlanes.XZ).Areas(0).Points(3)
+        Assert.Equal({4.0, 3.0}, {pt.X, pt.Y})
+        pt = DirectCast(New cGMPoint(1, 2, 3).ToGraphicEnt2D(ViewPlanes.YZ), sPoint2D)
+        Assert.Equal({2.0, 3.0}, {pt.X, pt.Y})
+    End Sub
+
 End Class

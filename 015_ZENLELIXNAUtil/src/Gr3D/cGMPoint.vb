@@ -179,8 +179,8 @@ Public Class cGMPoint
     End Property
 
     Public Function ToGraphicEnt2D(inPlane As Common.ViewPlanes) As Gr2D.iGraphicEntity2D Implements iGeomEntity3D.ToGraphicEnt2D
-        ' The 2D point always takes X and Y and drops Z, whichever view plane is passed in.
-        Return New Gr2D.sPoint2D(Point.X, Point.Y)
+        ' The 2D point takes the view plane's two axes, as sGMPoint projects it.
+        Return New sGMPoint(Point).ToGraphicEnt2D(inPlane)
     End Function
 
     Public Sub Transform(inMat As sMatrix) Implements iGeomEntity3D.Transform

@@ -380,12 +380,12 @@ Public Class cGMPolygon
 
         If Me.Points Is Nothing = False Then
             Dim aPtCount As Integer = Me.Points.GetUpperBound(0)
-            ' At least three vertices are needed, and fewer returns Nothing. Coordinates go across
-            ' as X and Y with Z third, whatever plane is passed.
+            ' At least three vertices are needed, and fewer returns Nothing. Each vertex takes the
+            ' passed plane's two axes, as sGMPoint projects it.
             If aPtCount > 2 Then
                 Dim aPoly As New Gr2D.cPolygon2D(aPtCount)
                 For i As Integer = 1 To aPtCount
-                    aPoly.Points(i) = New Gr2D.sPoint2D(Me.Points(i).X, Me.Points(i).Y, Me.Points(i).Z)
+                    aPoly.Points(i) = New sGMPoint(Me.Points(i)).ToGraphicEnt2D(inPlane)
                 Next
                 aPoly.DispTag = Me.DisplayTag
                 Return aPoly
